@@ -1,0 +1,17 @@
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+using Microsoft.VisualC;
+
+[StructLayout(LayoutKind.Sequential, Size = 48), NativeCppClass,
+ MiscellaneousBits(64), DebugInfoInPDB]
+internal struct ON_BoundingBox
+{
+    /// <summary>
+    /// Releases the native object at the pointer; its memory itself is not freed here.
+    /// </summary>
+    [SpecialName]
+	public unsafe static void Destroy(ON_BoundingBox* box)
+	{
+		Module1.flo(box);
+	}
+}

@@ -1,0 +1,17 @@
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+using Microsoft.VisualC;
+
+[StructLayout(LayoutKind.Sequential, Size = 48), MiscellaneousBits(64),
+ DebugInfoInPDB, NativeCppClass]
+internal struct ON_Line
+{
+    /// <summary>
+    /// Releases the native object at the pointer; its memory itself is not freed here.
+    /// </summary>
+    [SpecialName]
+	public unsafe static void Destroy(ON_Line* line)
+	{
+		Module1.fmr(line);
+	}
+}

@@ -1,0 +1,17 @@
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+using Microsoft.VisualC;
+
+[StructLayout(LayoutKind.Sequential, Size = 136), MiscellaneousBits(64),
+ DebugInfoInPDB, NativeCppClass]
+internal struct ON_Sphere
+{
+    /// <summary>
+    /// Releases the native object at the pointer; its memory itself is not freed here.
+    /// </summary>
+    [SpecialName]
+	public unsafe static void Destroy(ON_Sphere* sphere)
+	{
+		Module1.fia(sphere);
+	}
+}

@@ -1,0 +1,519 @@
+using System;
+using System.Drawing;
+using System.Runtime.InteropServices;
+
+namespace MIROZO.OpenNURBS
+{
+    /// <summary>
+    /// Wraps a native 4-byte colour. It follows the same ownership and const rules as the other
+    /// wrappers: reads use m_cptr, setters need m_ptr.
+    /// </summary>
+    public class OnColor : IOnColor, IDisposable
+    {
+        internal unsafe ON_Color* m_ptr;
+        internal unsafe ON_Color* m_cptr;
+        internal object m_pOwnerObject;
+        internal bool m_bDoDelete;
+
+        public unsafe OnColor(ref System.Drawing.Color color)
+        {
+            this.m_bDoDelete = true;
+            ON_Color* mem = (ON_Color*)Module1.@new(4);
+            ON_Color* PTR = null;
+            bool constructed = false;
+            try
+            {
+                if (null != mem)
+                {
+                    // Colour channel bytes are widened to int for the native constructor. Alpha is
+                    // passed through as it is.
+                    PTR = Module1.fho(mem, (int)color.R, (int)color.G, (int)color.B, (int)color.A);
+                }
+                constructed = true;
+            }
+            finally
+            {
+                if (!constructed)
+                {
+                    Module1.delete((void*)mem);
+                }
+            }
+            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+        }
+        
+        /// <summary>
+        /// Takes the colour as a single packed 32-bit value. The channel order is whatever the
+        /// native type defines, which need not match System.Drawing's ARGB order.
+        /// </summary>
+        public unsafe OnColor(uint arg1)
+        {
+            this.m_bDoDelete = true;
+            ON_Color* mem = (ON_Color*)Module1.@new(4);
+            ON_Color* PTR = null;
+            bool constructed = false;
+            try
+            {
+                if (null != mem)
+                {
+                    PTR = Module1.fho(mem, arg1);
+                }
+                constructed = true;
+            }
+            finally
+            {
+                if (!constructed)
+                {
+                    Module1.delete((void*)mem);
+                }
+            }
+            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+        }
+
+        public unsafe OnColor(int red, int green, int blue, int alpha)
+        {
+            this.m_bDoDelete = true;
+            ON_Color* mem = (ON_Color*)Module1.@new(4);
+            ON_Color* PTR = null;
+            bool constructed = false;
+            try
+            {
+                if (null != mem)
+                {
+                    PTR = Module1.fho(mem, red, green, blue, alpha);
+                }
+                constructed = true;
+            }
+            finally
+            {
+                if (!constructed)
+                {
+                    Module1.delete((void*)mem);
+                }
+            }
+            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+        }
+
+        public unsafe OnColor(int red, int green, int blue)
+        {
+            this.m_bDoDelete = true;
+            ON_Color* mem = (ON_Color*)Module1.@new(4);
+            ON_Color* PTR = null;
+            bool constructed = false;
+            try
+            {
+                if (null != mem)
+                {
+                    PTR = Module1.fho(mem, red, green, blue);
+                }
+                constructed = true;
+            }
+            finally
+            {
+                if (!constructed)
+                {
+                    Module1.delete((void*)mem);
+                }
+            }
+            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+        }
+        
+        public unsafe OnColor()
+        {
+            this.m_bDoDelete = true;
+            ON_Color* mem = (ON_Color*)Module1.@new(4);
+            ON_Color* PTR = null;
+            bool constructed = false;
+            try
+            {
+                if (null != mem)
+                {
+                    PTR = Module1.fho(mem);
+                }
+                constructed = true;
+            }
+            finally
+            {
+                if (!constructed)
+                {
+                    Module1.delete((void*)mem);
+                }
+            }
+            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+        }
+
+        protected unsafe OnColor(ValueType s)
+        {
+            this.m_ptr = this.m_cptr = null;
+        }
+
+        internal unsafe OnColor(ON_Color* ptr, object owner)
+        {
+            this.m_cptr = ptr;
+            this.m_ptr = null;
+            this.m_bDoDelete = false;
+            this.m_pOwnerObject = owner;
+        }
+
+        internal unsafe OnColor(ON_Color* ptr, [MarshalAs(UnmanagedType.U1)] bool handleDelete)
+        {
+            this.m_bDoDelete = handleDelete;
+            this.m_ptr = this.m_cptr = ptr;
+            this.m_pOwnerObject = null;
+        }
+
+        internal unsafe OnColor(ON_Color* ptr, [MarshalAs(UnmanagedType.U1)] bool handleDelete, object owner)
+        {
+            this.m_bDoDelete = handleDelete;
+            this.m_ptr = this.m_cptr = ptr;
+            this.m_pOwnerObject = owner;
+        }
+
+        internal virtual void ReleaseOwnership()
+        {
+            this.m_bDoDelete = false;
+        }
+
+        internal unsafe void SetPointers(ON_Color* cptr, ON_Color* ptr)
+        {
+            this.m_cptr = cptr;
+            this.m_ptr = ptr;
+        }
+
+        protected void SetDoDeleteFlag([MarshalAs(UnmanagedType.U1)] bool on)
+        {
+            this.m_bDoDelete = on;
+        }
+
+        [return: MarshalAs(UnmanagedType.U1)]
+        protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool bConstOnly)
+        {
+            if (((null == this.m_cptr) && (null == this.m_ptr)) && !(ptr == IntPtr.Zero))
+            {
+                this.m_cptr = (ON_Color*) ptr.ToPointer();
+                if (!bConstOnly)
+                {
+                    this.m_ptr = (ON_Color*) ptr.ToPointer();
+                }
+                return true;
+            }
+            return false;
+        }
+
+        protected void SetOwnerReference(object owner)
+        {
+            this.m_pOwnerObject = owner;
+        }
+
+        public unsafe IntPtr InternalPointer
+        {
+            get
+            {
+                ON_Color* cptr = this.m_cptr;
+                IntPtr ptr = new IntPtr((void*) cptr);
+                return ptr;
+            }
+        }
+
+        /// <summary>
+        /// The colour has no separate destructor call, so the memory is simply freed. Only an
+        /// owning, writable wrapper frees it, and never during shutdown.
+        /// </summary>
+        private unsafe void DestroyNative()
+        {
+            ON_Color* hThisOpaque = this.m_ptr;
+            if (((null != hThisOpaque) && this.m_bDoDelete) && !Module1.g_InShutDown)
+            {
+                Module1.delete((void*) hThisOpaque);
+            }
+            this.m_bDoDelete=false;
+            this.m_ptr = null;
+            this.m_cptr = null;
+            GC.SuppressFinalize(this);
+        }
+
+        private unsafe void ReleaseNative()
+        {
+            ON_Color* hThisOpaque = this.m_ptr;
+            if (((null != hThisOpaque) && this.m_bDoDelete) && !Module1.g_InShutDown)
+            {
+                Module1.delete((void*) hThisOpaque);
+            }
+            this.m_bDoDelete=false;
+            this.m_ptr = null;
+            this.m_cptr = null;
+        }
+
+        public static unsafe OnColor WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
+        {
+            if (ptr == IntPtr.Zero)
+            {
+                return null;
+            }
+            if (isConst)
+            {
+                return new OnColor((ON_Color*) ptr.ToPointer(), null);
+            }
+            return new OnColor((ON_Color*) ptr.ToPointer(), doDelete, owner);
+        }
+
+
+        public static unsafe OnColor WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete)
+        {
+            if (ptr == IntPtr.Zero)
+            {
+                return null;
+            }
+            if (isConst)
+            {
+                return new OnColor((ON_Color*) ptr.ToPointer(), null);
+            }
+            return new OnColor((ON_Color*) ptr.ToPointer(), doDelete, null);
+        }
+
+        public static OnColor FromColor(System.Drawing.Color c)
+        {
+            OnColor refOClr1 = new OnColor(ref c);
+            return refOClr1;
+        }
+
+        public static unsafe implicit operator uint (OnColor arg)
+        {
+            ON_Color* refOC1 = arg.m_cptr;
+            uint num = Module1.icq(refOC1);
+            return num;
+        }
+        
+        /// <summary>
+        /// Reads alpha, red, green and blue separately, so the conversion does not depend on the
+        /// native packing order. For example, channels of 255, 10, 20 and 30 give
+        /// Color.FromArgb(255, 10, 20, 30).
+        /// </summary>
+        public static unsafe implicit operator System.Drawing.Color (OnColor arg)
+        {
+            ON_Color* pThis = arg.m_cptr;
+            int num6 = Module1.icv(pThis);
+            int num5 = Module1.ics(pThis);
+            int num4 = Module1.ict(pThis);
+            int num3 = Module1.icu(pThis);
+            System.Drawing.Color eT2 = System.Drawing.Color.FromArgb(num6, num5, num4, num3);
+            return eT2;
+        }
+
+        /// <summary>
+        /// The cast throws if the argument is not an OnColor. A null argument fails when its
+        /// pointer is read, unlike CompareTo, which returns 1.
+        /// </summary>
+        public unsafe int Compare(IOnColor arg1)
+        {
+            OnColor refET4 = (OnColor) arg1;
+            ON_Color* refOC1 = refET4.m_cptr;
+            return Module1.icr(this.m_cptr, refOC1);
+        }
+
+        public unsafe int Red()
+        {
+            return Module1.ics(this.m_cptr);
+        }
+
+        public unsafe int Green()
+        {
+            return Module1.ict(this.m_cptr);
+        }
+
+        public unsafe int Blue()
+        {
+            return Module1.icu(this.m_cptr);
+        }
+        
+        public unsafe int Alpha()
+        {
+            return Module1.icv(this.m_cptr);
+        }
+
+        public unsafe double FractionRed()
+        {
+            return Module1.icw(this.m_cptr);
+        }
+
+        public unsafe double FractionGreen()
+        {
+            return Module1.icx(this.m_cptr);
+        }
+
+        public unsafe double FractionBlue()
+        {
+            return Module1.icy(this.m_cptr);
+        }
+
+        public unsafe double FractionAlpha()
+        {
+            return Module1.icz(this.m_cptr);
+        }
+
+        public unsafe void SetRGB(int red, int green, int blue)
+        {
+            ON_Color* cptr = this.m_ptr;
+            if (null == cptr)
+            {
+                throw new ConstException("OnColor", "SetRGB");
+            }
+            Module1.ida(cptr, red, green, blue);
+            return;
+        }
+
+        public unsafe void SetFractionalRGB(double red, double green, double blue)
+        {
+            ON_Color* cptr = this.m_ptr;
+            if (null == cptr)
+            {
+                throw new ConstException("OnColor", "SetFractionalRGB");
+            }
+            Module1.idb(cptr, red, green, blue);
+            return;
+        }
+
+        public unsafe void SetAlpha(int alpha)
+        {
+            ON_Color* cptr = this.m_ptr;
+            if (null == cptr)
+            {
+                throw new ConstException("OnColor", "SetAlpha");
+            }
+            Module1.idc(cptr, alpha);
+            return;
+        }
+
+        public unsafe void SetFractionalAlpha(double alpha)
+        {
+            ON_Color* cptr = this.m_ptr;
+            if (null == cptr)
+            {
+                throw new ConstException("OnColor", "SetFractionalAlpha");
+            }
+            Module1.idd(cptr, alpha);
+            return;
+        }
+
+        public unsafe void SetRGBA(int red, int green, int blue, int alpha)
+        {
+            ON_Color* cptr = this.m_ptr;
+            if (null == cptr)
+            {
+                throw new ConstException("OnColor", "SetRGBA");
+            }
+            Module1.ide(cptr, red, green, blue, alpha);
+            return;
+        }
+
+        public unsafe void SetFractionalRGBA(double red, double green, double blue, double alpha)
+        {
+            ON_Color* cptr = this.m_ptr;
+            if (null == cptr)
+            {
+                throw new ConstException("OnColor", "SetFractionalRGBA");
+            }
+            Module1.idf(cptr, red, green, blue, alpha);
+            return;
+        }
+
+        public unsafe double Hue()
+        {
+            return Module1.idg(this.m_cptr);
+        }
+
+
+        public unsafe double Saturation()
+        {
+            return Module1.idh(this.m_cptr);
+        }
+
+
+        public unsafe double Value()
+        {
+            return Module1.idi(this.m_cptr);
+        }
+
+
+        public unsafe void SetHSV(double h, double s, double v)
+        {
+            ON_Color* cptr = this.m_ptr;
+            if (null == cptr)
+            {
+                throw new ConstException("OnColor", "SetHSV");
+            }
+            Module1.idj(cptr, h, s, v);
+            return;
+        }
+
+        /// <summary>
+        /// Compares the packed native value to the given uint exactly, with no reordering of
+        /// channels.
+        /// </summary>
+        [return: MarshalAs(UnmanagedType.U1)]
+        public virtual unsafe bool Equals(uint value)
+        {
+            uint num = Module1.icq(this.m_cptr);
+            return num == ((uint) value);
+        }
+
+        [return: MarshalAs(UnmanagedType.U1)]
+        public virtual unsafe bool Equals(System.Drawing.Color c)
+        {
+            // Compares the packed native value directly with Color.ToArgb. The two match only when
+            // the native packing uses the same byte order as ARGB.
+            int num = (int)Module1.icq(this.m_cptr);
+            return (num == c.ToArgb() ? ((byte)1) : ((byte)0)) != 0;
+            
+        }
+
+        [return: MarshalAs(UnmanagedType.U1)]
+        public virtual unsafe bool Equals(IOnColor other)
+        {
+            if (null == other)
+            {
+                return false;
+            }
+            OnColor refOClr2 = (OnColor) other;
+            uint num = Module1.icq(this.m_cptr);
+            return num == Module1.icq(refOClr2.m_cptr);
+        }
+
+        public override unsafe string ToString()
+        {
+            // Builds the display string from the packed native value as if it were ARGB, so the
+            // channels it shows follow the native byte order.
+            System.Drawing.Color c = System.Drawing.Color.FromArgb((int) Module1.icq(this.m_cptr));
+            return c.ToString();
+        }
+
+        /// <summary>
+        /// A null argument sorts before this colour. Any other value is ordered by the native
+        /// comparison.
+        /// </summary>
+        public virtual unsafe int CompareTo(IOnColor other)
+        {
+            if (null == other)
+            {
+                return 1;
+            }
+            OnColor refOClr2 = (OnColor) other;
+            return Module1.icr(this.m_cptr, refOClr2.m_cptr);
+        }
+
+        protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
+        {
+            if (disposing)
+            {
+                this.DestroyNative();
+                return;
+            }
+            this.ReleaseNative();
+        }
+
+        public void Dispose()
+        {
+            this.Dispose(true);
+            GC.SuppressFinalize(this);
+        }
+    }
+}

@@ -1,0 +1,34 @@
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+using Microsoft.VisualC;
+#pragma warning disable 0108
+
+/// <summary>
+/// Size must match the native layout: 16 bytes for the interval, 4 for the string handle.
+/// </summary>
+[StructLayout(LayoutKind.Sequential, Size=16), NativeCppClass, DebugInfoInPDB, MiscellaneousBits(64)]
+internal unsafe struct ON_Interval
+{
+	[SpecialName]
+	public unsafe static void Initialize(ON_Interval* interval)
+	{
+		Module1.eyh(interval);
+		return;
+	}
+}
+[StructLayout(LayoutKind.Sequential, Size=4), NativeCppClass, MiscellaneousBits(64), DebugInfoInPDB]
+internal unsafe struct ON_wString
+{
+	[SpecialName]
+	public unsafe static void Assign(ON_wString* target, ON_wString* source)
+	{
+		Module1.eta(target, source);
+		return;
+	}
+	[SpecialName]
+	public unsafe static void Release(ON_wString* text)
+	{
+		Module1.etb(text);
+		return;
+	}
+}
