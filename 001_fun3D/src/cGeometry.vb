@@ -1,0 +1,2 @@
+Public Class cGeometry
+End Class
