@@ -3,7 +3,6 @@
 # Ends with a line "N passed, N failed" and exits non-zero when a test fails or a build breaks.
 set -u
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
 dotnet build OFW3.sln -c Release -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 passed=0; failed=0; status=0

@@ -766,7 +766,7 @@ Module oFileAccess
         NewLength = Info.Length - r
 
         '***fin
-        Dim By3(NewLength) As Byte
+        Dim By3(NewLength - 1) As Byte
 
         fsi.Seek(r, SeekOrigin.Begin)
         For l1 = 0 To Info.Length - r - 1

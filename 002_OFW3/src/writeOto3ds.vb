@@ -302,7 +302,7 @@ Module writeOto3ds
         OutStream.Write(dData3)
         OutStream.Write(dUOffset)
         OutStream.Write(dData4)
-        OutStream.Write(dVPacking)
+        OutStream.Write(dVOffset)
         OutStream.Write(dData5)
         OutStream.Write(dArea)
 
@@ -388,8 +388,7 @@ Module writeOto3ds
     End Sub
     ''' <summary>
     ''' Reads Vnb vertices at VOf with a stride of Fmt bytes, then a strip of RealInd 16-bit indices
-    ''' at IOf, appending to the module lists. Nothing here clears them, so a second call adds to
-    ''' the first mesh.
+    ''' at IOf, into the module lists. A lone last triangle is repeated to make a pair.
     ''' </summary>
     Public Sub InitTabDS(ByVal Adres As String, _
                               ByVal VOf As Integer, ByVal Vnb As Integer, _
@@ -402,6 +401,14 @@ Module writeOto3ds
         Dim x, y, z, nx, ny, nz, u0, v0 As Single
         Dim Reserved As Int32
         Dim Flags As Int32
+        my_ind01.Clear()
+        my_ind02.Clear()
+        my_ind03.Clear()
+        my_tabx.Clear()
+        my_taby.Clear()
+        my_tabz.Clear()
+        my_tu.Clear()
+        my_tv.Clear()
         Dim myData001 As New FileStream(Adres, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)        ' Open the file stream for file.
         Dim dataFFAF As New BinaryReader(myData001)                              ' Create a BinaryReader based on FileStream.
         myData001.Seek(VOf, SeekOrigin.Begin)
@@ -512,6 +519,11 @@ Module writeOto3ds
             ' and pass two starts at 2 and gives (4,3,2) and (3,4,5).
             myData001.Seek(position3, SeekOrigin.Begin)
         Loop
+        If my_ind01.Count Mod 2 = 1 Then
+            my_ind01.Add(my_ind01(my_ind01.Count - 1))
+            my_ind02.Add(my_ind02(my_ind02.Count - 1))
+            my_ind03.Add(my_ind03(my_ind03.Count - 1))
+        End If
         dataFFAF.Close()                    ' Close the file
         myData001.Close()
 
@@ -521,7 +533,6 @@ Module writeOto3ds
         Dim s1, s2, s3 As Short
         Dim u01, u02, u03, u04, v01, v02, v03, v04 As Single
         Dim sTx1, sTx2, sTx3, sTx4 As Single
-        Dim tl1 As System.Collections.SortedList
         Dim mKey, mValue, mMaterial, mMaterialFace, mObjet, Iucd As String
         Dim refFace As Integer
         Dim ad As System.Text.StringBuilder
@@ -530,8 +541,7 @@ Module writeOto3ds
         Dim path As String = "E:\temp.tmp"
         mMaterial = "mat"
         refFace = 0
-        ' Triangles are taken in pairs (i, i + 1) as one quad. An odd count makes the i + 1 read
-        ' throw.
+        ' Triangles are taken in pairs (i, i + 1) as one quad.
         For i As Integer = 0 To my_ind01.Count - 1 Step 2 'regroupement triangle
             a = my_ind01(i)
             b = my_ind02(i)
@@ -551,11 +561,6 @@ Module writeOto3ds
             sTx2 = u02 + v02
             sTx3 = u03 + v03
             sTx4 = u04 + v04
-            tl1 = New System.Collections.SortedList(3)
-            tl1.Add(sTx1, a)
-            tl1.Add(sTx2, b)
-            tl1.Add(sTx3, c)
-            tl1.Add(sTx4, d)
             ' s1 to s3 give the second triangle's corners as positions 0 to 3 in the order a, b,
             ' c, d that write3ds0040 uses for its four vertices. The first face is always 0, 1, 2.
             ' Example: a second triangle (b, c, d) gives 1, 2, 3.
@@ -606,10 +611,9 @@ Module writeOto3ds
             mMaterialFace = ad2.ToString()
             ad2 = Nothing
             write3ds0040(path, mObjet, my_tabx(a), my_taby(a), my_tabz(a), my_tabx(b), my_taby(b), my_tabz(b), _
-            my_tabx(c), my_taby(c), my_tabz(c), my_tabx(d), my_taby(d), my_tabz(d), my_tu(d), my_tv(d), my_tu(c), my_tv(c), _
-                my_tu(b), my_tv(b), my_tu(a), my_tv(a), 0, 1, 2, s1, s2, s3, mMaterialFace)
+            my_tabx(c), my_taby(c), my_tabz(c), my_tabx(d), my_taby(d), my_tabz(d), my_tu(a), my_tv(a), my_tu(b), my_tv(b), _
+                my_tu(c), my_tv(c), my_tu(d), my_tv(d), 0, 1, 2, s1, s2, s3, mMaterialFace)
             refFace += 1
-            tl1 = Nothing
         Next i
     End Sub
     Public Sub boucleFFAF()
