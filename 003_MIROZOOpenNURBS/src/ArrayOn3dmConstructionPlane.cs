@@ -23,7 +23,7 @@ namespace MIROZO.OpenNURBS {
 		private static ON_3dmConstructionPlane* ItemsOf (ConstructionPlaneNative* array) {
 			// Byte offset 4 holds the pointer to the first element. The offsets are only right if
 			// the native header keeps this layout.
-			return *(ON_3dmConstructionPlane**)((byte*)array + 4);
+			return Handles.Ptr<ON_3dmConstructionPlane>(*(int*)((byte*)array + 4));
 		}
 		private static ON_3dmConstructionPlane* ElementAt (ConstructionPlaneNative* array, int index) {
 			// Elements are laid out 160 bytes apart from the items pointer, so index 3 starts at
@@ -310,6 +310,25 @@ namespace MIROZO.OpenNURBS {
 		public virtual IEnumerator GetEnumerator () {
 			return new ArrayOn3dmConstructionPlaneEnumerator(this);
 		}
+		private void jvz()
+		{
+			jwa();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void jwa()
+		{
+			ConstructionPlaneNative* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
+		}
+
 		protected virtual void Dispose (bool disposing) {
 			// The managed and finalizer paths call different release routines. On the finalizer
 			// path, other managed objects may already be gone.

@@ -406,6 +406,25 @@ namespace MIROZO.OpenNURBS
 
   #region IDisposable Members
 
+  private void ArrayOnBrepTrimPoint_Destructor()
+  {
+    NonDisposingDestructorWasCalled();
+    GC.SuppressFinalize(this);
+  }
+
+  private unsafe void NonDisposingDestructorWasCalled()
+  {
+    NativeTrimPointArray* ptr = m_ptr;
+    if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+    {
+      Module1.ON_SimpleArray_Destroy(ptr);
+      Module1.delete(ptr);
+    }
+    m_bDoDelete = false;
+    m_ptr = null;
+    m_cptr = null;
+  }
+
   /// <summary>
   /// true comes from Dispose and runs the native destructor. false is the finalizer path.
   /// </summary>

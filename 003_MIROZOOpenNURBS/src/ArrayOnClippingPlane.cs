@@ -411,7 +411,7 @@ namespace MIROZO.OpenNURBS
 				{
 					// The element address is the buffer pointer at offset 4 plus index * 176. For
 					// example, index 3 is at base + 528.
-					ON_ClippingPlane *z = (ON_ClippingPlane*)(*(int*)((byte*)p+0x4)+(index * 0xb0));
+					ON_ClippingPlane *z = (ON_ClippingPlane*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(index * 0xb0));
 
 					if( null != z )
 						return new OnClippingPlane( z, this );
@@ -428,7 +428,7 @@ namespace MIROZO.OpenNURBS
 			// An empty array yields null instead of reading the buffer.
 			if( *(int*)((byte*)p+0x8) > 0 )
 			{
-				ON_ClippingPlane *z = (ON_ClippingPlane*)(*(int*)((byte*)p+0x4));
+				ON_ClippingPlane *z = (ON_ClippingPlane*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4)));
 
 				if( null != z )
 					return new OnClippingPlane( z, this );
@@ -452,7 +452,7 @@ namespace MIROZO.OpenNURBS
 			{
 				// The last element is at base + (count - 1) * 176. For example, a count of 5 gives
 				// base + 704.
-				ON_ClippingPlane *z = (ON_ClippingPlane*)(*(int*)((byte*)p+0x4)+(count * 0xb0 - 0xb0));
+				ON_ClippingPlane *z = (ON_ClippingPlane*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(count * 0xb0 - 0xb0));
 
 				if( null != z )
 					return new OnClippingPlane( z, this );
@@ -483,7 +483,7 @@ namespace MIROZO.OpenNURBS
 
 				if( index >= 0 && index < *(int*)((byte*)p+0x8) )
 				{
-					ON_ClippingPlane *z = (ON_ClippingPlane*)(*(int*)((byte*)p+0x4)+(index * 0xb0));
+					ON_ClippingPlane *z = (ON_ClippingPlane*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(index * 0xb0));
 
 					if( null != z )
 						return new OnClippingPlane( z, false, this );
@@ -505,7 +505,7 @@ namespace MIROZO.OpenNURBS
 
 			if( *(int*)((byte*)p+0x8) > 0 )
 			{
-				ON_ClippingPlane *z = (ON_ClippingPlane*)(*(int*)((byte*)p+0x4));
+				ON_ClippingPlane *z = (ON_ClippingPlane*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4)));
 
 				if( null != z )
 					return new OnClippingPlane( z, false, this );
@@ -528,7 +528,7 @@ namespace MIROZO.OpenNURBS
 
 			if( count > 0 )
 			{
-				ON_ClippingPlane *z = (ON_ClippingPlane*)(*(int*)((byte*)p+0x4)+(count * 0xb0 - 0xb0));
+				ON_ClippingPlane *z = (ON_ClippingPlane*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(count * 0xb0 - 0xb0));
 
 				if( null != z )
 					return new OnClippingPlane( z, false, this );
@@ -573,6 +573,25 @@ namespace MIROZO.OpenNURBS
 		public virtual System.Collections.IEnumerator GetEnumerator() 
 		{
 			return new ClippingPlaneArrayEnumerator( this ); 
+		}
+
+		private void jup()
+		{
+			juq();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void juq()
+		{
+			ClippingPlaneData* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
 		}
 
 		/// <summary>

@@ -487,6 +487,25 @@ namespace MIROZO.OpenNURBS
 			return new ClippingPlaneInfoArrayEnumerator(this);
 		}
 
+		private void Destructor()
+		{
+			Finalizer();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void Finalizer()
+		{
+			NativeClippingPlane* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
+		}
+
 		protected virtual void Dispose([MarshalAs( UnmanagedType.U1)] bool disposing )
 		{
 			// Explicit disposal and finalization take separate cleanup paths.

@@ -9,6 +9,8 @@ namespace MIROZO.OpenNURBS
 {
     public partial class ArrayOnColor : IArrayOnColor, System.IDisposable
     {
+        public unsafe ArrayOnColor() : this((NativeColorArray*)Module1.@new(16u), true, null) { }
+
         protected
         ArrayOnColor(System.ValueType s)
         {
@@ -277,9 +279,8 @@ namespace MIROZO.OpenNURBS
             ptr->SetCapacity(capacity);
         }
 
-        unsafe IOnColor IArrayOnColor.this[int index]
+        internal unsafe IOnColor get_iDefault(int index)
         {
-            get
             {
                 NativeColorArray* ptr = 
                     this.m_cptr;
@@ -514,6 +515,25 @@ namespace MIROZO.OpenNURBS
         }
 
         #region IDisposable Members
+        private void Destroy()
+        {
+          FinalizeNative();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void FinalizeNative()
+        {
+          NativeColorArray* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
         protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
         {
             // Explicit disposal runs Destroy, while finalizer disposal runs FinalizeNative, so
@@ -535,5 +555,10 @@ namespace MIROZO.OpenNURBS
             System.GC.SuppressFinalize(this);
         }
         #endregion
+
+      public unsafe int BinarySearch(IOnColor item, bool compare_increasing)
+      {
+        return Module1.NativeColorArray_BinarySearch(m_cptr, item == null ? null : ((OnColor)item).m_cptr, compare_increasing);
+      }
     }
 }

@@ -405,6 +405,25 @@ namespace MIROZO.OpenNURBS
         public virtual IEnumerator GetEnumerator() { return new ArrayOnHatchLineEnumerator(this); }
         
         #region IDisposable Members
+        private void ReleaseOnDispose()
+        {
+          ReleaseOnFinalize();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void ReleaseOnFinalize()
+        {
+          NativeHatchLineArray* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
         /// <summary>
         /// The disposing argument chooses which release routine runs: the explicit Dispose path
         /// calls ReleaseOnDispose, and the finalizer path calls ReleaseOnFinalize.
@@ -743,6 +762,25 @@ namespace MIROZO.OpenNURBS
         public virtual IEnumerator GetEnumerator() { return new MappingChannelArrayEnumerator(this); }
         
         #region IDisposable Members
+        private void ReleaseOnDispose()
+        {
+          ReleaseOnFinalize();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void ReleaseOnFinalize()
+        {
+          NativeMappingChannelArray* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
         /// <summary>
         /// The explicit Dispose path calls ReleaseOnDispose, and the finalizer path calls
         /// ReleaseOnFinalize.

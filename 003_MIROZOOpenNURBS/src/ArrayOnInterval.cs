@@ -221,7 +221,7 @@ namespace MIROZO.OpenNURBS
 		/// the index is out of range. The result points into the native buffer and stays valid only
 		/// until the array reallocates.
 		/// </summary>
-		MIROZO.OpenNURBS.IOnInterval MIROZO.OpenNURBS.IArrayOnInterval.get_Item(int index)
+		internal MIROZO.OpenNURBS.IOnInterval get_iDefault(int index)
 		{
 			NativeInterval* pThis = ConstPointer;
 			ON_Interval* rc = null;
@@ -415,6 +415,25 @@ namespace MIROZO.OpenNURBS
 				throw (new System.IndexOutOfRangeException());
 			}
 		}
+		private void DisposeNative()
+		{
+			DisposeNonNative();
+			System.GC.SuppressFinalize(this);
+		}
+
+		private unsafe void DisposeNonNative()
+		{
+			NativeInterval* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			ConstPointer = null;
+		}
+
 		/// <summary>
 		/// Explicit disposal releases the native memory, while the finalizer path only clears
 		/// managed state.

@@ -515,6 +515,25 @@ namespace MIROZO.OpenNURBS
 
   #region IDisposable Members
 
+  private void ArrayOnLight_Destructor()
+  {
+    NonDisposingDestructorWasCalled();
+    GC.SuppressFinalize(this);
+  }
+
+  private unsafe void NonDisposingDestructorWasCalled()
+  {
+    NativeHandle* ptr = m_ptr;
+    if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+    {
+      Module1.ON_SimpleArray_Destroy(ptr);
+      Module1.delete(ptr);
+    }
+    m_bDoDelete = false;
+    m_ptr = null;
+    m_cptr = null;
+  }
+
   /// <summary>
   /// disposing is true on an explicit Dispose, which runs the native destructor. false is the
   /// finalizer path, which takes the other hook.

@@ -299,9 +299,8 @@ namespace MIROZO.OpenNURBS
 		#endregion
 
 		#region ArrayOnLine_Items
-		IOnLine IArrayOnLine.this[int index]
+		internal IOnLine get_iDefault(int index)
 		{
-			get
 			{
 				unsafe
 				{
@@ -492,6 +491,25 @@ namespace MIROZO.OpenNURBS
             }
         }
         #endregion
+
+		private void Destructor()
+		{
+			Finalizer();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void Finalizer()
+		{
+			NativeLineArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
+		}
 
 		protected virtual void Dispose([MarshalAs( UnmanagedType.U1)] bool disposing )
 		{

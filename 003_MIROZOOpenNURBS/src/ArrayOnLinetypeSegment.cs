@@ -246,7 +246,7 @@ namespace MIROZO.OpenNURBS
 				ON_LinetypeSegment* ptr;
 				// The item address is slot 1 plus index*16. The address is held in an int, so this
 				// arithmetic assumes 32-bit pointers.
-				if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_LinetypeSegment*)(index*16 + ((int*)p)[1])) )
+				if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_LinetypeSegment*)(index*16 + Handles.Ptr<byte>(((int*)p)[1]))) )
 					return new OnLinetypeSegment(ptr,(object)this);
 				return null;
 			}
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS
 			if( 0 < ((int*)cp)[2] )
 			{
 				ON_LinetypeSegment* p;
-				if( null!=(p=(ON_LinetypeSegment*)((int*)cp)[1])  )
+				if( null!=(p=(ON_LinetypeSegment*)Handles.Ptr<byte>(((int*)cp)[1]))  )
 					return new OnLinetypeSegment(p, (object)this);
 			}
 			return null;
@@ -279,7 +279,7 @@ namespace MIROZO.OpenNURBS
 				ON_LinetypeSegment* p;
 				// The last element sits at the base address plus (count-1)*16; with count 4 that
 				// is base+48.
-				if( null!=(p=(ON_LinetypeSegment*)(((int*)cp)[1] + c*16 - 16)) )
+				if( null!=(p=(ON_LinetypeSegment*)(Handles.Ptr<byte>(((int*)cp)[1]) + c*16 - 16)) )
 					return new OnLinetypeSegment(p, (object)this);
 			}
 			return null;
@@ -299,7 +299,7 @@ namespace MIROZO.OpenNURBS
 				if( p==null )
 					throw new ConstException("ArrayOnLinetypeSegment","property_get");
 				ON_LinetypeSegment* ptr;
-				if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_LinetypeSegment*)(index*16 + ((int*)p)[1])) )
+				if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_LinetypeSegment*)(index*16 + Handles.Ptr<byte>(((int*)p)[1]))) )
 					return new OnLinetypeSegment(ptr,false,(object)this);
 				return null;
 			}
@@ -313,7 +313,7 @@ namespace MIROZO.OpenNURBS
 			if( ((int*)p)[2] > 0 )
 			{
 				ON_LinetypeSegment* rc;
-				if( null!=(rc=(ON_LinetypeSegment*)((int*)p)[1]) )
+				if( null!=(rc=(ON_LinetypeSegment*)Handles.Ptr<byte>(((int*)p)[1])) )
 					return new OnLinetypeSegment(rc,false,(object)this);
 			}
 			return null;
@@ -328,7 +328,7 @@ namespace MIROZO.OpenNURBS
 			if( (c=((int*)p)[2]) > 0 )
 			{
 				ON_LinetypeSegment* rc;
-				if( null!=(rc=(ON_LinetypeSegment*)(((int*)p)[1] + c*16 - 16)) )
+				if( null!=(rc=(ON_LinetypeSegment*)(Handles.Ptr<byte>(((int*)p)[1]) + c*16 - 16)) )
 					return new OnLinetypeSegment(rc,false,(object)this);
 			}
 			return null;
@@ -361,6 +361,25 @@ namespace MIROZO.OpenNURBS
 			return new LinetypeSegmentArrayEnumerator(this);
 		}
 		
+		private void m_Explicit()
+		{
+			m_Finalize();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void m_Finalize()
+		{
+			NativeLinetypeSegmentArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			ConstPointer = null;
+		}
+
 		protected virtual void Dispose(bool disposing)
 		{
 			if (disposing)

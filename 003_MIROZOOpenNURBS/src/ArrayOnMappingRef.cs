@@ -232,7 +232,7 @@ namespace MIROZO.OpenNURBS {
                 if (index >= 0 && index < *(int*)((byte*)array + 8)) {
                     // Element address is base + index*32, with the base read as a 32-bit int;
                     // index 2 on base 1000 gives 1064.
-                    ON_MappingRef* item = (ON_MappingRef*)(index * 32 + *(int*)((byte*)array + 4));
+                    ON_MappingRef* item = (ON_MappingRef*)(index * 32 + Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                     if (item != null) {
                         return new OnMappingRef(item, (object)this);
                     }
@@ -243,7 +243,7 @@ namespace MIROZO.OpenNURBS {
         internal virtual unsafe IOnMappingRef iFirst() {
             MappingRefNative* array = m_cptr;
             if (*(int*)((byte*)array + 8) > 0) {
-                ON_MappingRef* item = (ON_MappingRef*)(*(int*)((byte*)array + 4));
+                ON_MappingRef* item = (ON_MappingRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                 if (item != null) {
                     return new OnMappingRef(item, (object)this);
                 }
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS {
             int count = *(int*)((byte*)array + 8);
             if (count > 0) {
                 // Last element: base + (count-1)*32; count 3 gives base+64.
-                ON_MappingRef* item = (ON_MappingRef*)(*(int*)((byte*)array + 4) + count * 32 - 32);
+                ON_MappingRef* item = (ON_MappingRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)) + count * 32 - 32);
                 if (item != null) {
                     return new OnMappingRef(item, (object)this);
                 }
@@ -279,7 +279,7 @@ namespace MIROZO.OpenNURBS {
                     throw new ConstException("ArrayOnMappingRef", "property_get");
                 }
                 if (index >= 0 && index < *(int*)((byte*)array + 8)) {
-                    ON_MappingRef* item = (ON_MappingRef*)(index * 32 + *(int*)((byte*)array + 4));
+                    ON_MappingRef* item = (ON_MappingRef*)(index * 32 + Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                     if (item != null) {
                         return new OnMappingRef(item, false, (object)this);
                     }
@@ -293,7 +293,7 @@ namespace MIROZO.OpenNURBS {
                 throw new ConstException("ArrayOnMappingRef", "First");
             }
             if (*(int*)((byte*)array + 8) > 0) {
-                ON_MappingRef* item = (ON_MappingRef*)(*(int*)((byte*)array + 4));
+                ON_MappingRef* item = (ON_MappingRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                 if (item != null) {
                     return new OnMappingRef(item, false, (object)this);
                 }
@@ -307,7 +307,7 @@ namespace MIROZO.OpenNURBS {
             }
             int count = *(int*)((byte*)array + 8);
             if (count > 0) {
-                ON_MappingRef* item = (ON_MappingRef*)(*(int*)((byte*)array + 4) + count * 32 - 32);
+                ON_MappingRef* item = (ON_MappingRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)) + count * 32 - 32);
                 if (item != null) {
                     return new OnMappingRef(item, false, (object)this);
                 }
@@ -335,6 +335,25 @@ namespace MIROZO.OpenNURBS {
         public virtual System.Collections.IEnumerator GetEnumerator() {
             return new NurbsArrayEnumerators.MappingRefArrayEnumerator(this);
         }
+        private void ReleaseOnDispose()
+        {
+          ReleaseOnFinalize();
+          System.GC.SuppressFinalize(this);
+        }
+
+        private unsafe void ReleaseOnFinalize()
+        {
+          MappingRefNative* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
         /// <summary>
         /// disposing is true from Dispose() and false from a finalizer path; each case releases
         /// through its own routine.

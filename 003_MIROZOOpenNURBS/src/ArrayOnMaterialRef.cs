@@ -232,7 +232,7 @@ namespace MIROZO.OpenNURBS {
                     // The element address is the base address plus index*60. The base is read as a
                     // 32-bit int, so this arithmetic assumes 32-bit addresses; index 2 on base
                     // 1000 gives 1060.
-                    ON_MaterialRef* item = (ON_MaterialRef*)(index * 60 + *(int*)((byte*)array + 4));
+                    ON_MaterialRef* item = (ON_MaterialRef*)(index * 60 + Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                     if (item != null) {
                         return new OnMaterialRef(item, (object)this);
                     }
@@ -243,7 +243,7 @@ namespace MIROZO.OpenNURBS {
         internal virtual unsafe IOnMaterialRef iFirst() {
             MaterialRefNative* array = m_cptr;
             if (*(int*)((byte*)array + 8) > 0) {
-                ON_MaterialRef* item = (ON_MaterialRef*)(*(int*)((byte*)array + 4));
+                ON_MaterialRef* item = (ON_MaterialRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                 if (item != null) {
                     return new OnMaterialRef(item, (object)this);
                 }
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS {
             int count = *(int*)((byte*)array + 8);
             if (count > 0) {
                 // Last element: base + (count-1)*60; count 3 gives base+120.
-                ON_MaterialRef* item = (ON_MaterialRef*)(*(int*)((byte*)array + 4) + count * 60 - 60);
+                ON_MaterialRef* item = (ON_MaterialRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)) + count * 60 - 60);
                 if (item != null) {
                     return new OnMaterialRef(item, (object)this);
                 }
@@ -280,7 +280,7 @@ namespace MIROZO.OpenNURBS {
                     throw new ConstException("ArrayOnMaterialRef", "property_get");
                 }
                 if (index >= 0 && index < *(int*)((byte*)array + 8)) {
-                    ON_MaterialRef* item = (ON_MaterialRef*)(index * 60 + *(int*)((byte*)array + 4));
+                    ON_MaterialRef* item = (ON_MaterialRef*)(index * 60 + Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                     if (item != null) {
                         return new OnMaterialRef(item, false, (object)this);
                     }
@@ -294,7 +294,7 @@ namespace MIROZO.OpenNURBS {
                 throw new ConstException("ArrayOnMaterialRef", "First");
             }
             if (*(int*)((byte*)array + 8) > 0) {
-                ON_MaterialRef* item = (ON_MaterialRef*)(*(int*)((byte*)array + 4));
+                ON_MaterialRef* item = (ON_MaterialRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)));
                 if (item != null) {
                     return new OnMaterialRef(item, false, (object)this);
                 }
@@ -308,7 +308,7 @@ namespace MIROZO.OpenNURBS {
             }
             int count = *(int*)((byte*)array + 8);
             if (count > 0) {
-                ON_MaterialRef* item = (ON_MaterialRef*)(*(int*)((byte*)array + 4) + count * 60 - 60);
+                ON_MaterialRef* item = (ON_MaterialRef*)(Handles.Ptr<byte>(*(int*)((byte*)array + 4)) + count * 60 - 60);
                 if (item != null) {
                     return new OnMaterialRef(item, false, (object)this);
                 }
@@ -336,6 +336,25 @@ namespace MIROZO.OpenNURBS {
         public virtual System.Collections.IEnumerator GetEnumerator() {
             return new NurbsArrayEnumerators.MaterialRefArrayEnumerator(this);
         }
+        private void ReleaseOnDispose()
+        {
+          ReleaseOnFinalize();
+          System.GC.SuppressFinalize(this);
+        }
+
+        private unsafe void ReleaseOnFinalize()
+        {
+          MaterialRefNative* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
         /// <summary>
         /// disposing is true from Dispose() and false from a finalizer path. The two cases release
         /// through different routines.

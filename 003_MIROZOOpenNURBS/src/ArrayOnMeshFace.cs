@@ -1,4 +1,3 @@
-using MIROZO.OpenNURBS.DevSupport;
 using MIROZO.OpenNURBS.ValueTypes;
 using System;
 using System.Collections.Generic;
@@ -18,10 +17,11 @@ namespace MIROZO.OpenNURBS
   /// Mirrors the native array layout field for field; the order must match, since counts and the
   /// element pointer are read straight from this struct.
   /// </summary>
-  [StructLayout(LayoutKind.Sequential)] unsafe struct ON_ArrayOnMeshFace
+  [StructLayout(LayoutKind.Sequential)] internal unsafe struct ON_ArrayOnMeshFace
   {
-   public void* vptr_ON_ArrayOnMeshFace;
-   public byte* vector;
+   public int vptr_ON_ArrayOnMeshFace;
+   public int vector_h;
+   public byte* vector { get => Handles.Ptr<byte>(vector_h); set => vector_h = Handles.Of(value); }
    public int m_count;
    public int m_capacity;
   }
@@ -170,9 +170,8 @@ namespace MIROZO.OpenNURBS
 
   //////////////////////
   // IOnMeshFace indexer
-  unsafe IOnMeshFace IArrayOnMeshFace.this[int index]
+  internal unsafe IOnMeshFace get_iDefault(int index)
   {
-   get
    {
     var pThis = (ON_ArrayOnMeshFace*)m_cptr;
     ON_MeshFace* elem;
@@ -219,6 +218,17 @@ namespace MIROZO.OpenNURBS
   IOnMeshFace IArrayOnMeshFace.Last()
   {
     return this.iLast();
+  }
+
+  /// <summary>
+  /// Face index as a read-only view tied to this array, or null when out of range.
+  /// </summary>
+  public unsafe IOnMeshFace Get(int index)
+  {
+    var pThis = (ON_ArrayOnMeshFace*)m_cptr;
+    if( (index>=0) && (index<pThis->m_count) )
+      return new OnMeshFace((ON_MeshFace*)(pThis->vector + index*16), this);
+    return null;
   }
 
   //////////////////////
@@ -504,6 +514,25 @@ unsafe public void Append(MeshFace face)
 #endregion constructors and destructor
  
   #region class methods: dispose destructior and finalize
+
+  private void DisposeManagedResources()
+  {
+    DisposeUnmanagedResources();
+    GC.SuppressFinalize(this);
+  }
+
+  private unsafe void DisposeUnmanagedResources()
+  {
+    MeshFaceNative* ptr = m_ptr;
+    if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+    {
+      Module1.ON_SimpleArray_Destroy(ptr);
+      Module1.delete(ptr);
+    }
+    m_bDoDelete = false;
+    m_ptr = null;
+    m_cptr = null;
+  }
 
   protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool dummy)
   {

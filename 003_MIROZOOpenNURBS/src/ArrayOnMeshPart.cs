@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Runtime.InteropServices;
-using MIROZO.OpenNURBS.DevSupport;
 using MIROZO.OpenNURBS.ValueTypes;
 using NurbsArrayEnumerators;
 
@@ -18,14 +17,14 @@ namespace MIROZO.OpenNURBS
   /// Mirrors the native array layout field for field; the order must match, since counts and the
   /// element pointer are read straight from this struct.
   /// </summary>
-  [StructLayout(LayoutKind.Sequential)] unsafe struct ON_ArrayOnMeshPart
+  [StructLayout(LayoutKind.Sequential)] internal unsafe struct ON_ArrayOnMeshPart
   {
    /// <summary>
-   /// Leading slot stands for the native object's virtual table pointer, so vector starts one
-   /// pointer in.
+   /// Leading slot stands for the native object's virtual table pointer, so vector starts 4 bytes in.
    /// </summary>
-   public void* vptr_ON_ArrayOnMeshPart;
-   public byte* vector;
+   public int vptr_ON_ArrayOnMeshPart;
+   public int vector_h;
+   public byte* vector { get => Handles.Ptr<byte>(vector_h); set => vector_h = Handles.Of(value); }
    public int m_count;
    public int m_capacity;
   }
@@ -419,6 +418,25 @@ namespace MIROZO.OpenNURBS
     m_pOwnerObject = owner;
   }
 #endregion constructors and destructor
+
+  private void DisposeManagedResources()
+  {
+    DisposeUnmanagedResources();
+    GC.SuppressFinalize(this);
+  }
+
+  private unsafe void DisposeUnmanagedResources()
+  {
+    MeshPartNative* ptr = m_ptr;
+    if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+    {
+      Module1.ON_SimpleArray_Destroy(ptr);
+      Module1.delete(ptr);
+    }
+    m_bDoDelete = false;
+    m_ptr = null;
+    m_cptr = null;
+  }
 
   protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool dummy)
   {

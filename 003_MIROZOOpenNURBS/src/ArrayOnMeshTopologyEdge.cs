@@ -334,6 +334,25 @@ public partial class ArrayOnMeshTopologyEdge: IArrayOnMeshTopologyEdge, IDisposa
   }
 
 
+  private void OnDispose()
+  {
+    OnFinalize();
+    GC.SuppressFinalize(this);
+  }
+
+  private unsafe void OnFinalize()
+  {
+    NativeEdgeArray* ptr = m_ptr;
+    if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+    {
+      Module1.ON_SimpleArray_Destroy(ptr);
+      Module1.delete(ptr);
+    }
+    m_bDoDelete = false;
+    m_ptr = null;
+    m_cptr = null;
+  }
+
   protected virtual void Dispose(bool disposing)
   {
     if (disposing) OnDispose();

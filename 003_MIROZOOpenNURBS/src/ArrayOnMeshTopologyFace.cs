@@ -203,9 +203,8 @@ public partial class ArrayOnMeshTopologyFace: IArrayOnMeshTopologyFace, IDisposa
   /// Interface access goes through m_cptr, so it works on read-only wrappers. Out of range gives
   /// null, not an exception.
   /// </summary>
-  unsafe IOnMeshTopologyFace IArrayOnMeshTopologyFace.this[int index]
+  internal unsafe IOnMeshTopologyFace get_iDefault(int index)
   {
-    get
     {
       NativeFaceArray* pThis = m_cptr;
       if((index >= 0 && index < pThis->m_count))
@@ -374,6 +373,25 @@ public partial class ArrayOnMeshTopologyFace: IArrayOnMeshTopologyFace, IDisposa
       }
       throw new System.IndexOutOfRangeException();
     }  
+  }
+
+  private void OnDispose()
+  {
+    OnFinalize();
+    GC.SuppressFinalize(this);
+  }
+
+  private unsafe void OnFinalize()
+  {
+    NativeFaceArray* ptr = m_ptr;
+    if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+    {
+      Module1.ON_SimpleArray_Destroy(ptr);
+      Module1.delete(ptr);
+    }
+    m_bDoDelete = false;
+    m_ptr = null;
+    m_cptr = null;
   }
 
   protected virtual void Dispose(bool disposing)

@@ -27,6 +27,8 @@ namespace MIROZO.OpenNURBS
 
 		internal bool m_bDoDelete;
 
+    public unsafe ArrayOnObjRef() : this((NativeObjRefArray*)Module1.@new(16u), true, null) { }
+
     protected ArrayOnObjRef(System.ValueType s) { unsafe { m_ptr=null; m_cptr=null; } }
 
 		/// <summary>
@@ -390,7 +392,7 @@ namespace MIROZO.OpenNURBS
 				{
 					// The element address is the buffer pointer plus index * 200. For example,
 					// index 2 is at base + 400.
-					ON_ObjRef *z = (ON_ObjRef*)(*(int*)((byte*)p+0x4)+(index * 0xc8));
+					ON_ObjRef *z = (ON_ObjRef*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(index * 0xc8));
 
 					if( null != z )
 						return new OnObjRef( z, this );
@@ -406,7 +408,7 @@ namespace MIROZO.OpenNURBS
 
 			if( *(int*)((byte*)p+0x8) > 0 )
 			{
-				ON_ObjRef *z = (ON_ObjRef*)(*(int*)((byte*)p+0x4));
+				ON_ObjRef *z = (ON_ObjRef*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4)));
 
 				if( null != z )
 					return new OnObjRef( z, this );
@@ -430,7 +432,7 @@ namespace MIROZO.OpenNURBS
 			{
 				// The last element is at base + (count - 1) * 200. For example, a count of 3 gives
 				// base + 400.
-				ON_ObjRef *z = (ON_ObjRef*)(*(int*)((byte*)p+0x4)+(count * 0xc8 - 0xc8));
+				ON_ObjRef *z = (ON_ObjRef*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(count * 0xc8 - 0xc8));
 
 				if( null != z )
 					return new OnObjRef( z, this );
@@ -461,7 +463,7 @@ namespace MIROZO.OpenNURBS
 
 				if( index >= 0 && index < *(int*)((byte*)p+0x8) )
 				{
-					ON_ObjRef *z = (ON_ObjRef*)(*(int*)((byte*)p+0x4)+(index * 0xc8));
+					ON_ObjRef *z = (ON_ObjRef*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(index * 0xc8));
 
 					if( null != z )
 						return new OnObjRef( z, false, this );
@@ -479,7 +481,7 @@ namespace MIROZO.OpenNURBS
 				// An out-of-range index is ignored without error, and the array is left unchanged.
 				if( index >= 0 && index < *(int*)((byte*)p+0x8) )
 				{
-					ON_ObjRef * z = (ON_ObjRef*)(*(int*)((byte*)p+0x4)+(index * 0xc8));
+					ON_ObjRef * z = (ON_ObjRef*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(index * 0xc8));
 
 					// Passes the slot in place together with the source value's read pointer, so
 					// the slot itself is updated and the array count does not change.
@@ -501,7 +503,7 @@ namespace MIROZO.OpenNURBS
 
 			if( *(int*)((byte*)p+0x8) > 0 )
 			{
-				ON_ObjRef *z = (ON_ObjRef*)(*(int*)((byte*)p+0x4));
+				ON_ObjRef *z = (ON_ObjRef*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4)));
 
 				if( null != z )
 					return new OnObjRef( z, false, this );
@@ -524,7 +526,7 @@ namespace MIROZO.OpenNURBS
 
 			if( count > 0 )
 			{
-				ON_ObjRef *z = (ON_ObjRef*)(*(int*)((byte*)p+0x4)+(count * 0xc8 - 0xc8));
+				ON_ObjRef *z = (ON_ObjRef*)(Handles.Ptr<byte>(*(int*)((byte*)p+0x4))+(count * 0xc8 - 0xc8));
 
 				if( null != z )
 					return new OnObjRef( z, false, this );
@@ -569,6 +571,25 @@ namespace MIROZO.OpenNURBS
 		public virtual System.Collections.IEnumerator GetEnumerator() 
 		{
 			return new ObjRefArrayEnumerator( this ); 
+		}
+
+		private void jur()
+		{
+			jus();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void jus()
+		{
+			NativeObjRefArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
 		}
 
 		/// <summary>

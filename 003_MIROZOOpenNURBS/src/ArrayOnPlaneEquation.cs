@@ -220,16 +220,15 @@ namespace MIROZO.OpenNURBS
 			return;
 		}
 
-		unsafe IOnPlaneEquation IArrayOnPlaneEquation.this[int index]
+		internal unsafe IOnPlaneEquation get_iDefault(int index)
 		{
-			get
 			{
 				// little trick to optimize speed on unmanaged side
 				var p = ConstPointer;
 				ON_PlaneEquation* ptr;
 				// The element address is slot 1 plus index*32, computed as an int, which assumes
 				// 32-bit pointers.
-				if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_PlaneEquation*)(index*32 + ((int*)p)[1])) )
+				if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_PlaneEquation*)(index*32 + Handles.Ptr<byte>(((int*)p)[1]))) )
 					return new OnPlaneEquation(ptr,(object)this);
 				return null;
 			}
@@ -241,7 +240,7 @@ namespace MIROZO.OpenNURBS
 			if( 0 < ((int*)cp)[2] )
 			{
 				ON_PlaneEquation* p;
-				if( null!=(p=(ON_PlaneEquation*)((int*)cp)[1])  )
+				if( null!=(p=(ON_PlaneEquation*)Handles.Ptr<byte>(((int*)cp)[1]))  )
 					return new OnPlaneEquation(p, (object)this);
 			}
 			return null;
@@ -261,7 +260,7 @@ namespace MIROZO.OpenNURBS
 			{
 				ON_PlaneEquation* p;
 				// The last element is at base+(count-1)*32; with count 3 that is base+64.
-				if( null!=(p=(ON_PlaneEquation*)(((int*)cp)[1] + c*32 - 32)) )
+				if( null!=(p=(ON_PlaneEquation*)(Handles.Ptr<byte>(((int*)cp)[1]) + c*32 - 32)) )
 					return new OnPlaneEquation(p, (object)this);
 			}
 			return null;
@@ -284,7 +283,7 @@ namespace MIROZO.OpenNURBS
 			if( p==null )
 				throw new ConstException("ArrayOnPlaneEquation","property_get");
 			ON_PlaneEquation* ptr;
-			if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_PlaneEquation*)(index*32 + ((int*)p)[1])) )
+			if( index >= 0 && index < ((int*)p)[2] && null!=(ptr=(ON_PlaneEquation*)(index*32 + Handles.Ptr<byte>(((int*)p)[1]))) )
 				return new OnPlaneEquation(ptr,false,(object)this);
 			return null;
 		}
@@ -297,7 +296,7 @@ namespace MIROZO.OpenNURBS
 			if( ((int*)p)[2] > 0 )
 			{
 				ON_PlaneEquation* rc;
-				if( null!=(rc=(ON_PlaneEquation*)((int*)p)[1]) )
+				if( null!=(rc=(ON_PlaneEquation*)Handles.Ptr<byte>(((int*)p)[1])) )
 					return new OnPlaneEquation(rc,false,(object)this);
 			}
 			return null;
@@ -312,7 +311,7 @@ namespace MIROZO.OpenNURBS
 			if( (c=((int*)p)[2]) > 0 )
 			{
 				ON_PlaneEquation* rc;
-				if( null!=(rc=(ON_PlaneEquation*)(((int*)p)[1] + c*32 - 32)) )
+				if( null!=(rc=(ON_PlaneEquation*)(Handles.Ptr<byte>(((int*)p)[1]) + c*32 - 32)) )
 					return new OnPlaneEquation(rc,false,(object)this);
 			}
 			return null;
@@ -359,7 +358,7 @@ namespace MIROZO.OpenNURBS
 				double* pVal;
 				// Unlike the other accessors, which return null, this one throws
 				// IndexOutOfRangeException for a bad index or a null item address.
-				if( index < 0 || index >= ((int*)p)[2] || null==(pVal=(double*)(index*32 + ((int*)p)[1])) )
+				if( index < 0 || index >= ((int*)p)[2] || null==(pVal=(double*)(index*32 + Handles.Ptr<byte>(((int*)p)[1]))) )
 					throw new IndexOutOfRangeException();
 				// Doubles 0 to 2 form the normal N and double 3 is D, so the returned value is
 				// independent of the native array.
@@ -372,6 +371,25 @@ namespace MIROZO.OpenNURBS
 			}
 		}
 		
+		private void m_Explicit()
+		{
+			m_Finalize();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void m_Finalize()
+		{
+			NativePlaneEquationArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			ConstPointer = null;
+		}
+
 		protected virtual void Dispose(bool disposing)
 		{
 			if (disposing)

@@ -131,7 +131,7 @@ namespace MIROZO.OpenNURBS
       if(rc==null){throw new ConstException("ArrayOnPlugInRef", "EmergencyDestroy");} pThis = rc;
       *(int*)((byte*)pThis + CountOffset) = 0;
       *(int*)((byte*)pThis + CapacityOffset) = 0;
-      *(void**)((byte*)pThis + ArrayOffset) = null;
+      *(int*)((byte*)pThis + ArrayOffset) = 0;
     }
     /// <summary>
     /// The number of elements currently in the array.
@@ -302,7 +302,7 @@ namespace MIROZO.OpenNURBS
         if (index >= 0 && index < *(int*)((byte*)pConstThis + CountOffset)) {
           // The element address is the element pointer read at offset 4 plus index times 76 bytes;
           // for example index 3 lands 228 bytes past the first element.
-          pRet = (ON_PlugInRef*)((byte*)*(ON_PlugInRef**)((byte*)pConstThis + ArrayOffset) + index * ElementSize);
+          pRet = (ON_PlugInRef*)((byte*)Handles.Ptr<ON_PlugInRef>(*(int*)((byte*)pConstThis + ArrayOffset)) + index * ElementSize);
           // The read-only interface indexer reads through the const pointer, so it works even on
           // wrappers built as const, where the mutable pointer is null.
           if (pRet!=null){ rc = new OnPlugInRef(pRet, (Object)this);} 
@@ -319,7 +319,7 @@ namespace MIROZO.OpenNURBS
       // The count is checked before the element pointer is read, because an empty array may have a
       // null element pointer.
       if (*(int*)((byte*)pConstThis + CountOffset) > 0) {
-        pRet = *(ON_PlugInRef**)((byte*)pConstThis + ArrayOffset);
+        pRet = Handles.Ptr<ON_PlugInRef>(*(int*)((byte*)pConstThis + ArrayOffset));
         if (pRet!=null){ rc = new OnPlugInRef(pRet, (Object)this);} 
       }
       return rc;
@@ -336,7 +336,7 @@ namespace MIROZO.OpenNURBS
       if (count > 0) {
         // The last element sits at (count - 1) * 76 bytes; with count 5 that is 304 bytes past the
         // first element.
-        pRet = (ON_PlugInRef*)((byte*)*(ON_PlugInRef**)((byte*)pConstThis + ArrayOffset) + (count - 1) * ElementSize);
+        pRet = (ON_PlugInRef*)((byte*)Handles.Ptr<ON_PlugInRef>(*(int*)((byte*)pConstThis + ArrayOffset)) + (count - 1) * ElementSize);
         if (pRet!=null){ rc = new OnPlugInRef(pRet, (Object)this);} 
       }
       return rc;
@@ -359,7 +359,7 @@ namespace MIROZO.OpenNURBS
         if (pThis == null) { throw new ConstException("ArrayOnPlugInRef", "property_get"); } 
         ON_PlugInRef *pRet;
         if (index >= 0 && index < *(int*)((byte*)pThis + CountOffset)) {
-          pRet = (ON_PlugInRef*)((byte*)*(ON_PlugInRef**)((byte*)pThis + ArrayOffset) + index * ElementSize);
+          pRet = (ON_PlugInRef*)((byte*)Handles.Ptr<ON_PlugInRef>(*(int*)((byte*)pThis + ArrayOffset)) + index * ElementSize);
           // Element wrappers are created with this array as owner and without delete rights,
           // because the memory belongs to the native array; they become invalid once the array
           // reallocates, shrinks or is destroyed.
@@ -372,7 +372,7 @@ namespace MIROZO.OpenNURBS
         NativeArrayHeader *pThis = m_ptr;
         if (pThis == null) { throw new ConstException("ArrayOnPlugInRef", "property_set"); } 
         if (index >= 0 && index < *(int*)((byte*)pThis + CountOffset)) {
-          pRet = (ON_PlugInRef*)((byte*)*(ON_PlugInRef**)((byte*)pThis + ArrayOffset) + index * ElementSize);
+          pRet = (ON_PlugInRef*)((byte*)Handles.Ptr<ON_PlugInRef>(*(int*)((byte*)pThis + ArrayOffset)) + index * ElementSize);
           // The setter copies the value's contents into the existing native slot through the
           // native assign call; it never replaces the slot, so other wrappers of that element see
           // the new contents. Out-of-range indexes are ignored.
@@ -390,7 +390,7 @@ namespace MIROZO.OpenNURBS
       if (pThis == null) { throw new ConstException("ArrayOnPlugInRef", "First"); } 
       ON_PlugInRef *pRet;
       if (*(int*)((byte*)pThis + CountOffset) > 0) {
-        pRet = *(ON_PlugInRef**)((byte*)pThis + ArrayOffset);
+        pRet = Handles.Ptr<ON_PlugInRef>(*(int*)((byte*)pThis + ArrayOffset));
         if (pRet!=null){ rc = new OnPlugInRef(pRet, false, (Object)this);} 
       }
       return rc;
@@ -405,7 +405,7 @@ namespace MIROZO.OpenNURBS
       ON_PlugInRef *pRet;
       int count = *(int*)((byte*)pThis + CountOffset);
       if (count > 0) {
-        pRet = (ON_PlugInRef*)((byte*)*(ON_PlugInRef**)((byte*)pThis + ArrayOffset) + (count - 1) * ElementSize);
+        pRet = (ON_PlugInRef*)((byte*)Handles.Ptr<ON_PlugInRef>(*(int*)((byte*)pThis + ArrayOffset)) + (count - 1) * ElementSize);
         if (pRet!=null){ rc = new OnPlugInRef(pRet, false, (Object)this);} 
       }
       return rc;
@@ -448,6 +448,25 @@ namespace MIROZO.OpenNURBS
     public virtual System.Collections.IEnumerator GetEnumerator() { return new NurbsArrayEnumerators.ArrayOnPlugInRefEnumerator(this); }
     #endregion
     #region METHOD_REGION_METHODS_IDisposable
+    private void OnDispose()
+    {
+      OnFinalize();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void OnFinalize()
+    {
+      NativeArrayHeader* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.ON_SimpleArray_Destroy(ptr);
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     /// <summary>
     /// Dispose(true) and finalization take separate paths so that OnDispose can touch managed
     /// state, while OnFinalize runs without it.

@@ -303,7 +303,7 @@ namespace MIROZO.OpenNURBS
 				if (index < 0 || index >= *((int*) (((System.Byte*) cptr) + 8)))
 				    __tempReturnValue = (ON_SurfaceCurvature*) 0;
 				else
-				    __tempReturnValue = (ON_SurfaceCurvature*) ((index * 16) + *((System.Byte**) (((System.Byte*) cptr) + 4)));
+				    __tempReturnValue = (ON_SurfaceCurvature*) ((index * 16) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)));
 				
 				ON_SurfaceCurvature* result = __tempReturnValue;
 				if( result == null )
@@ -323,7 +323,7 @@ namespace MIROZO.OpenNURBS
 			if (*((int*) (((System.Byte*) cptr) + 8)) <= 0)
 			    __tempReturnValue = (ON_SurfaceCurvature*) 0;
 			else
-			    __tempReturnValue = *((ON_SurfaceCurvature**) (((System.Byte*) cptr) + 4));
+			    __tempReturnValue = Handles.Ptr<ON_SurfaceCurvature>(*(int*)(((System.Byte*) cptr) + 4));
 			
 			ON_SurfaceCurvature* result = __tempReturnValue;
 			if( result == null )
@@ -344,7 +344,7 @@ namespace MIROZO.OpenNURBS
 			if (count <= 0)
 			    __tempReturnValue = (ON_SurfaceCurvature*) 0;
 			else
-			    __tempReturnValue = (ON_SurfaceCurvature*) (*((System.Byte**) (((System.Byte*) cptr) + 4)) + (count * 16 - 16));
+			    __tempReturnValue = (ON_SurfaceCurvature*) (Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)) + (count * 16 - 16));
 			
 			ON_SurfaceCurvature* result = __tempReturnValue;
 			if( result == null )
@@ -374,7 +374,7 @@ namespace MIROZO.OpenNURBS
 				if (index < 0 || index >= *((int*) (((System.Byte*) pThis) + 8)))
 				    __tempReturnValue = (ON_SurfaceCurvature*) 0;
 				else
-				    __tempReturnValue = (ON_SurfaceCurvature*) ((index * 16) + *((System.Byte**) (((System.Byte*) pThis) + 4)));
+				    __tempReturnValue = (ON_SurfaceCurvature*) ((index * 16) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) pThis) + 4)));
 				
 				ON_SurfaceCurvature* result = __tempReturnValue;
 				if( result == null )
@@ -398,7 +398,7 @@ namespace MIROZO.OpenNURBS
 			   // count also yields null.
 			   if (*((int*)((byte*)thisptr + 8)) > 0)
 			   {
-			      pobj = *((ON_SurfaceCurvature**)((byte*)thisptr + 4));
+			      pobj = Handles.Ptr<ON_SurfaceCurvature>(*(int*)((byte*)thisptr + 4));
 
 			      if (pobj==null)return null;
 			   }
@@ -423,7 +423,7 @@ namespace MIROZO.OpenNURBS
 			   if (count > 0)
 			   {
 			      // Same (count - 1) * 16 offset as iLast.
-			      pobj = (ON_SurfaceCurvature*)(*((byte**)((byte*)thisptr + 4)) + (count * 16 -16));
+			      pobj = (ON_SurfaceCurvature*)(Handles.Ptr<byte>(*(int*)((byte*)thisptr + 4)) + (count * 16 -16));
 			      if (pobj==null)return null;
 			   }
 			   else 
@@ -461,6 +461,25 @@ namespace MIROZO.OpenNURBS
 		public virtual System.Collections.IEnumerator GetEnumerator()
 		{
 			return new ArrayOnSurfaceCurvatureEnumerator(this);
+		}
+
+		private void DestroyNative()
+		{
+			FinalizeNative();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void FinalizeNative()
+		{
+			NativeSurfaceCurvatureArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
 		}
 
 		/// <summary>

@@ -334,7 +334,7 @@ namespace MIROZO.OpenNURBS
 				if (index < 0 || index >= *((int*) (((System.Byte*) cptr) + 8)))
 				    __tempReturnValue = (ON_TextureCoordinates*) 0;
 				else
-				    __tempReturnValue = (ON_TextureCoordinates*) ((index * 176) + *((System.Byte**) (((System.Byte*) cptr) + 4)));
+				    __tempReturnValue = (ON_TextureCoordinates*) ((index * 176) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)));
 				
 				ON_TextureCoordinates* result = __tempReturnValue;
 				if( result == null )
@@ -353,7 +353,7 @@ namespace MIROZO.OpenNURBS
 			if (*((int*) (((System.Byte*) cptr) + 8)) <= 0)
 			    __tempReturnValue = (ON_TextureCoordinates*) 0;
 			else
-			    __tempReturnValue = *((ON_TextureCoordinates**) (((System.Byte*) cptr) + 4));
+			    __tempReturnValue = Handles.Ptr<ON_TextureCoordinates>(*(int*)(((System.Byte*) cptr) + 4));
 			
 			ON_TextureCoordinates* result = __tempReturnValue;
 			if( result == null )
@@ -374,7 +374,7 @@ namespace MIROZO.OpenNURBS
 			if (count <= 0)
 			    __tempReturnValue = (ON_TextureCoordinates*) 0;
 			else
-			    __tempReturnValue = (ON_TextureCoordinates*) (*((System.Byte**) (((System.Byte*) cptr) + 4)) + (count * 176 - 176));
+			    __tempReturnValue = (ON_TextureCoordinates*) (Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)) + (count * 176 - 176));
 			
 			ON_TextureCoordinates* result = __tempReturnValue;
 			if( result == null )
@@ -403,7 +403,7 @@ namespace MIROZO.OpenNURBS
 				if (index < 0 || index >= *((int*) (((System.Byte*) pThis) + 8)))
 				    __tempReturnValue = (ON_TextureCoordinates*) 0;
 				else
-				    __tempReturnValue = (ON_TextureCoordinates*) ((index * 176) + *((System.Byte**) (((System.Byte*) pThis) + 4)));
+				    __tempReturnValue = (ON_TextureCoordinates*) ((index * 176) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) pThis) + 4)));
 				
 				ON_TextureCoordinates* result = __tempReturnValue;
 				if( result == null )
@@ -425,7 +425,7 @@ namespace MIROZO.OpenNURBS
 			   ON_TextureCoordinates* pobj=null;
 			   if (*((int*)((byte*)thisptr + 8)) > 0)
 			   {
-			      pobj = *((ON_TextureCoordinates**)((byte*)thisptr + 4));
+			      pobj = Handles.Ptr<ON_TextureCoordinates>(*(int*)((byte*)thisptr + 4));
 
 			      if (pobj==null)return null;
 			   }
@@ -450,7 +450,7 @@ namespace MIROZO.OpenNURBS
 			   if (count > 0)
 			   {
 			      // Same (count - 1) * 176 offset as iLast.
-			      pobj = (ON_TextureCoordinates*)(*((byte**)((byte*)thisptr + 4)) + (count * 176 -176));
+			      pobj = (ON_TextureCoordinates*)(Handles.Ptr<byte>(*(int*)((byte*)thisptr + 4)) + (count * 176 -176));
 			      if (pobj==null)return null;
 			   }
 			   else 
@@ -488,6 +488,25 @@ namespace MIROZO.OpenNURBS
 		public virtual System.Collections.IEnumerator GetEnumerator()
 		{
 			return new ArrayOnTextureCoordinatesEnumerator(this);
+		}
+
+		private void DestroyNative()
+		{
+			FinalizeNative();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void FinalizeNative()
+		{
+			NativeTextureCoordinatesArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
 		}
 
 		/// <summary>

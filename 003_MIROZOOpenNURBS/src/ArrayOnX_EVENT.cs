@@ -444,12 +444,31 @@ namespace MIROZO.OpenNURBS
     #region IEnumerable Members
     public virtual IEnumerator GetEnumerator()
     {
-      return new OnXEventEnumerator(this);
+      return new NurbsArrayEnumerators.EventArrayEnumerator(this);
     }
     #endregion
 
 
         #region IDisposable Members
+
+        private void ReleaseNativeArray()
+        {
+          FinalizeNativeArray();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void FinalizeNativeArray()
+        {
+          NativeIntersectionEvent* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
 
         /// <summary>
         /// Both branches call helpers that receive the disposing flag only through which one is

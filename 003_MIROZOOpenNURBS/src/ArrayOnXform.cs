@@ -21,6 +21,8 @@ namespace MIROZO.OpenNURBS
 
 		internal bool m_bDoDelete;
 
+		public ArrayOnXform() : this((NativeXformArray*)Module1.@new(16u), true, null) { }
+
 		protected ArrayOnXform(System.ValueType s)
 		{
 			m_ptr = null;
@@ -208,7 +210,7 @@ namespace MIROZO.OpenNURBS
 		/// Works on read-only wrappers and returns null for a bad index. The element points into
 		/// the buffer, so a later Append, Insert or capacity change can leave it stale.
 		/// </summary>
-		MIROZO.OpenNURBS.IOnXform MIROZO.OpenNURBS.IArrayOnXform.get_Item(int index)
+		internal MIROZO.OpenNURBS.IOnXform get_iDefault(int index)
 		{
 			NativeXformArray* pThis = ConstPointer;
 			ON_Xform* rc = null;
@@ -369,6 +371,25 @@ namespace MIROZO.OpenNURBS
 				throw (new System.IndexOutOfRangeException());
 			}
 		}
+		private void DisposeNative()
+		{
+			DisposeNonNative();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void DisposeNonNative()
+		{
+			NativeXformArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			ConstPointer = null;
+		}
+
 		/// <summary>
 		/// Only Dispose(true) frees native memory, and the finalizer takes the non-native path.
 		/// </summary>

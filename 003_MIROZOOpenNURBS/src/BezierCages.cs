@@ -786,11 +786,44 @@ namespace MIROZO.OpenNURBS {
             Dispose(true);
             System.GC.SuppressFinalize(this);
         }
+
+      public unsafe OnInterval Domain(int arg1)
+      {
+        OnInterval rc = new OnInterval();
+        Module1.ON_BezierCage_Domain(m_cptr, arg1, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAt(IOn3dPoint rst)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_BezierCage_PointAt(m_cptr, rst == null ? null : ((On3dPoint)rst).constPointer, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAt(double r, double s, double t)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_BezierCage_PointAt(m_cptr, r, s, t, rc.m_ptr);
+        return rc;
+      }
     }
 
     public partial class OnBezierCageMorph : OnSpaceMorph, IOnBezierCageMorph {
         internal unsafe ON_BezierCageMorph* m_ptr;
         internal unsafe ON_BezierCageMorph* m_cptr;
+
+        internal unsafe OnBezierCageMorph(ON_BezierCageMorph* ptr, object owner) : base((ON_SpaceMorph*)ptr, owner)
+        {
+          m_cptr = ptr;
+          m_ptr = null;
+        }
+
+        internal unsafe OnBezierCageMorph(ON_BezierCageMorph* ptr, bool handleDelete, object owner) : base((ON_SpaceMorph*)ptr, handleDelete, owner)
+        {
+          m_ptr = ptr;
+          m_cptr = ptr;
+        }
 
         internal unsafe void SetPointers(ON_BezierCageMorph* cptr,
                                          ON_BezierCageMorph* ptr) {
@@ -977,5 +1010,12 @@ namespace MIROZO.OpenNURBS {
                 base.Dispose(false);
             }
         }
+
+      public unsafe On3dPoint MorphPoint(IOn3dPoint point)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_BezierCageMorph_MorphPoint(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, rc.m_ptr);
+        return rc;
+      }
     }
 }

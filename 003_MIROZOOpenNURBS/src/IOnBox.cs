@@ -36,13 +36,6 @@ namespace MIROZO.OpenNURBS
     [return: MarshalAs(UnmanagedType.U1)]
     bool GetCorners(out ArrayOn3dPoint corners);
 
-    /// <summary>
-    /// Managed-array overload of the corner query; it should return the same eight points as the
-    /// ArrayOn3dPoint version.
-    /// </summary>
-    [return: MarshalAs(UnmanagedType.U1)]
-    bool GetCorners(out On3dPoint[] corners);
-
     /// <returns>
     /// An axis aligned bounding box of the box.
     /// </returns>

@@ -26,6 +26,18 @@ namespace MIROZO.OpenNURBS
     /// casts.
     /// </summary>
     internal unsafe ON_CurveOnSurface* m_cptr;
+
+    internal unsafe OnCurveOnSurface(ON_CurveOnSurface* ptr, object owner) : base((ON_Curve*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnCurveOnSurface(ON_CurveOnSurface* ptr, bool handleDelete, object owner) : base((ON_Curve*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     #endregion
 
     #region constructors
@@ -178,6 +190,11 @@ namespace MIROZO.OpenNURBS
       }
       else
         base.Dispose(false);
+    }
+
+    public unsafe int Dimension()
+    {
+      return Module1.ON_CurveOnSurface_Dimension(m_cptr);
     }
   }
 }

@@ -14,6 +14,18 @@ internal unsafe ON_Font* m_ptr;
 /// Read pointer used by every getter; set for both const and writable wrappers.
 /// </summary>
 internal unsafe ON_Font* m_cptr;
+
+internal unsafe OnFont(ON_Font* ptr, object owner) : base((ON_Object*)ptr, owner)
+{
+  m_cptr = ptr;
+  m_ptr = null;
+}
+
+internal unsafe OnFont(ON_Font* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+{
+  m_ptr = ptr;
+  m_cptr = ptr;
+}
 #endregion
 #region SetPointers
 /// <summary>
@@ -276,5 +288,15 @@ return null;
 protected override void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing){
 if(disposing){try{ClearPointers();}finally{ base.Dispose(true);}}else 
 base.Dispose(false);}
+
+  public unsafe void GetFontName(ref string arg1)
+  {
+    Module1.ON_Font_GetFontName(m_cptr, ref arg1);
+  }
+
+  public unsafe void GetFontFaceName(ref string arg1)
+  {
+    Module1.ON_Font_GetFontFaceName(m_cptr, ref arg1);
+  }
 }
 }

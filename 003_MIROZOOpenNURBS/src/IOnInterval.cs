@@ -18,7 +18,11 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     /// <param name="index1">(int)</param>
     /// <returns>(double)</returns>
+    [System.Runtime.CompilerServices.IndexerName("m_t")]
     double this[int index1] { get; set; }
+    OnInterval ParameterAt( IOnInterval normalized_interval );
+    OnInterval NormalizedParameterAt( IOnInterval interval_parameter );
+    bool Equals( object obj );
     /// <summary>
     /// Destroy()
     /// Public Method

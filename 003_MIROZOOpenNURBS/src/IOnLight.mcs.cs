@@ -1,6 +1,7 @@
 using System;
 using System.Runtime.InteropServices;
 namespace MIROZO.OpenNURBS {
+using ON = OnEnumerations;
 public class OnLight : OnGeometry, IOnLight {
 #region m_ptr
 internal unsafe ON_Light* m_ptr;
@@ -713,5 +714,73 @@ return null;
 protected override void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing){
 if(disposing){try{ClearPointers();}finally{base.Dispose(true);}}else
 base.Dispose(false);}
+
+  public unsafe On3dPoint Location()
+  {
+    On3dPoint rc = new On3dPoint();
+    Module1.ON_Light_Location(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector Direction()
+  {
+    On3dVector rc = new On3dVector();
+    Module1.ON_Light_Direction(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector PerpindicularDirection()
+  {
+    On3dVector rc = new On3dVector();
+    Module1.ON_Light_PerpindicularDirection(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe OnColor Ambient()
+  {
+    OnColor rc = new OnColor();
+    Module1.ON_Light_Ambient(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe OnColor Diffuse()
+  {
+    OnColor rc = new OnColor();
+    Module1.ON_Light_Diffuse(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe OnColor Specular()
+  {
+    OnColor rc = new OnColor();
+    Module1.ON_Light_Specular(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector Attenuation()
+  {
+    On3dVector rc = new On3dVector();
+    Module1.ON_Light_Attenuation(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe bool GetSpotLightRadii(ref double inner_radius, ref double outer_radius)
+  {
+    return Module1.ON_Light_GetSpotLightRadii(m_cptr, ref inner_radius, ref outer_radius);
+  }
+
+  public unsafe On3dVector Length()
+  {
+    On3dVector rc = new On3dVector();
+    Module1.ON_Light_Length(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector Width()
+  {
+    On3dVector rc = new On3dVector();
+    Module1.ON_Light_Width(m_cptr, rc.m_ptr);
+    return rc;
+  }
 }
 }

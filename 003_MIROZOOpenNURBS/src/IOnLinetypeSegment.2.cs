@@ -3,8 +3,9 @@ namespace MIROZO.OpenNURBS {
   /// Interface for ONX_API ON_LinetypeSegment type functionality.
   /// </summary>
   /// 
-  public interface IOnLinetypeSegment
+  public interface IOnLinetypeSegment : System.IDisposable
   {
+    System.IntPtr InternalPointer { get; }
     /// <summary>
     /// The length of the segment.
     /// </summary>

@@ -69,17 +69,6 @@ namespace MIROZO.OpenNURBS {
       out ArrayOn3dPoint X
     );
 
-    /// <summary>
-    /// Backsolve.
-    /// </summary>
-    [return: MarshalAs(UnmanagedType.U1)]
-    bool BackSolve(
-      double zero_tolerance,
-      int Bsize,
-      double[] B,
-      out double[] X
-    );
-
 
     /// <summary>
     /// True when every pair of rows has a zero dot product; the ortho-normal tests also need each

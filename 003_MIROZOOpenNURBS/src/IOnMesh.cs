@@ -35,6 +35,7 @@ namespace MIROZO.OpenNURBS {
         /// Mapping tag of the texture coordinates in m_T.
         /// </summary>
         IOnMappingTag m_Ttag { get; }
+        IOnInterval get_m_srf_domain(int index1);
 
         /// <summary>
         /// Texture coordinates, one for each vertex; m_Ttag records which mapping made them.

@@ -4,7 +4,7 @@ namespace MIROZO.OpenNURBS {
 /// <summary>
 /// Dimensions of the three spaces in a tensor product A x B -&gt; C.
 /// </summary>
-public interface IOnTensorProduct{
+public partial interface IOnTensorProduct{
 int DimensionA();
 int DimensionB();
 int DimensionC();

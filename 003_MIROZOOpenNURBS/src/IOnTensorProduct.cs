@@ -152,6 +152,24 @@ namespace MIROZO.OpenNURBS
     #endregion methods
 
     #region IDisposable
+    private void kev()
+    {
+      kew();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void kew()
+    {
+      ON_TensorProduct* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     /// <summary>
     /// A true argument means Dispose was called explicitly. A false argument means cleanup is
     /// happening on the finalizer path, so two different cleanup routines are used.
@@ -174,5 +192,20 @@ namespace MIROZO.OpenNURBS
       GC.SuppressFinalize(this);
     }
     #endregion
+
+    public unsafe int DimensionA()
+    {
+      return Module1.ON_TensorProduct_DimensionA(m_cptr);
+    }
+
+    public unsafe int DimensionB()
+    {
+      return Module1.ON_TensorProduct_DimensionB(m_cptr);
+    }
+
+    public unsafe int DimensionC()
+    {
+      return Module1.ON_TensorProduct_DimensionC(m_cptr);
+    }
   }
 }

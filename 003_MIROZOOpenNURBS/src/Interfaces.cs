@@ -643,7 +643,7 @@ namespace MIROZO.OpenNURBS
     /// Chain of curve segments; the polycurve parameter maps to a segment index plus a parameter
     /// local to that segment.
     /// </summary>
-    public interface IOnPolyCurve : IOnCurve
+    public partial interface IOnPolyCurve : IOnCurve
     {
         int Dimension();
         [return: MarshalAs(UnmanagedType.U1)] bool IsDeformable();

@@ -2,9 +2,9 @@ using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using Microsoft.VisualC;
 
-[StructLayout(LayoutKind.Sequential, Size = 48), NativeCppClass,
+[StructLayout(LayoutKind.Explicit, Size = 48), NativeCppClass,
  MiscellaneousBits(64), DebugInfoInPDB]
-internal struct ON_BoundingBox
+internal partial struct ON_BoundingBox
 {
     /// <summary>
     /// Releases the native object at the pointer; its memory itself is not freed here.

@@ -2,9 +2,9 @@ using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using Microsoft.VisualC;
 
-[StructLayout(LayoutKind.Sequential, Size = 48), MiscellaneousBits(64),
+[StructLayout(LayoutKind.Explicit, Size = 48), MiscellaneousBits(64),
  DebugInfoInPDB, NativeCppClass]
-internal struct ON_Line
+internal partial struct ON_Line
 {
     /// <summary>
     /// Releases the native object at the pointer; its memory itself is not freed here.

@@ -2,9 +2,9 @@ using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using Microsoft.VisualC;
 
-[StructLayout(LayoutKind.Sequential, Size = 136), MiscellaneousBits(64),
+[StructLayout(LayoutKind.Explicit, Size = 136), MiscellaneousBits(64),
  DebugInfoInPDB, NativeCppClass]
-internal struct ON_Sphere
+internal partial struct ON_Sphere
 {
     /// <summary>
     /// Releases the native object at the pointer; its memory itself is not freed here.

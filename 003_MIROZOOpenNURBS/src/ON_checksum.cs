@@ -2,9 +2,9 @@ using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using Microsoft.VisualC;
 
-[StructLayout(LayoutKind.Sequential, Size = 48), DebugInfoInPDB,
+[StructLayout(LayoutKind.Explicit, Size = 48), DebugInfoInPDB,
  MiscellaneousBits(64), NativeCppClass]
-internal struct ON_CheckSum
+internal partial struct ON_CheckSum
 {
     /// <summary>
     /// Releases the native object at the pointer; its memory itself is not freed here.

@@ -9,6 +9,18 @@ namespace MIROZO.OpenNURBS
 		internal unsafe ON_2dPointArray* m_ptr; // pointer to non-const OpenNURBS object
 		internal unsafe ON_2dPointArray* m_cptr; // pointer to const OpenNURBS object
 
+		internal unsafe On2dPointArray(ON_2dPointArray* ptr, object owner) : base((NativeOn2dPointArray*)ptr, owner)
+		{
+		  m_cptr = ptr;
+		  m_ptr = null;
+		}
+
+		internal unsafe On2dPointArray(ON_2dPointArray* ptr, bool handleDelete, object owner) : base((NativeOn2dPointArray*)ptr, handleDelete, owner)
+		{
+		  m_ptr = ptr;
+		  m_cptr = ptr;
+		}
+
     /// <summary>
     /// Sets both pointer pairs so the base array accessors and this class see the same native
     /// array.
@@ -122,6 +134,16 @@ namespace MIROZO.OpenNURBS
 		  {
 		    base.Dispose(false);
 		  }
+		}
+
+		public unsafe bool GetBBox(double[] boxmin, double[] boxmax)
+		{
+			return AS.ON_2dPointArray_GetBBox(m_cptr, boxmin, boxmax);
+		}
+
+		public unsafe bool GetBBox(double[] boxmin, double[] boxmax, int bGrowBox)
+		{
+			return AS.ON_2dPointArray_GetBBox(m_cptr, boxmin, boxmax, bGrowBox);
 		}
 	}
 }

@@ -16,6 +16,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_2dVectorArray* m_cptr;
 
+    internal unsafe On2dVectorArray(ON_2dVectorArray* ptr, object owner) : base((NativeVector2dArray*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On2dVectorArray(ON_2dVectorArray* ptr, bool handleDelete, object owner) : base((NativeVector2dArray*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps this class's typed pointers and the base pointers on the same native array.
     /// </summary>
@@ -135,5 +147,15 @@ namespace MIROZO.OpenNURBS
 
     }
 
+
+    public unsafe bool GetBBox(double[] boxmin, double[] boxmax)
+    {
+      return Module1.ON_2dVectorArray_GetBBox(m_cptr, boxmin, boxmax);
+    }
+
+    public unsafe bool GetBBox(double[] boxmin, double[] boxmax, int bGrowBox)
+    {
+      return Module1.ON_2dVectorArray_GetBBox(m_cptr, boxmin, boxmax, bGrowBox);
+    }
   }
 }

@@ -9,6 +9,18 @@ namespace MIROZO.OpenNURBS
 		internal unsafe ON_2fPointArray* m_ptr; // pointer to non-const OpenNURBS object
 		internal unsafe ON_2fPointArray* m_cptr; // pointer to const OpenNURBS object
 
+		internal unsafe On2fPointArray(ON_2fPointArray* ptr, object owner) : base((NativePoint2fArray*)ptr, owner)
+		{
+		  m_cptr = ptr;
+		  m_ptr = null;
+		}
+
+		internal unsafe On2fPointArray(ON_2fPointArray* ptr, bool handleDelete, object owner) : base((NativePoint2fArray*)ptr, handleDelete, owner)
+		{
+		  m_ptr = ptr;
+		  m_cptr = ptr;
+		}
+
     /// <summary>
     /// Both pairs must match, otherwise the base accessors and Transform would act on different
     /// arrays.
@@ -120,6 +132,16 @@ namespace MIROZO.OpenNURBS
 		  {
 		    base.Dispose(false);
 		  }
+		}
+
+		public unsafe bool GetBBox(float[] boxmin, float[] boxmax)
+		{
+			return AS.ON_2fPointArray_GetBBox(m_cptr, boxmin, boxmax);
+		}
+
+		public unsafe bool GetBBox(float[] boxmin, float[] boxmax, int bGrowBox)
+		{
+			return AS.ON_2fPointArray_GetBBox(m_cptr, boxmin, boxmax, bGrowBox);
 		}
 	}
 }

@@ -731,5 +731,10 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
         }
 
 #endregion
+
+      public unsafe bool Decompose(IOn2fVector arg1, IOn2fVector arg2, ref double arg3, ref double arg4)
+      {
+        return Module1.ON_2fVector_Decompose(constNativePointer, arg1 == null ? null : ((On2fVector)arg1).constNativePointer, arg2 == null ? null : ((On2fVector)arg2).constNativePointer, ref arg3, ref arg4);
+      }
     }
 }

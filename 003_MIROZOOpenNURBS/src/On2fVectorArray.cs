@@ -16,6 +16,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_2fVectorArray* m_cptr;
 
+    internal unsafe On2fVectorArray(ON_2fVectorArray* ptr, object owner) : base((NativeVector2fArray*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On2fVectorArray(ON_2fVectorArray* ptr, bool handleDelete, object owner) : base((NativeVector2fArray*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps this class's typed pointers and the base pointers on the same native array.
     /// </summary>
@@ -135,5 +147,15 @@ namespace MIROZO.OpenNURBS
 
     }
 
+
+    public unsafe bool GetBBox(float[] boxmin, float[] boxmax)
+    {
+      return Module1.ON_2fVectorArray_GetBBox(m_cptr, boxmin, boxmax);
+    }
+
+    public unsafe bool GetBBox(float[] boxmin, float[] boxmax, bool arg3)
+    {
+      return Module1.ON_2fVectorArray_GetBBox(m_cptr, boxmin, boxmax, arg3);
+    }
   }
 }

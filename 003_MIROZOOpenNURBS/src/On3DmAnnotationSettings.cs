@@ -157,7 +157,7 @@ namespace MIROZO.OpenNURBS
 			ON_3dmAnnotationSettings* tmp0 = this.m_ptr;
 			// Skips the native destructor and free during shutdown, or when this wrapper does not
 			// own the object.
-			if ((tmp0) != null && this.m_bDoDelete && !(UnsafeNativeMethods.g_InShutDown != 0))
+			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
 				ON_3dmAnnotationSettings* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmAnnotationSettings_Delete(ptr);
@@ -171,7 +171,7 @@ namespace MIROZO.OpenNURBS
 		private unsafe void Dispose_OnFinalizerThread()
 		{
 			ON_3dmAnnotationSettings* tmp0 = this.m_ptr;
-			if ((tmp0) != null && this.m_bDoDelete && !(UnsafeNativeMethods.g_InShutDown != 0))
+			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
 				ON_3dmAnnotationSettings* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmAnnotationSettings_Delete(ptr);

@@ -21,6 +21,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_3dPointArray* m_cptr;
 
+    internal unsafe On3dPointArray(ON_3dPointArray* ptr, object owner) : base((NativeArrayOn3dPoint*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On3dPointArray(ON_3dPointArray* ptr, bool handleDelete, object owner) : base((NativeArrayOn3dPoint*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps this class's typed pointers and the base class pointers in step; both must name the
     /// same native array or reads and writes would diverge.
@@ -301,5 +313,32 @@ namespace MIROZO.OpenNURBS
 
     }
 
+
+    public unsafe OnBoundingBox BoundingBox()
+    {
+      OnBoundingBox rc = new OnBoundingBox();
+      Module1.ON_3dPointArray_BoundingBox(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool GetBBox(double[] boxmin, double[] boxmax)
+    {
+      return Module1.ON_3dPointArray_GetBBox(m_cptr, boxmin, boxmax);
+    }
+
+    public unsafe bool GetBBox(double[] boxmin, double[] boxmax, int bGrowBox)
+    {
+      return Module1.ON_3dPointArray_GetBBox(m_cptr, boxmin, boxmax, bGrowBox);
+    }
+
+    public unsafe bool GetClosestPoint(IOn3dPoint P, ref int closest_point_index)
+    {
+      return Module1.ON_3dPointArray_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref closest_point_index);
+    }
+
+    public unsafe bool GetClosestPoint(IOn3dPoint P, ref int closest_point_index, double maximum_distance)
+    {
+      return Module1.ON_3dPointArray_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref closest_point_index, maximum_distance);
+    }
   }
 }

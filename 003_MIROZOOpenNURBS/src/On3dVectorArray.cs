@@ -16,6 +16,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_3dVectorArray* m_cptr;
 
+    internal unsafe On3dVectorArray(ON_3dVectorArray* ptr, object owner) : base((NativeVector3dArray*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On3dVectorArray(ON_3dVectorArray* ptr, bool handleDelete, object owner) : base((NativeVector3dArray*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps this class's typed pointers and the base pointers on the same native array.
     /// </summary>
@@ -135,5 +147,15 @@ namespace MIROZO.OpenNURBS
 
     }
 
+
+    public unsafe bool GetBBox(double[] boxmin, double[] boxmax)
+    {
+      return Module1.ON_3dVectorArray_GetBBox(m_cptr, boxmin, boxmax);
+    }
+
+    public unsafe bool GetBBox(double[] boxmin, double[] boxmax, bool bGrowBow)
+    {
+      return Module1.ON_3dVectorArray_GetBBox(m_cptr, boxmin, boxmax, bGrowBow);
+    }
   }
 }

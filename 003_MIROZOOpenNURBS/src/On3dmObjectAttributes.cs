@@ -2,6 +2,7 @@
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
   public partial class On3dmObjectAttributes : OnObject, IOn3dmObjectAttributes
   {
     /// <summary>
@@ -15,6 +16,27 @@ namespace MIROZO.OpenNURBS
     /// writable or not.
     /// </summary>
     internal unsafe ON_3dmObjectAttributes* m_cptr = null; // const pointer to this instance of ON_3dmObjectAttributes
+
+    public unsafe On3dmObjectAttributes() : this(Module1.ON_3dmObjectAttributes_New((ON_3dmObjectAttributes*)Module1.@new((uint)sizeof(ON_3dmObjectAttributes))), true, null)
+    {
+    }
+
+    public unsafe On3dmObjectAttributes(IOn3dmObjectAttributes src)
+      : this(Module1.ON_3dmObjectAttributes_New((ON_3dmObjectAttributes*)Module1.@new((uint)sizeof(ON_3dmObjectAttributes)), ((On3dmObjectAttributes)src).m_cptr), true, null)
+    {
+    }
+
+    internal unsafe On3dmObjectAttributes(ON_3dmObjectAttributes* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On3dmObjectAttributes(ON_3dmObjectAttributes* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
 
     /// <summary>
     /// Both pointers are also pushed down to the OnObject base so that base members see the same
@@ -86,12 +108,10 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_CopyFromON_UUID")]
-    extern static unsafe System.Guid CopyFromON_UUID (_GUID* uuid);
+    static unsafe System.Guid CopyFromON_UUID(_GUID* uuid) => OnNative.ON_UUID_Get(uuid);
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONwString_Array")]
-    extern static unsafe char* OnWString_Array (ON_wString* s);
+    static unsafe char* OnWString_Array(ON_wString* s) => OnNative.ON_wString_Array(s);
 
     // Guid
     public unsafe System.Guid m_uuid
@@ -111,6 +131,11 @@ namespace MIROZO.OpenNURBS
 				// native edits do not show in a string already returned.
 				ON_3dmObjectAttributes* pThis = m_cptr;
         return new string(OnWString_Array ((ON_wString*)((byte*)pThis + 28)));}
+      set{
+				ON_3dmObjectAttributes* pThis = m_ptr;
+				if( pThis == null )
+					throw new ConstException("On3dmObjectAttributes","property_m_name");
+				Module1.ON_wString_Set((ON_wString*)((byte*)pThis + 28), value);}
     }
 
     // Url
@@ -164,12 +189,10 @@ namespace MIROZO.OpenNURBS
 
     // RenderingAttributes
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONObjectRenderingAttributes_CopyMaterials")]
-    extern static unsafe void OnObjectRenderingAttributes_CopyMaterials (MaterialRefNative* destination, MaterialRefNative* source);
+    static unsafe void OnObjectRenderingAttributes_CopyMaterials(MaterialRefNative* destination, MaterialRefNative* source) => OnNative.ON_ObjectRenderingAttributes_CopyMaterials(destination, source);
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONObjectRenderingAttributes_CopyMappings")]
-    extern static unsafe void OnObjectRenderingAttributes_CopyMappings (MappingRefNative* destination, MappingRefNative* source);
+    static unsafe void OnObjectRenderingAttributes_CopyMappings(MappingRefNative* destination, MappingRefNative* source) => OnNative.ON_ObjectRenderingAttributes_CopyMappings(destination, source);
 
     /// <summary>
     /// The interface form always wraps the const pointer, so callers of IOn3dMObjectAttributes get
@@ -334,8 +357,7 @@ namespace MIROZO.OpenNURBS
 				*(int*)((byte*)pThis + 128) = (int)value;}
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_Transform")]
-    extern static unsafe bool On3dmObjectAttributes_Transform (ON_3dmObjectAttributes* wrapper, ON_Xform* xform);
+    static unsafe bool On3dmObjectAttributes_Transform(ON_3dmObjectAttributes* wrapper, ON_Xform* xform) => OnNative.ON_3dmObjectAttributes_Transform(wrapper, xform);
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     public unsafe bool Transform(IOnXform xform)
@@ -351,8 +373,7 @@ namespace MIROZO.OpenNURBS
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_IsEqual")]
-    extern static unsafe bool On3dmObjectAttributes_IsEqual (ON_3dmObjectAttributes* wrapper, ON_3dmObjectAttributes* arg2);
+    static unsafe bool On3dmObjectAttributes_IsEqual(ON_3dmObjectAttributes* wrapper, ON_3dmObjectAttributes* arg2) => OnNative.ON_3dmObjectAttributes_op_Eq(wrapper, arg2);
     /// <summary>
     /// Two nulls compare equal and a single null compares unequal; two non-null values are compared
     /// by the native IsEqual, by content rather than reference.
@@ -373,8 +394,7 @@ namespace MIROZO.OpenNURBS
 			return !(arg1==arg2);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_Default")]
-    extern static unsafe void On3dmObjectAttributes_Default (ON_3dmObjectAttributes* wrapper);
+    static unsafe void On3dmObjectAttributes_Default(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_Default(wrapper);
 
     public unsafe void Default()
     {
@@ -384,8 +404,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_Default (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_Mode")]
-    extern static unsafe ON.object_mode On3dmObjectAttributes_Mode (ON_3dmObjectAttributes* wrapper);
+    static unsafe ON.object_mode On3dmObjectAttributes_Mode(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_Mode(wrapper);
 
     public unsafe OnEnumerations.object_mode Mode()
     {
@@ -393,8 +412,7 @@ namespace MIROZO.OpenNURBS
       return (OnEnumerations.object_mode)On3dmObjectAttributes_Mode (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetMode")]
-    extern static unsafe void On3dmObjectAttributes_SetMode (ON_3dmObjectAttributes* wrapper, ON.object_mode arg1);
+    static unsafe void On3dmObjectAttributes_SetMode(ON_3dmObjectAttributes* wrapper, ON.object_mode arg1) => OnNative.ON_3dmObjectAttributes_SetMode(wrapper, arg1);
 
     public unsafe void SetMode(OnEnumerations.object_mode arg1)
     {
@@ -406,8 +424,7 @@ namespace MIROZO.OpenNURBS
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_IsInstanceDefinitionObject")]
-    extern static unsafe bool On3dmObjectAttributes_IsInstanceDefinitionObject (ON_3dmObjectAttributes* wrapper);
+    static unsafe bool On3dmObjectAttributes_IsInstanceDefinitionObject(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_IsInstanceDefinitionObject(wrapper);
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     public unsafe bool IsInstanceDefinitionObject()
@@ -418,8 +435,7 @@ namespace MIROZO.OpenNURBS
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_IsVisible")]
-    extern static unsafe bool On3dmObjectAttributes_IsVisible (ON_3dmObjectAttributes* wrapper);
+    static unsafe bool On3dmObjectAttributes_IsVisible(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_IsVisible(wrapper);
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     public unsafe bool IsVisible()
@@ -428,8 +444,7 @@ namespace MIROZO.OpenNURBS
       return On3dmObjectAttributes_IsVisible (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetVisible")]
-    extern static unsafe void On3dmObjectAttributes_SetVisible (ON_3dmObjectAttributes* wrapper, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool bVisible);
+    static unsafe void On3dmObjectAttributes_SetVisible(ON_3dmObjectAttributes* wrapper, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool bVisible) => OnNative.ON_3dmObjectAttributes_SetVisible(wrapper, bVisible);
 
     public unsafe void SetVisible([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool bVisible)
     {
@@ -440,8 +455,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_LinetypeSource")]
-    extern static unsafe ON.object_linetype_source On3dmObjectAttributes_LinetypeSource (ON_3dmObjectAttributes* wrapper);
+    static unsafe ON.object_linetype_source On3dmObjectAttributes_LinetypeSource(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_LinetypeSource(wrapper);
 
     public unsafe OnEnumerations.object_linetype_source LinetypeSource()
     {
@@ -449,8 +463,7 @@ namespace MIROZO.OpenNURBS
       return (OnEnumerations.object_linetype_source)On3dmObjectAttributes_LinetypeSource (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetLinetypeSource")]
-    extern static unsafe void On3dmObjectAttributes_SetLinetypeSource (ON_3dmObjectAttributes* wrapper, ON.object_linetype_source arg1);
+    static unsafe void On3dmObjectAttributes_SetLinetypeSource(ON_3dmObjectAttributes* wrapper, ON.object_linetype_source arg1) => OnNative.ON_3dmObjectAttributes_SetLinetypeSource(wrapper, arg1);
 
     public unsafe void SetLinetypeSource(OnEnumerations.object_linetype_source arg1)
     {
@@ -460,8 +473,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_SetLinetypeSource (pThis, (ON.object_linetype_source)arg1);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_ColorSource")]
-    extern static unsafe ON.object_color_source On3dmObjectAttributes_ColorSource (ON_3dmObjectAttributes* wrapper);
+    static unsafe ON.object_color_source On3dmObjectAttributes_ColorSource(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_ColorSource(wrapper);
 
     public unsafe OnEnumerations.object_color_source ColorSource()
     {
@@ -469,8 +481,7 @@ namespace MIROZO.OpenNURBS
       return (OnEnumerations.object_color_source)On3dmObjectAttributes_ColorSource (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetColorSource")]
-    extern static unsafe void On3dmObjectAttributes_SetColorSource (ON_3dmObjectAttributes* wrapper, ON.object_color_source arg1);
+    static unsafe void On3dmObjectAttributes_SetColorSource(ON_3dmObjectAttributes* wrapper, ON.object_color_source arg1) => OnNative.ON_3dmObjectAttributes_SetColorSource(wrapper, arg1);
 
     public unsafe void SetColorSource(OnEnumerations.object_color_source arg1)
     {
@@ -481,8 +492,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_PlotColorSource")]
-    extern static unsafe ON.plot_color_source On3dmObjectAttributes_PlotColorSource (ON_3dmObjectAttributes* wrapper);
+    static unsafe ON.plot_color_source On3dmObjectAttributes_PlotColorSource(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_PlotColorSource(wrapper);
 
     public unsafe OnEnumerations.plot_color_source PlotColorSource()
     {
@@ -490,8 +500,7 @@ namespace MIROZO.OpenNURBS
       return (OnEnumerations.plot_color_source)On3dmObjectAttributes_PlotColorSource (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetPlotColorSource")]
-    extern static unsafe void On3dmObjectAttributes_SetPlotColorSource (ON_3dmObjectAttributes* wrapper, ON.plot_color_source arg1);
+    static unsafe void On3dmObjectAttributes_SetPlotColorSource(ON_3dmObjectAttributes* wrapper, ON.plot_color_source arg1) => OnNative.ON_3dmObjectAttributes_SetPlotColorSource(wrapper, arg1);
 
     public unsafe void SetPlotColorSource(OnEnumerations.plot_color_source arg1)
     {
@@ -502,8 +511,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_PlotWeightSource")]
-    extern static unsafe ON.plot_weight_source On3dmObjectAttributes_PlotWeightSource (ON_3dmObjectAttributes* wrapper);
+    static unsafe ON.plot_weight_source On3dmObjectAttributes_PlotWeightSource(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_PlotWeightSource(wrapper);
 
     public unsafe OnEnumerations.plot_weight_source PlotWeightSource()
     {
@@ -511,8 +519,7 @@ namespace MIROZO.OpenNURBS
       return (OnEnumerations.plot_weight_source)On3dmObjectAttributes_PlotWeightSource (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetPlotWeightSource")]
-    extern static unsafe void On3dmObjectAttributes_SetPlotWeightSource (ON_3dmObjectAttributes* wrapper, ON.plot_weight_source arg1);
+    static unsafe void On3dmObjectAttributes_SetPlotWeightSource(ON_3dmObjectAttributes* wrapper, ON.plot_weight_source arg1) => OnNative.ON_3dmObjectAttributes_SetPlotWeightSource(wrapper, arg1);
 
     public unsafe void SetPlotWeightSource(OnEnumerations.plot_weight_source arg1)
     {
@@ -523,8 +530,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_DisplayMode")]
-    extern static unsafe ON.display_mode On3dmObjectAttributes_DisplayMode (ON_3dmObjectAttributes* wrapper);
+    static unsafe ON.display_mode On3dmObjectAttributes_DisplayMode(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_DisplayMode(wrapper);
 
     public unsafe OnEnumerations.display_mode DisplayMode()
     {
@@ -532,8 +538,7 @@ namespace MIROZO.OpenNURBS
       return (OnEnumerations.display_mode)On3dmObjectAttributes_DisplayMode (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetDisplayMode")]
-    extern static unsafe void On3dmObjectAttributes_SetDisplayMode (ON_3dmObjectAttributes* wrapper, ON.display_mode arg1);
+    static unsafe void On3dmObjectAttributes_SetDisplayMode(ON_3dmObjectAttributes* wrapper, ON.display_mode arg1) => OnNative.ON_3dmObjectAttributes_SetDisplayMode(wrapper, arg1);
 
     public unsafe void SetDisplayMode(OnEnumerations.display_mode arg1)
     {
@@ -543,8 +548,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_SetDisplayMode (pThis, (ON.display_mode)arg1);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_ApplyParentalControl")]
-    extern static unsafe uint On3dmObjectAttributes_ApplyParentalControl (ON_3dmObjectAttributes* wrapper, ON_3dmObjectAttributes* parent_attributes, uint control_limits);
+    static unsafe uint On3dmObjectAttributes_ApplyParentalControl(ON_3dmObjectAttributes* wrapper, ON_3dmObjectAttributes* parent_attributes, uint control_limits) => OnNative.ON_3dmObjectAttributes_ApplyParentalControl(wrapper, parent_attributes, control_limits);
 
     /// <summary>
     /// The parent must be an On3dmObjectAttributes at runtime; its const pointer is enough because
@@ -570,8 +574,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_MaterialSource")]
-    extern static unsafe ON.object_material_source On3dmObjectAttributes_MaterialSource (ON_3dmObjectAttributes* wrapper);
+    static unsafe ON.object_material_source On3dmObjectAttributes_MaterialSource(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_MaterialSource(wrapper);
 
     public unsafe OnEnumerations.object_material_source MaterialSource()
     {
@@ -579,8 +582,7 @@ namespace MIROZO.OpenNURBS
       return (OnEnumerations.object_material_source)On3dmObjectAttributes_MaterialSource (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_SetMaterialSource")]
-    extern static unsafe void On3dmObjectAttributes_SetMaterialSource (ON_3dmObjectAttributes* wrapper, ON.object_material_source ms);
+    static unsafe void On3dmObjectAttributes_SetMaterialSource(ON_3dmObjectAttributes* wrapper, ON.object_material_source ms) => OnNative.ON_3dmObjectAttributes_SetMaterialSource(wrapper, ms);
 
     public unsafe void SetMaterialSource(OnEnumerations.object_material_source ms)
     {
@@ -590,8 +592,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_SetMaterialSource (pThis, (ON.object_material_source)ms);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_GroupCount")]
-    extern static unsafe int On3dmObjectAttributes_GroupCount (ON_3dmObjectAttributes* wrapper);
+    static unsafe int On3dmObjectAttributes_GroupCount(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_GroupCount(wrapper);
 
     public unsafe int GroupCount()
     {
@@ -599,8 +600,7 @@ namespace MIROZO.OpenNURBS
       return On3dmObjectAttributes_GroupCount (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_GetGroupList")]
-    extern static unsafe int On3dmObjectAttributes_GetGroupList (ON_3dmObjectAttributes* wrapper, GroupIdBuffer* group_list);
+    static unsafe int On3dmObjectAttributes_GetGroupList(ON_3dmObjectAttributes* wrapper, GroupIdBuffer* group_list) => OnNative.ON_3dmObjectAttributes_GetGroupList(wrapper, group_list);
 
     public unsafe int GetGroupList(ref Arrayint arg1)
     {
@@ -612,8 +612,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_TopGroup")]
-    extern static unsafe int On3dmObjectAttributes_TopGroup (ON_3dmObjectAttributes* wrapper);
+    static unsafe int On3dmObjectAttributes_TopGroup(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_TopGroup(wrapper);
 
     public unsafe int TopGroup()
     {
@@ -622,8 +621,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_IsInGroup")]
-    extern static unsafe int On3dmObjectAttributes_IsInGroup (ON_3dmObjectAttributes* wrapper, int groupId);
+    static unsafe int On3dmObjectAttributes_IsInGroup(ON_3dmObjectAttributes* wrapper, int groupId) => OnNative.ON_3dmObjectAttributes_IsInGroup(wrapper, groupId);
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     public unsafe bool IsInGroup(int groupId)
@@ -634,8 +632,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_IsInGroups")]
-    extern static unsafe int On3dmObjectAttributes_IsInGroups (ON_3dmObjectAttributes* wrapper, GroupIdBuffer* group_list);
+    static unsafe int On3dmObjectAttributes_IsInGroups(ON_3dmObjectAttributes* wrapper, GroupIdBuffer* group_list) => OnNative.ON_3dmObjectAttributes_IsInGroups(wrapper, group_list);
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     public unsafe bool IsInGroups(IArrayint arg1)
@@ -647,8 +644,7 @@ namespace MIROZO.OpenNURBS
       return 1 == On3dmObjectAttributes_IsInGroups (pThis, group_list) ? true : false;
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_AddToGroup")]
-    extern static unsafe void On3dmObjectAttributes_AddToGroup (ON_3dmObjectAttributes* wrapper, int arg1);
+    static unsafe void On3dmObjectAttributes_AddToGroup(ON_3dmObjectAttributes* wrapper, int arg1) => OnNative.ON_3dmObjectAttributes_AddToGroup(wrapper, arg1);
 
     public unsafe void AddToGroup(int arg1)
     {
@@ -658,8 +654,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_AddToGroup (pThis, arg1);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_RemoveFromGroup")]
-    extern static unsafe void On3dmObjectAttributes_RemoveFromGroup (ON_3dmObjectAttributes* wrapper, int arg1);
+    static unsafe void On3dmObjectAttributes_RemoveFromGroup(ON_3dmObjectAttributes* wrapper, int arg1) => OnNative.ON_3dmObjectAttributes_RemoveFromGroup(wrapper, arg1);
 
     public unsafe void RemoveFromGroup(int arg1)
     {
@@ -669,8 +664,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_RemoveFromGroup (pThis, arg1);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_RemoveFromTopGroup")]
-    extern static unsafe void On3dmObjectAttributes_RemoveFromTopGroup (ON_3dmObjectAttributes* wrapper);
+    static unsafe void On3dmObjectAttributes_RemoveFromTopGroup(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_RemoveFromTopGroup(wrapper);
 
     public unsafe void RemoveFromTopGroup()
     {
@@ -680,8 +674,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_RemoveFromTopGroup (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_RemoveFromAllGroups")]
-    extern static unsafe void On3dmObjectAttributes_RemoveFromAllGroups (ON_3dmObjectAttributes* wrapper);
+    static unsafe void On3dmObjectAttributes_RemoveFromAllGroups(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_RemoveFromAllGroups(wrapper);
 
     public unsafe void RemoveFromAllGroups()
     {
@@ -693,8 +686,7 @@ namespace MIROZO.OpenNURBS
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_FindDisplayMaterialRef")]
-    extern static unsafe bool On3dmObjectAttributes_FindDisplayMaterialRef (ON_3dmObjectAttributes* wrapper, ON_DisplayMaterialRef* search_material, ON_DisplayMaterialRef* found_material);
+    static unsafe bool On3dmObjectAttributes_FindDisplayMaterialRef(ON_3dmObjectAttributes* wrapper, ON_DisplayMaterialRef* search_material, ON_DisplayMaterialRef* found_material) => OnNative.ON_3dmObjectAttributes_FindDisplayMaterialRef(wrapper, search_material, found_material);
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     public unsafe bool FindDisplayMaterialRef(IOnDisplayMaterialRef search_material, OnDisplayMaterialRef found_material)
@@ -709,8 +701,7 @@ namespace MIROZO.OpenNURBS
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_AddDisplayMaterialRef")]
-    extern static unsafe bool On3dmObjectAttributes_AddDisplayMaterialRef (ON_3dmObjectAttributes* wrapper, ON_DisplayMaterialRef display_material);
+    static unsafe bool On3dmObjectAttributes_AddDisplayMaterialRef(ON_3dmObjectAttributes* wrapper, ON_DisplayMaterialRef display_material) => OnNative.ON_3dmObjectAttributes_AddDisplayMaterialRef(wrapper, display_material);
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     public unsafe bool AddDisplayMaterialRef(IOnDisplayMaterialRef display_material)
@@ -724,8 +715,7 @@ namespace MIROZO.OpenNURBS
       return On3dmObjectAttributes_AddDisplayMaterialRef (pThis, *native_display_material);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_RemoveAllDisplayMaterialRefs")]
-    extern static unsafe void On3dmObjectAttributes_RemoveAllDisplayMaterialRefs (ON_3dmObjectAttributes* wrapper);
+    static unsafe void On3dmObjectAttributes_RemoveAllDisplayMaterialRefs(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_RemoveAllDisplayMaterialRefs(wrapper);
 
     public unsafe void RemoveAllDisplayMaterialRefs()
     {
@@ -735,8 +725,7 @@ namespace MIROZO.OpenNURBS
       On3dmObjectAttributes_RemoveAllDisplayMaterialRefs (pThis);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_DisplayMaterialRefCount")]
-    extern static unsafe int On3dmObjectAttributes_DisplayMaterialRefCount (ON_3dmObjectAttributes* wrapper);
+    static unsafe int On3dmObjectAttributes_DisplayMaterialRefCount(ON_3dmObjectAttributes* wrapper) => OnNative.ON_3dmObjectAttributes_DisplayMaterialRefCount(wrapper);
 
     public unsafe int DisplayMaterialRefCount()
     {
@@ -753,8 +742,7 @@ namespace MIROZO.OpenNURBS
       return (On3dmObjectAttributes_IsEqual(m_cptr,x.m_cptr)) ? true : false;
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_Duplicate")]
-    extern static unsafe ON_3dmObjectAttributes* On3dmObjectAttributes_Duplicate (ON_3dmObjectAttributes* ptr_to_wrapper);
+    static unsafe ON_3dmObjectAttributes* On3dmObjectAttributes_Duplicate(ON_3dmObjectAttributes* ptr_to_wrapper) => OnNative.ON_3dmObjectAttributes_Duplicate(ptr_to_wrapper);
 
     public unsafe On3dmObjectAttributes Duplicate()
     {
@@ -765,8 +753,7 @@ namespace MIROZO.OpenNURBS
       return new On3dmObjectAttributes(rvnonconst, true, null);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_Cast")]
-    extern static unsafe ON_3dmObjectAttributes* Cast (ON_Object* from);
+    static unsafe ON_3dmObjectAttributes* Cast(ON_Object* from) => OnNative.ON_3dmObjectAttributes_Cast(from);
 
     public static unsafe On3dmObjectAttributes Cast(OnObject from)
     {
@@ -778,8 +765,7 @@ namespace MIROZO.OpenNURBS
       return (null == rvfrom)?null:new On3dmObjectAttributes(rvfrom, false, (object)from);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ON3dmObjectAttributes_ConstCast")]
-    extern static unsafe ON_3dmObjectAttributes* ConstCast (ON_Object* from);
+    static unsafe ON_3dmObjectAttributes* ConstCast(ON_Object* from) => OnNative.ON_3dmObjectAttributes_Cast(from);
 
     public static unsafe IOn3dmObjectAttributes ConstCast(IOnObject from)
     {
@@ -801,6 +787,11 @@ namespace MIROZO.OpenNURBS
       }
       else
         base.Dispose(false);
+    }
+
+    public unsafe bool FindDisplayMaterialId(System.Guid viewport_id, ref System.Guid display_material_id)
+    {
+      return Module1.ON_3dmObjectAttributes_FindDisplayMaterialId(m_cptr, viewport_id, ref display_material_id);
     }
   }
 }

@@ -2,6 +2,7 @@ using System;
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
 	/// <summary>
 	/// Wraps a native units-and-tolerances block; m_ptr is the writable pointer and m_cptr the read
 	/// pointer, and a read-only wrapper has only m_cptr set.
@@ -169,7 +170,7 @@ namespace MIROZO.OpenNURBS
 		private unsafe void Dispose_OnMainThread()
 		{
 			ON_3dmUnitsAndTolerances* tmp0 = this.m_ptr;
-			if ((tmp0) != null && this.m_bDoDelete && !(UnsafeNativeMethods.g_InShutDown != 0))
+			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
 				ON_3dmUnitsAndTolerances* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmUnitsAndTolerances_Delete(ptr);
@@ -185,7 +186,7 @@ namespace MIROZO.OpenNURBS
 		private unsafe void Dispose_OnFinalizerThread()
 		{
 			ON_3dmUnitsAndTolerances* tmp0 = this.m_ptr;
-			if ((tmp0) != null && this.m_bDoDelete && !(UnsafeNativeMethods.g_InShutDown != 0))
+			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
 				ON_3dmUnitsAndTolerances* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmUnitsAndTolerances_Delete(ptr);

@@ -16,6 +16,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_3fPointArray* m_cptr;
 
+    internal unsafe On3fPointArray(ON_3fPointArray* ptr, object owner) : base((NativePoint3fArray*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On3fPointArray(ON_3fPointArray* ptr, bool handleDelete, object owner) : base((NativePoint3fArray*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps this class's typed pointers and the base pointers on the same native array.
     /// </summary>
@@ -135,5 +147,15 @@ namespace MIROZO.OpenNURBS
 
     }
 
+
+    public unsafe bool GetBBox(float[] boxmin, float[] boxmax)
+    {
+      return Module1.ON_3fPointArray_GetBBox(m_cptr, boxmin, boxmax);
+    }
+
+    public unsafe bool GetBBox(float[] boxmin, float[] boxmax, int bGrowBox)
+    {
+      return Module1.ON_3fPointArray_GetBBox(m_cptr, boxmin, boxmax, bGrowBox);
+    }
   }
 }

@@ -13,6 +13,18 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         internal unsafe ON_3fVectorArray* m_ptr;
         internal unsafe ON_3fVectorArray* m_cptr;
+
+        internal unsafe On3fVectorArray(ON_3fVectorArray* ptr, object owner) : base((NativeVector3fArray*)ptr, owner)
+        {
+          m_cptr = ptr;
+          m_ptr = null;
+        }
+
+        internal unsafe On3fVectorArray(ON_3fVectorArray* ptr, bool handleDelete, object owner) : base((NativeVector3fArray*)ptr, handleDelete, owner)
+        {
+          m_ptr = ptr;
+          m_cptr = ptr;
+        }
         /// <summary>
         /// Keeps this class's typed pointers and the base class's pointers pointing at the same
         /// native array, so both views agree on read-only state.
@@ -126,6 +138,16 @@ namespace MIROZO.OpenNURBS
                 base.Dispose(false);
             }
         }
+
+      public unsafe bool GetBBox(float[] boxmin, float[] boxmax)
+      {
+        return Module1.ON_3fVectorArray_GetBBox(m_cptr, boxmin, boxmax);
+      }
+
+      public unsafe bool GetBBox(float[] boxmin, float[] boxmax, int bGrowBox)
+      {
+        return Module1.ON_3fVectorArray_GetBBox(m_cptr, boxmin, boxmax, bGrowBox);
+      }
     }
 
 }

@@ -8,8 +8,8 @@ namespace MIROZO.OpenNURBS {
   /// m_ptr is the writable pointer and m_cptr the read-only one; a wrapper that must not change the
   /// native point has m_ptr null and only m_cptr set.
   /// </summary>
-  internal unsafe MIROZO.OpenNURBS.ON_4dPoint* m_ptr;
-  internal unsafe MIROZO.OpenNURBS.ON_4dPoint* m_cptr;
+  internal unsafe ON_4dPoint* m_ptr;
+  internal unsafe ON_4dPoint* m_cptr;
   /// <summary>
   /// Holds a reference to the owning managed object so it is not collected while this wrapper still
   /// points into its native memory.
@@ -27,9 +27,9 @@ namespace MIROZO.OpenNURBS {
    this.m_bDoDelete = true;
    // The 32 bytes match four doubles; if allocation returns null, both pointers stay null and the
    // wrapper has no native point behind it.
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = (MIROZO.OpenNURBS.ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
+   ON_4dPoint* ptr0 = (ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
    bool flag0 = false;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1;
+   ON_4dPoint* ptr1;
    try {
     if (ptr0 != null) {
     ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, pt.X, pt.Y, pt.Z, pt.W);
@@ -48,19 +48,19 @@ namespace MIROZO.OpenNURBS {
     }
    }
    this.m_ptr = ptr1;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr1);
+   this.m_cptr = (ON_4dPoint*) (ptr1);
   }
   /// <summary>
   /// new [4dPoint]
   /// </summary>
   public unsafe On4dPoint (MIROZO.OpenNURBS.IOn3dVector pt) {
    this.m_bDoDelete = true;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0;
+   ON_4dPoint* ptr1;
+   ON_4dPoint* ptr0;
    // The argument must be an On3dVector; any other implementation of the interface makes this cast
    // throw InvalidCastException.
-   MIROZO.OpenNURBS.ON_3dVector* ptr2 = ((MIROZO.OpenNURBS.On3dVector) (pt)).m_cptr;
-   ptr0 = (MIROZO.OpenNURBS.ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
+   ON_3dVector* ptr2 = ((MIROZO.OpenNURBS.On3dVector) (pt)).m_cptr;
+   ptr0 = (ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
    bool flag0 = false;
    try {
     if (ptr0 != null) {
@@ -78,17 +78,17 @@ namespace MIROZO.OpenNURBS {
     }
    }
    this.m_ptr = ptr1;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr1);
+   this.m_cptr = (ON_4dPoint*) (ptr1);
   }
   /// <summary>
   /// new [4dPoint]
   /// </summary>
   public unsafe On4dPoint (MIROZO.OpenNURBS.IOn2dVector pt) {
    this.m_bDoDelete = true;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0;
-   MIROZO.OpenNURBS.ON_2dVector* ptr2 = ((MIROZO.OpenNURBS.On2dVector) (pt)).m_cptr;
-   ptr0 = (MIROZO.OpenNURBS.ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
+   ON_4dPoint* ptr1;
+   ON_4dPoint* ptr0;
+   ON_2dVector* ptr2 = ((MIROZO.OpenNURBS.On2dVector) (pt)).m_cptr;
+   ptr0 = (ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
    bool flag0 = false;
    try {
     if (ptr0 != null) {
@@ -106,17 +106,17 @@ namespace MIROZO.OpenNURBS {
     }
    }
    this.m_ptr = ptr1;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr1);
+   this.m_cptr = (ON_4dPoint*) (ptr1);
   }
   /// <summary>
   /// new [4dPoint]
   /// </summary>
   public unsafe On4dPoint (MIROZO.OpenNURBS.IOn3dPoint pt) {
    this.m_bDoDelete = true;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0;
-   MIROZO.OpenNURBS.ON_3dPoint* ptr2 = ((MIROZO.OpenNURBS.On3dPoint) (pt)).constPointer;
-   ptr0 = (MIROZO.OpenNURBS.ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
+   ON_4dPoint* ptr1;
+   ON_4dPoint* ptr0;
+   ON_3dPoint* ptr2 = ((MIROZO.OpenNURBS.On3dPoint) (pt)).constPointer;
+   ptr0 = (ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
    bool flag0 = false;
    try {
     if (ptr0 != null) {
@@ -134,17 +134,17 @@ namespace MIROZO.OpenNURBS {
     }
    }
    this.m_ptr = ptr1;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr1);
+   this.m_cptr = (ON_4dPoint*) (ptr1);
   }
   /// <summary>
   /// new [4dPoint]
   /// </summary>
   public unsafe On4dPoint (MIROZO.OpenNURBS.IOn2dPoint pt) {
    this.m_bDoDelete = true;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0;
-   MIROZO.OpenNURBS.ON_2dPoint* ptr2 = ((MIROZO.OpenNURBS.On2dPoint) (pt)).m_cptr;
-   ptr0 = (MIROZO.OpenNURBS.ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
+   ON_4dPoint* ptr1;
+   ON_4dPoint* ptr0;
+   ON_2dPoint* ptr2 = ((MIROZO.OpenNURBS.On2dPoint) (pt)).m_cptr;
+   ptr0 = (ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
    bool flag0 = false;
    try {
     if (ptr0 != null) {
@@ -162,20 +162,20 @@ namespace MIROZO.OpenNURBS {
     }
    }
    this.m_ptr = ptr1;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr1);
+   this.m_cptr = (ON_4dPoint*) (ptr1);
   }
   /// <summary>
   /// new [4dPoint]
   /// </summary>
   public unsafe On4dPoint (double x, double y, double z, double w) {
    this.m_bDoDelete = true;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = (MIROZO.OpenNURBS.ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
+   ON_4dPoint* ptr0 = (ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
    bool flag0 = false;
    double v0 = x;
    double v1 = y;
    double v2 = z;
    double v3 = w;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1;
+   ON_4dPoint* ptr1;
    try {
     if (ptr0 != null) {
     ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, v0, v1, v2, v3);
@@ -192,16 +192,16 @@ namespace MIROZO.OpenNURBS {
     }
    }
    this.m_ptr = ptr1;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr1);
+   this.m_cptr = (ON_4dPoint*) (ptr1);
   }
   /// <summary>
   /// new [4dPoint]
   /// </summary>
   public unsafe On4dPoint () {
    this.m_bDoDelete = true;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = (MIROZO.OpenNURBS.ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
+   ON_4dPoint* ptr0 = (ON_4dPoint*) MIROZO.OpenNURBS.Module1.@new(32);
    bool flag0 = false;
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1;
+   ON_4dPoint* ptr1;
    try {
     if (ptr0 != null) {
     ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, 0d, 0d, 0d, 0d);
@@ -218,18 +218,18 @@ namespace MIROZO.OpenNURBS {
     }
    }
    this.m_ptr = ptr1;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr1);
+   this.m_cptr = (ON_4dPoint*) (ptr1);
   }
   protected unsafe  On4dPoint(System.ValueType s) {
-   this.m_ptr = (MIROZO.OpenNURBS.ON_4dPoint*) null; this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) null;
+   this.m_ptr = (ON_4dPoint*) null; this.m_cptr = (ON_4dPoint*) null;
   }
   /// <summary>
   /// Wraps native memory owned by another object as read-only: m_ptr stays null and this wrapper
   /// never frees it.
   /// </summary>
-  internal unsafe On4dPoint(MIROZO.OpenNURBS.ON_4dPoint* ptr, object owner) {
+  internal unsafe On4dPoint(ON_4dPoint* ptr, object owner) {
    this.m_cptr = ptr;
-   this.m_ptr = (MIROZO.OpenNURBS.ON_4dPoint*) null;
+   this.m_ptr = (ON_4dPoint*) null;
    this.m_bDoDelete = false;
    this.m_pOwnerObject = owner;
   }
@@ -237,16 +237,16 @@ namespace MIROZO.OpenNURBS {
   /// Wraps a writable native point; handleDelete decides whether disposing this wrapper frees the
   /// memory.
   /// </summary>
-  internal unsafe On4dPoint(MIROZO.OpenNURBS.ON_4dPoint* ptr, [MarshalAs(UnmanagedType.U1)] bool handleDelete) {
+  internal unsafe On4dPoint(ON_4dPoint* ptr, [MarshalAs(UnmanagedType.U1)] bool handleDelete) {
    this.m_bDoDelete = handleDelete;
    this.m_ptr = ptr;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr);
+   this.m_cptr = (ON_4dPoint*) (ptr);
    this.m_pOwnerObject = (object) null;
   }
-  internal unsafe On4dPoint(MIROZO.OpenNURBS.ON_4dPoint* ptr, [MarshalAs(UnmanagedType.U1)] bool handleDelete, object owner) {
+  internal unsafe On4dPoint(ON_4dPoint* ptr, [MarshalAs(UnmanagedType.U1)] bool handleDelete, object owner) {
    this.m_bDoDelete = handleDelete;
    this.m_ptr = ptr;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (ptr);
+   this.m_cptr = (ON_4dPoint*) (ptr);
    this.m_pOwnerObject = owner;
   }
   /// <summary>
@@ -256,7 +256,7 @@ namespace MIROZO.OpenNURBS {
   internal virtual void ReleaseOwnership() {
    this.m_bDoDelete = false;
   }
-  internal unsafe void SetPointers(MIROZO.OpenNURBS.ON_4dPoint* cptr, MIROZO.OpenNURBS.ON_4dPoint* ptr) {
+  internal unsafe void SetPointers(ON_4dPoint* cptr, ON_4dPoint* ptr) {
    this.m_cptr = cptr;
    this.m_ptr = ptr;
   }
@@ -268,10 +268,10 @@ namespace MIROZO.OpenNURBS {
    // Pointers can be set only once, on a wrapper with none yet, and never to a zero pointer;
    // otherwise false is returned and nothing changes.
    if (((this.m_cptr != null) || (this.m_ptr != null)) || (ptr == IntPtr.Zero)) return false;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) (((void*) (ptr)));
+   this.m_cptr = (ON_4dPoint*) (((void*) (ptr)));
    // With bConstOnly the wrapper can read but not write, since m_ptr stays null.
    if (!bConstOnly) {
-    this.m_ptr = (MIROZO.OpenNURBS.ON_4dPoint*) (((void*) (ptr)));
+    this.m_ptr = (ON_4dPoint*) (((void*) (ptr)));
    }
    return true;
   }
@@ -285,7 +285,7 @@ namespace MIROZO.OpenNURBS {
    return v0;}
   }
   private unsafe void DisposeNative() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_ptr;
+   ON_4dPoint* ptr1 = this.m_ptr;
    // Memory is freed only when this wrapper owns it (m_bDoDelete) and the process is not shutting
    // down; during shutdown the native heap may already be gone, so the block is left alone.
    if (ptr1 != null && this.m_bDoDelete && !MIROZO.OpenNURBS.Module1.g_InShutDown)
@@ -295,8 +295,8 @@ namespace MIROZO.OpenNURBS {
    // Both pointers are nulled and ownership is cleared so a second Dispose call cannot free the
    // same block twice.
    this.m_bDoDelete = false;
-   this.m_ptr = (MIROZO.OpenNURBS.ON_4dPoint*) null;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) null;
+   this.m_ptr = (ON_4dPoint*) null;
+   this.m_cptr = (ON_4dPoint*) null;
    // Disposal has already released the native point, so the finalizer is not needed.
    GC.SuppressFinalize(this);
   }
@@ -304,14 +304,14 @@ namespace MIROZO.OpenNURBS {
   /// Finalizer path: same release as DisposeNative but without touching the finalizer queue.
   /// </summary>
   private unsafe void FinalizeNative() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_ptr;
+   ON_4dPoint* ptr1 = this.m_ptr;
    if (ptr1 != null && this.m_bDoDelete && !MIROZO.OpenNURBS.Module1.g_InShutDown)
    {
     MIROZO.OpenNURBS.Module1.delete((void*) (ptr1));
    }
    this.m_bDoDelete = false;
-   this.m_ptr = (MIROZO.OpenNURBS.ON_4dPoint*) null;
-   this.m_cptr = (MIROZO.OpenNURBS.ON_4dPoint*) null;
+   this.m_ptr = (ON_4dPoint*) null;
+   this.m_cptr = (ON_4dPoint*) null;
   }
   public static unsafe On4dPoint WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
   {
@@ -319,19 +319,19 @@ namespace MIROZO.OpenNURBS {
    if (ptr == IntPtr.Zero) return null;
    // A const wrapper never owns memory, so doDelete and owner are ignored in this case.
    if (isConst)
-    return new On4dPoint((MIROZO.OpenNURBS.ON_4dPoint*) ptr.ToPointer(), null);
-   return new On4dPoint((MIROZO.OpenNURBS.ON_4dPoint*) ptr.ToPointer(), doDelete, owner);
+    return new On4dPoint((ON_4dPoint*) ptr.ToPointer(), null);
+   return new On4dPoint((ON_4dPoint*) ptr.ToPointer(), doDelete, owner);
   }
   public static unsafe On4dPoint WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete)
   {
    if (ptr == IntPtr.Zero) return null;
    if (isConst)
-    return new On4dPoint((MIROZO.OpenNURBS.ON_4dPoint*) ptr.ToPointer(), null);
-   return new On4dPoint((MIROZO.OpenNURBS.ON_4dPoint*) ptr.ToPointer(), doDelete);
+    return new On4dPoint((ON_4dPoint*) ptr.ToPointer(), null);
+   return new On4dPoint((ON_4dPoint*) ptr.ToPointer(), doDelete);
   }
   public unsafe double x { 
    get {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_cptr;
+   ON_4dPoint* ptr1 = this.m_cptr;
    // Coordinates sit as four consecutive doubles: x at byte offset 0, y at 8, z at 16, w at 24,
    // which is why the native block allocated for a point is 32 bytes.
    double v0 = *(double*) ptr1;
@@ -339,7 +339,7 @@ namespace MIROZO.OpenNURBS {
    set {
    // Setters write through m_ptr, not m_cptr; a read-only wrapper has m_ptr null, so writing
    // throws ConstException while reading through m_cptr still works.
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_ptr;
+   ON_4dPoint* ptr1 = this.m_ptr;
    if (ptr1 == null)
    {
     throw new ConstException("On4dPoint", "property_x");
@@ -351,11 +351,11 @@ namespace MIROZO.OpenNURBS {
   }}
   public unsafe double y { 
    get {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_cptr;
+   ON_4dPoint* ptr1 = this.m_cptr;
    double v0 = *(double*) ((byte*) ptr1 + 8);
    return v0;}
    set {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_ptr;
+   ON_4dPoint* ptr1 = this.m_ptr;
    if (ptr1 == null)
    {
     throw new ConstException("On4dPoint", "property_y");
@@ -367,11 +367,11 @@ namespace MIROZO.OpenNURBS {
   }}
   public unsafe double z { 
    get {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_cptr;
+   ON_4dPoint* ptr1 = this.m_cptr;
    double v0 = *(double*) ((byte*) ptr1 + 16);
    return v0;}
    set {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_ptr;
+   ON_4dPoint* ptr1 = this.m_ptr;
    if (ptr1 == null)
    {
     throw new ConstException("On4dPoint", "property_z");
@@ -383,11 +383,11 @@ namespace MIROZO.OpenNURBS {
   }}
   public unsafe double w { 
    get {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_cptr;
+   ON_4dPoint* ptr1 = this.m_cptr;
    double v0 = *(double*) ((byte*) ptr1 + 24);
    return v0;}
    set {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr1 = this.m_ptr;
+   ON_4dPoint* ptr1 = this.m_ptr;
    if (ptr1 == null)
    {
     throw new ConstException("On4dPoint", "property_w");
@@ -426,7 +426,7 @@ namespace MIROZO.OpenNURBS {
   /// Inner product [4dPoint]
   /// </summary>
   public static unsafe double operator * (MIROZO.OpenNURBS.On4dPoint arg1, MIROZO.OpenNURBS.IOn4dPoint arg2) {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
+   ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
    double v0 = MIROZO.OpenNURBS.Module1.iyj(arg1.m_ptr, ptr0);
    return v0;
   }
@@ -438,7 +438,7 @@ namespace MIROZO.OpenNURBS {
    // Two null operands are equal; a null left operand against a non-null right operand is unequal.
    if ((object) (arg1) == null) return arg2 == null;
    if (arg2 != null) {
-    MIROZO.OpenNURBS.ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
+    ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
     // The right operand is dereferenced and passed by value to the native comparison.
     bool v0 = MIROZO.OpenNURBS.Module1.iyn(arg1.m_ptr, *ptr0);
     return v0;
@@ -463,7 +463,7 @@ namespace MIROZO.OpenNURBS {
   /// </summary>
   [return: MarshalAs(UnmanagedType.U1)]
   public unsafe bool IsValid() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_cptr;
+   ON_4dPoint* ptr0 = this.m_cptr;
    bool v0 = MIROZO.OpenNURBS.Module1.iyo(ptr0);
    return v0;
   }
@@ -473,7 +473,7 @@ namespace MIROZO.OpenNURBS {
   public unsafe void Set(double x, double y, double z, double w) {
    // Writing needs the writable pointer; a read-only wrapper throws ConstException before any
    // value changes.
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_ptr;
+   ON_4dPoint* ptr0 = this.m_ptr;
    if (ptr0 == null)
    {
     throw new ConstException("On4dPoint", "Set");
@@ -488,7 +488,7 @@ namespace MIROZO.OpenNURBS {
   /// Returns index of maximum coordinate value [4dPoint]
   /// </summary>
   public unsafe int MaximumCoordinateIndex() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_cptr;
+   ON_4dPoint* ptr0 = this.m_cptr;
    int v0 = MIROZO.OpenNURBS.Module1.iyq(ptr0);
    return v0;
   }
@@ -496,7 +496,7 @@ namespace MIROZO.OpenNURBS {
   /// Returns maximum coordinate value without regard to sign [4dPoint]
   /// </summary>
   public unsafe double MaximumCoordinate() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_cptr;
+   ON_4dPoint* ptr0 = this.m_cptr;
    double v0 = MIROZO.OpenNURBS.Module1.iyr(ptr0);
    return v0;
   }
@@ -504,7 +504,7 @@ namespace MIROZO.OpenNURBS {
   /// Returns index of minimum coordinate value [4dPoint]
   /// </summary>
   public unsafe int MinimumCoordinateIndex() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_cptr;
+   ON_4dPoint* ptr0 = this.m_cptr;
    int v0 = MIROZO.OpenNURBS.Module1.iys(ptr0);
    return v0;
   }
@@ -512,7 +512,7 @@ namespace MIROZO.OpenNURBS {
   /// Returns minimum coordinate value without regard to sign [4dPoint]
   /// </summary>
   public unsafe double MinimumCoordinate() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_cptr;
+   ON_4dPoint* ptr0 = this.m_cptr;
    double v0 = MIROZO.OpenNURBS.Module1.iyt(ptr0);
    return v0;
   }
@@ -520,7 +520,7 @@ namespace MIROZO.OpenNURBS {
   /// Sets all access values to 0 [4dPoint]
   /// </summary>
   public unsafe void Zero() {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_ptr;
+   ON_4dPoint* ptr0 = this.m_ptr;
    if (ptr0 == null)
    {
     throw new ConstException("On4dPoint", "Zero");
@@ -534,7 +534,7 @@ namespace MIROZO.OpenNURBS {
   public unsafe bool Normalize() {
    // Normalizing changes the point in place, so read-only wrappers throw; the result reports
    // whether the native call succeeded.
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_ptr;
+   ON_4dPoint* ptr0 = this.m_ptr;
    if (ptr0 == null)
    {
     throw new ConstException("On4dPoint", "Normalize");
@@ -543,14 +543,14 @@ namespace MIROZO.OpenNURBS {
    return v0;
   }
   public unsafe void Transform (MIROZO.OpenNURBS.IOnXform arg1) {
-   MIROZO.OpenNURBS.ON_4dPoint* ptr0 = this.m_ptr;
+   ON_4dPoint* ptr0 = this.m_ptr;
    if (ptr0 == null)
    {
     throw new ConstException("On4dPoint", "Transform");
    }
    // The transform must be an OnXform; it is read through its const pointer.
    MIROZO.OpenNURBS.OnXform v0 = (MIROZO.OpenNURBS.OnXform) (arg1);
-   MIROZO.OpenNURBS.ON_Xform* v1 = v0.m_cptr;
+   ON_Xform* v1 = v0.m_cptr;
    MIROZO.OpenNURBS.Module1.iyw(ptr0, v1);
   }
   [return: MarshalAs(UnmanagedType.U1)]

@@ -16,6 +16,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_4dPointArray* m_cptr;
 
+    internal unsafe On4dPointArray(ON_4dPointArray* ptr, object owner) : base((NativeOn4dPointArray*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On4dPointArray(ON_4dPointArray* ptr, bool handleDelete, object owner) : base((NativeOn4dPointArray*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps this class's typed pointers and the base pointers on the same native array.
     /// </summary>

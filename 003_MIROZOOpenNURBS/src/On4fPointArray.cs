@@ -16,6 +16,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_4fPointArray* m_cptr;
 
+    internal unsafe On4fPointArray(ON_4fPointArray* ptr, object owner) : base((NativePoint4fArray*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe On4fPointArray(ON_4fPointArray* ptr, bool handleDelete, object owner) : base((NativePoint4fArray*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps this class's typed pointers and the base pointers on the same native array.
     /// </summary>

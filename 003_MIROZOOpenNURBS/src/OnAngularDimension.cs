@@ -12,6 +12,18 @@ namespace MIROZO.OpenNURBS
         new internal ON_AngularDimension* m_ptr;
         new internal ON_AngularDimension* m_cptr;
 
+        internal unsafe OnAngularDimension(ON_AngularDimension* ptr, object owner) : base((ON_Annotation*)ptr, owner)
+        {
+          m_cptr = ptr;
+          m_ptr = null;
+        }
+
+        internal unsafe OnAngularDimension(ON_AngularDimension* ptr, bool handleDelete, object owner) : base((ON_Annotation*)ptr, handleDelete, owner)
+        {
+          m_ptr = ptr;
+          m_cptr = ptr;
+        }
+
         /// <summary>
         /// Pointers start null, and SetNativePointers attaches them later.
         /// </summary>

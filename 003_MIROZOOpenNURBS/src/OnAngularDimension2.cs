@@ -10,6 +10,18 @@ public partial class OnAngularDimension2 : OnAnnotation2, IOnAngularDimension2
 /// </summary>
 internal unsafe ON_AngularDimension2 * m_ptr;
 internal unsafe ON_AngularDimension2 * ConstPointer;
+
+internal unsafe OnAngularDimension2(ON_AngularDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
+{
+  ConstPointer = ptr;
+  m_ptr = null;
+}
+
+internal unsafe OnAngularDimension2(ON_AngularDimension2* ptr, bool handleDelete, object owner) : base((ON_Annotation2*)ptr, handleDelete, owner)
+{
+  m_ptr = ptr;
+  ConstPointer = ptr;
+}
 protected unsafe OnAngularDimension2(ValueType s):base(s)
 {
 bool succeeded=false;
@@ -270,5 +282,24 @@ else
 base.Dispose (false);
 }
 }
+
+  public unsafe On2dPoint Dim2dPoint(int point_index)
+  {
+    On2dPoint rc = new On2dPoint();
+    Module1.ON_AngularDimension2_Dim2dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Dim3dPoint(int point_index)
+  {
+    On3dPoint rc = new On3dPoint();
+    Module1.ON_AngularDimension2_Dim3dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe int GetDimensionArcSegments(System.Drawing.Rectangle gdi_text_rect, int gdi_height_of_I, IOnXform gdi_to_world, IOnDimStyle dimstyle, double dimscale, IOnViewport vp, double[] a, ref bool bInside)
+  {
+    return Module1.ON_AngularDimension2_GetDimensionArcSegments(ConstPointer, gdi_text_rect, gdi_height_of_I, gdi_to_world == null ? null : ((OnXform)gdi_to_world).m_cptr, dimstyle == null ? null : ((OnDimStyle)dimstyle).m_cptr, dimscale, vp == null ? null : ((OnViewport)vp).m_cptr, a, ref bInside);
+  }
 }
 }

@@ -3,6 +3,7 @@ using System.Runtime.InteropServices;
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
     public unsafe partial class OnAnnotation : OnGeometry, IOnAnnotation
     {
         /// <summary>
@@ -11,6 +12,8 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         new internal ON_Annotation* m_ptr;
         new internal ON_Annotation* m_cptr;
+
+        protected OnAnnotation(ValueType s) : base(s) { }
 
         /// <summary>
         /// Read-only wrapper: only m_cptr is set, so any write through this object throws
@@ -272,6 +275,11 @@ namespace MIROZO.OpenNURBS
             return Module1.jja(m_cptr);
         }
 
+        public virtual double NumericValue()
+        {
+            return Module1.ON_Annotation_NumericValue(m_cptr);
+        }
+
         public void SetType(OnEnumerations.eAnnotationType type)
         {
             ON_Annotation* pThis = m_ptr;
@@ -413,5 +421,24 @@ namespace MIROZO.OpenNURBS
                 base.Dispose(false);
         }
         
+
+      public unsafe bool IsRealObject()
+      {
+        return Module1.ON_Annotation_IsRealObject(m_cptr);
+      }
+
+      public unsafe OnPlane Plane()
+      {
+        OnPlane rc = new OnPlane();
+        Module1.ON_Annotation_Plane(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On2dPoint Point(int idx)
+      {
+        On2dPoint rc = new On2dPoint();
+        Module1.ON_Annotation_Point(m_cptr, idx, rc.m_ptr);
+        return rc;
+      }
     }
 }

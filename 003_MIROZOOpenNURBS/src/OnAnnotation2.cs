@@ -1,5 +1,6 @@
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
     /// <summary>
     /// Wraps a native ON_Annotation2. Fields are read and written at fixed byte offsets, which must
     /// match the native layout.
@@ -7,14 +8,16 @@ namespace MIROZO.OpenNURBS
     public class OnAnnotation2 : OnGeometry, IOnAnnotation2
     {
 
-      internal unsafe OpenNURBS.ON_Annotation2* m_ptr;
-      internal unsafe OpenNURBS.ON_Annotation2* m_cptr;
+      internal unsafe ON_Annotation2* m_ptr;
+      internal unsafe ON_Annotation2* m_cptr;
+
+      protected OnAnnotation2(System.ValueType s) : base(s) { }
 
       /// <summary>
       /// Read-only wrapper. m_ptr is null, so every setter throws ConstException.
       /// </summary>
-      internal unsafe OnAnnotation2(OpenNURBS.ON_Annotation2* ptr, object owner) :
-        base((OpenNURBS.ON_Geometry*)ptr, owner)
+      internal unsafe OnAnnotation2(ON_Annotation2* ptr, object owner) :
+        base((ON_Geometry*)ptr, owner)
       {
         bool ok = false;
         try
@@ -33,8 +36,8 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// Writable wrapper. handleDelete is passed to the base, which handles any deletion.
     /// </summary>
-    internal unsafe OnAnnotation2(OpenNURBS.ON_Annotation2* ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool handleDelete, object owner)
-        : base((OpenNURBS.ON_Geometry*)ptr, handleDelete, owner)
+    internal unsafe OnAnnotation2(ON_Annotation2* ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool handleDelete, object owner)
+        : base((ON_Geometry*)ptr, handleDelete, owner)
     {
       bool ok = false;
         try
@@ -51,14 +54,14 @@ namespace MIROZO.OpenNURBS
       /// <summary>
       /// Sets every level's pointer pair so base members see this object.
       /// </summary>
-      internal unsafe void SetPointers(OpenNURBS.ON_Annotation2* cptr, OpenNURBS.ON_Annotation2* ptr)
+      internal unsafe void SetPointers(ON_Annotation2* cptr, ON_Annotation2* ptr)
         {
           m_cptr = cptr;
       m_ptr = ptr;
-      base.m_cptr = (OpenNURBS.ON_Geometry*)cptr;
-      base.m_ptr = (OpenNURBS.ON_Geometry*)ptr;
-          ((OnObject) this ).m_cptr = (OpenNURBS.ON_Object*)cptr;
-      ((OnObject) this ).m_ptr = (OpenNURBS.ON_Object*)ptr;
+      base.m_cptr = (ON_Geometry*)cptr;
+      base.m_ptr = (ON_Geometry*)ptr;
+          ((OnObject) this ).m_cptr = (ON_Object*)cptr;
+      ((OnObject) this ).m_ptr = (ON_Object*)ptr;
 
         }
 
@@ -67,9 +70,9 @@ namespace MIROZO.OpenNURBS
       {
         // Adopts ptr once, only when both pointers are null and ptr is non-zero.
         if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
-          m_cptr = (OpenNURBS.ON_Annotation2*)ptr.ToPointer();
+          m_cptr = (ON_Annotation2*)ptr.ToPointer();
           if(!bConstOnly)
-            m_ptr = (OpenNURBS.ON_Annotation2*)ptr.ToPointer();
+            m_ptr = (ON_Annotation2*)ptr.ToPointer();
           base.SetNativePointers(ptr, bConstOnly);
           return true;
         }
@@ -84,9 +87,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnAnnotation2((OpenNURBS.ON_Annotation2*)ptr.ToPointer(), null);
+          return new OnAnnotation2((ON_Annotation2*)ptr.ToPointer(), null);
         else
-          return new OnAnnotation2((OpenNURBS.ON_Annotation2*)ptr.ToPointer(), doDelete, owner);
+          return new OnAnnotation2((ON_Annotation2*)ptr.ToPointer(), doDelete, owner);
 
       }
       public static unsafe OnAnnotation2 WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete)
@@ -94,9 +97,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnAnnotation2((OpenNURBS.ON_Annotation2*)ptr.ToPointer(), null);
+          return new OnAnnotation2((ON_Annotation2*)ptr.ToPointer(), null);
         else
-          return new OnAnnotation2((OpenNURBS.ON_Annotation2*)ptr.ToPointer(), doDelete, null);
+          return new OnAnnotation2((ON_Annotation2*)ptr.ToPointer(), doDelete, null);
       }
 
 
@@ -121,7 +124,7 @@ namespace MIROZO.OpenNURBS
       }
       set
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if(null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "property_m_type");
         *((int*)((System.IntPtr)p + 12)) = (int)value;
@@ -138,7 +141,7 @@ namespace MIROZO.OpenNURBS
       }
       set
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if(null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "property_m_textdisplaymode");
         *((int*)((System.IntPtr)p + 16)) = (int)value;
@@ -152,7 +155,7 @@ namespace MIROZO.OpenNURBS
     unsafe IOnPlane IOnAnnotation2.m_plane 
     {
       get { 
-                return new OnPlane((OpenNURBS.ON_Plane*)((System.IntPtr)m_cptr + 24), this);
+                return new OnPlane((ON_Plane*)((System.IntPtr)m_cptr + 24), this);
       }
     }
 
@@ -163,10 +166,10 @@ namespace MIROZO.OpenNURBS
     public unsafe OnPlane m_plane 
     {
       get { 
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null==p)
-                   return new OnPlane((OpenNURBS.ON_Plane*)((System.IntPtr)m_cptr + 24), this);
-        return new OnPlane((OpenNURBS.ON_Plane*)((System.IntPtr)p + 24),false,this);
+                   return new OnPlane((ON_Plane*)((System.IntPtr)m_cptr + 24), this);
+        return new OnPlane((ON_Plane*)((System.IntPtr)p + 24),false,this);
       }
     }
 
@@ -177,32 +180,32 @@ namespace MIROZO.OpenNURBS
     unsafe IOn2dPointArray IOnAnnotation2.m_points 
     {
       get { 
-                return new On2dPointArray((OpenNURBS.ON_2dPointArray*)((System.IntPtr)m_cptr + 152), this);
+                return new On2dPointArray((ON_2dPointArray*)((System.IntPtr)m_cptr + 152), this);
       }
     }
 
     public unsafe On2dPointArray m_points 
     {
       get { 
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null==p)
-                   return new On2dPointArray((OpenNURBS.ON_2dPointArray*)((System.IntPtr)m_cptr + 152), this);
-        return new On2dPointArray((OpenNURBS.ON_2dPointArray*)((System.IntPtr)p + 152),false,this);
+                   return new On2dPointArray((ON_2dPointArray*)((System.IntPtr)m_cptr + 152), this);
+        return new On2dPointArray((ON_2dPointArray*)((System.IntPtr)p + 152),false,this);
       }
       // Copies value's points into the embedded array rather than keeping value. value must not be
       // null.
       set {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "property_m_points");
-                OpenNURBS.NativeMethods.ON_2dPointArray_Copy((OpenNURBS.ON_2dPointArray*)((System.IntPtr)p + 152), value.m_cptr);
+                OpenNURBS.NativeMethods.ON_2dPointArray_Copy((ON_2dPointArray*)((System.IntPtr)p + 152), value.m_cptr);
       }
     }
 
     unsafe IOnAnnotation2Text IOnAnnotation2.m_usertext 
     {
       get { 
-                return new OnAnnotation2Text((OpenNURBS.ON_Annotation2Text*)((System.IntPtr)m_cptr + 168), this);
+                return new OnAnnotation2Text((ON_Annotation2Text*)((System.IntPtr)m_cptr + 168), this);
       }
     }
 
@@ -213,10 +216,10 @@ namespace MIROZO.OpenNURBS
     public unsafe OnAnnotation2Text m_usertext 
     {
       get { 
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null==p)
-                   return new OnAnnotation2Text((OpenNURBS.ON_Annotation2Text*)((System.IntPtr)m_cptr + 168), this);
-        return new OnAnnotation2Text((OpenNURBS.ON_Annotation2Text*)((System.IntPtr)p + 168),false,this);
+                   return new OnAnnotation2Text((ON_Annotation2Text*)((System.IntPtr)m_cptr + 168), this);
+        return new OnAnnotation2Text((ON_Annotation2Text*)((System.IntPtr)p + 168),false,this);
       }
     }    
 
@@ -235,7 +238,7 @@ namespace MIROZO.OpenNURBS
       [param: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
       set
     {
-      OpenNURBS.ON_Annotation2* p = m_ptr;
+      ON_Annotation2* p = m_ptr;
       if (null == p)
         throw new OpenNURBS.ConstException("OnAnnotation2", "property_m_userpositionedtext");
         ((bool*)((System.IntPtr)p + 188))[0] = value;
@@ -253,7 +256,7 @@ namespace MIROZO.OpenNURBS
             }
     set
     {
-      OpenNURBS.ON_Annotation2* p = m_ptr;
+      ON_Annotation2* p = m_ptr;
       if (null == p)
         throw new OpenNURBS.ConstException("OnAnnotation2", "property_m_index");
         ((int*)((System.IntPtr)p + 192))[0] = value;
@@ -271,7 +274,7 @@ namespace MIROZO.OpenNURBS
             }
     set
     {
-      OpenNURBS.ON_Annotation2* p = m_ptr;
+      ON_Annotation2* p = m_ptr;
       if (null == p)
         throw new OpenNURBS.ConstException("OnAnnotation2", "property_m_textheight");
         ((double*)((System.IntPtr)p + 200))[0] = value;
@@ -291,7 +294,7 @@ namespace MIROZO.OpenNURBS
             }
       set
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "property_m_justification");
         ((int*)((System.IntPtr)p + 208))[0] = (int)value;
@@ -301,23 +304,23 @@ namespace MIROZO.OpenNURBS
 
       public unsafe void Create()
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "Create");
-        OpenNURBS.NativeMethods.OnAnnotation2_Create((OpenNURBS.ON_Annotation2*)p);
+        OpenNURBS.NativeMethods.OnAnnotation2_Create((ON_Annotation2*)p);
       }
       public unsafe void Destroy()
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "Destroy");
-        OpenNURBS.NativeMethods.OnAnnotation2_Destroy((OpenNURBS.ON_Annotation2*)p);
+        OpenNURBS.NativeMethods.OnAnnotation2_Destroy((ON_Annotation2*)p);
       }
       public unsafe void EmergencyDestroy() {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "EmergencyDestroy");
-        OpenNURBS.NativeMethods.OnAnnotation2_EmergencyDestroy((OpenNURBS.ON_Annotation2*)p);
+        OpenNURBS.NativeMethods.OnAnnotation2_EmergencyDestroy((ON_Annotation2*)p);
       }
 
 
@@ -344,7 +347,7 @@ namespace MIROZO.OpenNURBS
             }
       public unsafe void SetIndex(int arg1)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetIndex");
                 OpenNURBS.NativeMethods.OnAnnotation2_SetIndex(p, arg1);
@@ -352,7 +355,7 @@ namespace MIROZO.OpenNURBS
 
       public unsafe void SetHeight(double arg1)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetHeight");
                 OpenNURBS.NativeMethods.OnAnnotation2_SetHeight(p, arg1);
@@ -366,7 +369,7 @@ namespace MIROZO.OpenNURBS
     
       public unsafe void SetType(OnEnumerations.eAnnotationType arg1)
     {
-      OpenNURBS.ON_Annotation2* p = m_ptr;
+      ON_Annotation2* p = m_ptr;
       if(null == p)
         throw new OpenNURBS.ConstException("OnAnnotation2", "SetType");
         OpenNURBS.NativeMethods.OnAnnotation2_SetType(p, (ON.eAnnotationType)arg1);
@@ -380,7 +383,7 @@ namespace MIROZO.OpenNURBS
 
       public unsafe void SetPlane(IOnPlane arg1)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetPlane");
         // arg1 must be an OnPlane or the cast throws InvalidCastException.
@@ -399,7 +402,7 @@ namespace MIROZO.OpenNURBS
             }
       public unsafe void SetPointCount(int count)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetPointCount");
                 OpenNURBS.NativeMethods.OnAnnotation2_SetPointCount(p, count);
@@ -407,7 +410,7 @@ namespace MIROZO.OpenNURBS
 
       public unsafe void SetPoints(IOn2dPointArray arg1)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetPoints");
         // arg1 must be an On2dPointArray or the cast throws.
@@ -421,7 +424,7 @@ namespace MIROZO.OpenNURBS
 
       public unsafe void SetPoint(int index, IOn2dPoint pt)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetPoint");
         // pt must be an On2dPoint or the cast throws.
@@ -438,7 +441,7 @@ namespace MIROZO.OpenNURBS
       }
       public unsafe void SetUserPositionedText([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool bUserPositionedText)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetUserPositionedText");
         // Converts to an explicit 0 or 1 for the native call.
@@ -458,7 +461,7 @@ namespace MIROZO.OpenNURBS
 
       public unsafe void SetTextDisplayMode(OnEnumerations.eTextDisplayMode arg1)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "SetTextDisplayMode");
                 OpenNURBS.NativeMethods.OnAnnotation2_SetTextDisplayMode(p, (ON.eTextDisplayMode)arg1);
@@ -478,7 +481,7 @@ namespace MIROZO.OpenNURBS
       public unsafe bool GetECStoWCSXform(ref OnXform arg1)
       {
         // arg1 must wrap a writable transform, because the result is written through m_ptr.
-        OpenNURBS.ON_Xform* ballArg1 = arg1.m_ptr;
+        ON_Xform* ballArg1 = arg1.m_ptr;
                 int rc = OpenNURBS.NativeMethods.OnAnnotation2_GetECStoWCSXform(m_cptr, ballArg1);
                 // Only a native return of exactly 1 counts as success.
                 return (rc==1) ? true : false;
@@ -492,14 +495,14 @@ namespace MIROZO.OpenNURBS
       public unsafe bool GetWCStoECSXform(ref OnXform xform)
       {
         // xform must wrap a writable transform.
-        OpenNURBS.ON_Xform* ptr = xform.m_ptr;
+        ON_Xform* ptr = xform.m_ptr;
                 int rc = OpenNURBS.NativeMethods.OnAnnotation2_GetWCStoECSXform(m_cptr,ptr);
                 return (rc==1) ? true : false;
       }
 
       public unsafe void ReservePoints(int length)
       {
-        OpenNURBS.ON_Annotation2* p = m_ptr;
+        ON_Annotation2* p = m_ptr;
         if (null == p)
           throw new OpenNURBS.ConstException("OnAnnotation2", "ReservePoints");
                 OpenNURBS.NativeMethods.OnAnnotation2_ReservePoints(p,length);
@@ -513,7 +516,7 @@ namespace MIROZO.OpenNURBS
       [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
       public unsafe bool GetTextPoint(ref On2dPoint text_2d_point)
       {
-        OpenNURBS.ON_2dPoint* ptr = text_2d_point.m_ptr;
+        ON_2dPoint* ptr = text_2d_point.m_ptr;
                 bool rc = OpenNURBS.NativeMethods.OnAnnotation2_GetTextPoint(m_cptr, ptr);
         return rc;
             }
@@ -523,7 +526,7 @@ namespace MIROZO.OpenNURBS
       /// </summary>
       public unsafe OnAnnotation2 Duplicate()
       {
-        OpenNURBS.ON_Annotation2* pPtr = OpenNURBS.NativeMethods.OnAnnotation2_Duplicate(m_cptr);
+        ON_Annotation2* pPtr = OpenNURBS.NativeMethods.OnAnnotation2_Duplicate(m_cptr);
         if (null == pPtr)
           return null;
         return new OnAnnotation2(pPtr, true, null); /* false == isConst, true == delete, null==owner */
@@ -534,7 +537,7 @@ namespace MIROZO.OpenNURBS
       /// </summary>
       public static unsafe OnAnnotation2 Cast(OnObject from)
       {
-        OpenNURBS.ON_Annotation2* pPtr = OpenNURBS.NativeMethods.OnAnnotation2_Cast(from.m_ptr);
+        ON_Annotation2* pPtr = OpenNURBS.NativeMethods.OnAnnotation2_Cast(from.m_ptr);
         if (null == pPtr)
           return null;
         return new OnAnnotation2(pPtr, false, from); /* false == isConst, false == delete, from==owner */
@@ -545,7 +548,7 @@ namespace MIROZO.OpenNURBS
       /// </summary>
       public static unsafe IOnAnnotation2 ConstCast(IOnObject from)
       {
-        OpenNURBS.ON_Annotation2* pPtr = OpenNURBS.NativeMethods.OnAnnotation2_ConstCast(((OnObject)from).m_cptr);
+        ON_Annotation2* pPtr = OpenNURBS.NativeMethods.OnAnnotation2_ConstCast(((OnObject)from).m_cptr);
         if (null == pPtr)
           return null;
         return new OnAnnotation2(pPtr, from);
@@ -571,5 +574,27 @@ namespace MIROZO.OpenNURBS
         }
     }
 
+
+      public unsafe double NumericValue()
+      {
+        return NativeMethods.ON_Annotation2_NumericValue(m_cptr);
+      }
+
+      public unsafe On2dPoint Point(int index)
+      {
+        On2dPoint rc = new On2dPoint();
+        NativeMethods.ON_Annotation2_Point(m_cptr, index, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe bool GetTextXform(System.Drawing.Rectangle gdi_text_rect, IOnFont font, IOnDimStyle dimstyle, double dimscale, IOnViewport vp, ref OnXform xform)
+      {
+        return NativeMethods.ON_Annotation2_GetTextXform(m_cptr, gdi_text_rect, font == null ? null : ((OnFont)font).m_cptr, dimstyle == null ? null : ((OnDimStyle)dimstyle).m_cptr, dimscale, vp == null ? null : ((OnViewport)vp).m_cptr, xform.m_ptr);
+      }
+
+      public unsafe bool GetTextXform(System.Drawing.Rectangle gdi_text_rect, int gdi_height_of_I, double dimstyle_textheight, double dimstyle_textgap, OnEnumerations.eTextDisplayMode dimstyle_textalignment, double dimscale, IOn3dVector cameraX, IOn3dVector cameraY, ref OnXform xform)
+      {
+        return NativeMethods.ON_Annotation2_GetTextXform(m_cptr, gdi_text_rect, gdi_height_of_I, dimstyle_textheight, dimstyle_textgap, dimstyle_textalignment, dimscale, cameraX == null ? null : ((On3dVector)cameraX).m_cptr, cameraY == null ? null : ((On3dVector)cameraY).m_cptr, xform.m_ptr);
+      }
     }
 }

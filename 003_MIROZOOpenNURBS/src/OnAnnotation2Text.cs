@@ -7,8 +7,8 @@ namespace MIROZO.OpenNURBS
     public class OnAnnotation2Text : System.IDisposable, IOnAnnotation2Text
     {
 
-      internal unsafe OpenNURBS.ON_Annotation2Text* m_ptr; 
-      internal unsafe OpenNURBS.ON_Annotation2Text* m_cptr;
+      internal unsafe ON_Annotation2Text* m_ptr; 
+      internal unsafe ON_Annotation2Text* m_cptr;
       internal object m_pOwnerObject = null;
       internal bool                  m_bDoDelete;
 
@@ -33,7 +33,7 @@ namespace MIROZO.OpenNURBS
       /// Read-only view. m_ptr is null, so setters throw and disposal never deletes. owner is kept
       /// referenced so the memory it belongs to stays alive.
       /// </summary>
-      internal unsafe OnAnnotation2Text( OpenNURBS.ON_Annotation2Text* ptr, object owner )
+      internal unsafe OnAnnotation2Text( ON_Annotation2Text* ptr, object owner )
         {
       this.m_cptr = ptr;
       this.m_ptr = null;
@@ -44,7 +44,7 @@ namespace MIROZO.OpenNURBS
       /// <summary>
       /// handleDelete decides whether disposal frees the native object.
       /// </summary>
-      internal unsafe OnAnnotation2Text( OpenNURBS.ON_Annotation2Text* ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool handleDelete )
+      internal unsafe OnAnnotation2Text( ON_Annotation2Text* ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool handleDelete )
         {
       this.m_bDoDelete = handleDelete;
       this.m_ptr = ptr;
@@ -52,7 +52,7 @@ namespace MIROZO.OpenNURBS
       this.m_pOwnerObject = null;
         }
 
-        internal unsafe OnAnnotation2Text( OpenNURBS.ON_Annotation2Text* ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool handleDelete, object owner)
+        internal unsafe OnAnnotation2Text( ON_Annotation2Text* ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool handleDelete, object owner)
         {
       this.m_bDoDelete = handleDelete;
       this.m_ptr = ptr;
@@ -68,7 +68,7 @@ namespace MIROZO.OpenNURBS
       m_bDoDelete = false;
         }
 
-      internal unsafe void SetPointers(OpenNURBS.ON_Annotation2Text* cptr, OpenNURBS.ON_Annotation2Text* ptr)
+      internal unsafe void SetPointers(ON_Annotation2Text* cptr, ON_Annotation2Text* ptr)
         {
           m_cptr = cptr;
       m_ptr = ptr;
@@ -84,9 +84,9 @@ namespace MIROZO.OpenNURBS
       {
         // Adopts ptr only if neither pointer is set and ptr is non-zero.
         if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
-          m_cptr = (OpenNURBS.ON_Annotation2Text*)ptr.ToPointer();
+          m_cptr = (ON_Annotation2Text*)ptr.ToPointer();
           if(!bConstOnly)
-            m_ptr = (OpenNURBS.ON_Annotation2Text*)ptr.ToPointer();
+            m_ptr = (ON_Annotation2Text*)ptr.ToPointer();
           return true;
         }
         return false;
@@ -105,9 +105,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnAnnotation2Text((OpenNURBS.ON_Annotation2Text*)ptr.ToPointer(), null);
+          return new OnAnnotation2Text((ON_Annotation2Text*)ptr.ToPointer(), null);
         else
-          return new OnAnnotation2Text((OpenNURBS.ON_Annotation2Text*)ptr.ToPointer(), doDelete, owner);
+          return new OnAnnotation2Text((ON_Annotation2Text*)ptr.ToPointer(), doDelete, owner);
 
       }
       public static unsafe OnAnnotation2Text WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete)
@@ -115,9 +115,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnAnnotation2Text((OpenNURBS.ON_Annotation2Text*)ptr.ToPointer(), null);
+          return new OnAnnotation2Text((ON_Annotation2Text*)ptr.ToPointer(), null);
         else
-          return new OnAnnotation2Text((OpenNURBS.ON_Annotation2Text*)ptr.ToPointer(), doDelete, null);
+          return new OnAnnotation2Text((ON_Annotation2Text*)ptr.ToPointer(), doDelete, null);
       }
 
 
@@ -178,9 +178,14 @@ if (null != ptr && m_bDoDelete && !OpenNURBS.NativeMethods.OnSDK_InShutDown())
     /// </summary>
     public unsafe System.Drawing.Rectangle m_rect
     {
+        get
+        {
+          ON_Annotation2Text* p = m_cptr;
+          return System.Drawing.Rectangle.FromLTRB(((int*)((System.IntPtr)p + 4))[0], ((int*)((System.IntPtr)p + 8))[0], ((int*)((System.IntPtr)p + 12))[0], ((int*)((System.IntPtr)p + 16))[0]);
+        }
         set
         {
-          OpenNURBS.ON_Annotation2Text* p = m_ptr;
+          ON_Annotation2Text* p = m_ptr;
       if( null == p )
         throw new OpenNURBS.ConstException("OnAnnotation2Text", "property_m_rect");
         ((int*)((System.IntPtr)p + 4))[0] = value.Left;

@@ -147,8 +147,7 @@ namespace MIROZO.OpenNURBS
 
     // Duplicate
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONAnnotationArrow_Duplicate")]
-    extern static unsafe ON_AnnotationArrow* OnAnnotationArrow_Duplicate (ON_AnnotationArrow* ptr_to_wrapper);
+    static unsafe ON_AnnotationArrow* OnAnnotationArrow_Duplicate(ON_AnnotationArrow* ptr_to_wrapper) => OnNative.ON_AnnotationArrow_Duplicate(ptr_to_wrapper);
 
     public unsafe OnAnnotationArrow Duplicate()
     {
@@ -159,8 +158,7 @@ namespace MIROZO.OpenNURBS
     }
     // Cast
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONAnnotationArrow_Cast")]
-    extern static unsafe ON_AnnotationArrow* Cast (ON_Object* from);
+    static unsafe ON_AnnotationArrow* Cast(ON_Object* from) => OnNative.ON_AnnotationArrow_Cast(from);
 
     public static unsafe OnAnnotationArrow Cast(OnObject from)
     {
@@ -170,8 +168,7 @@ namespace MIROZO.OpenNURBS
     }
     // ConstCast
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONAnnotationArrow_ConstCast")]
-    extern static unsafe ON_AnnotationArrow* ConstCast (ON_Object* from);
+    static unsafe ON_AnnotationArrow* ConstCast(ON_Object* from) => OnNative.ON_AnnotationArrow_Cast(from);
 
     public static unsafe IOnAnnotationArrow ConstCast(IOnObject from)
     {
@@ -191,6 +188,27 @@ namespace MIROZO.OpenNURBS
       }
       else
         base.Dispose(false);
+    }
+
+    public unsafe On3dVector Vector()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_AnnotationArrow_Vector(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint Head()
+    {
+      On3dPoint rc = new On3dPoint();
+      Module1.ON_AnnotationArrow_Head(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint Tail()
+    {
+      On3dPoint rc = new On3dPoint();
+      Module1.ON_AnnotationArrow_Tail(m_cptr, rc.m_ptr);
+      return rc;
     }
   }
 }

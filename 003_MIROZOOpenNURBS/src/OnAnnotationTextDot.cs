@@ -44,6 +44,18 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_AnnotationTextDot* m_ptr = null; // non-const pointer to this instance of ON_AnnotationTextDot
     internal unsafe ON_AnnotationTextDot* m_cptr = null; // const pointer to this instance of ON_AnnotationTextDot
 
+    internal unsafe OnAnnotationTextDot(ON_AnnotationTextDot* ptr, object owner) : base((ON_Point*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnAnnotationTextDot(ON_AnnotationTextDot* ptr, bool handleDelete, object owner) : base((ON_Point*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
     protected unsafe bool SetNativePointers(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool bConstOnly)
     {
@@ -92,8 +104,7 @@ namespace MIROZO.OpenNURBS
 
     // Text
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONwString_Array")]
-    extern static unsafe char* OnWString_Array (ON_wString* s);
+    static unsafe char* OnWString_Array(ON_wString* s) => OnNative.ON_wString_Array(s);
 
     public unsafe string m_text
     {
@@ -103,8 +114,7 @@ namespace MIROZO.OpenNURBS
         return new string(OnWString_Array ((ON_wString*)((byte*)pThis + 40)));}
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONAnnotationTextDot_Duplicate")]
-    extern static unsafe ON_AnnotationTextDot* OnAnnotationTextDot_Duplicate (ON_AnnotationTextDot* ptr_to_wrapper);
+    static unsafe ON_AnnotationTextDot* OnAnnotationTextDot_Duplicate(ON_AnnotationTextDot* ptr_to_wrapper) => OnNative.ON_AnnotationTextDot_Duplicate(ptr_to_wrapper);
 
     public unsafe OnAnnotationTextDot Duplicate()
     {
@@ -114,8 +124,7 @@ namespace MIROZO.OpenNURBS
       return new OnAnnotationTextDot(rvnonconst, true, null);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONAnnotationTextDot_Cast")]
-    extern static unsafe ON_AnnotationTextDot* Cast (ON_Object* from);
+    static unsafe ON_AnnotationTextDot* Cast(ON_Object* from) => OnNative.ON_AnnotationTextDot_Cast(from);
 
     public static unsafe OnAnnotationTextDot Cast(OnObject from)
     {
@@ -124,8 +133,7 @@ namespace MIROZO.OpenNURBS
       return (null == rvfrom)?null:new OnAnnotationTextDot(rvfrom, false, (object)from);
     }
     [System.Security.SuppressUnmanagedCodeSecurity]
-    [System.Runtime.InteropServices.DllImport(Runtime.unmanaged_dll, EntryPoint="OpenNURBS_ONAnnotationTextDot_ConstCast")]
-    extern static unsafe ON_AnnotationTextDot* ConstCast (ON_Object* from);
+    static unsafe ON_AnnotationTextDot* ConstCast(ON_Object* from) => OnNative.ON_AnnotationTextDot_Cast(from);
 
     public static unsafe IOnAnnotationTextDot ConstCast(IOnObject from)
     {

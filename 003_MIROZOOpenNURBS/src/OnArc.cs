@@ -18,6 +18,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_Arc* m_cptr;
 
+    internal unsafe OnArc(ON_Arc* ptr, object owner) : base((ON_Circle*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnArc(ON_Arc* ptr, bool handleDelete, object owner) : base((ON_Circle*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Both pointer pairs must move together: the OnCircle base keeps its own copies, and inherited
     /// circle methods would otherwise read a stale or null address.
@@ -327,5 +339,76 @@ namespace MIROZO.OpenNURBS
       }
     }
     #endregion
+
+    public unsafe OnBoundingBox BoundingBox()
+    {
+      OnBoundingBox rc = new OnBoundingBox();
+      UnsafeNativeMethods.ON_Arc_BoundingBox(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnInterval Domain()
+    {
+      OnInterval rc = new OnInterval();
+      UnsafeNativeMethods.ON_Arc_Domain(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnInterval DomainRadians()
+    {
+      OnInterval rc = new OnInterval();
+      UnsafeNativeMethods.ON_Arc_DomainRadians(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnInterval DomainDegrees()
+    {
+      OnInterval rc = new OnInterval();
+      UnsafeNativeMethods.ON_Arc_DomainDegrees(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint StartPoint()
+    {
+      On3dPoint rc = new On3dPoint();
+      UnsafeNativeMethods.ON_Arc_StartPoint(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint MidPoint()
+    {
+      On3dPoint rc = new On3dPoint();
+      UnsafeNativeMethods.ON_Arc_MidPoint(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint EndPoint()
+    {
+      On3dPoint rc = new On3dPoint();
+      UnsafeNativeMethods.ON_Arc_EndPoint(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint ClosestPointTo(IOn3dPoint test_point)
+    {
+      On3dPoint rc = new On3dPoint();
+      UnsafeNativeMethods.ON_Arc_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool ClosestPointTo(IOn3dPoint test_point, ref double t)
+    {
+      return UnsafeNativeMethods.ON_Arc_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, ref t);
+    }
+
+    public unsafe bool GetRadianFromNurbFormParameter(double nurbs_parameter, ref double arc_radians_parameter)
+    {
+      return UnsafeNativeMethods.ON_Arc_GetRadianFromNurbFormParameter(m_cptr, nurbs_parameter, ref arc_radians_parameter);
+    }
+
+    public unsafe bool GetNurbFormParameterFromRadian(double arc_radians_parameter, ref double nurbs_parameter)
+    {
+      return UnsafeNativeMethods.ON_Arc_GetNurbFormParameterFromRadian(m_cptr, arc_radians_parameter, ref nurbs_parameter);
+    }
   }
 }

@@ -35,6 +35,18 @@ public partial class OnArcCurve : OnCurve, IOnArcCurve
   /// </summary>
   internal unsafe ON_ArcCurve* m_ptr;
   internal unsafe ON_ArcCurve* ConstPtr;
+
+  internal unsafe OnArcCurve(ON_ArcCurve* ptr, object owner) : base((ON_Curve*)ptr, owner)
+  {
+    ConstPtr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnArcCurve(ON_ArcCurve* ptr, bool handleDelete, object owner) : base((ON_Curve*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    ConstPtr = ptr;
+  }
   protected unsafe OnArcCurve(ValueType s)
     : base(s)
   {
@@ -333,5 +345,10 @@ public partial class OnArcCurve : OnCurve, IOnArcCurve
     }
     return new OnArcCurve(ptr, from);
   }
+
+	public unsafe int Dimension()
+	{
+		return UnsafeNativeMethods.ON_ArcCurve_Dimension(ConstPtr);
+	}
 }
 }

@@ -1342,5 +1342,107 @@ namespace MIROZO.OpenNURBS
       Dispose(true);
       GC.SuppressFinalize(this);
     }
+
+    public unsafe OnBoundingBox BoundingBox()
+    {
+      OnBoundingBox rc = new OnBoundingBox();
+      PInvoke.ON_BezierCurve_BoundingBox(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnInterval Domain()
+    {
+      OnInterval rc = new OnInterval();
+      PInvoke.ON_BezierCurve_Domain(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint PointAt(double t)
+    {
+      On3dPoint rc = new On3dPoint();
+      PInvoke.ON_BezierCurve_PointAt(m_cptr, t, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector DerivativeAt(double t)
+    {
+      On3dVector rc = new On3dVector();
+      PInvoke.ON_BezierCurve_DerivativeAt(m_cptr, t, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector TangentAt(double t)
+    {
+      On3dVector rc = new On3dVector();
+      PInvoke.ON_BezierCurve_TangentAt(m_cptr, t, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector CurvatureAt(double t)
+    {
+      On3dVector rc = new On3dVector();
+      PInvoke.ON_BezierCurve_CurvatureAt(m_cptr, t, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool GetClosestPoint(IOn3dPoint P, ref double t)
+    {
+      return PInvoke.ON_BezierCurve_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref t);
+    }
+
+    public unsafe bool GetClosestPoint(IOn3dPoint P, ref double t, double maximum_distance)
+    {
+      return PInvoke.ON_BezierCurve_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref t, maximum_distance);
+    }
+
+    public unsafe bool GetClosestPoint(IOn3dPoint P, ref double t, double maximum_distance, IOnInterval sub_domain)
+    {
+      return PInvoke.ON_BezierCurve_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref t, maximum_distance, sub_domain == null ? null : ((OnInterval)sub_domain).m_cptr);
+    }
+
+    public unsafe bool GetLocalClosestPoint(IOn3dPoint P, double seed_parameter, ref double t)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, seed_parameter, ref t);
+    }
+
+    public unsafe bool GetLocalClosestPoint(IOn3dPoint P, double seed_parameter, ref double t, IOnInterval sub_domain)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, seed_parameter, ref t, sub_domain == null ? null : ((OnInterval)sub_domain).m_cptr);
+    }
+
+    public unsafe bool GetLocalCurveIntersection(IOnBezierCurve other_bezcrv, double this_seed_t, double other_seed_t, ref double this_t, ref double other_t)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalCurveIntersection(m_cptr, other_bezcrv == null ? null : ((OnBezierCurve)other_bezcrv).m_cptr, this_seed_t, other_seed_t, ref this_t, ref other_t);
+    }
+
+    public unsafe bool GetLocalCurveIntersection(IOnBezierCurve other_bezcrv, double this_seed_t, double other_seed_t, ref double this_t, ref double other_t, IOnInterval this_domain)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalCurveIntersection(m_cptr, other_bezcrv == null ? null : ((OnBezierCurve)other_bezcrv).m_cptr, this_seed_t, other_seed_t, ref this_t, ref other_t, this_domain == null ? null : ((OnInterval)this_domain).m_cptr);
+    }
+
+    public unsafe bool GetLocalCurveIntersection(IOnBezierCurve other_bezcrv, double this_seed_t, double other_seed_t, ref double this_t, ref double other_t, IOnInterval this_domain, IOnInterval other_domain)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalCurveIntersection(m_cptr, other_bezcrv == null ? null : ((OnBezierCurve)other_bezcrv).m_cptr, this_seed_t, other_seed_t, ref this_t, ref other_t, this_domain == null ? null : ((OnInterval)this_domain).m_cptr, other_domain == null ? null : ((OnInterval)other_domain).m_cptr);
+    }
+
+    public unsafe bool GetLocalSurfaceIntersection(IOnBezierSurface bezsrf, double seed_t, double seed_u, double seed_v, ref double t, ref double u, ref double v)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalSurfaceIntersection(m_cptr, bezsrf == null ? null : ((OnBezierSurface)bezsrf).m_cptr, seed_t, seed_u, seed_v, ref t, ref u, ref v);
+    }
+
+    public unsafe bool GetLocalSurfaceIntersection(IOnBezierSurface bezsrf, double seed_t, double seed_u, double seed_v, ref double t, ref double u, ref double v, IOnInterval tdomain)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalSurfaceIntersection(m_cptr, bezsrf == null ? null : ((OnBezierSurface)bezsrf).m_cptr, seed_t, seed_u, seed_v, ref t, ref u, ref v, tdomain == null ? null : ((OnInterval)tdomain).m_cptr);
+    }
+
+    public unsafe bool GetLocalSurfaceIntersection(IOnBezierSurface bezsrf, double seed_t, double seed_u, double seed_v, ref double t, ref double u, ref double v, IOnInterval tdomain, IOnInterval udomain)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalSurfaceIntersection(m_cptr, bezsrf == null ? null : ((OnBezierSurface)bezsrf).m_cptr, seed_t, seed_u, seed_v, ref t, ref u, ref v, tdomain == null ? null : ((OnInterval)tdomain).m_cptr, udomain == null ? null : ((OnInterval)udomain).m_cptr);
+    }
+
+    public unsafe bool GetLocalSurfaceIntersection(IOnBezierSurface bezsrf, double seed_t, double seed_u, double seed_v, ref double t, ref double u, ref double v, IOnInterval tdomain, IOnInterval udomain, IOnInterval vdomain)
+    {
+      return PInvoke.ON_BezierCurve_GetLocalSurfaceIntersection(m_cptr, bezsrf == null ? null : ((OnBezierSurface)bezsrf).m_cptr, seed_t, seed_u, seed_v, ref t, ref u, ref v, tdomain == null ? null : ((OnInterval)tdomain).m_cptr, udomain == null ? null : ((OnInterval)udomain).m_cptr, vdomain == null ? null : ((OnInterval)vdomain).m_cptr);
+    }
   }
 }

@@ -743,5 +743,61 @@ namespace MIROZO.OpenNURBS
 			Dispose(disposing: true);
 			GC.SuppressFinalize(this);
 		}
+
+		public unsafe OnBoundingBox BoundingBox()
+		{
+			OnBoundingBox rc = new OnBoundingBox();
+			Module1.ON_BezierSurface_BoundingBox(m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe OnInterval Domain(int arg1)
+		{
+			OnInterval rc = new OnInterval();
+			Module1.ON_BezierSurface_Domain(m_cptr, arg1, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On3dPoint PointAt(double s, double t)
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_BezierSurface_PointAt(m_cptr, s, t, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe bool GetClosestPoint(IOn3dPoint P, ref double s, ref double t)
+		{
+			return Module1.ON_BezierSurface_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref s, ref t);
+		}
+
+		public unsafe bool GetClosestPoint(IOn3dPoint P, ref double s, ref double t, double maximum_distance)
+		{
+			return Module1.ON_BezierSurface_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref s, ref t, maximum_distance);
+		}
+
+		public unsafe bool GetClosestPoint(IOn3dPoint P, ref double s, ref double t, double maximum_distance, IOnInterval sub_domain0)
+		{
+			return Module1.ON_BezierSurface_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref s, ref t, maximum_distance, sub_domain0 == null ? null : ((OnInterval)sub_domain0).m_cptr);
+		}
+
+		public unsafe bool GetClosestPoint(IOn3dPoint P, ref double s, ref double t, double maximum_distance, IOnInterval sub_domain0, IOnInterval sub_domain1)
+		{
+			return Module1.ON_BezierSurface_GetClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, ref s, ref t, maximum_distance, sub_domain0 == null ? null : ((OnInterval)sub_domain0).m_cptr, sub_domain1 == null ? null : ((OnInterval)sub_domain1).m_cptr);
+		}
+
+		public unsafe bool GetLocalClosestPoint(IOn3dPoint P, double s_seed, double t_seed, ref double s, ref double t)
+		{
+			return Module1.ON_BezierSurface_GetLocalClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, s_seed, t_seed, ref s, ref t);
+		}
+
+		public unsafe bool GetLocalClosestPoint(IOn3dPoint P, double s_seed, double t_seed, ref double s, ref double t, IOnInterval sub_domain0)
+		{
+			return Module1.ON_BezierSurface_GetLocalClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, s_seed, t_seed, ref s, ref t, sub_domain0 == null ? null : ((OnInterval)sub_domain0).m_cptr);
+		}
+
+		public unsafe bool GetLocalClosestPoint(IOn3dPoint P, double s_seed, double t_seed, ref double s, ref double t, IOnInterval sub_domain0, IOnInterval sub_domain1)
+		{
+			return Module1.ON_BezierSurface_GetLocalClosestPoint(m_cptr, P == null ? null : ((On3dPoint)P).constPointer, s_seed, t_seed, ref s, ref t, sub_domain0 == null ? null : ((OnInterval)sub_domain0).m_cptr, sub_domain1 == null ? null : ((OnInterval)sub_domain1).m_cptr);
+		}
 	}
 }

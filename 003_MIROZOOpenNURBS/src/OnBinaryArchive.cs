@@ -9,7 +9,7 @@ namespace MIROZO.OpenNURBS
   /// <summary>
   /// Provides a High level access to openNURBS binary archive wrapper primitives
   /// </summary>
-  public partial class OnBinaryArchive : IOnBinaryArchive, IDisposable
+  public unsafe partial class OnBinaryArchive : IOnBinaryArchive, IDisposable
   {
     #region members
     /// <summary>
@@ -17,13 +17,13 @@ namespace MIROZO.OpenNURBS
     /// an object checks m_ptr and throws ConstException when it is zero. Queries such as ReadMode,
     /// Endian and BadCRCCount go through m_cptr and so also work on a const wrapper.
     /// </summary>
-    internal IntPtr m_ptr; // ON_BinaryArchive* m_ptr
+    internal ON_BinaryArchive* m_ptr; // ON_BinaryArchive* m_ptr
     /// <summary>
     /// m_cptr is the pointer used for queries and the one InternalPointer returns. It is set in
     /// every constructor except the marshal one, so it can be non-zero while m_ptr is zero, but not
     /// the other way round.
     /// </summary>
-    internal IntPtr m_cptr; // const ON_BinaryArchive* m_cptr
+    internal ON_BinaryArchive* m_cptr; // const ON_BinaryArchive* m_cptr
     /// <summary>
     /// This holds a managed reference to the object that owns the native archive. It keeps that
     /// owner from being collected while this wrapper is still alive and in use.
@@ -47,21 +47,21 @@ namespace MIROZO.OpenNURBS
     {
       // This constructor should never collide with user defined constructors. 
       // Used internally by the marshel mechnism only.
-      m_ptr = IntPtr.Zero;
-      m_cptr = IntPtr.Zero;
+      m_ptr = null;
+      m_cptr = null;
     }
     // const version
-    internal OnBinaryArchive(IntPtr ptr, object owner)
+    internal OnBinaryArchive(ON_BinaryArchive* ptr, object owner)
     {
       // The const form stores the pointer only in m_cptr and leaves m_ptr zero. Every mutating or
       // read-into-object call on this wrapper therefore throws ConstException.
       m_cptr = ptr;
-      m_ptr = IntPtr.Zero;
+      m_ptr = null;
       // A const wrapper never takes delete ownership, whatever its creator asked for.
       m_bDoDelete = false;
       m_pOwnerObject = owner;
     }
-    internal OnBinaryArchive(IntPtr ptr, bool handleDelete)
+    internal OnBinaryArchive(ON_BinaryArchive* ptr, bool handleDelete)
     {
       // Both pointers get the same address, so this wrapper allows queries and also writes and
       // reads into objects.
@@ -70,7 +70,7 @@ namespace MIROZO.OpenNURBS
       m_cptr = ptr;
       m_pOwnerObject = null;
     }
-    internal OnBinaryArchive(IntPtr ptr, bool handleDelete, object owner)
+    internal OnBinaryArchive(ON_BinaryArchive* ptr, bool handleDelete, object owner)
     {
       m_bDoDelete = handleDelete;
       m_ptr = ptr;
@@ -89,7 +89,7 @@ namespace MIROZO.OpenNURBS
     /// The two pointers are stored exactly as given, with no checks. Passing a zero ptr with a
     /// non-zero cptr turns the wrapper into a read-only one.
     /// </summary>
-    internal void SetPointers(IntPtr cptr, IntPtr ptr)
+    internal void SetPointers(ON_BinaryArchive* cptr, ON_BinaryArchive* ptr)
     {
       m_cptr = cptr;
       m_ptr = ptr;
@@ -104,11 +104,11 @@ namespace MIROZO.OpenNURBS
       // pointer is non-zero, so an attached wrapper is never re-pointed this way. With bConstOnly
       // the wrapper stays read-only, because m_ptr stays zero and every mutating call then throws
       // ConstException.
-      if (m_cptr==IntPtr.Zero && m_ptr==IntPtr.Zero && ptr!=IntPtr.Zero)
+      if (m_cptr == null && m_ptr == null && ptr!=IntPtr.Zero)
       {
-        m_cptr = ptr;
+        m_cptr = (ON_BinaryArchive*)ptr;
         if( !bConstOnly )
-          m_ptr = ptr;
+          m_ptr = (ON_BinaryArchive*)ptr;
         return true;
       }
       return false;
@@ -143,7 +143,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public IntPtr InternalPointer
     {
-      get { return m_cptr; }
+      get { return (IntPtr)m_cptr; }
     }
 
     /// <summary>
@@ -155,9 +155,9 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnBinaryArchive(ptr, null);
+        return new OnBinaryArchive((ON_BinaryArchive*)ptr, null);
       else
-        return new OnBinaryArchive(ptr, doDelete, owner);
+        return new OnBinaryArchive((ON_BinaryArchive*)ptr, doDelete, owner);
     }
 
     /// <summary>
@@ -169,9 +169,9 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnBinaryArchive(ptr, null);
+        return new OnBinaryArchive((ON_BinaryArchive*)ptr, null);
       else
-        return new OnBinaryArchive(ptr, doDelete, null);
+        return new OnBinaryArchive((ON_BinaryArchive*)ptr, doDelete, null);
     }
     #endregion
 
@@ -206,8 +206,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool EnableCRCCalculation(bool enable)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EnableCRCCalculation");
       return UnsafeNativeMethods.ON_BinaryArchive_EnableCRCCalculation(ptr, enable);
     }
@@ -218,7 +218,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool WriteCompressedBuffer(uint sizeof_inbuffer, IntPtr inbuffer)
     {
-      if( IntPtr.Zero==m_ptr )
+      if( null == m_ptr )
         throw new ConstException("OnBinaryArchive","WriteCompressedBuffer");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteCompressedBuffer(m_ptr, sizeof_inbuffer, inbuffer);
     }
@@ -229,10 +229,10 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool ReadColor(ref OnColor c)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadColor");
-      IntPtr pC = c.m_ptr;
+      var pC = c.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadColor(ptr, pC);
     }
 
@@ -242,28 +242,28 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool ReadPoint(ref On4dPoint pt)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadPoint");
-      IntPtr pPoint = pt.m_ptr;
+      var pPoint = pt.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadPoint(ptr, pPoint);
     }
 
     public bool ReadPoint(ref On3dPoint pt)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadPoint");
-      IntPtr pPoint = pt.m_ptr;
+      var pPoint = pt.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadPoint(ptr, pPoint);
     }
 
     public bool ReadPoint(ref On2dPoint pt)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadPoint");
-      IntPtr pPoint = pt.m_ptr;
+      var pPoint = pt.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadPoint(ptr, pPoint);
     }
 
@@ -272,118 +272,118 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool ReadVector(ref On3dVector v)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadVector");
-      IntPtr pVector = v.m_ptr;
+      var pVector = v.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadVector(ptr, pVector);
     }
 
     public bool ReadVector(ref On2dVector v)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadVector");
-      IntPtr pVector = v.m_ptr;
+      var pVector = v.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadVector(ptr, pVector);
     }
 
     public bool ReadBoundingBox(ref OnBoundingBox bbox)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadBoundingBox");
-      IntPtr pBBox = bbox.m_ptr;
+      var pBBox = bbox.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadBoundingBox(ptr, pBBox);
     }
 
     public bool ReadXform(ref OnXform xf)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadXform");
-      IntPtr pX = xf.m_ptr;
+      var pX = xf.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadXform(ptr, pX);
     }
 
     public bool ReadPlaneEquation(ref OnPlaneEquation eq)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadPlaneEquation");
-      IntPtr pP = eq.m_ptr;
+      var pP = eq.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadPlaneEquation(ptr, pP);
     }
 
     public bool ReadPlane(ref OnPlane plane)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadPlane");
-      IntPtr pP = plane.m_ptr;
+      var pP = plane.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadPlane(ptr, pP);
     }
 
     public bool ReadLine(ref OnLine line)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadLine");
-      IntPtr pL = line.m_ptr;
+      var pL = line.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadLine(ptr, pL);
     }
 
     public bool ReadArc(ref OnArc arc)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArc");
-      IntPtr pA = arc.m_ptr;
+      var pA = arc.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArc(ptr, pA);
     }
 
     public bool ReadCircle(ref OnCircle circle)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadCircle");
-      IntPtr pC = circle.m_ptr;
+      var pC = circle.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadCircle(ptr, pC);
     }
 
     public bool ReadInterval(ref OnInterval ival)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadInterval");
-      IntPtr pInterval = ival.m_ptr;
+      var pInterval = ival.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadInterval(ptr, pInterval);
     }
 
     public bool ReadDisplayMaterialRef(ref OnDisplayMaterialRef mref)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadDisplayMaterialRef");
-      IntPtr pDispMatRef = mref.m_ptr;
+      var pDispMatRef = mref.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadDisplayMaterialRef(ptr, pDispMatRef);
     }
 
     public bool ReadLinetypeSegment(ref OnLinetypeSegment ltseg)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadLinetypeSegment");
-      IntPtr pLtSeg = ltseg.m_ptr;
+      var pLtSeg = ltseg.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadLinetypeSegment(ptr, pLtSeg);
     }
 
     public bool ReadComponentIndex(ref OnCOMPONENT_INDEX ci)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadComponentIndex");
-      IntPtr pC = ci.m_ptr;
+      var pC = ci.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadComponentIndex(ptr, pC);
     }
 
@@ -393,172 +393,172 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool ReadArray(ref ArrayOnObjRef arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pArray = arr.m_ptr;
+      var pArray = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_ObjRef(ptr, pArray);
     }
 
     public bool ReadArray(ref ArrayOnMappingRef arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_MappingRef(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOnMaterialRef arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_MaterialRef(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOnMappingChannel arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_MappingChannel(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOnLinetypeSegment arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_LinetypeSegment(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOnSurfaceCurvature arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_SurfaceCurvature(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOnUuidIndex arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_UuidIndex(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn3fVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_3fVector(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn2fVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_2fVector(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn4fPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_4fPoint(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn3fPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_3fPoint(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn2fPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_2fPoint(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOnXform arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_Xform(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn3dVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_3dVector(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn2dVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_2dVector(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn4dPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_4dPoint(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn3dPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_3dPoint(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOn2dPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_2dPoint(ptr, pObj);
     }
 
     public bool ReadArray(ref ArrayOnColor arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadArray");
-      IntPtr pObj = arr.m_ptr;
+      var pObj = arr.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadArray_Color(ptr, pObj);
     }
 
@@ -568,8 +568,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool WriteBool(bool b)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteBool");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteBool(ptr, b);
     }
@@ -580,48 +580,48 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool WriteChar([MarshalAs(UnmanagedType.U1)] byte c)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteChar");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteChar_uc(ptr, c);
     }
 
     public bool WriteChar(sbyte c)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteChar");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteChar_c(ptr, c);
     }
 
     public bool WriteShort(ushort s)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteShort");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteShort_u(ptr, s);
     }
 
     public bool WriteShort(short s)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteShort");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteShort_s(ptr, s);
     }
 
     public bool WriteInt(uint i)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteInt");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteInt_u(ptr, i);
     }
 
     public bool WriteInt(int i)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteInt");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteInt_i(ptr, i);
     }
@@ -632,16 +632,16 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool WriteLong(uint l)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteLong");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteLong_u(ptr, l);
     }
 
     public bool WriteLong(int l)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteLong");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteLong_i(ptr, l);
     }
@@ -652,16 +652,16 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool WriteSize(uint sz)
     {
-      IntPtr ptr = m_ptr;
-      if (IntPtr.Zero==ptr)
+      var ptr = m_ptr;
+      if (null == ptr)
         throw new ConstException("OnBinaryArchive", "WriteSize");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteSize_u(ptr, sz);
     }
 
     public bool WriteBigSize(uint sz)
     {
-      IntPtr ptr = m_ptr;
-      if (IntPtr.Zero==ptr)
+      var ptr = m_ptr;
+      if (null == ptr)
         throw new ConstException("OnBinaryArchive", "WriteBigSize");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteBigSize_u(ptr, sz);
     }
@@ -672,24 +672,24 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool WriteBigTime(long t)
     {
-      IntPtr ptr = m_ptr;
-      if (IntPtr.Zero==ptr)
+      var ptr = m_ptr;
+      if (null == ptr)
         throw new ConstException("OnBinaryArchive", "WriteBigTime");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteBigTime_64(ptr, t);
     }
 
     public bool WriteFloat(float f)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteFloat");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteFloat(ptr, f);
     }
 
     public bool WriteDouble(double d)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteDouble");
       return UnsafeNativeMethods.ON_BinaryArchive_WriteDouble(ptr, d);
     }
@@ -702,352 +702,352 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool WriteColor(IOnColor c)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteColor");
-      IntPtr pC = ((OnColor)c).m_cptr;
+      var pC = ((OnColor)c).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteColor(ptr, pC);
     }
 
     public bool WritePoint(IOn4dPoint pt)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WritePoint");
-      IntPtr pPoint = ((On4dPoint)pt).m_cptr;
+      var pPoint = ((On4dPoint)pt).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WritePoint(ptr, pPoint);
     }
 
     public bool WritePoint(IOn3dPoint pt)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WritePoint");
       // On3dPoint exposes its const pointer through constPointer, not m_cptr.
-      IntPtr pPoint = ((On3dPoint)pt).constPointer;
+      var pPoint = ((On3dPoint)pt).constPointer;
       return UnsafeNativeMethods.ON_BinaryArchive_WritePoint(ptr, pPoint);
     }
 
     public bool WritePoint(IOn2dPoint pt)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WritePoint");
-      IntPtr pPoint = ((On2dPoint)pt).m_cptr;
+      var pPoint = ((On2dPoint)pt).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WritePoint(ptr, pPoint);
     }
 
     public bool WriteVector(IOn3dVector v)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteVector");
-      IntPtr pVector = ((On3dVector)v).m_cptr;
+      var pVector = ((On3dVector)v).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteVector(ptr, pVector);
     }
 
     public bool WriteVector(IOn2dVector v)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteVector");
-      IntPtr pVector = ((On2dVector)v).m_cptr;
+      var pVector = ((On2dVector)v).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteVector(ptr, pVector);
     }
 
     public bool WriteBoundingBox(IOnBoundingBox bbox)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteBoundingBox");
-      IntPtr pBBox = ((OnBoundingBox)bbox).m_cptr;
+      var pBBox = ((OnBoundingBox)bbox).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteBoundingBox(ptr, pBBox);
     }
 
     public bool WriteXform(IOnXform xf)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteXform");
-      IntPtr pX = ((OnXform)xf).m_cptr;
+      var pX = ((OnXform)xf).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteXform(ptr, pX);
     }
 
     public bool WritePlaneEquation(IOnPlaneEquation eq)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WritePlaneEquation");
-      IntPtr pP = ((OnPlaneEquation)eq).m_cptr;
+      var pP = ((OnPlaneEquation)eq).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WritePlaneEquation(ptr, pP);
     }
 
     public bool WritePlane(IOnPlane plane)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WritePlane");
-      IntPtr pP = ((OnPlane)plane).m_cptr;
+      var pP = ((OnPlane)plane).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WritePlane(ptr, pP);
     }
 
     public bool WriteLine(IOnLine line)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteLine");
-      IntPtr pL = ((OnLine)line).m_cptr;
+      var pL = ((OnLine)line).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteLine(ptr, pL);
     }
 
     public bool WriteArc(IOnArc arc)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArc");
-      IntPtr pA = ((OnArc)arc).m_cptr;
+      var pA = ((OnArc)arc).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArc(ptr, pA);
     }
 
     public bool WriteCircle(IOnCircle circle)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteCircle");
-      IntPtr pC = ((OnCircle)circle).m_cptr;
+      var pC = ((OnCircle)circle).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteCircle(ptr, pC);
     }
 
     public bool WriteInterval(IOnInterval ival)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteInterval");
-      IntPtr pInterval = ((OnInterval)ival).m_cptr;
+      var pInterval = ((OnInterval)ival).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteInterval(ptr, pInterval);
     }
 
     public bool WriteDisplayMaterialRef(IOnDisplayMaterialRef mref)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteDisplayMaterialRef");
-      IntPtr pDispMatRef = ((OnDisplayMaterialRef)mref).m_cptr;
+      var pDispMatRef = ((OnDisplayMaterialRef)mref).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteDisplayMaterialRef(ptr, pDispMatRef);
     }
 
     public bool WriteLinetypeSegment(IOnLinetypeSegment ltseg)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteLinetypeSegment");
-      IntPtr pLtSeg = ((OnLinetypeSegment)ltseg).m_cptr;
+      var pLtSeg = ((OnLinetypeSegment)ltseg).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteLinetypeSegment(ptr, pLtSeg);
     }
 
     public bool WriteComponentIndex(IOnCOMPONENT_INDEX ci)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteComponentIndex");
-      IntPtr pC = ((OnCOMPONENT_INDEX)ci).m_cptr;
+      var pC = ((OnCOMPONENT_INDEX)ci).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteComponentIndex(ptr, pC);
     }
 
     public bool WriteArray(IArrayOnObjRef arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pArray = ((ArrayOnObjRef)arr).m_cptr;
+      var pArray = ((ArrayOnObjRef)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_ObjRef(ptr, pArray);
     }
 
     public bool WriteArray(IArrayOnMappingRef arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOnMappingRef)arr).m_cptr;
+      var pObj = ((ArrayOnMappingRef)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_MappingRef(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOnMaterialRef arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOnMaterialRef)arr).m_cptr;
+      var pObj = ((ArrayOnMaterialRef)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_MaterialRef(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOnMappingChannel arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOnMappingChannel)arr).m_cptr;
+      var pObj = ((ArrayOnMappingChannel)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_MappingChannel(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOnLinetypeSegment arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
       // ArrayOnLinetypeSegment and ArrayOnXform expose their const pointer through a ConstPointer
       // property, unlike the other arrays here.
-      IntPtr pObj = ((ArrayOnLinetypeSegment)arr).ConstPointer;
+      var pObj = ((ArrayOnLinetypeSegment)arr).ConstPointer;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_LinetypeSegment(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOnSurfaceCurvature arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOnSurfaceCurvature)arr).m_cptr;
+      var pObj = ((ArrayOnSurfaceCurvature)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_SurfaceCurvature(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOnUuidIndex arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOnUuidIndex)arr).m_cptr;
+      var pObj = ((ArrayOnUuidIndex)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_UuidIndex(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOnXform arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOnXform)arr).ConstPointer;
+      var pObj = ((ArrayOnXform)arr).ConstPointer;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_Xform(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn3fVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn3fVector)arr).m_cptr;
+      var pObj = ((ArrayOn3fVector)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_3fVector(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn2fVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn2fVector)arr).m_cptr;
+      var pObj = ((ArrayOn2fVector)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_2fVector(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn4fPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn4fPoint)arr).m_cptr;
+      var pObj = ((ArrayOn4fPoint)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_4fPoint(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn3fPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn3fPoint)arr).m_cptr;
+      var pObj = ((ArrayOn3fPoint)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_3fPoint(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn2fPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn2fPoint)arr).m_cptr;
+      var pObj = ((ArrayOn2fPoint)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_2fPoint(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn3dVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn3dVector)arr).m_cptr;
+      var pObj = ((ArrayOn3dVector)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_3dVector(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn2dVector arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn2dVector)arr).m_cptr;
+      var pObj = ((ArrayOn2dVector)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_2dVector(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn4dPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn4dPoint)arr).m_cptr;
+      var pObj = ((ArrayOn4dPoint)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_4dPoint(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn3dPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn3dPoint)arr).m_cptr;
+      var pObj = ((ArrayOn3dPoint)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_3dPoint(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOn2dPoint arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOn2dPoint)arr).m_cptr;
+      var pObj = ((ArrayOn2dPoint)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_2dPoint(ptr, pObj);
     }
 
     public bool WriteArray(IArrayOnColor arr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteArray");
-      IntPtr pObj = ((ArrayOnColor)arr).m_cptr;
+      var pObj = ((ArrayOnColor)arr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteArray_Color(ptr, pObj);
     }
     public int ReadObject(ref OnObject @object)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","ReadObject");
-      IntPtr pObject = @object.m_ptr;
+      var pObject = @object.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_ReadObject(ptr, pObject);
     }
 
     public bool WriteObject(IOnObject @object)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","WriteObject");
-      IntPtr pObject = ((OnObject)@object).m_cptr;
+      var pObject = ((OnObject)@object).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_WriteObject(ptr, pObject);
     }
 
     public bool EnableSave3dmRenderMeshes()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EnableSave3dmRenderMeshes");
       // The native call takes an int flag, so 1 here means enabled. The bool overload below maps
       // true to 1 and false to 0.
@@ -1056,8 +1056,8 @@ namespace MIROZO.OpenNURBS
 
     public bool EnableSave3dmRenderMeshes(bool enable)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EnableSave3dmRenderMeshes");
       // The bool is mapped to 1 or 0 because the native entry point takes an int.
       int iEnable = enable ? 1 : 0;
@@ -1074,16 +1074,16 @@ namespace MIROZO.OpenNURBS
 
     public bool EnableSave3dmAnalysisMeshes()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EnableSave3dmAnalysisMeshes");
       return UnsafeNativeMethods.ON_BinaryArchive_EnableSave3dmAnalysisMeshes(ptr, 1/*enable*/);
     }
 
     public bool EnableSave3dmAnalysisMeshes(bool enable)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EnableSave3dmAnalysisMeshes");
       int iEnable = enable ? 1 : 0;
       return UnsafeNativeMethods.ON_BinaryArchive_EnableSave3dmAnalysisMeshes(ptr, iEnable);
@@ -1096,16 +1096,16 @@ namespace MIROZO.OpenNURBS
 
     public bool EnableSaveUserData()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EnableSaveUserData");
       return UnsafeNativeMethods.ON_BinaryArchive_EnableSaveUserData(ptr, 1/*enable*/);
     }
 
     public bool EnableSaveUserData(bool enable)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EnableSaveUserData");
       int iEnable = enable ? 1 : 0;
       return UnsafeNativeMethods.ON_BinaryArchive_EnableSaveUserData(ptr, iEnable);
@@ -1118,38 +1118,38 @@ namespace MIROZO.OpenNURBS
 
     public bool Write3dmProperties(IOn3dmProperties properties)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmProperties");
-      IntPtr pProperties = ((On3dmProperties)properties).m_cptr;
+      var pProperties = ((On3dmProperties)properties).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmProperties(ptr, pProperties);
     }
 
     public bool Read3dmProperties(ref On3dmProperties properties)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Read3dmProperties");
-      IntPtr pProperties = properties.m_ptr;
+      var pProperties = properties.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Read3dmProperties(ptr, pProperties);
     }
 
     public bool Write3dmSettings(IOn3dmSettings settings)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmSettings");
       // On3dmSettings exposes its const pointer as constPtr, unlike most other types here.
-      IntPtr pSettings = ((On3dmSettings)settings).constPtr;
+      var pSettings = ((On3dmSettings)settings).constPtr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmSettings(ptr, pSettings);
     }
 
     public bool Read3dmSettings(ref On3dmSettings settings)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Read3dmSettings");
-      IntPtr pSettings = settings.m_ptr;
+      var pSettings = settings.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Read3dmSettings(ptr, pSettings);
     }
 
@@ -1160,337 +1160,337 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool BeginWrite3dmBitmapTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmBitmapTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmBitmapTable(ptr);
     }
 
     public bool Write3dmBitmap(IOnBitmap bmp)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmBitmap");
       // OnBitmap exposes its const pointer through ConstNativePointer.
-      IntPtr pBitmap = ((OnBitmap)bmp).ConstNativePointer;
+      var pBitmap = ((OnBitmap)bmp).ConstNativePointer;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmBitmap(ptr, pBitmap);
     }
 
     public bool EndWrite3dmBitmapTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmBitmapTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmBitmapTable(ptr);
     }
 
     public bool BeginRead3dmBitmapTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmBitmapTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmBitmapTable(ptr);
     }
 
     public bool EndRead3dmBitmapTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmBitmapTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmBitmapTable(ptr);
     }
 
     public bool BeginWrite3dmTextureMappingTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmTextureMappingTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmTextureMappingTable(ptr);
     }
 
     public bool Write3dmTextureMapping(IOnTextureMapping mapping)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmTextureMapping");
-      IntPtr pMapping = ((OnTextureMapping)mapping).m_cptr;
+      var pMapping = ((OnTextureMapping)mapping).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmTextureMapping(ptr, pMapping);
     }
 
     public bool EndWrite3dmTextureMappingTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmTextureMappingTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmTextureMappingTable(ptr);
     }
 
     public bool BeginRead3dmTextureMappingTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmTextureMappingTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmTextureMappingTable(ptr);
     }
 
     public bool EndRead3dmTextureMappingTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmTextureMappingTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmTextureMappingTable(ptr);
     }
 
     public bool BeginWrite3dmMaterialTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmMaterialTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmMaterialTable(ptr);
     }
 
     public bool Write3dmMaterial(IOnMaterial material)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmMaterial");
-      IntPtr pMaterial = ((OnMaterial)material).m_cptr;
+      var pMaterial = ((OnMaterial)material).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmMaterial(ptr, pMaterial);
     }
 
     public bool EndWrite3dmMaterialTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmMaterialTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmMaterialTable(ptr);
     }
 
     public bool BeginRead3dmMaterialTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmMaterialTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmMaterialTable(ptr);
     }
 
     public bool EndRead3dmMaterialTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmMaterialTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmMaterialTable(ptr);
     }
 
     public bool BeginWrite3dmLinetypeTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmLinetypeTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmLinetypeTable(ptr);
     }
 
     public bool Write3dmLinetype(IOnLinetype linetype)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmLinetype");
-      IntPtr pLinetype = ((OnLinetype)linetype).m_cptr;
+      var pLinetype = ((OnLinetype)linetype).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmLinetype(ptr, pLinetype);
     }
 
     public bool EndWrite3dmLinetypeTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmLinetypeTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmLinetypeTable(ptr);
     }
 
     public bool BeginRead3dmLinetypeTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmLinetypeTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmLinetypeTable(ptr);
     }
 
     public bool EndRead3dmLinetypeTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmLinetypeTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmLinetypeTable(ptr);
     }
 
     public bool BeginWrite3dmLayerTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmLayerTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmLayerTable(ptr);
     }
 
     public bool Write3dmLayer(IOnLayer layer)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmLayer");
-      IntPtr pLayer = ((OnLayer)layer).m_cptr;
+      var pLayer = ((OnLayer)layer).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmLayer(ptr, pLayer);
     }
 
     public bool EndWrite3dmLayerTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmLayerTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmLayerTable(ptr);
     }
 
     public bool BeginRead3dmLayerTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmLayerTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmLayerTable(ptr);
     }
 
     public bool EndRead3dmLayerTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmLayerTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmLayerTable(ptr);
     }
 
     public bool BeginWrite3dmGroupTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmGroupTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmGroupTable(ptr);
     }
 
     public bool Write3dmGroup(IOnGroup group)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmGroup");
-      IntPtr pGroup = ((OnGroup)group).m_cptr;
+      var pGroup = ((OnGroup)group).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmGroup(ptr, pGroup);
     }
 
     public bool EndWrite3dmGroupTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmGroupTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmGroupTable(ptr);
     }
 
     public bool BeginRead3dmGroupTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmGroupTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmGroupTable(ptr);
     }
 
     public bool EndRead3dmGroupTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmGroupTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmGroupTable(ptr);
     }
 
     public bool BeginWrite3dmFontTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmFontTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmFontTable(ptr);
     }
 
     public bool Write3dmFont(IOnFont font)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmFont");
-      IntPtr pFont = ((OnFont)font).m_cptr;
+      var pFont = ((OnFont)font).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmFont(ptr, pFont);
     }
 
     public bool EndWrite3dmFontTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmFontTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmFontTable(ptr);
     }
 
     public bool BeginRead3dmFontTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmFontTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmFontTable(ptr);
     }
 
     public bool EndRead3dmFontTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmFontTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmFontTable(ptr);
     }
 
     public bool BeginWrite3dmDimStyleTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmDimStyleTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmDimStyleTable(ptr);
     }
 
     public bool Write3dmDimStyle(IOnDimStyle dimstyle)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmDimStyle");
-      IntPtr pDimstyle = ((OnDimStyle)dimstyle).m_cptr;
+      var pDimstyle = ((OnDimStyle)dimstyle).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmDimStyle(ptr, pDimstyle);
     }
 
     public bool EndWrite3dmDimStyleTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmDimStyleTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmDimStyleTable(ptr);
     }
 
     public bool BeginRead3dmDimStyleTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmDimStyleTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmDimStyleTable(ptr);
     }
 
     public bool EndRead3dmDimStyleTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmDimStyleTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmDimStyleTable(ptr);
     }
 
     public bool BeginWrite3dmLightTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmLightTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmLightTable(ptr);
     }
@@ -1502,12 +1502,12 @@ namespace MIROZO.OpenNURBS
     public bool Write3dmLight(IOnLight light, 
       IOn3dmObjectAttributes attrib)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmLight");
-      IntPtr pLight = ((OnLight)light).m_cptr;
+      var pLight = ((OnLight)light).m_cptr;
       // This defaults to zero so that a null attrib needs no cast.
-      IntPtr pAttrib = IntPtr.Zero;
+      ON_3dmObjectAttributes* pAttrib = null;
       if (attrib!=null)
         pAttrib = ((On3dmObjectAttributes)attrib).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmLight(ptr, pLight, pAttrib);
@@ -1515,125 +1515,125 @@ namespace MIROZO.OpenNURBS
 
     public bool EndWrite3dmLightTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmLightTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmLightTable(ptr);
     }
 
     public bool BeginRead3dmLightTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmLightTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmLightTable(ptr);
     }
 
     public bool EndRead3dmLightTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmLightTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmLightTable(ptr);
     }
 
     public bool BeginWrite3dmHatchPatternTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmHatchPatternTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmHatchPatternTable(ptr);
     }
 
     public bool Write3dmHatchPattern(IOnHatchPattern hatch)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmHatchPattern");
-      IntPtr pHatch = ((OnHatchPattern)hatch).m_cptr;
+      var pHatch = ((OnHatchPattern)hatch).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmHatchPattern(ptr, pHatch);
     }
 
     public bool EndWrite3dmHatchPatternTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmHatchPatternTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmHatchPatternTable(ptr);
     }
 
     public bool BeginRead3dmHatchPatternTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmHatchPatternTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmHatchPatternTable(ptr);
     }
 
     public bool EndRead3dmHatchPatternTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmHatchPatternTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmHatchPatternTable(ptr);
     }
 
     public bool BeginWrite3dmInstanceDefinitionTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmInstanceDefinitionTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmInstanceDefinitionTable(ptr);
     }
 
     public bool Write3dmInstanceDefinition(IOnInstanceDefinition idef)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmInstanceDefinition");
-      IntPtr pIDef = ((OnInstanceDefinition)idef).m_cptr;
+      var pIDef = ((OnInstanceDefinition)idef).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmInstanceDefinition(ptr, pIDef);
     }
 
     public bool EndWrite3dmInstanceDefinitionTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmInstanceDefinitionTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmInstanceDefinitionTable(ptr);
     }
 
     public bool BeginRead3dmInstanceDefinitionTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmInstanceDefinitionTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmInstanceDefinitionTable(ptr);
     }
 
     public bool EndRead3dmInstanceDefinitionTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmInstanceDefinitionTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmInstanceDefinitionTable(ptr);
     }
 
     public bool BeginWrite3dmObjectTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmObjectTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmObjectTable(ptr);
     }
 
     public bool Write3dmObject(IOnObject @object, IOn3dmObjectAttributes attributes)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmObject");
-      IntPtr pObject = ((OnObject)@object).m_cptr;
-      IntPtr pAttributes = IntPtr.Zero;
+      var pObject = ((OnObject)@object).m_cptr;
+      ON_3dmObjectAttributes* pAttributes = null;
       if (attributes!=null)
         pAttributes = ((On3dmObjectAttributes)attributes).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmObject(ptr, pObject, pAttributes);
@@ -1641,65 +1641,65 @@ namespace MIROZO.OpenNURBS
 
     public bool EndWrite3dmObjectTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmObjectTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmObjectTable(ptr);
     }
 
     public bool BeginRead3dmObjectTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmObjectTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmObjectTable(ptr);
     }
 
     public bool EndRead3dmObjectTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmObjectTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmObjectTable(ptr);
     }
 
     public bool BeginWrite3dmHistoryRecordTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmHistoryRecordTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmHistoryRecordTable(ptr);
     }
 
     public bool Write3dmHistoryRecord(IOnHistoryRecord hr)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmHistoryRecord");
-      IntPtr pHistoryRecord = ((OnHistoryRecord)hr).m_cptr;
+      var pHistoryRecord = ((OnHistoryRecord)hr).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmHistoryRecord(ptr, pHistoryRecord);
     }
 
     public bool EndWrite3dmHistoryRecordTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmHistoryRecordTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmHistoryRecordTable(ptr);
     }
 
     public bool BeginRead3dmHistoryRecordTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginRead3dmHistoryRecordTable");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginRead3dmHistoryRecordTable(ptr);
     }
 
     public bool EndRead3dmHistoryRecordTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmHistoryRecordTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmHistoryRecordTable(ptr);
     }
@@ -1712,10 +1712,10 @@ namespace MIROZO.OpenNURBS
     [Obsolete]
     public bool Write3dmAnonymousUserTable(IOn3dmGoo goo)
     {
-      IntPtr ptr = m_ptr;
-      if (IntPtr.Zero == ptr)
+      var ptr = m_ptr;
+      if (null == ptr)
         throw new ConstException("OnBinaryArchive", "Write3dmAnonymousUserTable");
-      IntPtr pGoo = ((On3dmGoo)goo).m_cptr;
+      var pGoo = ((On3dmGoo)goo).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmAnonymousUserTable(ptr, pGoo);
     }
 
@@ -1725,8 +1725,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool EndWrite3dmUserTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmUserTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmUserTable(ptr);
     }
@@ -1735,25 +1735,25 @@ namespace MIROZO.OpenNURBS
     [Obsolete]
     public bool Read3dmAnonymousUserTable(ref On3dmGoo goo)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Read3dmAnonymousUserTable");
-      IntPtr pGoo = goo.m_ptr;
+      var pGoo = goo.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Read3dmAnonymousUserTable(ptr, pGoo);
     }
 
     public bool EndRead3dmUserTable()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmUserTable");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmUserTable(ptr);
     }
 
     public bool Write3dmEndMark()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmEndMark");
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmEndMark(ptr);
     }
@@ -1764,8 +1764,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool BeginWrite3dmChunk(uint tcode, int major_version, int minor_version)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmChunk");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmChunk_with_major_minor_version(ptr, tcode, major_version, minor_version);
     }
@@ -1776,26 +1776,26 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool BeginWrite3dmChunk(uint typecode, int value)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","BeginWrite3dmChunk");
       return UnsafeNativeMethods.ON_BinaryArchive_BeginWrite3dmChunk_with_value(ptr, typecode, value);
     }
 
     public bool EndWrite3dmChunk()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWrite3dmChunk");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWrite3dmChunk(ptr);
     }
 
     public bool Write3dmGoo(IOn3dmGoo goo)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmGoo");
-      IntPtr pGoo = ((On3dmGoo)goo).m_cptr;
+      var pGoo = ((On3dmGoo)goo).m_cptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmGoo(ptr, pGoo);
     }
 
@@ -1805,50 +1805,50 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool EndRead3dmChunk()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndRead3dmChunk");
       return UnsafeNativeMethods.ON_BinaryArchive_EndRead3dmChunk(ptr);
     }
 
     public bool EndWriteDictionary()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWriteDictionary");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWriteDictionary(ptr);
     }
 
     public bool EndWriteDictionaryEntry()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndWriteDictionaryEntry");
       return UnsafeNativeMethods.ON_BinaryArchive_EndWriteDictionaryEntry(ptr);
     }
 
     public bool EndReadDictionary()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndReadDictionary");
       return UnsafeNativeMethods.ON_BinaryArchive_EndReadDictionary(ptr);
     }
 
     public bool EndReadDictionaryEntry()
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","EndReadDictionaryEntry");
       return UnsafeNativeMethods.ON_BinaryArchive_EndReadDictionaryEntry(ptr);
     }
 
     public bool Read3dmGoo(ref On3dmGoo goo)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Read3dmGoo");
-      IntPtr pGoo = goo.m_ptr;
+      var pGoo = goo.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Read3dmGoo(ptr, pGoo);
     }
 
@@ -1858,24 +1858,24 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public bool Seek3dmChunkFromStart(uint typecode)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Seek3dmChunkFromStart");
       return UnsafeNativeMethods.ON_BinaryArchive_Seek3dmChunkFromStart(ptr, typecode);
     }
 
     public bool Seek3dmChunkFromCurrentPosition(uint typecode)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Seek3dmChunkFromCurrentPosition");
       return UnsafeNativeMethods.ON_BinaryArchive_Seek3dmChunkFromCurrentPosition(ptr, typecode);
     }
 
     public bool Write3dmChunkVersion(int major, int minor)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Write3dmChunkVersion");
       return UnsafeNativeMethods.ON_BinaryArchive_Write3dmChunkVersion(ptr, major, minor);
     }
@@ -1904,7 +1904,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public int GetCurrentChunk(ref On3DM_CHUNK chunk)
     {
-      IntPtr pChunk = chunk.m_ptr;
+      var pChunk = chunk.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_GetCurrentChunk(m_cptr, pChunk);
     }
 
@@ -1913,23 +1913,41 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public uint Dump3dmChunk(ref OnTextLog text_log)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Dump3dmChunk");
-      IntPtr pTextLog = text_log.m_ptr;
+      var pTextLog = text_log.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Dump3dmChunk(ptr, pTextLog, 0);
     }
 
     public uint Dump3dmChunk(ref OnTextLog text_log, int recursion_depth)
     {
-      IntPtr ptr = m_ptr;
-      if( IntPtr.Zero==ptr )
+      var ptr = m_ptr;
+      if( null == ptr )
         throw new ConstException("OnBinaryArchive","Dump3dmChunk");
-      IntPtr pTextLog = text_log.m_ptr;
+      var pTextLog = text_log.m_ptr;
       return UnsafeNativeMethods.ON_BinaryArchive_Dump3dmChunk(ptr, pTextLog, recursion_depth);
     }
     #endregion
     #region IDisposable Members
+
+    private void ReleaseManagedResources()
+    {
+      ReleaseUnmanagedResources();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void ReleaseUnmanagedResources()
+    {
+      ON_BinaryArchive* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        UnsafeNativeMethods.ON_BinaryArchive_Delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
 
     /// <summary>
     /// A true argument releases managed resources only, and a false argument releases unmanaged
@@ -1951,6 +1969,16 @@ namespace MIROZO.OpenNURBS
       System.GC.SuppressFinalize(this);
     }
     #endregion
+
+    public unsafe ulong CurrentPosition()
+    {
+      return UnsafeNativeMethods.ON_BinaryArchive_CurrentPosition(m_cptr);
+    }
+
+    public unsafe bool AtEnd()
+    {
+      return UnsafeNativeMethods.ON_BinaryArchive_AtEnd(m_cptr);
+    }
   }
 }
 

@@ -11,6 +11,27 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_BinaryFile* m_ptr;
     internal unsafe ON_BinaryFile* m_cptr;
 
+    public enum archive_mode { unknown_archive_mode = 0, read = 1, write = 2, readwrite = 3, read3dm = 5, write3dm = 6 }
+
+    public unsafe OnBinaryFile(OnEnumerations.archive_mode mode, OnFileHandle fp)
+      : base((ON_BinaryArchive*)Module1.ON_BinaryFile_New((ON_BinaryFile*)Module1.@new(64u), mode, fp.m_ptr), true)
+    {
+      m_ptr = (ON_BinaryFile*)base.m_ptr;
+      m_cptr = m_ptr;
+    }
+
+    internal unsafe OnBinaryFile(ON_BinaryFile* ptr, object owner) : base((ON_BinaryArchive*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnBinaryFile(ON_BinaryFile* ptr, bool handleDelete, object owner) : base((ON_BinaryArchive*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Used by internal code to set the native pointers
     /// </summary>

@@ -13,6 +13,20 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_Bitmap* m_ptr;
     internal unsafe ON_Bitmap* ConstNativePointer;
+
+    protected OnBitmap(ValueType s) : base(s) { }
+
+    internal unsafe OnBitmap(ON_Bitmap* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      ConstNativePointer = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnBitmap(ON_Bitmap* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      ConstNativePointer = ptr;
+    }
     /// <summary>
     /// Keeps this level and the OnObject level pointing at the same native object, so base members
     /// and bitmap members never disagree.
@@ -196,6 +210,31 @@ namespace MIROZO.OpenNURBS
       {
         base.Dispose(false);
       }
+    }
+
+    public unsafe int Width()
+    {
+      return Module1.ON_Bitmap_Width(ConstNativePointer);
+    }
+
+    public unsafe int Height()
+    {
+      return Module1.ON_Bitmap_Height(ConstNativePointer);
+    }
+
+    public unsafe int BitsPerPixel()
+    {
+      return Module1.ON_Bitmap_BitsPerPixel(ConstNativePointer);
+    }
+
+    public unsafe int SizeofScan()
+    {
+      return Module1.ON_Bitmap_SizeofScan(ConstNativePointer);
+    }
+
+    public unsafe int SizeofImage()
+    {
+      return Module1.ON_Bitmap_SizeofImage(ConstNativePointer);
     }
   }
 }

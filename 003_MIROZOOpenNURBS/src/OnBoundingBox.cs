@@ -690,6 +690,70 @@ public unsafe class OnBoundingBox : IDisposable, IOnBoundingBox
   protected virtual void Dispose(bool disposing) { if (disposing) { cleanup(); } else { cleanup_nogcsuppress(); } }
   public void Dispose() { Dispose(true); GC.SuppressFinalize(this); }
   #endregion
+
+  public unsafe On3dPoint Min()
+  {
+    On3dPoint rc = new On3dPoint();
+    MarshalManaged.ON_BoundingBox_Min(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Max()
+  {
+    On3dPoint rc = new On3dPoint();
+    MarshalManaged.ON_BoundingBox_Max(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector Diagonal()
+  {
+    On3dVector rc = new On3dVector();
+    MarshalManaged.ON_BoundingBox_Diagonal(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Center()
+  {
+    On3dPoint rc = new On3dPoint();
+    MarshalManaged.ON_BoundingBox_Center(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Corner(int x_index, int y_index, int z_index)
+  {
+    On3dPoint rc = new On3dPoint();
+    MarshalManaged.ON_BoundingBox_Corner(m_cptr, x_index, y_index, z_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint ClosestPoint(IOn3dPoint test_point)
+  {
+    On3dPoint rc = new On3dPoint();
+    MarshalManaged.ON_BoundingBox_ClosestPoint(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe int GetClosestPoint(IOnLine line, ref On3dPoint box_point, ref double t0, ref double t1)
+  {
+    return MarshalManaged.ON_BoundingBox_GetClosestPoint(m_cptr, line == null ? null : ((OnLine)line).m_cptr, box_point.m_ptr, ref t0, ref t1);
+  }
+
+  public unsafe On3dPoint FarPoint(IOn3dPoint test_point)
+  {
+    On3dPoint rc = new On3dPoint();
+    MarshalManaged.ON_BoundingBox_FarPoint(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe bool Intersection(IOnLine line, ref double t0)
+  {
+    return MarshalManaged.ON_BoundingBox_Intersection(m_cptr, line == null ? null : ((OnLine)line).m_cptr, ref t0);
+  }
+
+  public unsafe bool Intersection(IOnLine line, ref double t0, ref double t1)
+  {
+    return MarshalManaged.ON_BoundingBox_Intersection(m_cptr, line == null ? null : ((OnLine)line).m_cptr, ref t0, ref t1);
+  }
 }
 }
 #pragma warning restore 1591

@@ -7,8 +7,8 @@ namespace MIROZO.OpenNURBS
 	/// </summary>
 	public class OnBox : IOnBox, System.IDisposable
 	{
-		internal unsafe MIROZO.OpenNURBS.ON_Box* m_ptr;
-		internal unsafe MIROZO.OpenNURBS.ON_Box* m_cptr;
+		internal unsafe ON_Box* m_ptr;
+		internal unsafe ON_Box* m_cptr;
 		/// <summary>
 		/// Keeps the owning managed object alive while this wrapper points into its native memory.
 		/// </summary>
@@ -20,11 +20,11 @@ namespace MIROZO.OpenNURBS
 		public unsafe OnBox(IOnBoundingBox bbox)
 		{
 			m_bDoDelete = true;
-			MIROZO.OpenNURBS.ON_Box* box = null;
-			MIROZO.OpenNURBS.ON_BoundingBox* source = ((MIROZO.OpenNURBS.OnBoundingBox)(object)bbox).m_cptr;
+			ON_Box* box = null;
+			ON_BoundingBox* source = ((MIROZO.OpenNURBS.OnBoundingBox)(object)bbox).m_cptr;
 			// 176 bytes holds the plane at offset 0 and three 16-byte intervals at 128, 144 and
 			// 160 (160 + 16 = 176).
-			MIROZO.OpenNURBS.ON_Box* memory = (MIROZO.OpenNURBS.ON_Box*)Module1.@new(176u);
+			ON_Box* memory = (ON_Box*)Module1.@new(176u);
 			// If construction throws, the finally block frees the raw allocation so it is not
 			// leaked. On success the memory belongs to this wrapper.
 			bool constructed = false;
@@ -51,8 +51,8 @@ namespace MIROZO.OpenNURBS
 		public unsafe OnBox()
 		{
 			m_bDoDelete = true;
-			MIROZO.OpenNURBS.ON_Box* box = null;
-			MIROZO.OpenNURBS.ON_Box* memory = (MIROZO.OpenNURBS.ON_Box*)Module1.@new(176u);
+			ON_Box* box = null;
+			ON_Box* memory = (ON_Box*)Module1.@new(176u);
 			bool constructed = false;
 			try
 			{
@@ -85,7 +85,7 @@ namespace MIROZO.OpenNURBS
 		/// Read-only view: m_ptr stays null, so mutators throw, and nothing is deleted because the
 		/// owner holds the memory.
 		/// </summary>
-		internal unsafe OnBox(MIROZO.OpenNURBS.ON_Box* ptr, object owner)
+		internal unsafe OnBox(ON_Box* ptr, object owner)
 		{
 			m_cptr = ptr;
 			m_ptr = null;
@@ -95,14 +95,14 @@ namespace MIROZO.OpenNURBS
 		/// <summary>
 		/// handleDelete decides whether Dispose frees the native box.
 		/// </summary>
-		internal unsafe OnBox(MIROZO.OpenNURBS.ON_Box* ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool handleDelete)
+		internal unsafe OnBox(ON_Box* ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool handleDelete)
 		{
 			m_bDoDelete = handleDelete;
 			m_ptr = ptr;
 			m_cptr = ptr;
 			m_pOwnerObject = null;
 		}
-		internal unsafe OnBox(MIROZO.OpenNURBS.ON_Box* ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool handleDelete, object owner)
+		internal unsafe OnBox(ON_Box* ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool handleDelete, object owner)
 		{
 			m_bDoDelete = handleDelete;
 			m_ptr = ptr;
@@ -116,7 +116,7 @@ namespace MIROZO.OpenNURBS
 		/// <summary>
 		/// Callers must keep ownership consistent themselves; m_bDoDelete is not changed here.
 		/// </summary>
-		internal unsafe void SetPointers(MIROZO.OpenNURBS.ON_Box* cptr, MIROZO.OpenNURBS.ON_Box* ptr)
+		internal unsafe void SetPointers(ON_Box* cptr, ON_Box* ptr)
 		{
 			m_cptr = cptr;
 			m_ptr = ptr;
@@ -132,11 +132,11 @@ namespace MIROZO.OpenNURBS
 			// existing box is never overwritten. Returns false otherwise.
 			if (!(0 != (nint)m_cptr) && !(0 != (nint)m_ptr) && !(ptr == System.IntPtr.Zero))
 			{
-				m_cptr = (MIROZO.OpenNURBS.ON_Box*)ptr.ToPointer();
+				m_cptr = (ON_Box*)ptr.ToPointer();
 				// In const-only mode just m_cptr is set, which leaves the wrapper read-only.
 				if (!bConstOnly)
 				{
-					m_ptr = (MIROZO.OpenNURBS.ON_Box*)ptr.ToPointer();
+					m_ptr = (ON_Box*)ptr.ToPointer();
 				}
 				return true;
 			}
@@ -159,8 +159,8 @@ namespace MIROZO.OpenNURBS
 		}
 		private unsafe void DisposeNative()
 		{
-			MIROZO.OpenNURBS.ON_Box* box;
-			MIROZO.OpenNURBS.ON_Box* owned = m_ptr;
+			ON_Box* box;
+			ON_Box* owned = m_ptr;
 			// Native memory is left alone during shutdown, and when the wrapper does not own it.
 			if (owned != null && m_bDoDelete && !Module1.g_InShutDown)
 			{
@@ -177,8 +177,8 @@ namespace MIROZO.OpenNURBS
 		}
 		private unsafe void FinalizeNative()
 		{
-			MIROZO.OpenNURBS.ON_Box* box;
-			MIROZO.OpenNURBS.ON_Box* owned = m_ptr;
+			ON_Box* box;
+			ON_Box* owned = m_ptr;
 			if (owned != null && m_bDoDelete && !Module1.g_InShutDown)
 			{
 				box = owned;
@@ -201,9 +201,9 @@ namespace MIROZO.OpenNURBS
 			}
 			if (isConst)
 			{
-				return new MIROZO.OpenNURBS.OnBox((MIROZO.OpenNURBS.ON_Box*)ptr.ToPointer(), (object)null);
+				return new MIROZO.OpenNURBS.OnBox((ON_Box*)ptr.ToPointer(), (object)null);
 			}
-			return new MIROZO.OpenNURBS.OnBox((MIROZO.OpenNURBS.ON_Box*)ptr.ToPointer(), doDelete, owner);
+			return new MIROZO.OpenNURBS.OnBox((ON_Box*)ptr.ToPointer(), doDelete, owner);
 		}
 		public static unsafe OnBox WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool doDelete)
 		{
@@ -213,9 +213,9 @@ namespace MIROZO.OpenNURBS
 			}
 			if (isConst)
 			{
-				return new MIROZO.OpenNURBS.OnBox((MIROZO.OpenNURBS.ON_Box*)ptr.ToPointer(), (object)null);
+				return new MIROZO.OpenNURBS.OnBox((ON_Box*)ptr.ToPointer(), (object)null);
 			}
-			return new MIROZO.OpenNURBS.OnBox((MIROZO.OpenNURBS.ON_Box*)ptr.ToPointer(), doDelete, (object)null);
+			return new MIROZO.OpenNURBS.OnBox((ON_Box*)ptr.ToPointer(), doDelete, (object)null);
 		}
 		unsafe MIROZO.OpenNURBS.IOnPlane MIROZO.OpenNURBS.IOnBox.plane
 		{
@@ -223,21 +223,21 @@ namespace MIROZO.OpenNURBS
 			{
 				// The plane sits at offset 0 of the box, so the box pointer is reinterpreted as a
 				// plane pointer; the wrapper passes itself as owner to keep the box alive.
-				return new MIROZO.OpenNURBS.OnPlane((MIROZO.OpenNURBS.ON_Plane*)m_cptr, (object)this);
+				return new MIROZO.OpenNURBS.OnPlane((ON_Plane*)m_cptr, (object)this);
 			}
 		}
 		public unsafe MIROZO.OpenNURBS.OnPlane plane
 		{
 			get
 			{
-				MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+				ON_Box* box = m_ptr;
 				if (!(0 != (nint)box))
 				{
 					// For a read-only box the plane is also read-only. Otherwise it is writable
 					// but never deletes the memory, which stays with this box.
-					return new MIROZO.OpenNURBS.OnPlane((MIROZO.OpenNURBS.ON_Plane*)m_cptr, (object)this);
+					return new MIROZO.OpenNURBS.OnPlane((ON_Plane*)m_cptr, (object)this);
 				}
-				return new MIROZO.OpenNURBS.OnPlane((MIROZO.OpenNURBS.ON_Plane*)box, false, (object)this);
+				return new MIROZO.OpenNURBS.OnPlane((ON_Plane*)box, false, (object)this);
 			}
 		}
 		unsafe MIROZO.OpenNURBS.IOnInterval MIROZO.OpenNURBS.IOnBox.XInterval
@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+				ON_Box* box = m_ptr;
 				if (!(0 != (nint)box))
 				{
 					return new MIROZO.OpenNURBS.OnInterval((ON_Interval*)((nint)m_cptr + 128), (object)this);
@@ -273,7 +273,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+				ON_Box* box = m_ptr;
 				if (!(0 != (nint)box))
 				{
 					return new MIROZO.OpenNURBS.OnInterval((ON_Interval*)((nint)m_cptr + 144), (object)this);
@@ -293,7 +293,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+				ON_Box* box = m_ptr;
 				if (!(0 != (nint)box))
 				{
 					return new MIROZO.OpenNURBS.OnInterval((ON_Interval*)((nint)m_cptr + 160), (object)this);
@@ -309,19 +309,19 @@ namespace MIROZO.OpenNURBS
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Create(MIROZO.OpenNURBS.IOnBoundingBox bbox)
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Create");
 			}
 			// bbox must be an OnBoundingBox; any other implementation of the interface throws
 			// InvalidCastException.
-			MIROZO.OpenNURBS.ON_BoundingBox* source = ((MIROZO.OpenNURBS.OnBoundingBox)(object)bbox).m_cptr;
+			ON_BoundingBox* source = ((MIROZO.OpenNURBS.OnBoundingBox)(object)bbox).m_cptr;
 			return Module1.hdz(box, source);
 		}
 		public unsafe void Destroy()
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Destroy");
@@ -335,79 +335,79 @@ namespace MIROZO.OpenNURBS
 			// receives a non-null corners array.
 			MIROZO.OpenNURBS.ArrayOn3dPoint points = new MIROZO.OpenNURBS.ArrayOn3dPoint();
 			corners = points;
-			MIROZO.OpenNURBS.NativeArrayOn3dPoint* nativePoints = points.m_ptr;
+			NativeArrayOn3dPoint* nativePoints = points.m_ptr;
 			return Module1.hec(m_cptr, nativePoints);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double angle_radians, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation, MIROZO.OpenNURBS.IOn3dPoint center_of_rotation)
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Rotate");
 			}
-			MIROZO.OpenNURBS.ON_3dPoint* center;
+			ON_3dPoint* center;
 			// The interface arguments are cast to their concrete wrappers, so other
 			// implementations throw InvalidCastException.
-			MIROZO.OpenNURBS.ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
+			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
 			center = ((MIROZO.OpenNURBS.On3dPoint)(object)center_of_rotation).constPointer;
 			return Module1.heg(box, angle_radians, axis, center);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double sin_angle, double cos_angle, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation, MIROZO.OpenNURBS.IOn3dPoint center_of_rotation)
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Rotate");
 			}
-			MIROZO.OpenNURBS.ON_3dPoint* center;
-			MIROZO.OpenNURBS.ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
+			ON_3dPoint* center;
+			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
 			center = ((MIROZO.OpenNURBS.On3dPoint)(object)center_of_rotation).constPointer;
 			return Module1.heg(box, sin_angle, cos_angle, axis, center);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double angle_radians, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation)
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Rotate");
 			}
-			MIROZO.OpenNURBS.ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
+			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
 			return Module1.heg(box, angle_radians, axis);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double sin_angle, double cos_angle, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation)
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Rotate");
 			}
-			MIROZO.OpenNURBS.ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
+			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
 			return Module1.heg(box, sin_angle, cos_angle, axis);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Translate(MIROZO.OpenNURBS.IOn3dVector vec)
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Translate");
 			}
-			MIROZO.OpenNURBS.ON_3dVector* delta = ((MIROZO.OpenNURBS.On3dVector)(object)vec).m_cptr;
+			ON_3dVector* delta = ((MIROZO.OpenNURBS.On3dVector)(object)vec).m_cptr;
 			return Module1.heh(box, delta);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Transform(MIROZO.OpenNURBS.IOnXform xform)
 		{
-			MIROZO.OpenNURBS.ON_Box* box = m_ptr;
+			ON_Box* box = m_ptr;
 			if (!(0 != (nint)box))
 			{
 				throw new ConstException("OnBox", "Transform");
 			}
-			MIROZO.OpenNURBS.ON_Xform* matrix = ((MIROZO.OpenNURBS.OnXform)(object)xform).m_cptr;
+			ON_Xform* matrix = ((MIROZO.OpenNURBS.OnXform)(object)xform).m_cptr;
 			return Module1.hei(box, matrix);
 		}
 		/// <summary>
@@ -443,6 +443,39 @@ namespace MIROZO.OpenNURBS
 		{
 			Dispose(true);
 			System.GC.SuppressFinalize((object)this);
+		}
+
+		public unsafe On3dPoint Center()
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_Box_Center(m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe OnBoundingBox BoundingBox()
+		{
+			OnBoundingBox rc = new OnBoundingBox();
+			Module1.ON_Box_BoundingBox(m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On3dPoint PointAt(double r, double s, double t)
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_Box_PointAt(m_cptr, r, s, t, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On3dPoint ClosestPointTo(IOn3dPoint test_point)
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_Box_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe bool ClosestPointTo(IOn3dPoint point, ref double r, ref double s, ref double t)
+		{
+			return Module1.ON_Box_ClosestPointTo(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, ref r, ref s, ref t);
 		}
 	}
 }

@@ -2,6 +2,7 @@ using System;
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
   public class OnBrep : OnGeometry, IOnBrep
   {
     internal unsafe ON_Brep* m_ptr;
@@ -436,7 +437,7 @@ namespace MIROZO.OpenNURBS
     /// Converting from the interface makes a new native copy owned by the result (handleDelete
     /// true). Edits to the result never reach the source. A null input gives null.
     /// </summary>
-    public unsafe static implicit operator OnBrep(IOnBrep brep)
+    public unsafe static OnBrep op_Implicit(IOnBrep brep)
     {
       if (brep != null)
       {
@@ -1734,6 +1735,48 @@ namespace MIROZO.OpenNURBS
     /// The curve is a new native object owned by the returned wrapper (true, no owner). Null comes
     /// back when no curve could be made.
     /// </summary>
+    public unsafe int Loop3dCurve(IOnBrepLoop loop, ref OnCurve[] curve_list)
+    {
+      return Loop3dCurve(loop, ref curve_list, true);
+    }
+
+    public unsafe int Loop3dCurve(IOnBrepLoop loop, ref OnCurve[] curve_list, bool bRevCurveIfFaceRevIsTrue)
+    {
+      ON_Curve*[] a = Module1.ON_Brep_Loop3dCurve(this.constNativePtr, ((OnBrepLoop)loop).m_cptr, bRevCurveIfFaceRevIsTrue);
+      curve_list = new OnCurve[a.Length];
+      for (int i = 0; i < a.Length; i++)
+        curve_list[i] = a[i] == null ? null : new OnCurve(a[i], true, null);
+      return a.Length;
+    }
+
+    public unsafe int CreateMesh(IOnMeshParameters mp, ref OnMesh[] mesh_list)
+    {
+      ON_Mesh*[] a = Module1.ON_Brep_CreateMesh(this.constNativePtr, ((OnMeshParameters)mp).m_cptr);
+      mesh_list = new OnMesh[a.Length];
+      for (int i = 0; i < a.Length; i++)
+        mesh_list[i] = a[i] == null ? null : new OnMesh(a[i], true, null);
+      return a.Length;
+    }
+
+    public unsafe int GetMesh(OnEnumerations.mesh_type mesh_type, ref IOnMesh[] meshes)
+    {
+      ON_Mesh*[] a = Module1.ON_Brep_GetMesh(this.constNativePtr, mesh_type);
+      meshes = new IOnMesh[a.Length];
+      int count = 0;
+      for (int i = 0; i < a.Length; i++)
+        if (a[i] != null) { meshes[i] = new OnMesh(a[i], this); count++; }
+      return count;
+    }
+
+    public unsafe int GetConnectedComponents(ref OnBrep[] components, bool bDuplicateMeshes)
+    {
+      ON_Brep*[] a = Module1.ON_Brep_GetConnectedComponents(this.constNativePtr, bDuplicateMeshes);
+      components = new OnBrep[a.Length];
+      for (int i = 0; i < a.Length; i++)
+        components[i] = new OnBrep(a[i], true, null);
+      return a.Length;
+    }
+
     public unsafe OnCurve Loop3dCurve(IOnBrepLoop loop)
     {
       ON_Brep* cptr = this.constNativePtr;
@@ -2825,6 +2868,82 @@ namespace MIROZO.OpenNURBS
       // On the finalizer path the pointers are left as they are, and only the base releases
       // resources.
       base.Dispose(false);
+    }
+
+    public unsafe bool SetTrimTolerance(ref OnBrepTrim trim)
+    {
+      if (m_ptr == null) throw new ConstException("OnBrep", "SetTrimTolerance");
+      return Module1.ON_Brep_SetTrimTolerance(m_ptr, trim.m_ptr);
+    }
+
+    public unsafe bool SetTrimTolerance(ref OnBrepTrim trim, bool bLazy)
+    {
+      if (m_ptr == null) throw new ConstException("OnBrep", "SetTrimTolerance");
+      return Module1.ON_Brep_SetTrimTolerance(m_ptr, trim.m_ptr, bLazy);
+    }
+
+    public unsafe bool SetEdgeTolerance(ref OnBrepEdge edge)
+    {
+      if (m_ptr == null) throw new ConstException("OnBrep", "SetEdgeTolerance");
+      return Module1.ON_Brep_SetEdgeTolerance(m_ptr, edge.m_ptr);
+    }
+
+    public unsafe bool SetEdgeTolerance(ref OnBrepEdge edge, bool bLazy)
+    {
+      if (m_ptr == null) throw new ConstException("OnBrep", "SetEdgeTolerance");
+      return Module1.ON_Brep_SetEdgeTolerance(m_ptr, edge.m_ptr, bLazy);
+    }
+
+    public unsafe int SolidOrientation()
+    {
+      return Module1.ON_Brep_SolidOrientation(constNativePtr);
+    }
+
+    public unsafe bool IsManifold(ref bool pbIsOriented)
+    {
+      return Module1.ON_Brep_IsManifold(constNativePtr, ref pbIsOriented);
+    }
+
+    public unsafe bool IsManifold(ref bool pbIsOriented, ref bool pbHasBoundary)
+    {
+      return Module1.ON_Brep_IsManifold(constNativePtr, ref pbIsOriented, ref pbHasBoundary);
+    }
+
+    public unsafe bool GetTrimParameter(int trim_index, double edge_t, ref double trim_t)
+    {
+      return Module1.ON_Brep_GetTrimParameter(constNativePtr, trim_index, edge_t, ref trim_t);
+    }
+
+    public unsafe bool GetTrimParameter(int trim_index, double edge_t, ref double trim_t, bool bOkToBuildTrimPline)
+    {
+      return Module1.ON_Brep_GetTrimParameter(constNativePtr, trim_index, edge_t, ref trim_t, bOkToBuildTrimPline);
+    }
+
+    public unsafe bool GetEdgeParameter(int trim_index, double trim_t, ref double edge_t)
+    {
+      return Module1.ON_Brep_GetEdgeParameter(constNativePtr, trim_index, trim_t, ref edge_t);
+    }
+
+    public unsafe OnBrep SubBrep(int[] sub_fi, OnBrep sub_brep)
+    {
+      ON_Brep* p = Module1.ON_Brep_SubBrep(constNativePtr, sub_fi, sub_brep == null ? null : sub_brep.m_ptr);
+      return p == null ? null : sub_brep != null && p == sub_brep.m_ptr ? sub_brep : new OnBrep(p, true, null);
+    }
+
+    public unsafe OnBrep DuplicateFaces(int[] face_index, bool bDuplicateMeshes)
+    {
+      ON_Brep* p = Module1.ON_Brep_DuplicateFaces(constNativePtr, face_index, bDuplicateMeshes);
+      return p == null ? null : new OnBrep(p, true, null);
+    }
+
+    public unsafe int PrevEdge(int current_edge_index, int endi, ref int prev_endi)
+    {
+      return Module1.ON_Brep_PrevEdge(constNativePtr, current_edge_index, endi, ref prev_endi);
+    }
+
+    public unsafe int NextEdge(int current_edge_index, int endi, ref int next_endi)
+    {
+      return Module1.ON_Brep_NextEdge(constNativePtr, current_edge_index, endi, ref next_endi);
     }
   }
 }

@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
     /// Deep copy: it allocates 112 bytes for a new native edge, copy-assigns the source into it,
     /// and returns a wrapper that owns and deletes it.
     /// </summary>
-    public static unsafe implicit operator OnBrepEdge(IOnBrepEdge e)
+    public static unsafe OnBrepEdge op_Implicit(IOnBrepEdge e)
     {
       unsafe
       {
@@ -447,6 +447,13 @@ namespace MIROZO.OpenNURBS
       {
         base.Dispose(false);
       }
+    }
+
+    public unsafe OnCOMPONENT_INDEX ComponentIndex()
+    {
+      OnCOMPONENT_INDEX rc = new OnCOMPONENT_INDEX();
+      NativeMethods.ON_BrepEdge_ComponentIndex(m_cptr, rc.m_ptr);
+      return rc;
     }
   }
 }

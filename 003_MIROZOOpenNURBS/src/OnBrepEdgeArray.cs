@@ -578,6 +578,25 @@ namespace MIROZO.OpenNURBS
         }
 		#region IDisposable Members
 
+        private void onbrepedgearray_destructor()
+        {
+          onbrepedgearray_finalizer();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void onbrepedgearray_finalizer()
+        {
+          ON_BrepEdgeArray* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
 		/// <summary>
 		/// required by IDispose
 		/// </summary>

@@ -4,6 +4,7 @@ using System.Runtime.InteropServices;
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
   /// <summary>
   /// A BrepFace is an element of a b-rep corresponding to a OnSurface surface.
   /// </summary>
@@ -313,7 +314,7 @@ namespace MIROZO.OpenNURBS
       ON_Mesh *meshPtr = null;
       // A null mesh is passed as a null native pointer, which asks the face to attach no mesh of
       // this type.
-      if (null != OnMesh.op_Implicit( mesh ))
+      if (null != mesh)
       {
         // The writable pointer is used, so a const OnMesh is passed on as null.
         meshPtr = mesh.m_ptr;
@@ -475,5 +476,12 @@ namespace MIROZO.OpenNURBS
 		}
 		
 		#endregion
+
+		public unsafe OnCOMPONENT_INDEX ComponentIndex()
+		{
+			OnCOMPONENT_INDEX rc = new OnCOMPONENT_INDEX();
+			Module1.ON_BrepFace_ComponentIndex(m_cptr, rc.m_ptr);
+			return rc;
+		}
 	}
 }

@@ -16,6 +16,18 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_BrepFaceSide* m_ptr;
     internal unsafe ON_BrepFaceSide* m_cptr;
 
+    internal unsafe OnBrepFaceSide(ON_BrepFaceSide* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnBrepFaceSide(ON_BrepFaceSide* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
 
 		/// <summary>
 		/// Both this level and the OnObject level must be updated together so base calls see the

@@ -517,7 +517,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public virtual IEnumerator GetEnumerator()
     {
-      return new FaceSideArrayEnumerator(this);
+      return new NurbsArrayEnumerators.BrepFaceSideArrayEnumerator(this);
     }
 
     /// <summary>
@@ -554,6 +554,25 @@ namespace MIROZO.OpenNURBS
       return Module1.fsw(m_cptr);
     }
     #endregion
+    private void kfz()
+    {
+      kga();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void kga()
+    {
+      ON_BrepFaceSideArray* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.ON_SimpleArray_Destroy(ptr);
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     /// <summary>
     /// disposing is true from Dispose and false from finalization. Each path calls its own release
     /// routine.

@@ -579,6 +579,25 @@ namespace MIROZO.OpenNURBS
 		// Standard IDispose implementation...
 		// If you are going to override this class, make sure that you call
 		// the base class's Dispose Method.
+		private void destructor()
+		{
+			notdestructor();
+			GC.SuppressFinalize(this);
+		}
+
+		private unsafe void notdestructor()
+		{
+			ON_BrepLoopArray* ptr = m_ptr;
+			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+			{
+				Module1.ON_SimpleArray_Destroy(ptr);
+				Module1.delete(ptr);
+			}
+			m_bDoDelete = false;
+			m_ptr = null;
+			m_cptr = null;
+		}
+
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
 		{
 			if (disposing)

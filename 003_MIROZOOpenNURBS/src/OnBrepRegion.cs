@@ -15,6 +15,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_BrepRegion* m_ptr;
     internal unsafe ON_BrepRegion* m_cptr;
+
+    internal unsafe OnBrepRegion(ON_BrepRegion* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnBrepRegion(ON_BrepRegion* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     /// <summary>
     /// Both the derived and the base pointers are set so the OnObject view and this typed view
     /// always refer to the same native object.

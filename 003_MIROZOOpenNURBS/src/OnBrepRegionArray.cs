@@ -509,7 +509,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public virtual IEnumerator GetEnumerator()
     {
-      return new RegionArrayEnumerator(this);
+      return new NurbsArrayEnumerators.BrepRegionArrayEnumerator(this);
     }
 
     /// <summary>
@@ -546,6 +546,25 @@ namespace MIROZO.OpenNURBS
       return Module1.gmc(m_cptr);
     }
     #endregion
+    private void kgb()
+    {
+      kgc();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void kgc()
+    {
+      ON_BrepRegionArray* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.ON_SimpleArray_Destroy(ptr);
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     /// <summary>
     /// disposing is true from Dispose and false from the finalizer path. Each path calls its own
     /// release routine.

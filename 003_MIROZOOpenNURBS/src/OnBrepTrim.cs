@@ -402,7 +402,7 @@ namespace MIROZO.OpenNURBS
     /// Deep copy: it allocates 208 bytes for a new native trim, copy-assigns the source into it,
     /// and returns an owning wrapper.
     /// </summary>
-    public static unsafe implicit operator OnBrepTrim(IOnBrepTrim t)
+    public static unsafe OnBrepTrim op_Implicit(IOnBrepTrim t)
     {
       unsafe
       {
@@ -710,6 +710,13 @@ namespace MIROZO.OpenNURBS
       {
         base.Dispose(false);
       }
+    }
+
+    public unsafe OnCOMPONENT_INDEX ComponentIndex()
+    {
+      OnCOMPONENT_INDEX rc = new OnCOMPONENT_INDEX();
+      NativeMethods.ON_BrepTrim_ComponentIndex(m_cptr, rc.m_ptr);
+      return rc;
     }
   }
 }

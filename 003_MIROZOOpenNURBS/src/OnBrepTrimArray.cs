@@ -577,6 +577,25 @@ namespace MIROZO.OpenNURBS
         }
 		#region IDisposable Members
 
+        private void onbreptrimarray_destructor()
+        {
+          onbreptrimarray_finalizer();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void onbreptrimarray_finalizer()
+        {
+          ON_BrepTrimArray* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
 		/// <summary>
 		/// required by IDispose
 		/// </summary>

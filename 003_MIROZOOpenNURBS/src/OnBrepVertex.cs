@@ -18,6 +18,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_BrepVertex* m_cptr;
 
+    internal unsafe OnBrepVertex(ON_BrepVertex* ptr, object owner) : base((ON_Point*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnBrepVertex(ON_BrepVertex* ptr, bool handleDelete, object owner) : base((ON_Point*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Derived wrappers start with both pointers null and fill them later through SetPointers or
     /// SetNativePointers.
@@ -195,7 +207,7 @@ namespace MIROZO.OpenNURBS
     /// Conversion from the interface makes a deep copy: it allocates a new native vertex of 80
     /// bytes, copy-assigns the source into it, and returns a wrapper that deletes it.
     /// </summary>
-    public static unsafe implicit operator OnBrepVertex(IOnBrepVertex v)
+    public static unsafe OnBrepVertex op_Implicit(IOnBrepVertex v)
     {
       unsafe
       {
@@ -313,6 +325,20 @@ namespace MIROZO.OpenNURBS
       {
         base.Dispose(false);
       }
+    }
+
+    public unsafe OnCOMPONENT_INDEX ComponentIndex()
+    {
+      OnCOMPONENT_INDEX rc = new OnCOMPONENT_INDEX();
+      NativeMethods.ON_BrepVertex_ComponentIndex(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint Point()
+    {
+      On3dPoint rc = new On3dPoint();
+      NativeMethods.ON_BrepVertex_Point(m_cptr, rc.m_ptr);
+      return rc;
     }
   }
 }

@@ -323,7 +323,7 @@ namespace MIROZO.OpenNURBS
         {
           // The address is computed with 32-bit int arithmetic, so it is only valid in a 32-bit
           // process.
-          retval = (ON_BrepVertex*)((index * 80) + *(int*)((byte*)tempThis + 4));
+          retval = (ON_BrepVertex*)((index * 80) + Handles.Ptr<byte>(*(int*)((byte*)tempThis + 4)));
           if (0 != (Int32)retval)
             return new OnBrepVertex(retval, this);
         }
@@ -336,7 +336,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepVertex* retval;
       if (*(Int32*)((byte*)tempThis + 8) > 0)
       {
-        retval = (ON_BrepVertex*)*(int*)((byte*)tempThis + 4);
+        retval = (ON_BrepVertex*)Handles.Ptr<byte>(*(int*)((byte*)tempThis + 4));
         if (0 != (Int32)retval)
           return new OnBrepVertex(retval, this);
       }
@@ -356,7 +356,7 @@ namespace MIROZO.OpenNURBS
       {
         // The last element lies at base + (count - 1) * 80; for example count 4 gives an offset of
         // 240.
-        retval = (ON_BrepVertex*)(*(int*)((byte*)tempThis + 4) + ((thisCount * 80) - 80));
+        retval = (ON_BrepVertex*)(Handles.Ptr<byte>(*(int*)((byte*)tempThis + 4)) + ((thisCount * 80) - 80));
         if (0 != (Int32)retval)
           return new OnBrepVertex(retval, this);
       }
@@ -380,7 +380,7 @@ namespace MIROZO.OpenNURBS
         tempThis = (VertexArrayNative*)tempThis2;
         if (index >= 0 && index < *(Int32*)((byte*)tempThis + 8))
         {
-          retval = (ON_BrepVertex*)((index * 80) + *(int*)((byte*)tempThis + 4));
+          retval = (ON_BrepVertex*)((index * 80) + Handles.Ptr<byte>(*(int*)((byte*)tempThis + 4)));
           if (0 != (Int32)retval)
             return new OnBrepVertex(retval, false, this);
         }
@@ -396,7 +396,7 @@ namespace MIROZO.OpenNURBS
         tempThis = (VertexArrayNative*)tempThis2;
         if (index >= 0 && index < *(Int32*)((byte*)tempThis + 8))
         {
-          retval = (ON_BrepVertex*)((index * 80) + *(int*)((byte*)tempThis + 4));
+          retval = (ON_BrepVertex*)((index * 80) + Handles.Ptr<byte>(*(int*)((byte*)tempThis + 4)));
           if (0 != (Int32)retval)
           {
             // The value is copied into the existing slot, so the array keeps no reference to
@@ -417,7 +417,7 @@ namespace MIROZO.OpenNURBS
       tempThis = (VertexArrayNative*)tempThis2;
       if (*(Int32*)((byte*)tempThis + 8) > 0)
       {
-        retval = (ON_BrepVertex*)*(int*)((byte*)tempThis + 4);
+        retval = (ON_BrepVertex*)Handles.Ptr<byte>(*(int*)((byte*)tempThis + 4));
         if (0 != (Int32)retval)
           return new OnBrepVertex(retval, false, this);
       }
@@ -436,7 +436,7 @@ namespace MIROZO.OpenNURBS
       thisCount = *(Int32*)((byte*)tempThis + 8);
       if (thisCount > 0)
       {
-        retval = (ON_BrepVertex*)(*(int*)((byte*)tempThis + 4) + ((thisCount * 80) - 80));
+        retval = (ON_BrepVertex*)(Handles.Ptr<byte>(*(int*)((byte*)tempThis + 4)) + ((thisCount * 80) - 80));
         if (0 != (Int32)retval)
           return new OnBrepVertex(retval, false, this);
       }
@@ -500,6 +500,25 @@ namespace MIROZO.OpenNURBS
 
     #region constructors and destructors
     #region delete helpers
+    private void kfp()
+    {
+      kfq();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void kfq()
+    {
+      ON_BrepVertexArray* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.ON_SimpleArray_Destroy(ptr);
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     protected virtual void Dispose([MarshalAs(UnmanagedType.U1)]bool disposing)
     {
       // Explicit disposal and finalization take separate release paths, chosen by disposing.

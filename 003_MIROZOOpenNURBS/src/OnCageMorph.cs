@@ -23,6 +23,18 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		internal unsafe ON_CageMorph* m_cptr;
 
+		internal unsafe OnCageMorph(ON_CageMorph* ptr, object owner) : base((ON_SpaceMorph*)ptr, owner)
+		{
+		  m_cptr = ptr;
+		  m_ptr = null;
+		}
+
+		internal unsafe OnCageMorph(ON_CageMorph* ptr, bool handleDelete, object owner) : base((ON_SpaceMorph*)ptr, handleDelete, owner)
+		{
+		  m_ptr = ptr;
+		  m_cptr = ptr;
+		}
+
 		#endregion
 
 		#region constructors

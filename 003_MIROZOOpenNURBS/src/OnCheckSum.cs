@@ -332,5 +332,15 @@ namespace MIROZO.OpenNURBS
 			System.GC.SuppressFinalize(this);
 		}
 		#endregion
+
+		public unsafe bool CheckFile(string filename)
+		{
+			return Module1.ON_CheckSum_CheckFile(m_cptr, filename);
+		}
+
+		public unsafe bool CheckFile(string filename, bool bSkipTimeCheck)
+		{
+			return Module1.ON_CheckSum_CheckFile(m_cptr, filename, bSkipTimeCheck);
+		}
 	}
 }

@@ -683,5 +683,62 @@ namespace MIROZO.OpenNURBS {
 			Dispose(true);
 			GC.SuppressFinalize(this);
 		}
+
+		public unsafe OnBoundingBox BoundingBox()
+		{
+			OnBoundingBox rc = new OnBoundingBox();
+			Module1.ON_Circle_BoundingBox(m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On3dPoint PointAt(double t)
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_Circle_PointAt(m_cptr, t, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On3dVector DerivativeAt(int derivative, double t)
+		{
+			On3dVector rc = new On3dVector();
+			Module1.ON_Circle_DerivativeAt(m_cptr, derivative, t, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On3dVector TangentAt(double t)
+		{
+			On3dVector rc = new On3dVector();
+			Module1.ON_Circle_TangentAt(m_cptr, t, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On3dPoint ClosestPointTo(IOn3dPoint point)
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_Circle_ClosestPointTo(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe bool ClosestPointTo(IOn3dPoint point, ref double t)
+		{
+			return Module1.ON_Circle_ClosestPointTo(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, ref t);
+		}
+
+		public unsafe On2dVector GradientAt(IOn2dPoint plane_point)
+		{
+			On2dVector rc = new On2dVector();
+			Module1.ON_Circle_GradientAt(m_cptr, plane_point == null ? null : ((On2dPoint)plane_point).m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe bool GetRadianFromNurbFormParameter(double nurbs_parameter, ref double circle_radians_parameter)
+		{
+			return Module1.ON_Circle_GetRadianFromNurbFormParameter(m_cptr, nurbs_parameter, ref circle_radians_parameter);
+		}
+
+		public unsafe bool GetNurbFormParameterFromRadian(double circle_radians_parameter, ref double nurbs_parameter)
+		{
+			return Module1.ON_Circle_GetNurbFormParameterFromRadian(m_cptr, circle_radians_parameter, ref nurbs_parameter);
+		}
 	}
 }

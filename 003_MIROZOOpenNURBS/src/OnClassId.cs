@@ -245,6 +245,11 @@ namespace MIROZO.OpenNURBS
       int rc = UnsafeNativeMethods.ON_ClassId_Mark(constThis);
       return rc;
     }
+    public unsafe Guid Uuid()
+    {
+      ON_ClassId* constThis = m_cptr;
+      return UnsafeNativeMethods.ON_ClassId_Uuid(constThis);
+    }
     #endregion
     
     #region IEquatable<IOnClassId> Members

@@ -312,7 +312,7 @@ namespace MIROZO.OpenNURBS
       // passed with Count() to the native call.
       ArrayOn4dPoint a0 = (ArrayOn4dPoint) p;
       int a1 = a0.Count();
-      ON_4dPoint* a2 = *(ON_4dPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_4dPoint* a2 = Handles.Ptr<ON_4dPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionInViewFrustum(m_cptr, a1, a2);
     }
 
@@ -320,7 +320,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn3dPoint a0 = (ArrayOn3dPoint) p;
       int a1 = a0.Count();
-      ON_3dPoint* a2 = *(ON_3dPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_3dPoint* a2 = Handles.Ptr<ON_3dPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionInViewFrustum(m_cptr, a1, a2);
     }
 
@@ -328,7 +328,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn3fPoint a0 = (ArrayOn3fPoint) p;
       int a1 = a0.Count();
-      ON_3fPoint* a2 = *(ON_3fPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_3fPoint* a2 = Handles.Ptr<ON_3fPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionInViewFrustum(m_cptr, a1, a2);
     }
 
@@ -352,7 +352,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn4dPoint a0 = (ArrayOn4dPoint) p;
       int a1 = a0.Count();
-      ON_4dPoint* a2 = *(ON_4dPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_4dPoint* a2 = Handles.Ptr<ON_4dPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionInClipPlaneRegion(m_cptr, a1, a2);
     }
 
@@ -360,7 +360,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn3dPoint a0 = (ArrayOn3dPoint) p;
       int a1 = a0.Count();
-      ON_3dPoint* a2 = *(ON_3dPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_3dPoint* a2 = Handles.Ptr<ON_3dPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionInClipPlaneRegion(m_cptr, a1, a2);
     }
 
@@ -368,7 +368,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn3fPoint a0 = (ArrayOn3fPoint) p;
       int a1 = a0.Count();
-      ON_3fPoint* a2 = *(ON_3fPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_3fPoint* a2 = Handles.Ptr<ON_3fPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionInClipPlaneRegion(m_cptr, a1, a2);
     }
 
@@ -392,7 +392,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn4dPoint a0 = (ArrayOn4dPoint) p;
       int a1 = a0.Count();
-      ON_4dPoint* a2 = *(ON_4dPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_4dPoint* a2 = Handles.Ptr<ON_4dPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionIsVisible(m_cptr, a1, a2);
     }
 
@@ -400,7 +400,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn3dPoint a0 = (ArrayOn3dPoint) p;
       int a1 = a0.Count();
-      ON_3dPoint* a2 = *(ON_3dPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_3dPoint* a2 = Handles.Ptr<ON_3dPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionIsVisible(m_cptr, a1, a2);
     }
 
@@ -408,7 +408,7 @@ namespace MIROZO.OpenNURBS
     {
       ArrayOn3fPoint a0 = (ArrayOn3fPoint) p;
       int a1 = a0.Count();
-      ON_3fPoint* a2 = *(ON_3fPoint**) ((byte*) a0.m_cptr + 0x04);
+      ON_3fPoint* a2 = Handles.Ptr<ON_3fPoint>(*(int*)((byte*) a0.m_cptr + 0x04));
       return Module1.ClippingRegionIsVisible(m_cptr, a1, a2);
     }
 
@@ -475,6 +475,11 @@ namespace MIROZO.OpenNURBS
     }
     
     #endregion
+
+    public unsafe bool GetLineClipPlaneParamters(IOn4dPoint P0, IOn4dPoint P1, ref double t0, ref double t1)
+    {
+      return Module1.ON_ClippingRegion_GetLineClipPlaneParamters(m_cptr, P0 == null ? null : ((On4dPoint)P0).m_cptr, P1 == null ? null : ((On4dPoint)P1).m_cptr, ref t0, ref t1);
+    }
   }
   #endregion
 }

@@ -490,6 +490,10 @@ namespace MIROZO.OpenNURBS
         /// A null argument sorts before this colour. Any other value is ordered by the native
         /// comparison.
         /// </summary>
+        public int CompareTo(uint value) { return CompareTo((IOnColor)new OnColor(value)); }
+
+        public int CompareTo(System.Drawing.Color c) { return CompareTo((IOnColor)new OnColor(ref c)); }
+
         public virtual unsafe int CompareTo(IOnColor other)
         {
             if (null == other)

@@ -12,12 +12,12 @@ namespace MIROZO.OpenNURBS
         /// Mutable pointer to the native cone. Null marks a read-only wrapper, and mutators then
         /// throw ConstException.
         /// </summary>
-        internal unsafe MIROZO.OpenNURBS.ON_Cone* m_ptr;
+        internal unsafe ON_Cone* m_ptr;
         /// <summary>
         /// Read pointer for getters and queries. It is set alongside m_ptr, or alone for const
         /// wrappers.
         /// </summary>
-        internal unsafe MIROZO.OpenNURBS.ON_Cone* m_cptr;
+        internal unsafe ON_Cone* m_cptr;
         internal object m_pOwnerObject;
         /// <summary>
         /// Disposal frees the native cone only when this is true.
@@ -433,8 +433,8 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCone", "Rotate");
             }
-            OpenNURBS.ON_3dPoint* ptr2;
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
+            ON_3dPoint* ptr2;
+            ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
             // The centre point is passed through its const pointer, so a read-only point works
             // here.
             ptr2 = ((On3dPoint)center_of_rotation).constPointer;
@@ -450,8 +450,8 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCone", "Rotate");
             }
-            OpenNURBS.ON_3dPoint* ptr2;
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
+            ON_3dPoint* ptr2;
+            ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
             ptr2 = ((On3dPoint)center_of_rotation).constPointer;
             return 1 == Module1.hil(ptr, sin_angle, cos_angle, cPtr, ptr2);
         }
@@ -465,7 +465,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCone", "Rotate");
             }
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
+            ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
             return 1 == Module1.hil(ptr, angle_in_radians, cPtr);
         }
 
@@ -478,7 +478,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCone", "Rotate");
             }
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
+            ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
             return 1 == Module1.hil(ptr, sin_angle, cos_angle, cPtr);
         }
 
@@ -572,5 +572,52 @@ namespace MIROZO.OpenNURBS
             this.Dispose(true);
             System.GC.SuppressFinalize(this);
         }
+
+      public unsafe On3dPoint BasePoint()
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Cone_BasePoint(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAt(double radial_parameter, double height_parameter)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Cone_PointAt(m_cptr, radial_parameter, height_parameter, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector NormalAt(double radial_parameter, double height_parameter)
+      {
+        On3dVector rc = new On3dVector();
+        Module1.ON_Cone_NormalAt(m_cptr, radial_parameter, height_parameter, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe OnCircle CircleAt(double height_parameter)
+      {
+        OnCircle rc = new OnCircle();
+        Module1.ON_Cone_CircleAt(m_cptr, height_parameter, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe OnLine LineAt(double radial_parameter)
+      {
+        OnLine rc = new OnLine();
+        Module1.ON_Cone_LineAt(m_cptr, radial_parameter, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint ClosestPointTo(IOn3dPoint arg1)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Cone_ClosestPointTo(m_cptr, arg1 == null ? null : ((On3dPoint)arg1).constPointer, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe bool ClosestPointTo(IOn3dPoint point, ref double radial_parameter, ref double height_parameter)
+      {
+        return Module1.ON_Cone_ClosestPointTo(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, ref radial_parameter, ref height_parameter);
+      }
     }
 }

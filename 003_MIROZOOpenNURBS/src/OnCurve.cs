@@ -6,17 +6,19 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// Represents a general curve and its member functions.
     /// </summary>
-    public partial class OnCurve : OnGeometry, IOnCurve
+    public unsafe partial class OnCurve : OnGeometry, IOnCurve
     {
-        internal IntPtr m_ptr; /* must match ON_Curve* m_ptr;   */
-        internal IntPtr m_cptr; /* must match ON_Curve* m_cptr; */
+        internal ON_Curve* m_ptr; /* must match ON_Curve* m_ptr;   */
+        internal ON_Curve* m_cptr; /* must match ON_Curve* m_cptr; */
+
+        protected OnCurve(ValueType s) : base(s) { }
 
         /// <summary>
         /// Const wrapper: m_ptr stays zero, so every mutating member throws ConstException. The
         /// owner reference is handed to the base; Cast and ConstCast pass their source object here.
         /// </summary>
-        internal OnCurve(IntPtr ptr, object owner)
-            : base(ptr, owner)
+        internal OnCurve(ON_Curve* ptr, object owner)
+            : base((ON_Geometry*)ptr, owner)
         {
             // If the assignments in the try block fail, rc stays false and the base is disposed,
             // so a half-built wrapper does not keep the native pointer.
@@ -24,7 +26,7 @@ namespace MIROZO.OpenNURBS
             try
             {
                 m_cptr = ptr;
-                m_ptr = IntPtr.Zero;
+                m_ptr = null;
                 rc = true;
             }
             finally
@@ -39,8 +41,8 @@ namespace MIROZO.OpenNURBS
         /// to the base unchanged; Duplicate and NurbsCurve pass true for curves newly created on
         /// the native side.
         /// </summary>
-        internal OnCurve(IntPtr ptr, bool handleDelete, object owner)
-            : base(ptr, handleDelete, owner)
+        internal OnCurve(ON_Curve* ptr, bool handleDelete, object owner)
+            : base((ON_Geometry*)ptr, handleDelete, owner)
         {
             bool rc = false;
             try
@@ -61,16 +63,16 @@ namespace MIROZO.OpenNURBS
         /// three levels (this class, the immediate base and OnObject) must be set together. If one
         /// level is missed, members declared on that level would still see the old pointers.
         /// </summary>
-        internal void SetPointers(IntPtr cptr, IntPtr ptr)
+        internal void SetPointers(ON_Curve* cptr, ON_Curve* ptr)
         {
             // m_cptr is used for read-only calls and m_ptr for calls that change the curve. A
             // const wrapper has m_ptr equal to IntPtr.Zero and a valid m_cptr.
             m_cptr = cptr;
             m_ptr = ptr;
-            base.m_cptr = cptr;
-            base.m_ptr = ptr;
-            ((OnObject)this).m_cptr = cptr;
-            ((OnObject)this).m_ptr = ptr;
+            base.m_cptr = (ON_Geometry*)cptr;
+            base.m_ptr = (ON_Geometry*)ptr;
+            ((OnObject)this).m_cptr = (ON_Object*)cptr;
+            ((OnObject)this).m_ptr = (ON_Object*)ptr;
         }
 
         /// <summary>
@@ -80,11 +82,11 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         protected bool SetNativePointers(IntPtr ptr, bool bConstOnly)
         {
-            if (m_cptr == IntPtr.Zero && m_ptr == IntPtr.Zero && ptr != IntPtr.Zero)
+            if (m_cptr == null && m_ptr == null && ptr != IntPtr.Zero)
             {
-                m_cptr = ptr;
+                m_cptr = (ON_Curve*)ptr;
                 if (!bConstOnly)
-                    m_ptr = ptr;
+                    m_ptr = (ON_Curve*)ptr;
                 // The base levels get the same pointer and const flag, so all levels agree on
                 // which native object they wrap.
                 base.SetNativePointers(ptr, bConstOnly);
@@ -102,7 +104,7 @@ namespace MIROZO.OpenNURBS
             if (ptr == IntPtr.Zero)
                 return null;
 
-            return isConst ? new OnCurve(ptr, null) : new OnCurve(ptr, doDelete, owner);
+            return isConst ? new OnCurve((ON_Curve*)ptr, null) : new OnCurve((ON_Curve*)ptr, doDelete, owner);
         }
 
         /// <summary>
@@ -113,7 +115,7 @@ namespace MIROZO.OpenNURBS
             if (ptr == IntPtr.Zero)
                 return null;
 
-            return isConst ? new OnCurve(ptr, null) : new OnCurve(ptr, doDelete, null);
+            return isConst ? new OnCurve((ON_Curve*)ptr, null) : new OnCurve((ON_Curve*)ptr, doDelete, null);
         }
 
         #region member functions
@@ -127,12 +129,12 @@ namespace MIROZO.OpenNURBS
         {
             // Mutating call: a const wrapper has m_ptr zero and throws before reaching native
             // code.
-            IntPtr ptr = m_ptr;
-            if (ptr == IntPtr.Zero)
+            var ptr = m_ptr;
+            if (ptr == null)
                 throw new ConstException("OnCurve", "SetDomain");
             // The direct cast requires an OnInterval; a null domain throws NullReferenceException
             // here.
-            IntPtr pNative = ((OnInterval)domain).m_cptr;
+            var pNative = ((OnInterval)domain).m_cptr;
             return UnsafeNativeMethods.ON_Curve_SetDomain(ptr, pNative);
         }
 
@@ -201,32 +203,32 @@ namespace MIROZO.OpenNURBS
             // side 0 and a null hint pointer are the defaults used by every evaluation overload
             // without a side argument. point receives the result through its native pointer, so it
             // must already exist.
-            return 0 != UnsafeNativeMethods.ON_Curve_EvPoint(m_cptr, (double)t, point.m_ptr, 0, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_EvPoint(m_cptr, (double)t, point.m_ptr, 0, null);
         }
         /// <summary>
         /// side is passed through unchanged; any non-zero native result counts as success.
         /// </summary>
         public bool EvPoint(double t, ref On3dPoint point, int side)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_EvPoint(m_cptr, (double)t, point.m_ptr, side, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_EvPoint(m_cptr, (double)t, point.m_ptr, side, null);
         }
 
         public bool Ev1Der(double t, ref On3dPoint point, ref On3dVector first_derivative)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_Ev1Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, 0, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_Ev1Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, 0, null);
         }
         public bool Ev1Der(double t, ref On3dPoint point, ref On3dVector first_derivative, int side)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_Ev1Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, side, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_Ev1Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, side, null);
         }
 
         public bool Ev2Der(double t, ref On3dPoint point, ref On3dVector first_derivative, ref On3dVector second_derivative)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_Ev2Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, second_derivative.m_ptr, 0, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_Ev2Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, second_derivative.m_ptr, 0, null);
         }
         public bool Ev2Der(double t, ref On3dPoint point, ref On3dVector first_derivative, ref On3dVector second_derivative, int side)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_Ev2Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, second_derivative.m_ptr, side, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_Ev2Der(m_cptr, (double)t, point.m_ptr, first_derivative.m_ptr, second_derivative.m_ptr, side, null);
         }
 
         /// <summary>
@@ -253,19 +255,19 @@ namespace MIROZO.OpenNURBS
         }
         public bool EvTangent(double t, ref On3dPoint point, ref On3dVector tangent)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_EvTangent(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, 0, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_EvTangent(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, 0, null);
         }
         public bool EvTangent(double t, ref On3dPoint point, ref On3dVector tangent, int side)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_EvTangent(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, side, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_EvTangent(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, side, null);
         }
         public bool EvCurvature(double t, ref On3dPoint point, ref On3dVector tangent, ref On3dVector kappa)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_EvCurvature(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, kappa.m_ptr, 0, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_EvCurvature(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, kappa.m_ptr, 0, null);
         }
         public bool EvCurvature(double t, ref On3dPoint point, ref On3dVector tangent, ref On3dVector kappa, int side)
         {
-            return 0 != UnsafeNativeMethods.ON_Curve_EvCurvature(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, kappa.m_ptr, side, IntPtr.Zero);
+            return 0 != UnsafeNativeMethods.ON_Curve_EvCurvature(m_cptr, (double)t, point.m_ptr, tangent.m_ptr, kappa.m_ptr, side, null);
         }
         #endregion Evaluation
 
@@ -276,64 +278,64 @@ namespace MIROZO.OpenNURBS
             // curveB passes IntPtr.Zero to the native call. x must not be null, because its m_ptr
             // is read.
             OnCurve crvB = (OnCurve)curveB;
-            IntPtr curveBCPtr = IntPtr.Zero;
+            ON_Curve* curveBCPtr = null;
             if (crvB != null)
                 curveBCPtr = crvB.m_cptr;
-            IntPtr ptr = x.m_ptr;
+            var ptr = x.m_ptr;
             // Both tolerances are passed as 0.0 and both domain pointers as zero.
-            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, 0.0, 0.0, IntPtr.Zero, IntPtr.Zero);
+            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, 0.0, 0.0, null, null);
         }
 
         public int IntersectCurve(IOnCurve curveB, ref ArrayOnX_EVENT x, double intersection_tolerance)
         {
             OnCurve crvB = (OnCurve)curveB;
-            IntPtr curveBCPtr = IntPtr.Zero;
+            ON_Curve* curveBCPtr = null;
             if (crvB != null)
                 curveBCPtr = crvB.m_cptr;
-            IntPtr ptr = x.m_ptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, intersection_tolerance, 0.0, IntPtr.Zero, IntPtr.Zero);
+            var ptr = x.m_ptr;
+            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, intersection_tolerance, 0.0, null, null);
         }
 
         public int IntersectCurve(IOnCurve curveB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance)
         {
             OnCurve crvB = (OnCurve)curveB;
-            IntPtr curveBCPtr = IntPtr.Zero;
+            ON_Curve* curveBCPtr = null;
             if (crvB != null)
                 curveBCPtr = crvB.m_cptr;
-            IntPtr ptr = x.m_ptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, intersection_tolerance, overlap_tolerance, IntPtr.Zero, IntPtr.Zero);
+            var ptr = x.m_ptr;
+            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, intersection_tolerance, overlap_tolerance, null, null);
         }
 
         public int IntersectCurve(IOnCurve curveB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval curveA_domain)
         {
             OnCurve crvB = (OnCurve)curveB;
-            IntPtr curveBCPtr = IntPtr.Zero;
+            ON_Curve* curveBCPtr = null;
             if (crvB != null)
                 curveBCPtr = crvB.m_cptr;
-            IntPtr ptr = x.m_ptr;
+            var ptr = x.m_ptr;
             // A null curveA_domain passes IntPtr.Zero.
             OnInterval domain = (OnInterval)curveA_domain;
-            IntPtr rhs = IntPtr.Zero;
+            ON_Interval* rhs = null;
             if (domain != null)
                 rhs = domain.m_cptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, intersection_tolerance, overlap_tolerance, rhs, IntPtr.Zero);
+            return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr, intersection_tolerance, overlap_tolerance, rhs, null);
         }
 
         public int IntersectCurve(IOnCurve curveB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval curveA_domain, IOnInterval curveB_domain)
         {
             OnCurve crvB = (OnCurve)curveB;
-            IntPtr curveBCPtr = IntPtr.Zero;
+            ON_Curve* curveBCPtr = null;
             if (crvB != null)
                 curveBCPtr = crvB.m_cptr;
-            IntPtr ptr2 = x.m_ptr;
+            var ptr2 = x.m_ptr;
             OnInterval domain = (OnInterval)curveA_domain;
-            IntPtr rhs = IntPtr.Zero;
+            ON_Interval* rhs = null;
             if (domain != null)
                 rhs = domain.m_cptr;
             // A null curveB_domain passes IntPtr.Zero in the last argument; curveA_domain goes
             // before it.
             OnInterval interval2 = (OnInterval)curveB_domain;
-            IntPtr ptr = IntPtr.Zero;
+            ON_Interval* ptr = null;
             if (interval2 != null)
                 ptr = interval2.m_cptr;
             return UnsafeNativeMethods.ON_Curve_IntersectCurve(m_cptr, curveBCPtr, ptr2, intersection_tolerance, overlap_tolerance, rhs, ptr);
@@ -345,79 +347,79 @@ namespace MIROZO.OpenNURBS
             // dereferenced. The three trailing pointers are the curve domain, then the surface u
             // and v domains, each zero when not given.
             OnSurface srfB = (OnSurface)surfaceB;
-            IntPtr surfaceBCPtr = IntPtr.Zero;
+            ON_Surface* surfaceBCPtr = null;
             if (srfB != null)
                 surfaceBCPtr = srfB.m_cptr;
-            IntPtr ptr = x.m_ptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, 0.0, 0.0, IntPtr.Zero, IntPtr.Zero, IntPtr.Zero);
+            var ptr = x.m_ptr;
+            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, 0.0, 0.0, null, null, null);
         }
         public int IntersectSurface(IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance)
         {
             OnSurface srfB = (OnSurface)surfaceB;
-            IntPtr surfaceBCPtr = IntPtr.Zero;
+            ON_Surface* surfaceBCPtr = null;
             if (srfB != null)
                 surfaceBCPtr = srfB.m_cptr;
-            IntPtr ptr = x.m_ptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, intersection_tolerance, 0.0, IntPtr.Zero, IntPtr.Zero, IntPtr.Zero);
+            var ptr = x.m_ptr;
+            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, intersection_tolerance, 0.0, null, null, null);
         }
         public int IntersectSurface(IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance)
         {
             OnSurface srfB = (OnSurface)surfaceB;
-            IntPtr surfaceBCPtr = IntPtr.Zero;
+            ON_Surface* surfaceBCPtr = null;
             if (srfB != null)
                 surfaceBCPtr = srfB.m_cptr;
-            IntPtr ptr = x.m_ptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, intersection_tolerance, overlap_tolerance, IntPtr.Zero, IntPtr.Zero, IntPtr.Zero);
+            var ptr = x.m_ptr;
+            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, intersection_tolerance, overlap_tolerance, null, null, null);
         }
         public int IntersectSurface(IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval curveA_domain)
         {
             OnSurface srfB = (OnSurface)surfaceB;
-            IntPtr surfaceBCPtr = IntPtr.Zero;
+            ON_Surface* surfaceBCPtr = null;
             if (srfB != null)
                 surfaceBCPtr = srfB.m_cptr;
-            IntPtr ptr = x.m_ptr;
+            var ptr = x.m_ptr;
             OnInterval domain = (OnInterval)curveA_domain;
-            IntPtr rhs = IntPtr.Zero;
+            ON_Interval* rhs = null;
             if (domain != null)
                 rhs = domain.m_cptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, intersection_tolerance, overlap_tolerance, rhs, IntPtr.Zero, IntPtr.Zero);
+            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr, intersection_tolerance, overlap_tolerance, rhs, null, null);
         }
         public int IntersectSurface(IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval curveA_domain, IOnInterval surfaceB_udomain)
         {
             OnSurface srfB = (OnSurface)surfaceB;
-            IntPtr surfaceBCPtr = IntPtr.Zero;
+            ON_Surface* surfaceBCPtr = null;
             if (srfB != null)
                 surfaceBCPtr = srfB.m_cptr;
-            IntPtr ptr2 = x.m_ptr;
+            var ptr2 = x.m_ptr;
             OnInterval domain = (OnInterval)curveA_domain;
-            IntPtr rhs = IntPtr.Zero;
+            ON_Interval* rhs = null;
             if (domain != null)
                 rhs = domain.m_cptr;
             OnInterval interval2 = (OnInterval)surfaceB_udomain;
-            IntPtr ptr = IntPtr.Zero;
+            ON_Interval* ptr = null;
             if (interval2 != null)
                 ptr = interval2.m_cptr;
-            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr2, intersection_tolerance, overlap_tolerance, rhs, ptr, IntPtr.Zero);
+            return UnsafeNativeMethods.ON_Curve_IntersectSurface(m_cptr, surfaceBCPtr, ptr2, intersection_tolerance, overlap_tolerance, rhs, ptr, null);
         }
         public int IntersectSurface(IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval curveA_domain, IOnInterval surfaceB_udomain, IOnInterval surfaceB_vdomain)
         {
             OnSurface srfB = (OnSurface)surfaceB;
-            IntPtr surfaceBCPtr = IntPtr.Zero;
+            ON_Surface* surfaceBCPtr = null;
             if (srfB != null)
                 surfaceBCPtr = srfB.m_cptr;
-            IntPtr ptr3 = x.m_ptr;
+            var ptr3 = x.m_ptr;
             OnInterval domain = (OnInterval)curveA_domain;
-            IntPtr rhs = IntPtr.Zero;
+            ON_Interval* rhs = null;
             if (domain != null)
                 rhs = domain.m_cptr;
             OnInterval interval2 = (OnInterval)surfaceB_udomain;
-            IntPtr udomPtr = IntPtr.Zero;
+            ON_Interval* udomPtr = null;
             if (interval2 != null)
                 udomPtr = interval2.m_cptr;
             // The argument order is the curve domain, then u, then v; swapping rhs, udomPtr or
             // vdomPtr changes which interval limits which parameter.
             OnInterval interval3 = (OnInterval)surfaceB_vdomain;
-            IntPtr vdomPtr = IntPtr.Zero;
+            ON_Interval* vdomPtr = null;
             if (interval3 != null)
                 vdomPtr = interval3.m_cptr;
 
@@ -441,7 +443,7 @@ namespace MIROZO.OpenNURBS
         public virtual bool IsShort(double tolerance)
         {
             // A zero sub-domain pointer tests the whole curve.
-            return UnsafeNativeMethods.ON_Curve_IsShort(m_cptr, tolerance, IntPtr.Zero);
+            return UnsafeNativeMethods.ON_Curve_IsShort(m_cptr, tolerance, null);
         }
 
         /// <summary>
@@ -449,7 +451,7 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public virtual bool IsShort(double tolerance, IOnInterval sub_domain)
         {
-            IntPtr ptr = IntPtr.Zero;
+            ON_Interval* ptr = null;
             OnInterval interval = (OnInterval)sub_domain;
             if (interval != null)
                 ptr = interval.m_cptr;
@@ -463,8 +465,8 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool RemoveShortSegments(double tolerance)
         {
-            IntPtr ptr = m_ptr;
-            if (ptr == IntPtr.Zero)
+            var ptr = m_ptr;
+            if (ptr == null)
                 throw new ConstException("OnCurve", "RemoveShortSegments");
             return UnsafeNativeMethods.ON_Curve_RemoveShortSegments(ptr, tolerance, true);
         }
@@ -472,8 +474,8 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool RemoveShortSegments(double tolerance, bool bRemoveShortSegments)
         {
-            IntPtr ptr = m_ptr;
-            if (ptr == IntPtr.Zero)
+            var ptr = m_ptr;
+            if (ptr == null)
                 throw new ConstException("OnCurve", "RemoveShortSegments");
             return UnsafeNativeMethods.ON_Curve_RemoveShortSegments(ptr, tolerance, bRemoveShortSegments);
         }
@@ -487,8 +489,8 @@ namespace MIROZO.OpenNURBS
         public OnNurbsCurve NurbsCurve()
         {
             // No target curve, a tolerance of 0.0 and no subdomain; a zero result gives null.
-            IntPtr ptr = UnsafeNativeMethods.ON_Curve_NurbsCurve(m_cptr, IntPtr.Zero, 0.0, IntPtr.Zero);
-            if (ptr == IntPtr.Zero)
+            ON_NurbsCurve* ptr = UnsafeNativeMethods.ON_Curve_NurbsCurve(m_cptr, null, 0.0, null);
+            if (ptr == null)
                 return null;
             else
                 return new OnNurbsCurve(ptr, true, null);
@@ -511,12 +513,12 @@ namespace MIROZO.OpenNURBS
         {
             // When pNurbsCurve is null, zero is passed and the native side allocates the result. A
             // null return means the conversion failed.
-            IntPtr ptr;
-            IntPtr zero = IntPtr.Zero;
+            ON_NurbsCurve* ptr;
+            ON_NurbsCurve* zero = null;
             if (pNurbsCurve != null)
                 zero = pNurbsCurve.m_ptr;
-            ptr = UnsafeNativeMethods.ON_Curve_NurbsCurve(m_cptr, zero, 0.0, IntPtr.Zero);
-            if (ptr == IntPtr.Zero)
+            ptr = UnsafeNativeMethods.ON_Curve_NurbsCurve(m_cptr, zero, 0.0, null);
+            if (ptr == null)
                 return null;
             // When the native side filled in the curve the caller supplied, the caller's existing
             // wrapper is returned. This keeps a second deleting wrapper from being created for the
@@ -548,12 +550,12 @@ namespace MIROZO.OpenNURBS
         /// </returns>
         public OnNurbsCurve NurbsCurve(OnNurbsCurve pNurbsCurve, double tolerance)
         {
-            IntPtr ptr;
-            IntPtr zero = IntPtr.Zero;
+            ON_NurbsCurve* ptr;
+            ON_NurbsCurve* zero = null;
             if (pNurbsCurve != null)
                 zero = pNurbsCurve.m_ptr;
-            ptr = UnsafeNativeMethods.ON_Curve_NurbsCurve(m_cptr, zero, tolerance, IntPtr.Zero);
-            if (ptr == IntPtr.Zero)
+            ptr = UnsafeNativeMethods.ON_Curve_NurbsCurve(m_cptr, zero, tolerance, null);
+            if (ptr == null)
                 return null;
             if (ptr == zero)
                 return pNurbsCurve;
@@ -585,18 +587,18 @@ namespace MIROZO.OpenNURBS
         /// </returns>
         public OnNurbsCurve NurbsCurve(OnNurbsCurve pNurbsCurve, double tolerance, IOnInterval subdomain)
         {
-            IntPtr ptr;
-            IntPtr zero = IntPtr.Zero;
+            ON_NurbsCurve* ptr;
+            ON_NurbsCurve* zero = null;
             if (pNurbsCurve != null)
                 zero = pNurbsCurve.m_ptr;
             // A null subdomain passes IntPtr.Zero, which converts the whole curve.
             OnInterval interval = (OnInterval)subdomain;
-            IntPtr domainPtr = IntPtr.Zero;
+            ON_Interval* domainPtr = null;
             if (interval != null)
                 domainPtr = interval.m_cptr;
 
             ptr = UnsafeNativeMethods.ON_Curve_NurbsCurve(m_cptr, zero, tolerance, domainPtr);
-            if (ptr == IntPtr.Zero)
+            if (ptr == null)
                 return null;
             if (ptr == zero)
                 return pNurbsCurve;
@@ -614,8 +616,8 @@ namespace MIROZO.OpenNURBS
         {
             // Changes cached native state, so it needs the writable pointer and throws on a const
             // wrapper.
-            IntPtr ptr = m_ptr;
-            if (ptr == IntPtr.Zero)
+            var ptr = m_ptr;
+            if (ptr == null)
                 throw new ConstException("OnCurve", "DestroyCurveTree");
             UnsafeNativeMethods.ON_Curve_DestroyCurveTree(ptr);
         }
@@ -637,7 +639,7 @@ namespace MIROZO.OpenNURBS
             // The default computes length and first, second and product moments, with relative and
             // absolute tolerances of 1.0e-6. mp must be an existing object, because results are
             // written through mp.m_ptr.
-            IntPtr lcPtr = mp.m_ptr;
+            var lcPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_LengthMassProperties(m_cptr, lcPtr, true, true, true, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -649,7 +651,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool LengthMassProperties(ref OnMassProperties mp, bool bLength)
         {
-            IntPtr lcPtr = mp.m_ptr;
+            var lcPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_LengthMassProperties(m_cptr, lcPtr, bLength, true, true, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -657,7 +659,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool LengthMassProperties(ref OnMassProperties mp, bool bLength, bool bFirstMoments)
         {
-            IntPtr lcPtr = mp.m_ptr;
+            var lcPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_LengthMassProperties(m_cptr, lcPtr, bLength, bFirstMoments, true, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -665,7 +667,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool LengthMassProperties(ref OnMassProperties mp, bool bLength, bool bFirstMoments, bool bSecondMoments)
         {
-            IntPtr lcPtr = mp.m_ptr;
+            var lcPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_LengthMassProperties(m_cptr, lcPtr, bLength, bFirstMoments, bSecondMoments, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -673,7 +675,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool LengthMassProperties(ref OnMassProperties mp, bool bLength, bool bFirstMoments, bool bSecondMoments, bool bProductMoments)
         {
-            IntPtr lcPtr = mp.m_ptr;
+            var lcPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_LengthMassProperties(m_cptr, lcPtr, bLength, bFirstMoments, bSecondMoments, bProductMoments, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -681,7 +683,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool LengthMassProperties(ref OnMassProperties mp, bool bLength, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, double rel_tol)
         {
-            IntPtr lcPtr = mp.m_ptr;
+            var lcPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_LengthMassProperties(m_cptr, lcPtr, bLength, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1.0e-6);
             return rc;
         }
@@ -689,7 +691,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool LengthMassProperties(ref OnMassProperties mp, bool bLength, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, double rel_tol, double abs_tol)
         {
-            IntPtr lcPtr = mp.m_ptr;
+            var lcPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_LengthMassProperties(m_cptr, lcPtr, bLength, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
             return rc;
         }
@@ -700,7 +702,7 @@ namespace MIROZO.OpenNURBS
             // base_point and plane_normal are cast to the concrete types, so other implementations
             // throw. Defaults match LengthMassProperties: all flags true and both tolerances
             // 1.0e-6.
-            IntPtr mpPtr = mp.m_ptr;
+            var mpPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_AreaMassProperties(m_cptr, ((On3dPoint)base_point).constPointer, ((On3dVector)plane_normal).m_cptr, mpPtr, true, true, true, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -708,7 +710,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool AreaMassProperties(IOn3dPoint base_point, IOn3dVector plane_normal, ref OnMassProperties mp, bool bArea)
         {
-            IntPtr mpPtr = mp.m_ptr;
+            var mpPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_AreaMassProperties(m_cptr, ((On3dPoint)base_point).constPointer, ((On3dVector)plane_normal).m_cptr, mpPtr, bArea, true, true, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -716,7 +718,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool AreaMassProperties(IOn3dPoint base_point, IOn3dVector plane_normal, ref OnMassProperties mp, bool bArea, bool bFirstMoments)
         {
-            IntPtr mpPtr = mp.m_ptr;
+            var mpPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_AreaMassProperties(m_cptr, ((On3dPoint)base_point).constPointer, ((On3dVector)plane_normal).m_cptr, mpPtr, bArea, bFirstMoments, true, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -724,7 +726,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool AreaMassProperties(IOn3dPoint base_point, IOn3dVector plane_normal, ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments)
         {
-            IntPtr mpPtr = mp.m_ptr;
+            var mpPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_AreaMassProperties(m_cptr, ((On3dPoint)base_point).constPointer, ((On3dVector)plane_normal).m_cptr, mpPtr, bArea, bFirstMoments, bSecondMoments, true, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -732,7 +734,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool AreaMassProperties(IOn3dPoint base_point, IOn3dVector plane_normal, ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments, bool bProductMoments)
         {
-            IntPtr mpPtr = mp.m_ptr;
+            var mpPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_AreaMassProperties(m_cptr, ((On3dPoint)base_point).constPointer, ((On3dVector)plane_normal).m_cptr, mpPtr, bArea, bFirstMoments, bSecondMoments, bProductMoments, 1.0e-6, 1.0e-6);
             return rc;
         }
@@ -740,7 +742,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool AreaMassProperties(IOn3dPoint base_point, IOn3dVector plane_normal, ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, double rel_tol)
         {
-            IntPtr mpPtr = mp.m_ptr;
+            var mpPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_AreaMassProperties(m_cptr, ((On3dPoint)base_point).constPointer, ((On3dVector)plane_normal).m_cptr, mpPtr, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1.0e-6);
             return rc;
         }
@@ -748,7 +750,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public bool AreaMassProperties(IOn3dPoint base_point, IOn3dVector plane_normal, ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, double rel_tol, double abs_tol)
         {
-            IntPtr mpPtr = mp.m_ptr;
+            var mpPtr = mp.m_ptr;
             bool rc = UnsafeNativeMethods.ON_Curve_AreaMassProperties(m_cptr, ((On3dPoint)base_point).constPointer, ((On3dVector)plane_normal).m_cptr, mpPtr, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
             return rc;
         }
@@ -767,8 +769,8 @@ namespace MIROZO.OpenNURBS
         {
             // The copy is a new native curve, so the wrapper is made to handle its deletion. A
             // zero result gives null.
-            IntPtr ptr = UnsafeNativeMethods.ON_Curve_Duplicate(m_cptr);
-            if (ptr == IntPtr.Zero)
+            ON_Curve* ptr = UnsafeNativeMethods.ON_Curve_Duplicate(m_cptr);
+            if (ptr == null)
                 return null;
             return new OnCurve(ptr, true, null);
         }
@@ -780,8 +782,8 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public static OnCurve Cast(OnObject from)
         {
-            IntPtr ptr = UnsafeNativeMethods.MIROZO_OpenNURBS_ON_Curve_Cast(from.m_ptr);
-            if (ptr == IntPtr.Zero)
+            ON_Curve* ptr = UnsafeNativeMethods.MIROZO_OpenNURBS_ON_Curve_Cast(from.m_ptr);
+            if (ptr == null)
                 return null;
             return new OnCurve(ptr, false, from);
         }
@@ -793,8 +795,8 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public static IOnCurve ConstCast(IOnObject from)
         {
-            IntPtr ptr = UnsafeNativeMethods.MIROZO_OpenNURBS_ON_Curve_ConstCast(((OnObject)from).m_cptr);
-            if (ptr == IntPtr.Zero)
+            ON_Curve* ptr = UnsafeNativeMethods.MIROZO_OpenNURBS_ON_Curve_ConstCast(((OnObject)from).m_cptr);
+            if (ptr == null)
                 return null;
             return new OnCurve(ptr, from);
         }
@@ -830,8 +832,428 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         private void ClearPointers()
         {
-            m_ptr = IntPtr.Zero;
-            m_cptr = IntPtr.Zero;
+            m_ptr = null;
+            m_cptr = null;
         }
+
+      public unsafe OnCurve DuplicateCurve()
+      {
+        ON_Curve* p = UnsafeNativeMethods.ON_Curve_DuplicateCurve(m_cptr);
+        return p == null ? null : new OnCurve(p, true, null);
+      }
+
+      public unsafe bool GetDomain(ref double t0, ref double t1)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetDomain(m_cptr, ref t0, ref t1);
+      }
+
+      public unsafe OnInterval Domain()
+      {
+        OnInterval rc = new OnInterval();
+        UnsafeNativeMethods.ON_Curve_Domain(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe int SpanCount()
+      {
+        return UnsafeNativeMethods.ON_Curve_SpanCount(m_cptr);
+      }
+
+      public unsafe bool GetSpanVector(ref double[] knots)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetSpanVector(m_cptr, ref knots);
+      }
+
+      public unsafe bool GetSpanVectorIndex(double t, int side, ref int span_vector_index, OnInterval span_domain)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetSpanVectorIndex(m_cptr, t, side, ref span_vector_index, span_domain == null ? null : span_domain.m_ptr);
+      }
+
+      public unsafe int Degree()
+      {
+        return UnsafeNativeMethods.ON_Curve_Degree(m_cptr);
+      }
+
+      public unsafe bool GetParameterTolerance(double t, ref double tminus, ref double tplus)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetParameterTolerance(m_cptr, t, ref tminus, ref tplus);
+      }
+
+      public unsafe bool IsLinear()
+      {
+        return UnsafeNativeMethods.ON_Curve_IsLinear(m_cptr);
+      }
+
+      public unsafe bool IsLinear(double tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsLinear(m_cptr, tolerance);
+      }
+
+      public unsafe int IsPolyline()
+      {
+        return UnsafeNativeMethods.ON_Curve_IsPolyline(m_cptr);
+      }
+
+      public unsafe int IsPolyline(ArrayOn3dPoint pline_points)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsPolyline(m_cptr, pline_points == null ? null : pline_points.m_ptr);
+      }
+
+      public unsafe int IsPolyline(ArrayOn3dPoint pline_points, Arraydouble pline_t)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsPolyline(m_cptr, pline_points == null ? null : pline_points.m_ptr, pline_t == null ? null : pline_t.m_ptr);
+      }
+
+      public unsafe bool IsArc()
+      {
+        return UnsafeNativeMethods.ON_Curve_IsArc(m_cptr);
+      }
+
+      public unsafe bool IsArc(IOnPlane plane)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsArc(m_cptr, plane == null ? null : ((OnPlane)plane).m_cptr);
+      }
+
+      public unsafe bool IsArc(IOnPlane plane, OnArc arc)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsArc(m_cptr, plane == null ? null : ((OnPlane)plane).m_cptr, arc == null ? null : arc.m_ptr);
+      }
+
+      public unsafe bool IsArc(IOnPlane plane, OnArc arc, double tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsArc(m_cptr, plane == null ? null : ((OnPlane)plane).m_cptr, arc == null ? null : arc.m_ptr, tolerance);
+      }
+
+      public unsafe bool IsEllipse()
+      {
+        return UnsafeNativeMethods.ON_Curve_IsEllipse(m_cptr);
+      }
+
+      public unsafe bool IsEllipse(IOnPlane plane)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsEllipse(m_cptr, plane == null ? null : ((OnPlane)plane).m_cptr);
+      }
+
+      public unsafe bool IsEllipse(IOnPlane plane, OnEllipse ellipse)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsEllipse(m_cptr, plane == null ? null : ((OnPlane)plane).m_cptr, ellipse == null ? null : ellipse.m_ptr);
+      }
+
+      public unsafe bool IsEllipse(IOnPlane plane, OnEllipse ellipse, double tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsEllipse(m_cptr, plane == null ? null : ((OnPlane)plane).m_cptr, ellipse == null ? null : ellipse.m_ptr, tolerance);
+      }
+
+      public unsafe bool IsPlanar()
+      {
+        return UnsafeNativeMethods.ON_Curve_IsPlanar(m_cptr);
+      }
+
+      public unsafe bool IsPlanar(OnPlane plane)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsPlanar(m_cptr, plane == null ? null : plane.m_ptr);
+      }
+
+      public unsafe bool IsPlanar(OnPlane plane, double tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsPlanar(m_cptr, plane == null ? null : plane.m_ptr, tolerance);
+      }
+
+      public unsafe bool IsInPlane(IOnPlane test_plane)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsInPlane(m_cptr, test_plane == null ? null : ((OnPlane)test_plane).m_cptr);
+      }
+
+      public unsafe bool IsInPlane(IOnPlane test_plane, double tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsInPlane(m_cptr, test_plane == null ? null : ((OnPlane)test_plane).m_cptr, tolerance);
+      }
+
+      public unsafe bool IsClosed()
+      {
+        return UnsafeNativeMethods.ON_Curve_IsClosed(m_cptr);
+      }
+
+      public unsafe bool IsPeriodic()
+      {
+        return UnsafeNativeMethods.ON_Curve_IsPeriodic(m_cptr);
+      }
+
+      public unsafe bool GetNextDiscontinuity(OnEnumerations.continuity c, double t0, double t1, ref double t)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNextDiscontinuity(m_cptr, c, t0, t1, ref t);
+      }
+
+      public unsafe bool GetNextDiscontinuity(OnEnumerations.continuity c, double t0, double t1, ref double t, ref int hint)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNextDiscontinuity(m_cptr, c, t0, t1, ref t, ref hint);
+      }
+
+      public unsafe bool GetNextDiscontinuity(OnEnumerations.continuity c, double t0, double t1, ref double t, ref int hint, ref int dtype)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNextDiscontinuity(m_cptr, c, t0, t1, ref t, ref hint, ref dtype);
+      }
+
+      public unsafe bool GetNextDiscontinuity(OnEnumerations.continuity c, double t0, double t1, ref double t, ref int hint, ref int dtype, double cos_angle_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNextDiscontinuity(m_cptr, c, t0, t1, ref t, ref hint, ref dtype, cos_angle_tolerance);
+      }
+
+      public unsafe bool GetNextDiscontinuity(OnEnumerations.continuity c, double t0, double t1, ref double t, ref int hint, ref int dtype, double cos_angle_tolerance, double curvature_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNextDiscontinuity(m_cptr, c, t0, t1, ref t, ref hint, ref dtype, cos_angle_tolerance, curvature_tolerance);
+      }
+
+      public unsafe bool IsContinuous(OnEnumerations.continuity c, double t)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsContinuous(m_cptr, c, t);
+      }
+
+      public unsafe bool IsContinuous(OnEnumerations.continuity c, double t, ref int hint)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsContinuous(m_cptr, c, t, ref hint);
+      }
+
+      public unsafe bool IsContinuous(OnEnumerations.continuity c, double t, ref int hint, double point_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsContinuous(m_cptr, c, t, ref hint, point_tolerance);
+      }
+
+      public unsafe bool IsContinuous(OnEnumerations.continuity c, double t, ref int hint, double point_tolerance, double d1_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsContinuous(m_cptr, c, t, ref hint, point_tolerance, d1_tolerance);
+      }
+
+      public unsafe bool IsContinuous(OnEnumerations.continuity c, double t, ref int hint, double point_tolerance, double d1_tolerance, double d2_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsContinuous(m_cptr, c, t, ref hint, point_tolerance, d1_tolerance, d2_tolerance);
+      }
+
+      public unsafe bool IsContinuous(OnEnumerations.continuity c, double t, ref int hint, double point_tolerance, double d1_tolerance, double d2_tolerance, double cos_angle_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsContinuous(m_cptr, c, t, ref hint, point_tolerance, d1_tolerance, d2_tolerance, cos_angle_tolerance);
+      }
+
+      public unsafe bool IsContinuous(OnEnumerations.continuity c, double t, ref int hint, double point_tolerance, double d1_tolerance, double d2_tolerance, double cos_angle_tolerance, double curvature_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IsContinuous(m_cptr, c, t, ref hint, point_tolerance, d1_tolerance, d2_tolerance, cos_angle_tolerance, curvature_tolerance);
+      }
+
+      public unsafe On3dPoint PointAt(double t)
+      {
+        On3dPoint rc = new On3dPoint();
+        UnsafeNativeMethods.ON_Curve_PointAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAtStart()
+      {
+        On3dPoint rc = new On3dPoint();
+        UnsafeNativeMethods.ON_Curve_PointAtStart(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAtEnd()
+      {
+        On3dPoint rc = new On3dPoint();
+        UnsafeNativeMethods.ON_Curve_PointAtEnd(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector DerivativeAt(double t)
+      {
+        On3dVector rc = new On3dVector();
+        UnsafeNativeMethods.ON_Curve_DerivativeAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector TangentAt(double t)
+      {
+        On3dVector rc = new On3dVector();
+        UnsafeNativeMethods.ON_Curve_TangentAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector CurvatureAt(double t)
+      {
+        On3dVector rc = new On3dVector();
+        UnsafeNativeMethods.ON_Curve_CurvatureAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe bool EvPoint(double t, ref On3dPoint point, int side, ref int hint)
+      {
+        fixed (int* h = &hint) return 0 != UnsafeNativeMethods.ON_Curve_EvPoint(m_cptr, t, point.m_ptr, side, h);
+      }
+
+      public unsafe bool Ev1Der(double t, ref On3dPoint point, ref On3dVector first_derivative, int side, ref int hint)
+      {
+        fixed (int* h = &hint) return 0 != UnsafeNativeMethods.ON_Curve_Ev1Der(m_cptr, t, point.m_ptr, first_derivative.m_ptr, side, h);
+      }
+
+      public unsafe bool Ev2Der(double t, ref On3dPoint point, ref On3dVector first_derivative, ref On3dVector second_derivative, int side, ref int hint)
+      {
+        fixed (int* h = &hint) return 0 != UnsafeNativeMethods.ON_Curve_Ev2Der(m_cptr, t, point.m_ptr, first_derivative.m_ptr, second_derivative.m_ptr, side, h);
+      }
+
+      public unsafe bool Evaluate1stDerivative(double t, out ValueTypes.Point3d point, out ValueTypes.Vector3d derivative1, IOnCurve.EvaluateSide side)
+      {
+        return UnsafeNativeMethods.ON_Curve_Evaluate1stDerivative(m_cptr, t, out point, out derivative1, side);
+      }
+
+      public unsafe bool Evaluate2ndDerivative(double t, out ValueTypes.Point3d point, out ValueTypes.Vector3d derivative1, out ValueTypes.Vector3d derivative2, IOnCurve.EvaluateSide side)
+      {
+        return UnsafeNativeMethods.ON_Curve_Evaluate2ndDerivative(m_cptr, t, out point, out derivative1, out derivative2, side);
+      }
+
+      public unsafe bool Evaluate3rdDerivative(double t, out ValueTypes.Point3d point, out ValueTypes.Vector3d derivative1, out ValueTypes.Vector3d derivative2, out ValueTypes.Vector3d derivative3, IOnCurve.EvaluateSide side)
+      {
+        return UnsafeNativeMethods.ON_Curve_Evaluate3rdDerivative(m_cptr, t, out point, out derivative1, out derivative2, out derivative3, side);
+      }
+
+      public unsafe bool Evaluate4thDerivative(double t, out ValueTypes.Point3d point, out ValueTypes.Vector3d derivative1, out ValueTypes.Vector3d derivative2, out ValueTypes.Vector3d derivative3, out ValueTypes.Vector3d derivative4, IOnCurve.EvaluateSide side)
+      {
+        return UnsafeNativeMethods.ON_Curve_Evaluate4thDerivative(m_cptr, t, out point, out derivative1, out derivative2, out derivative3, out derivative4, side);
+      }
+
+      public unsafe bool EvTangent(double t, ref On3dPoint point, ref On3dVector tangent, int side, ref int hint)
+      {
+        fixed (int* h = &hint) return 0 != UnsafeNativeMethods.ON_Curve_EvTangent(m_cptr, t, point.m_ptr, tangent.m_ptr, side, h);
+      }
+
+      public unsafe bool EvCurvature(double t, ref On3dPoint point, ref On3dVector tangent, ref On3dVector kappa, int side, ref int hint)
+      {
+        fixed (int* h = &hint) return 0 != UnsafeNativeMethods.ON_Curve_EvCurvature(m_cptr, t, point.m_ptr, tangent.m_ptr, kappa.m_ptr, side, h);
+      }
+
+      public unsafe bool GetClosestPoint(IOn3dPoint arg1, ref double t)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetClosestPoint(m_cptr, arg1 == null ? null : ((On3dPoint)arg1).constPointer, ref t);
+      }
+
+      public unsafe bool GetClosestPoint(IOn3dPoint arg1, ref double t, double maximum_distance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetClosestPoint(m_cptr, arg1 == null ? null : ((On3dPoint)arg1).constPointer, ref t, maximum_distance);
+      }
+
+      public unsafe bool GetClosestPoint(IOn3dPoint arg1, ref double t, double maximum_distance, IOnInterval sub_domain)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetClosestPoint(m_cptr, arg1 == null ? null : ((On3dPoint)arg1).constPointer, ref t, maximum_distance, sub_domain == null ? null : ((OnInterval)sub_domain).m_cptr);
+      }
+
+      public unsafe bool GetLocalClosestPoint(IOn3dPoint test_point, double seed_parameter, ref double t)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetLocalClosestPoint(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, seed_parameter, ref t);
+      }
+
+      public unsafe bool GetLocalClosestPoint(IOn3dPoint test_point, double seed_parameter, ref double t, IOnInterval sub_domain)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetLocalClosestPoint(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, seed_parameter, ref t, sub_domain == null ? null : ((OnInterval)sub_domain).m_cptr);
+      }
+
+      public unsafe int IntersectSelf(ref ArrayOnX_EVENT x)
+      {
+        return UnsafeNativeMethods.ON_Curve_IntersectSelf(m_cptr, x.m_ptr);
+      }
+
+      public unsafe int IntersectSelf(ref ArrayOnX_EVENT x, double intersection_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_IntersectSelf(m_cptr, x.m_ptr, intersection_tolerance);
+      }
+
+      public unsafe int IntersectSelf(ref ArrayOnX_EVENT x, double intersection_tolerance, IOnInterval curve_domain)
+      {
+        return UnsafeNativeMethods.ON_Curve_IntersectSelf(m_cptr, x.m_ptr, intersection_tolerance, curve_domain == null ? null : ((OnInterval)curve_domain).m_cptr);
+      }
+
+      public unsafe bool GetLength(ref double length)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetLength(m_cptr, ref length);
+      }
+
+      public unsafe bool GetLength(ref double length, double fractional_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetLength(m_cptr, ref length, fractional_tolerance);
+      }
+
+      public unsafe bool GetLength(ref double length, double fractional_tolerance, IOnInterval sub_domain)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetLength(m_cptr, ref length, fractional_tolerance, sub_domain == null ? null : ((OnInterval)sub_domain).m_cptr);
+      }
+
+      public unsafe bool GetNormalizedArcLengthPoint(double s, ref double t)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNormalizedArcLengthPoint(m_cptr, s, ref t);
+      }
+
+      public unsafe bool GetNormalizedArcLengthPoint(double s, ref double t, double fractional_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNormalizedArcLengthPoint(m_cptr, s, ref t, fractional_tolerance);
+      }
+
+      public unsafe bool GetNormalizedArcLengthPoint(double s, ref double t, double fractional_tolerance, IOnInterval sub_domain)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNormalizedArcLengthPoint(m_cptr, s, ref t, fractional_tolerance, sub_domain == null ? null : ((OnInterval)sub_domain).m_cptr);
+      }
+
+      public unsafe bool GetNormalizedArcLengthPoints(double[] s, ref double[] t)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNormalizedArcLengthPoints(m_cptr, s, ref t);
+      }
+
+      public unsafe bool GetNormalizedArcLengthPoints(double[] s, ref double[] t, double absolute_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNormalizedArcLengthPoints(m_cptr, s, ref t, absolute_tolerance);
+      }
+
+      public unsafe bool GetNormalizedArcLengthPoints(double[] s, ref double[] t, double absolute_tolerance, double fractional_tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNormalizedArcLengthPoints(m_cptr, s, ref t, absolute_tolerance, fractional_tolerance);
+      }
+
+      public unsafe bool GetNormalizedArcLengthPoints(double[] s, ref double[] t, double absolute_tolerance, double fractional_tolerance, IOnInterval sub_domain)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNormalizedArcLengthPoints(m_cptr, s, ref t, absolute_tolerance, fractional_tolerance, sub_domain == null ? null : ((OnInterval)sub_domain).m_cptr);
+      }
+
+      public unsafe bool Split(double t, ref OnCurve left_side, ref OnCurve right_side)
+      {
+        ON_Curve* p_left_side = left_side == null ? null : left_side.m_ptr;
+        ON_Curve* p_right_side = right_side == null ? null : right_side.m_ptr;
+        bool rc = UnsafeNativeMethods.ON_Curve_Split(m_cptr, t, ref p_left_side, ref p_right_side);
+        if (left_side == null && p_left_side != null) left_side = new OnCurve(p_left_side, true, null);
+        if (right_side == null && p_right_side != null) right_side = new OnCurve(p_right_side, true, null);
+        return rc;
+      }
+
+      public unsafe int GetNurbForm(ref OnNurbsCurve nurbs_curve)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNurbForm(m_cptr, nurbs_curve.m_ptr);
+      }
+
+      public unsafe int GetNurbForm(ref OnNurbsCurve nurbs_curve, double tolerance)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNurbForm(m_cptr, nurbs_curve.m_ptr, tolerance);
+      }
+
+      public unsafe int GetNurbForm(ref OnNurbsCurve nurbs_curve, double tolerance, IOnInterval subdomain)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNurbForm(m_cptr, nurbs_curve.m_ptr, tolerance, subdomain == null ? null : ((OnInterval)subdomain).m_cptr);
+      }
+
+      public unsafe int HasNurbForm()
+      {
+        return UnsafeNativeMethods.ON_Curve_HasNurbForm(m_cptr);
+      }
+
+      public unsafe bool GetCurveParameterFromNurbFormParameter(double nurbs_t, ref double curve_t)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetCurveParameterFromNurbFormParameter(m_cptr, nurbs_t, ref curve_t);
+      }
+
+      public unsafe bool GetNurbFormParameterFromCurveParameter(double curve_t, ref double nurbs_t)
+      {
+        return UnsafeNativeMethods.ON_Curve_GetNurbFormParameterFromCurveParameter(m_cptr, curve_t, ref nurbs_t);
+      }
     }
 }

@@ -4,17 +4,17 @@ using System.Runtime.InteropServices;
 
 namespace MIROZO.OpenNURBS
 {
-  public partial class OnCurveArray : IOnCurveArray, IDisposable
+  public unsafe partial class OnCurveArray : IOnCurveArray, IDisposable
   {
-    internal IntPtr m_ptr;  // handle to native unmanaged memory from which a non-const value would be returned.
-    internal IntPtr m_cptr; // pointer to unmanaged memory from which a const value would be returned
+    internal ON_CurveArray* m_ptr;  // handle to native unmanaged memory from which a non-const value would be returned.
+    internal ON_CurveArray* m_cptr; // pointer to unmanaged memory from which a const value would be returned
     internal object m_pOwnerObject;
     internal bool m_bDoDelete;
 
     public OnCurveArray()
     {
       m_bDoDelete = true;
-      IntPtr p = NetToCpp_ON_CurveArray_new();
+      ON_CurveArray* p = NetToCpp_ON_CurveArray_new();
       m_ptr = p;
       m_cptr = p;
     }
@@ -25,20 +25,20 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     protected OnCurveArray(ValueType s)
     {
-      m_ptr = IntPtr.Zero;
-      m_cptr = IntPtr.Zero;
+      m_ptr = null;
+      m_cptr = null;
     }
 
     /// <summary>
     /// For internal use only, this is how returned values are wrapped to C#.
     /// IsolatedMemory is accessed through the Const version of the pointer.
     /// </summary>
-    internal OnCurveArray( IntPtr ptr, object owner )
+    internal OnCurveArray( ON_CurveArray* ptr, object owner )
     {
       // Only the const pointer is set, so this wrapper is read-only, and it keeps the owner
       // referenced so the owner outlives the borrowed memory.
       m_cptr = ptr;
-      m_ptr = IntPtr.Zero;
+      m_ptr = null;
       m_bDoDelete = false;
       m_pOwnerObject = owner;
     }
@@ -47,7 +47,7 @@ namespace MIROZO.OpenNURBS
     /// Wrap a native pointer for internal use.
     /// IsolatedMemory is accessed through the non-Const version of the pointer.
     /// </summary>
-    internal OnCurveArray( IntPtr ptr, bool handleDelete )
+    internal OnCurveArray( ON_CurveArray* ptr, bool handleDelete )
     {
       m_bDoDelete = handleDelete;
       m_ptr = ptr;
@@ -55,7 +55,7 @@ namespace MIROZO.OpenNURBS
       m_pOwnerObject = null;
     }
 
-    internal OnCurveArray( IntPtr ptr, bool handleDelete, object owner )
+    internal OnCurveArray( ON_CurveArray* ptr, bool handleDelete, object owner )
     {
       m_bDoDelete = handleDelete;
       m_ptr = ptr;
@@ -68,7 +68,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal virtual void ReleaseOwnership() { m_bDoDelete = false; }
 
-    internal void SetPointers( IntPtr cptr, IntPtr ptr )
+    internal void SetPointers( ON_CurveArray* cptr, ON_CurveArray* ptr )
     {
       m_cptr = cptr;
       m_ptr = ptr;
@@ -84,13 +84,13 @@ namespace MIROZO.OpenNURBS
 
       // Pointers can be set only once, on a wrapper whose pointers are both still zero, and never
       // to a zero pointer; otherwise nothing changes and false is returned.
-      if( IntPtr.Zero == m_cptr && IntPtr.Zero == m_ptr && ptr != IntPtr.Zero ) {
-        m_cptr = ptr;
+      if( null == m_cptr && null == m_ptr && ptr != IntPtr.Zero ) {
+        m_cptr = (ON_CurveArray*)ptr;
 
         // When bConstOnly is set, m_ptr stays zero, so every mutating method on this wrapper
         // throws ConstException.
         if( !bConstOnly ) {
-          m_ptr = ptr;
+          m_ptr = (ON_CurveArray*)ptr;
         }
 
         rc = true;
@@ -104,7 +104,7 @@ namespace MIROZO.OpenNURBS
 
     #region INTERNAL CLASS PROPERTIES
 
-    public IntPtr InternalPointer { get { return m_cptr; } }
+    public IntPtr InternalPointer { get { return (IntPtr)m_cptr; } }
     #endregion
 
     #region FACTORY METHODS
@@ -119,7 +119,7 @@ namespace MIROZO.OpenNURBS
       }
 
       // A const wrapper never deletes the native memory and drops both doDelete and owner.
-      return isConst ? new OnCurveArray(ptr, null) : new OnCurveArray(ptr, doDelete, owner);
+      return isConst ? new OnCurveArray((ON_CurveArray*)ptr, null) : new OnCurveArray((ON_CurveArray*)ptr, doDelete, owner);
     }
 
     public static OnCurveArray WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete)
@@ -128,7 +128,7 @@ namespace MIROZO.OpenNURBS
         return null;
       }
 
-      return isConst ? new OnCurveArray(ptr, null) : new OnCurveArray(ptr, doDelete, null);
+      return isConst ? new OnCurveArray((ON_CurveArray*)ptr, null) : new OnCurveArray((ON_CurveArray*)ptr, doDelete, null);
     }
     #endregion
 
@@ -137,39 +137,51 @@ namespace MIROZO.OpenNURBS
     /// Reads the count straight from native memory at byte offset 8, so it only works while the
     /// native layout keeps the count there; offset 12 holds the capacity.
     /// </summary>
-    public int m_count { get { return Marshal.ReadInt32( m_cptr, 8 ); } } 
-    public int m_capacity { get { return Marshal.ReadInt32( m_cptr, 12 ); } } 
+    public int m_count { get { return Marshal.ReadInt32( (IntPtr)m_cptr, 8 ); } } 
+    public int m_capacity { get { return Marshal.ReadInt32( (IntPtr)m_cptr, 12 ); } } 
     #endregion
 
     #region METHODS
     public void EmergencyDestroy()
     {
       // A zero m_ptr marks a read-only wrapper, so mutation is refused before any native call.
-      IntPtr my_ptr = m_ptr;
-      if( IntPtr.Zero == my_ptr ) {
+      var my_ptr = m_ptr;
+      if( null == my_ptr ) {
         throw new ConstException("OnCurveArray", "EmergencyDestroy");
       }
       // Zeroes count, capacity and the field at offset 4 without freeing anything, so the native
       // buffer is left behind and the array reads as empty.
-      Marshal.WriteInt32( my_ptr, 8, 0 );
-      Marshal.WriteInt32( my_ptr, 12, 0 );
-      Marshal.WriteInt32( my_ptr, 4, 0 );
+      Marshal.WriteInt32( (IntPtr)my_ptr, 8, 0 );
+      Marshal.WriteInt32( (IntPtr)my_ptr, 12, 0 );
+      Marshal.WriteInt32( (IntPtr)my_ptr, 4, 0 );
     }
 
-    public int Count() { return Marshal.ReadInt32( m_cptr, 8 ); } 
+    public int Count() { return Marshal.ReadInt32( (IntPtr)m_cptr, 8 ); } 
 
-    public int Capacity() { return Marshal.ReadInt32( m_cptr, 12 ); } 
+    public OnCurve this[int index]
+    {
+      get
+      {
+        ON_Curve* p = UnsafeNativeMethods.ON_CurveArray_Get( m_cptr, index );
+        if( p == null ) return null;
+        return m_ptr == null ? new OnCurve( p, this ) : new OnCurve( p, false, this );
+      }
+    }
+
+    IOnCurve IOnCurveArray.this[int index] { get { return this[index]; } }
+
+    public int Capacity() { return Marshal.ReadInt32( (IntPtr)m_cptr, 12 ); } 
 
     /// <summary>
     /// Capacity times 4 bytes, e.g. a capacity of 10 gives 40; the result counts only the slot
     /// storage.
     /// </summary>
-    public uint SizeOfArray() { return (uint)(Marshal.ReadInt32( m_cptr, 12 ) << 2); } 
+    public uint SizeOfArray() { return (uint)(Marshal.ReadInt32( (IntPtr)m_cptr, 12 ) << 2); } 
 
     public void Reverse() 
     { 
-      IntPtr my_ptr = m_ptr;
-      if( IntPtr.Zero == my_ptr ) {
+      var my_ptr = m_ptr;
+      if( null == my_ptr ) {
         throw new ConstException("OnCurveArray", "Reverse");
       }
       ON_CurveArray_Reverse( my_ptr ); 
@@ -177,31 +189,31 @@ namespace MIROZO.OpenNURBS
 
     public void Reserve( int capacity ) 
     { 
-      IntPtr my_ptr = m_ptr;
-      if( IntPtr.Zero == my_ptr ) {
+      var my_ptr = m_ptr;
+      if( null == my_ptr ) {
         throw new ConstException("OnCurveArray", "Reserve");
       }
       // Only grows: a request at or below the current capacity does nothing, so Reserve never
       // shrinks the array.
-      if( Marshal.ReadInt32( my_ptr, 12 ) < capacity ) {
+      if( Marshal.ReadInt32( (IntPtr)my_ptr, 12 ) < capacity ) {
         ON_CurveArray_SetCapacity( my_ptr, capacity ); 
       }
     }
 
     public void Shrink() 
     { 
-      IntPtr my_ptr = m_ptr;
-      if( IntPtr.Zero == my_ptr ) {
+      var my_ptr = m_ptr;
+      if( null == my_ptr ) {
         throw new ConstException("OnCurveArray", "Shrink");
       }
       // Sets the capacity to the current count, so an empty array ends up with capacity zero.
-      ON_CurveArray_SetCapacity( my_ptr, Marshal.ReadInt32( my_ptr, 8 ) ); 
+      ON_CurveArray_SetCapacity( my_ptr, Marshal.ReadInt32( (IntPtr)my_ptr, 8 ) ); 
     }
 
     public void Destroy() 
     { 
-      IntPtr my_ptr = m_ptr;
-      if( IntPtr.Zero == my_ptr ) {
+      var my_ptr = m_ptr;
+      if( null == my_ptr ) {
         throw new ConstException("OnCurveArray", "Destroy");
       }
       ON_CurveArray_Destroy( my_ptr ); 
@@ -209,21 +221,21 @@ namespace MIROZO.OpenNURBS
 
     public void SetCount( int count ) 
     { 
-      IntPtr my_ptr = m_ptr;
-      if( IntPtr.Zero == my_ptr ) {
+      var my_ptr = m_ptr;
+      if( null == my_ptr ) {
         throw new ConstException("OnCurveArray", "SetCount");
       }
       // Out-of-range counts, whether negative or above the capacity, are ignored silently, and the
       // new count is written directly without calling native code.
-      if( count >= 0 && count <= Marshal.ReadInt32( my_ptr, 12 ) ) {
-        Marshal.WriteInt32( my_ptr, 8, count );
+      if( count >= 0 && count <= Marshal.ReadInt32( (IntPtr)my_ptr, 12 ) ) {
+        Marshal.WriteInt32( (IntPtr)my_ptr, 8, count );
       }
     }
 
     public void SetCapacity( int capacity ) 
     { 
-      IntPtr my_ptr = m_ptr;
-      if( IntPtr.Zero == my_ptr ) {
+      var my_ptr = m_ptr;
+      if( null == my_ptr ) {
         throw new ConstException("OnCurveArray", "SetCapacity");
       }
       ON_CurveArray_SetCapacity( my_ptr, capacity ); 
@@ -237,19 +249,34 @@ namespace MIROZO.OpenNURBS
       }
     
 
-    [DllImport("opennurbs.dll", CallingConvention = CallingConvention.Cdecl)]
-    private static extern IntPtr NetToCpp_ON_CurveArray_new();
+    private static ON_CurveArray* NetToCpp_ON_CurveArray_new() => OnNative.ON_CurveArray_New();
 
-    [DllImport("opennurbs.dll", CallingConvention = CallingConvention.Cdecl)]
-    private static extern void ON_CurveArray_Reverse( IntPtr cppthis );
+    private static void ON_CurveArray_Reverse( ON_CurveArray* cppthis ) => OnNative.ON_CurveArray_Reverse(cppthis);
 
-    [DllImport("opennurbs.dll", CallingConvention = CallingConvention.Cdecl)]
-    private static extern void ON_CurveArray_Destroy( IntPtr cppthis );
+    private static void ON_CurveArray_Destroy( ON_CurveArray* cppthis ) => OnNative.ON_CurveArray_Destroy(cppthis);
 
-    [DllImport("opennurbs.dll", CallingConvention = CallingConvention.Cdecl)]
-    private static extern void ON_CurveArray_SetCapacity( IntPtr cppthis, int capacity );
+    private static void ON_CurveArray_SetCapacity( ON_CurveArray* cppthis, int capacity ) => OnNative.ON_CurveArray_SetCapacity(cppthis, capacity);
 
   #region IDISPOSABLE SUPPORT
+    private void OnDestruct()
+    {
+      OnFinalize();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void OnFinalize()
+    {
+      ON_CurveArray* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        ON_CurveArray_Destroy(ptr);
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     ///<summary>
     ///Shared finalization code for deterministic delete and IDisposable finalizer.
     ///</summary>
@@ -276,5 +303,17 @@ namespace MIROZO.OpenNURBS
       GC.SuppressFinalize(this);
     }
     #endregion
+
+    public unsafe IOnCurve First()
+    {
+      ON_Curve* p = UnsafeNativeMethods.ON_CurveArray_First(m_cptr);
+      return p == null ? null : new OnCurve(p, true, null);
+    }
+
+    public unsafe IOnCurve Last()
+    {
+      ON_Curve* p = UnsafeNativeMethods.ON_CurveArray_Last(m_cptr);
+      return p == null ? null : new OnCurve(p, true, null);
+    }
   }
 }

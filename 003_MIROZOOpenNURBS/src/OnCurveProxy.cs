@@ -22,6 +22,18 @@ namespace MIROZO.OpenNURBS
   /// SetPointers or SetNativePointers attaches a native object.
   /// </summary>
   internal unsafe ON_CurveProxy* CurveProxyConstPtr;
+
+  internal unsafe OnCurveProxy(ON_CurveProxy* ptr, object owner) : base((ON_Curve*)ptr, owner)
+  {
+    CurveProxyConstPtr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnCurveProxy(ON_CurveProxy* ptr, bool handleDelete, object owner) : base((ON_Curve*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    CurveProxyConstPtr = ptr;
+  }
   #region virtual overrides
   #endregion
 
@@ -313,5 +325,17 @@ namespace MIROZO.OpenNURBS
    else
      base.Dispose(false); // let the base destructor take a crack at freeing memory.
   }
+
+   public unsafe OnInterval ProxyCurveDomain()
+   {
+     OnInterval rc = new OnInterval();
+     NativeMethods.ON_CurveProxy_ProxyCurveDomain(CurveProxyConstPtr, rc.m_ptr);
+     return rc;
+   }
+
+   public unsafe int Dimension()
+   {
+     return NativeMethods.ON_CurveProxy_Dimension(CurveProxyConstPtr);
+   }
  }
 }

@@ -12,12 +12,12 @@ namespace MIROZO.OpenNURBS
         /// Mutable pointer to the native cylinder. Null means this wrapper is read-only, and every
         /// mutating member then throws ConstException.
         /// </summary>
-        internal unsafe MIROZO.OpenNURBS.ON_Cylinder* m_ptr;
+        internal unsafe ON_Cylinder* m_ptr;
         /// <summary>
         /// Read pointer used by all getters and queries. It is set whenever m_ptr is set, and alone
         /// for const wrappers.
         /// </summary>
-        internal unsafe MIROZO.OpenNURBS.ON_Cylinder* m_cptr;
+        internal unsafe ON_Cylinder* m_cptr;
         /// <summary>
         /// Holds the managed owner so the native memory behind m_cptr is not collected while this
         /// wrapper still reads it.
@@ -503,8 +503,8 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCylinder", "Rotate");
             }
-            OpenNURBS.ON_3dPoint* ptr2;
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
+            ON_3dPoint* ptr2;
+            ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
             // The rotation centre is read through its const pointer, so a read-only point is
             // accepted here. The axis must be a concrete On3dVector.
             ptr2 = ((On3dPoint)rotation_center).constPointer;
@@ -524,8 +524,8 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCylinder", "Rotate");
             }
-            OpenNURBS.ON_3dPoint* ptr2;
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
+            ON_3dPoint* ptr2;
+            ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
             ptr2 = ((On3dPoint)rotation_center).constPointer;
 
             return Module1.gcx(ptr, sin_angle, cos_angle, cPtr, ptr2);
@@ -542,7 +542,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCylinder", "Rotate");
             }
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
+            ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
 
             return Module1.gcx(ptr, radians, cPtr);
         }
@@ -558,7 +558,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnCylinder", "Rotate");
             }
-            OpenNURBS.ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
+            ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
 
             return Module1.gcx(ptr, sin_angle, cos_angle, cPtr);
         }
@@ -658,5 +658,45 @@ namespace MIROZO.OpenNURBS
             this.Dispose(true);
             System.GC.SuppressFinalize(this);
         }
+
+      public unsafe OnCircle CircleAt(double linear_parameter)
+      {
+        OnCircle rc = new OnCircle();
+        Module1.ON_Cylinder_CircleAt(m_cptr, linear_parameter, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe OnLine LineAt(double angular_parameter)
+      {
+        OnLine rc = new OnLine();
+        Module1.ON_Cylinder_LineAt(m_cptr, angular_parameter, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAt(double arg1, double arg2)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Cylinder_PointAt(m_cptr, arg1, arg2, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint NormalAt(double arg1, double arg2)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Cylinder_NormalAt(m_cptr, arg1, arg2, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint ClosestPointTo(IOn3dPoint arg1)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Cylinder_ClosestPointTo(m_cptr, arg1 == null ? null : ((On3dPoint)arg1).constPointer, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe bool ClosestPointTo(IOn3dPoint arg1, ref double arg2, ref double arg3)
+      {
+        return Module1.ON_Cylinder_ClosestPointTo(m_cptr, arg1 == null ? null : ((On3dPoint)arg1).constPointer, ref arg2, ref arg3);
+      }
     }
 }

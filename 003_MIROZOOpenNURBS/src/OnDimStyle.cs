@@ -4,6 +4,7 @@ using System.Security;
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
 	/// <summary>
 	/// Dimension style.
 	/// </summary>
@@ -19,6 +20,18 @@ namespace MIROZO.OpenNURBS
 		/// any native object.
 		/// </summary>
 		internal unsafe ON_DimStyle* m_cptr;
+
+		internal unsafe OnDimStyle(ON_DimStyle* ptr, object owner) : base((ON_Object*)ptr, owner)
+		{
+		  m_cptr = ptr;
+		  m_ptr = null;
+		}
+
+		internal unsafe OnDimStyle(ON_DimStyle* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+		{
+		  m_ptr = ptr;
+		  m_cptr = ptr;
+		}
 		
 		/// <summary>
 		/// Keeps the typed pointers and the base class's ON_Object pointers in step. Both pairs
@@ -43,7 +56,7 @@ namespace MIROZO.OpenNURBS
 			bool rc = false;
             // The guard means a wrapper that already owns or references an object is never
             // silently redirected to another one.
-            if(0==(IntPtr)m_cptr &&  0==(IntPtr)m_ptr && IntPtr.Zero != ptr)
+            if(null==m_cptr &&  null==m_ptr && IntPtr.Zero != ptr)
             {
                 m_cptr = (ON_DimStyle*)ptr.ToPointer();
                 // With bConstOnly, only the const pointer is set, so the wrapper rejects every
@@ -131,7 +144,7 @@ namespace MIROZO.OpenNURBS
 				// Field setters write raw memory and bypass the native Set methods. No validation
 				// or side effects of those methods happen here.
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_dimstyle_index");
 				*(int*)((IntPtr)pThis+16)= value;
 			}
@@ -166,7 +179,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_extextension");
 				*(double*)((IntPtr)pThis+40)= value;
 			}
@@ -185,7 +198,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_extoffset");
 				*(double*)((IntPtr)pThis+48)= value;
 			}
@@ -204,7 +217,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_arrowsize");
 				*(double*)((IntPtr)pThis+56)= value;
 			}
@@ -224,7 +237,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_centermark");
 				*(double*)((IntPtr)pThis+64)= value;
 			}
@@ -242,7 +255,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_textgap");
 				*(double*)((IntPtr)pThis+72)= value;
 			}
@@ -260,7 +273,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_textheight");
 				*(double*)((IntPtr)pThis+80)= value;
 			}
@@ -281,7 +294,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_textalign");
 				*(int*)((IntPtr)pThis+88)= value;
 			}
@@ -300,7 +313,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_arrowtype");
 				*(int*)((IntPtr)pThis+92)= value;
 			}
@@ -318,7 +331,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_angularunits");
 				*(int*)((IntPtr)pThis+96)= value;
 			}
@@ -336,7 +349,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_lengthformat");
 				*(int*)((IntPtr)pThis+100)= value;
 			}
@@ -354,7 +367,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_angleformat");
 				*(int*)((IntPtr)pThis+104)= value;
 			}
@@ -372,7 +385,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_angleresolution");
 				*(int*)((IntPtr)pThis+108)= value;
 			}
@@ -390,7 +403,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_lengthresolution");
 				*(int*)((IntPtr)pThis+112)= value;
 			}
@@ -408,7 +421,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_fontindex");
 				*(int*)((IntPtr)pThis+116)= value;
 			}
@@ -427,7 +440,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_lengthfactor");
 				*(double*)((IntPtr)pThis+120)= value;
 			}
@@ -452,7 +465,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_bAlternate");
 				*(bool*)((IntPtr)pThis+128)= value;
 			}
@@ -472,7 +485,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_alternate_lengthfactor");
 				*(double*)((IntPtr)pThis+136)= value;
 			}
@@ -490,7 +503,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_alternate_lengthformat");
 				*(int*)((IntPtr)pThis+144)= value;
 			}
@@ -508,7 +521,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_alternate_lengthresolution");
 				*(int*)((IntPtr)pThis+148)= value;
 			}
@@ -526,7 +539,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_alternate_angleformat");
 				*(int*)((IntPtr)pThis+152)= value;
 			}
@@ -544,7 +557,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_alternate_angleresolution");
 				*(int*)((IntPtr)pThis+156)= value;
 			}
@@ -611,7 +624,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_valid");
 				*(int*)((IntPtr)pThis+176)= (int)value;
 			}
@@ -630,7 +643,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_dimextension");
 				*(double*)((IntPtr)pThis+184)= value;
 			}
@@ -648,7 +661,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_leaderarrowsize");
 				*(double*)((IntPtr)pThis+192)= value;
 			}
@@ -666,7 +679,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_leaderarrowtype");
 				*(int*)((IntPtr)pThis+200)= value;
 			}
@@ -687,7 +700,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_bSuppressExtension1");
 				*(bool*)((IntPtr)pThis+204)= value;
 			}
@@ -707,7 +720,7 @@ namespace MIROZO.OpenNURBS
 			set
 			{
 				ON_DimStyle* pThis = m_ptr;
-				if( 0 == (IntPtr)pThis)
+				if( null == pThis)
 					throw new ConstException("OnDimStyle", "property_m_bSuppressExtension2");
 				*(bool*)((IntPtr)pThis+205)= value;
 			}
@@ -722,7 +735,7 @@ namespace MIROZO.OpenNURBS
 			// still holds its pointers, so any later use touches destroyed memory.
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "EmergencyDestroy");
 
 			Module1.iny(pThis);
@@ -745,7 +758,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetIndex");
 
 			Module1.ioc(pThis, arg1);
@@ -766,7 +779,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetDefaults");
 
 			Module1.ioe(pThis);
@@ -789,7 +802,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetExtExtension");
 
 			Module1.iog(pThis, arg1);
@@ -812,7 +825,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetExtOffset");
 
 			Module1.ioi(pThis, arg1);
@@ -835,7 +848,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetArrowSize");
 
 			Module1.iok(pThis, arg1);
@@ -856,7 +869,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLeaderArrowSize");
 
 			Module1.iom(pThis, arg1);
@@ -881,7 +894,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetCenterMark");
 
 			Module1.ioo(pThis, arg1);
@@ -904,7 +917,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetTextAlignment");
 
 			// The managed enum is cast by numeric value, so the managed and native enums must keep
@@ -929,7 +942,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetArrowType");
 
 			// The arrow type is cast by numeric value into the native enum, so both must keep
@@ -952,7 +965,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLeaderArrowType");
 
 			Module1.iou(pThis, (ON_DimStyle.eArrowType)arg1);
@@ -973,7 +986,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAngularUnits");
 
 			Module1.iow(pThis, arg1);
@@ -994,7 +1007,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLengthFormat");
 
 			Module1.ioy(pThis, arg1);
@@ -1015,7 +1028,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAngleFormat");
 
 			Module1.ipa(pThis, arg1);
@@ -1036,7 +1049,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLengthResolution");
 
 			Module1.ipc(pThis, arg1);
@@ -1057,7 +1070,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAngleResolution");
 
 			Module1.ipe(pThis, arg1);
@@ -1087,7 +1100,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetTextGap");
 
 			Module1.iph(pThis, gap);
@@ -1108,7 +1121,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetTextHeight");
 
 			Module1.ipj(pThis, height);
@@ -1131,7 +1144,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLengthactor");
 
 			Module1.ipl(pThis, arg1);
@@ -1155,7 +1168,7 @@ namespace MIROZO.OpenNURBS
                 {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternate");
 
 			Module1.ipn(pThis, arg1);
@@ -1180,7 +1193,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateLengthactor");
 
 			Module1.ipp(pThis, arg1);
@@ -1201,7 +1214,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateLengthFormat");
 
 			Module1.ipr(pThis, arg1);
@@ -1222,7 +1235,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateLengthResolution");
 
 			Module1.ipt(pThis, arg1);
@@ -1243,7 +1256,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateAngleFormat");
 
 			Module1.ipv(pThis, arg1);
@@ -1264,7 +1277,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateAngleResolution");
 
 			Module1.ipx(pThis, arg1);
@@ -1318,7 +1331,7 @@ namespace MIROZO.OpenNURBS
                 {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetSuppressExtension1");
 
 			Module1.iqh(pThis, arg1);
@@ -1340,7 +1353,7 @@ namespace MIROZO.OpenNURBS
                 {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetSuppressExtension2");
 
 			Module1.iqj(pThis, arg1);
@@ -1354,7 +1367,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "Composite");
 
 			// The hard cast throws InvalidCastException for any IOnDimStyle that is not an
@@ -1374,7 +1387,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "InvalidateField");
 
 			// The field enum is mapped to the native enum by value, so both must share the same
@@ -1389,7 +1402,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "InvalidateAllFields");
 
 			Module1.iqm(pThis);
@@ -1402,7 +1415,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "ValidateField");
 
 			Module1.iqn(pThis, (ON_DimStyle.eField)field);
@@ -1432,7 +1445,7 @@ namespace MIROZO.OpenNURBS
         {
 			ON_DimStyle* pThis = m_ptr;
 
-			if( 0 == (IntPtr)pThis)
+			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetDimExtension");
 
 			Module1.iqq(pThis, arg1);
@@ -1444,7 +1457,7 @@ namespace MIROZO.OpenNURBS
 			// no owner, and it takes responsibility for freeing the copy. A null result returns
 			// null.
 			ON_DimStyle* rc = Module1.inx(m_cptr);
-			if(0 == (IntPtr)rc)
+			if(null == rc)
 				return null;
 			return new OnDimStyle(rc, true, null);
 		}
@@ -1458,7 +1471,7 @@ namespace MIROZO.OpenNURBS
 			// native object without taking ownership and keeps from as the owner so it stays
 			// alive.
 			ON_DimStyle* rc = Module1.kte(from.m_ptr);
-			if(0 == (IntPtr)rc)
+			if(null == rc)
 				return null;
 			return new OnDimStyle(rc, false, from);
 		}
@@ -1472,7 +1485,7 @@ namespace MIROZO.OpenNURBS
 			// read-only and refers to from's object. The hard cast throws if from is not an
 			// OnObject.
 			ON_DimStyle* rc = Module1.inw(((OnObject)from).m_cptr);
-			if(0 == (IntPtr)rc)
+			if(null == rc)
 				return null;
 			return new OnDimStyle(rc, (object)from);
         }
@@ -1503,5 +1516,30 @@ namespace MIROZO.OpenNURBS
                 base.Dispose(false);
             }
         }
+
+		public unsafe void GetName(ref string arg1)
+		{
+			Module1.ON_DimStyle_GetName(m_cptr, ref arg1);
+		}
+
+		public unsafe void GetPrefix(ref string arg1)
+		{
+			Module1.ON_DimStyle_GetPrefix(m_cptr, ref arg1);
+		}
+
+		public unsafe void GetSuffix(ref string arg1)
+		{
+			Module1.ON_DimStyle_GetSuffix(m_cptr, ref arg1);
+		}
+
+		public unsafe void GetAlternatePrefix(ref string arg1)
+		{
+			Module1.ON_DimStyle_GetAlternatePrefix(m_cptr, ref arg1);
+		}
+
+		public unsafe void GetAlternateSuffix(ref string arg1)
+		{
+			Module1.ON_DimStyle_GetAlternateSuffix(m_cptr, ref arg1);
+		}
 	}
 }

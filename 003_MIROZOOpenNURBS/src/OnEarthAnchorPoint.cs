@@ -127,7 +127,7 @@ namespace MIROZO.OpenNURBS
       // Unlike the settings wrapper, the native destructor runs before the memory is freed, so the
       // strings the struct holds are released too.
       if (((ON_EarthAnchorPoint*)( ptr)) != null && m_bDoDelete && !Module1.g_InShutDown) {
-        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor((MIROZO.OpenNURBS.ON_EarthAnchorPoint*)(ptr));
+        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor((ON_EarthAnchorPoint*)(ptr));
         Module1.delete(ptr);
         }
       m_bDoDelete = false;
@@ -141,7 +141,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_EarthAnchorPoint* ptr = m_ptr;
       if (((ON_EarthAnchorPoint*)( ptr)) != null && m_bDoDelete && !Module1.g_InShutDown) {
-        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor((MIROZO.OpenNURBS.ON_EarthAnchorPoint*)(ptr));
+        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor((ON_EarthAnchorPoint*)(ptr));
         Module1.delete(ptr);
         }
       m_bDoDelete = false;
@@ -304,13 +304,13 @@ namespace MIROZO.OpenNURBS
       get { /*const ON_wString&*/
         // Each string field is a 4-byte handle: name at 120, description 124, url 128, url tag
         // 132; the text is copied into a new managed string.
-        string    retval = new string(Module1.ON_wString_GetString((MIROZO.OpenNURBS.ON_wString*)((Byte*)ConstPointer + 120)));
+        string    retval = new string(Module1.ON_wString_GetString((ON_wString*)((Byte*)ConstPointer + 120)));
         return retval;}
     }
     public unsafe string m_description
     {
       get { /*const ON_wString&*/
-        string    retval = new string(Module1.ON_wString_GetString((MIROZO.OpenNURBS.ON_wString*)((Byte*)ConstPointer + 124)));
+        string    retval = new string(Module1.ON_wString_GetString((ON_wString*)((Byte*)ConstPointer + 124)));
         return retval;}
     }
     /// <summary>
@@ -322,7 +322,7 @@ namespace MIROZO.OpenNURBS
     public unsafe string m_url
     {
       get { /*const ON_wString&*/
-        string    retval = new string(Module1.ON_wString_GetString((MIROZO.OpenNURBS.ON_wString*)((Byte*)ConstPointer + 128)));
+        string    retval = new string(Module1.ON_wString_GetString((ON_wString*)((Byte*)ConstPointer + 128)));
         return retval;}
     }
     /// <summary>
@@ -331,7 +331,7 @@ namespace MIROZO.OpenNURBS
     public unsafe string m_url_tag
     {
       get { /*const ON_wString&*/
-        string    retval = new string(Module1.ON_wString_GetString((MIROZO.OpenNURBS.ON_wString*)((Byte*)ConstPointer + 132)));
+        string    retval = new string(Module1.ON_wString_GetString((ON_wString*)((Byte*)ConstPointer + 132)));
         return retval;}
     }
     #endregion

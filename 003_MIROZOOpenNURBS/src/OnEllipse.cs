@@ -315,5 +315,52 @@ public class OnEllipse : IOnEllipse, IDisposable {
     System.GC.SuppressFinalize(this);
   }
 
+
+  public unsafe On3dPoint PointAt(double t)
+  {
+    On3dPoint rc = new On3dPoint();
+    OpenNURBSNative.ON_Ellipse_PointAt(constNativePointer, t, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector DerivativeAt(int derivative, double t)
+  {
+    On3dVector rc = new On3dVector();
+    OpenNURBSNative.ON_Ellipse_DerivativeAt(constNativePointer, derivative, t, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector TangentAt(double t)
+  {
+    On3dVector rc = new On3dVector();
+    OpenNURBSNative.ON_Ellipse_TangentAt(constNativePointer, t, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dVector CurvatureAt(double t)
+  {
+    On3dVector rc = new On3dVector();
+    OpenNURBSNative.ON_Ellipse_CurvatureAt(constNativePointer, t, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint ClosestPointTo(IOn3dPoint arg1)
+  {
+    On3dPoint rc = new On3dPoint();
+    OpenNURBSNative.ON_Ellipse_ClosestPointTo(constNativePointer, arg1 == null ? null : ((On3dPoint)arg1).constPointer, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe bool ClosestPointTo(IOn3dPoint arg1, ref double arg2)
+  {
+    return OpenNURBSNative.ON_Ellipse_ClosestPointTo(constNativePointer, arg1 == null ? null : ((On3dPoint)arg1).constPointer, ref arg2);
+  }
+
+  public unsafe On2dVector GradientAt(IOn2dPoint arg1)
+  {
+    On2dVector rc = new On2dVector();
+    OpenNURBSNative.ON_Ellipse_GradientAt(constNativePointer, arg1 == null ? null : ((On2dPoint)arg1).m_cptr, rc.m_ptr);
+    return rc;
+  }
 }
 }

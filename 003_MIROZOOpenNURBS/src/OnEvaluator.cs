@@ -151,8 +151,33 @@ namespace MIROZO.OpenNURBS
       return I2(m_cptr, parameter_index);
     }
 
+    private void kbq()
+    {
+      kbr();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void kbr()
+    {
+      ON_Evaluator* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     protected virtual void Dispose(bool disposing) { if (disposing) { kbq(); } else { kbr(); } } 
 
     public void Dispose() { Dispose(true); GC.SuppressFinalize(this); }
+
+    public unsafe OnInterval Domain(int parameter_index)
+    {
+      OnInterval rc = new OnInterval();
+      Module1.ON_Evaluator_Domain(m_cptr, parameter_index, rc.m_ptr);
+      return rc;
+    }
   }
 }

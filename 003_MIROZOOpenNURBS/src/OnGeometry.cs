@@ -13,6 +13,20 @@ public partial class OnGeometry : OnObject, IOnGeometry
     internal unsafe ON_Geometry* m_ptr; // C++ instance pointer
     internal unsafe ON_Geometry* m_cptr;   // const C++ instance pointer
 
+    protected OnGeometry(ValueType s) : base(s) { }
+
+    internal unsafe OnGeometry(ON_Geometry* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnGeometry(ON_Geometry* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     internal unsafe void SetPointers(ON_Geometry* cptr, ON_Geometry* ptr)
     {
       m_cptr = cptr;
@@ -318,6 +332,82 @@ public partial class OnGeometry : OnObject, IOnGeometry
       else
           base.Dispose(false);
     }
+
+  public unsafe OnBoundingBox BoundingBox()
+  {
+    OnBoundingBox rc = new OnBoundingBox();
+    Module1.ON_Geometry_BoundingBox(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe bool GetBoundingBox(ref ValueTypes.BoundingBox bbox, bool bGrowBox)
+  {
+    return Module1.ON_Geometry_GetBoundingBox(m_cptr, ref bbox, bGrowBox);
+  }
+
+  public unsafe int Dimension()
+  {
+    return Module1.ON_Geometry_Dimension(m_cptr);
+  }
+
+  public unsafe bool GetTightBoundingBox(ref OnBoundingBox tight_bbox)
+  {
+    return Module1.ON_Geometry_GetTightBoundingBox(m_cptr, tight_bbox.m_ptr);
+  }
+
+  public unsafe bool GetTightBoundingBox(ref OnBoundingBox tight_bbox, int bGrowBox)
+  {
+    return Module1.ON_Geometry_GetTightBoundingBox(m_cptr, tight_bbox.m_ptr, bGrowBox);
+  }
+
+  public unsafe bool GetTightBoundingBox(ref ValueTypes.BoundingBox tight_bbox, bool grow_box, ValueTypes.Xform xform)
+  {
+    return Module1.ON_Geometry_GetTightBoundingBox(m_cptr, ref tight_bbox, grow_box, xform);
+  }
+
+  public unsafe bool GetTightBoundingBox(ref OnBoundingBox tight_bbox, int bGrowBox, IOnXform xform)
+  {
+    return Module1.ON_Geometry_GetTightBoundingBox(m_cptr, tight_bbox.m_ptr, bGrowBox, xform == null ? null : ((OnXform)xform).m_cptr);
+  }
+
+  public unsafe bool IsDeformable()
+  {
+    return Module1.ON_Geometry_IsDeformable(m_cptr);
+  }
+
+  public unsafe bool IsMorphable()
+  {
+    return Module1.ON_Geometry_IsMorphable(m_cptr);
+  }
+
+  public unsafe bool HasBrepForm()
+  {
+    return Module1.ON_Geometry_HasBrepForm(m_cptr);
+  }
+
+  public unsafe OnBrep BrepForm()
+  {
+    ON_Brep* p = Module1.ON_Geometry_BrepForm(m_cptr);
+    return p == null ? null : new OnBrep(p, true, null);
+  }
+
+  public unsafe OnBrep BrepForm(OnBrep brep)
+  {
+    ON_Brep* p = Module1.ON_Geometry_BrepForm(m_cptr, brep == null ? null : brep.m_ptr);
+    return p == null ? null : brep != null && p == brep.m_ptr ? brep : new OnBrep(p, true, null);
+  }
+
+  public unsafe OnCOMPONENT_INDEX ComponentIndex()
+  {
+    OnCOMPONENT_INDEX rc = new OnCOMPONENT_INDEX();
+    Module1.ON_Geometry_ComponentIndex(m_cptr, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe bool EvaluatePoint(IOnObjRef objref, ref On3dPoint point)
+  {
+    return Module1.ON_Geometry_EvaluatePoint(m_cptr, objref == null ? null : ((OnObjRef)objref).m_cptr, point.m_ptr);
+  }
 }
 
 #pragma warning restore 1591

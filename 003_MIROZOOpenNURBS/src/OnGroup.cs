@@ -13,6 +13,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal ON_Group* m_ptr;
     internal ON_Group* m_cptr;
+
+    internal unsafe OnGroup(ON_Group* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnGroup(ON_Group* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     internal void SetPointers(ON_Group* cptr, ON_Group* ptr)
     {
       m_cptr = cptr;
@@ -139,5 +151,10 @@ namespace MIROZO.OpenNURBS
         base.Dispose(false);
     }
 
+
+    public unsafe void GetGroupName(ref string arg1)
+    {
+      Module1.ON_Group_GetGroupName(m_cptr, ref arg1);
+    }
   }
 }

@@ -467,5 +467,24 @@ namespace MIROZO.OpenNURBS
 			GC.SuppressFinalize(this);
 		}
 
+
+		public unsafe On2dPoint Base()
+		{
+			On2dPoint rc = new On2dPoint();
+			Module1.ON_HatchLine_Base(m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe On2dVector Offset()
+		{
+			On2dVector rc = new On2dVector();
+			Module1.ON_HatchLine_Offset(m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe void GetLineData(ref double angle, ref On2dPoint @base, ref On2dVector offset, ref Arraydouble dashes)
+		{
+			Module1.ON_HatchLine_GetLineData(m_cptr, ref angle, @base.m_ptr, offset.m_ptr, dashes.m_ptr);
+		}
 	}
 }

@@ -14,6 +14,18 @@ namespace MIROZO.OpenNURBS
 		internal unsafe ON_HatchPattern* m_ptr;
 		internal unsafe ON_HatchPattern* m_cptr;
 
+		internal unsafe OnHatchPattern(ON_HatchPattern* ptr, object owner) : base((ON_Object*)ptr, owner)
+		{
+		  m_cptr = ptr;
+		  m_ptr = null;
+		}
+
+		internal unsafe OnHatchPattern(ON_HatchPattern* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+		{
+		  m_ptr = ptr;
+		  m_cptr = ptr;
+		}
+
         unsafe internal void SetPointers(ON_HatchPattern* cptr, ON_HatchPattern* ptr)
         {
             m_cptr = cptr;
@@ -122,7 +134,7 @@ namespace MIROZO.OpenNURBS
 				ON_HatchPattern* _this = m_cptr;
 				// The raw int is cast to eFillType without checking, so an out-of-range native
 				// value comes through as an undefined enum value.
-				rc = (MIROZO.OpenNURBS.IOnHatchPattern.eFillType)*(int*)((Byte*)_this + 36);
+				rc = (MIROZO.OpenNURBS.IOnHatchPattern.eFillType)(*(int*)((Byte*)_this + 36));
 				return rc;
 			}
 			set{
@@ -317,5 +329,15 @@ namespace MIROZO.OpenNURBS
 				base.Dispose(false);
 			}
 		}
+
+			public unsafe void GetName(ref string @string)
+			{
+				Module1.ON_HatchPattern_GetName(m_cptr, ref @string);
+			}
+
+			public unsafe void GetDescription(ref string @string)
+			{
+				Module1.ON_HatchPattern_GetDescription(m_cptr, ref @string);
+			}
 		}
 }

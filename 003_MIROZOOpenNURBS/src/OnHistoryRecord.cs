@@ -26,6 +26,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_HistoryRecord * m_cptr;
 
+    internal unsafe OnHistoryRecord(ON_HistoryRecord* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnHistoryRecord(ON_HistoryRecord* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Keeps the base OnObject pointers in step with this class's own, so base members see the same
     /// native record.
@@ -248,6 +260,112 @@ namespace MIROZO.OpenNURBS
       }else {
         base.Dispose(false);
       }
+    }
+
+    public unsafe bool GetStringValue(int value_id, ref string str)
+    {
+      return Module1.ON_HistoryRecord_GetStringValue(m_cptr, value_id, ref str);
+    }
+
+    public unsafe bool GetBoolValue(int value_id, ref bool b)
+    {
+      return Module1.ON_HistoryRecord_GetBoolValue(m_cptr, value_id, ref b);
+    }
+
+    public unsafe bool GetIntValue(int value_id, ref int i)
+    {
+      return Module1.ON_HistoryRecord_GetIntValue(m_cptr, value_id, ref i);
+    }
+
+    public unsafe bool GetDoubleValue(int value_id, ref double number)
+    {
+      return Module1.ON_HistoryRecord_GetDoubleValue(m_cptr, value_id, ref number);
+    }
+
+    public unsafe bool GetCurveValue(int value_id, out IOnCurve curve)
+    {
+      ON_Curve* p_curve;
+      bool rc = Module1.ON_HistoryRecord_GetCurveValue(m_cptr, value_id, out p_curve);
+      curve = p_curve == null ? null : new OnCurve(p_curve, this);
+      return rc;
+    }
+
+    public unsafe bool GetSurfaceValue(int value_id, out IOnSurface surface)
+    {
+      ON_Surface* p_surface;
+      bool rc = Module1.ON_HistoryRecord_GetSurfaceValue(m_cptr, value_id, out p_surface);
+      surface = p_surface == null ? null : new OnSurface(p_surface, this);
+      return rc;
+    }
+
+    public unsafe bool GetBrepValue(int value_id, out IOnBrep brep)
+    {
+      ON_Brep* p_brep;
+      bool rc = Module1.ON_HistoryRecord_GetBrepValue(m_cptr, value_id, out p_brep);
+      brep = p_brep == null ? null : new OnBrep(p_brep, this);
+      return rc;
+    }
+
+    public unsafe bool GetMeshValue(int value_id, out IOnMesh mesh)
+    {
+      ON_Mesh* p_mesh;
+      bool rc = Module1.ON_HistoryRecord_GetMeshValue(m_cptr, value_id, out p_mesh);
+      mesh = p_mesh == null ? null : new OnMesh(p_mesh, this);
+      return rc;
+    }
+
+    public unsafe bool GetGeometryValue(int value_id, out IOnGeometry geom)
+    {
+      ON_Geometry* p_geom;
+      bool rc = Module1.ON_HistoryRecord_GetGeometryValue(m_cptr, value_id, out p_geom);
+      geom = p_geom == null ? null : new OnGeometry(p_geom, this);
+      return rc;
+    }
+
+    public unsafe bool GetUuidValue(int value_id, ref System.Guid uuid)
+    {
+      return Module1.ON_HistoryRecord_GetUuidValue(m_cptr, value_id, ref uuid);
+    }
+
+    public unsafe string[] GetStringValues(int value_id)
+    {
+      return Module1.ON_HistoryRecord_GetStringValues(m_cptr, value_id);
+    }
+
+    public unsafe bool[] GetBoolValues(int value_id)
+    {
+      return Module1.ON_HistoryRecord_GetBoolValues(m_cptr, value_id);
+    }
+
+    public unsafe int[] GetIntValues(int value_id)
+    {
+      return Module1.ON_HistoryRecord_GetIntValues(m_cptr, value_id);
+    }
+
+    public unsafe IOnGeometry[] GetGeometryValues(int value_id)
+    {
+      ON_Geometry*[] a = Module1.ON_HistoryRecord_GetGeometryValues(m_cptr, value_id);
+      if (a == null)
+        return null;
+      IOnGeometry[] rc = new IOnGeometry[a.Length];
+      for (int i = 0; i < a.Length; i++)
+        rc[i] = a[i] == null ? null : new OnGeometry(a[i], this);
+      return rc;
+    }
+
+    public unsafe double[] GetDoubleValues(int value_id)
+    {
+      return Module1.ON_HistoryRecord_GetDoubleValues(m_cptr, value_id);
+    }
+
+    public unsafe System.Guid[] GetUuidValues(int value_id)
+    {
+      return Module1.ON_HistoryRecord_GetUuidValues(m_cptr, value_id);
+    }
+
+    public unsafe bool IsAntecedent(System.Guid object_uuid)
+    {
+      return Module1.ON_HistoryRecord_IsAntecedent(m_cptr, object_uuid);
     }
   }
 }

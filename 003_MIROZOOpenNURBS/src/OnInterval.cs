@@ -814,5 +814,19 @@ namespace MIROZO.OpenNURBS
     /// Internal data element.</summary>
     internal bool m_bDoDelete;
     #endregion data
+
+		public unsafe OnInterval ParameterAt(IOnInterval normalized_interval)
+		{
+			OnInterval rc = new OnInterval();
+			Module1.ON_Interval_ParameterAt(m_cptr, normalized_interval == null ? null : ((OnInterval)normalized_interval).m_cptr, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe OnInterval NormalizedParameterAt(IOnInterval interval_parameter)
+		{
+			OnInterval rc = new OnInterval();
+			Module1.ON_Interval_NormalizedParameterAt(m_cptr, interval_parameter == null ? null : ((OnInterval)interval_parameter).m_cptr, rc.m_ptr);
+			return rc;
+		}
 	}
 }

@@ -16,6 +16,22 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal ON_Layer* m_ptr;
     internal ON_Layer* m_cptr;
+
+    public unsafe OnLayer() : this(Module1.ON_Layer_New((ON_Layer*)Module1.@new((uint)sizeof(ON_Layer))), true, null)
+    {
+    }
+
+    internal unsafe OnLayer(ON_Layer* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnLayer(ON_Layer* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     /// <summary>
     /// Keeps this class's typed pointers and the base OnObject pointers in step, so base members
     /// see the same native layer.
@@ -425,6 +441,15 @@ namespace MIROZO.OpenNURBS
       return Module1.foq(ptr,arg1);
     }
 
+    [return: MarshalAs(UnmanagedType.U1)]
+    public bool SetLayerName(string arg1)
+    {
+      ON_Layer* ptr = m_ptr;
+      if( IntPtr.Zero==(IntPtr)ptr )
+        throw new ConstException("OnLayer", "SetLayerName");
+      return Module1.ON_Layer_SetLayerName(ptr,arg1);
+    }
+
     public int LayerIndex()
     {
       return Module1.fos(m_cptr);
@@ -513,5 +538,19 @@ namespace MIROZO.OpenNURBS
         base.Dispose(false);
     }
 
+
+    public unsafe OnColor Color()
+    {
+      OnColor rc = new OnColor();
+      Module1.ON_Layer_Color(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnColor PlotColor()
+    {
+      OnColor rc = new OnColor();
+      Module1.ON_Layer_PlotColor(m_cptr, rc.m_ptr);
+      return rc;
+    }
   }
 }

@@ -7,8 +7,20 @@ namespace MIROZO.OpenNURBS
       /// Writable pointer. It is null for read-only wrappers, and then mutating calls throw
       /// ConstException.
       /// </summary>
-      internal unsafe OpenNURBS.ON_Leader* m_ptr;
-      internal unsafe OpenNURBS.ON_Leader* m_cptr;
+      internal unsafe ON_Leader* m_ptr;
+      internal unsafe ON_Leader* m_cptr;
+
+      internal unsafe OnLeader(ON_Leader* ptr, object owner) : base((ON_Annotation*)ptr, owner)
+      {
+        m_cptr = ptr;
+        m_ptr = null;
+      }
+
+      internal unsafe OnLeader(ON_Leader* ptr, bool handleDelete, object owner) : base((ON_Annotation*)ptr, handleDelete, owner)
+      {
+        m_ptr = ptr;
+        m_cptr = ptr;
+      }
 
       /// <summary>
       /// On failure after the base constructor, the base part is disposed.
@@ -34,16 +46,16 @@ namespace MIROZO.OpenNURBS
       /// All pointer pairs in the hierarchy are assigned so base-class members use the same native
       /// leader.
       /// </summary>
-      internal unsafe void SetPointers(OpenNURBS.ON_Leader* cptr, OpenNURBS.ON_Leader* ptr)
+      internal unsafe void SetPointers(ON_Leader* cptr, ON_Leader* ptr)
         {
           m_cptr = cptr;
       m_ptr = ptr;
-      base.m_cptr = (OpenNURBS.ON_Annotation*)cptr;
-      base.m_ptr = (OpenNURBS.ON_Annotation*)ptr;
-          ((OnGeometry) this ).m_cptr = (OpenNURBS.ON_Geometry*)cptr;
-      ((OnGeometry) this ).m_ptr = (OpenNURBS.ON_Geometry*)ptr;
-          ((OnObject) this ).m_cptr = (OpenNURBS.ON_Object*)cptr;
-      ((OnObject) this ).m_ptr = (OpenNURBS.ON_Object*)ptr;
+      base.m_cptr = (ON_Annotation*)cptr;
+      base.m_ptr = (ON_Annotation*)ptr;
+          ((OnGeometry) this ).m_cptr = (ON_Geometry*)cptr;
+      ((OnGeometry) this ).m_ptr = (ON_Geometry*)ptr;
+          ((OnObject) this ).m_cptr = (ON_Object*)cptr;
+      ((OnObject) this ).m_ptr = (ON_Object*)ptr;
 
         }
 
@@ -53,9 +65,9 @@ namespace MIROZO.OpenNURBS
         // Adopts ptr only when both pointers are unset and ptr is non-zero. A second call returns
         // false.
         if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
-          m_cptr = (OpenNURBS.ON_Leader*)ptr.ToPointer();
+          m_cptr = (ON_Leader*)ptr.ToPointer();
           if(!bConstOnly)
-            m_ptr = (OpenNURBS.ON_Leader*)ptr.ToPointer();
+            m_ptr = (ON_Leader*)ptr.ToPointer();
           base.SetNativePointers(ptr, bConstOnly);
           return true;
         }
@@ -70,9 +82,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnLeader((OpenNURBS.ON_Leader*)ptr.ToPointer(), null);
+          return new OnLeader((ON_Leader*)ptr.ToPointer(), null);
         else
-          return new OnLeader((OpenNURBS.ON_Leader*)ptr.ToPointer(), doDelete, owner);
+          return new OnLeader((ON_Leader*)ptr.ToPointer(), doDelete, owner);
 
       }
       public static unsafe OnLeader WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete)
@@ -80,9 +92,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnLeader((OpenNURBS.ON_Leader*)ptr.ToPointer(), null);
+          return new OnLeader((ON_Leader*)ptr.ToPointer(), null);
         else
-          return new OnLeader((OpenNURBS.ON_Leader*)ptr.ToPointer(), doDelete, null);
+          return new OnLeader((ON_Leader*)ptr.ToPointer(), doDelete, null);
       }
 
       /// <summary>
@@ -96,7 +108,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe void EmergencyDestroy()
     {
-      OpenNURBS.ON_Leader* p = m_ptr;
+      ON_Leader* p = m_ptr;
       if( null == p)
         throw new OpenNURBS.ConstException("OnLeader", "EmergencyDestroy");
       OpenNURBS.NativeMethods.OnLeader_EmergencyDestroy(p);
@@ -107,7 +119,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe OnLeader Duplicate()
     {
-      OpenNURBS.ON_Leader* pPtr = OpenNURBS.NativeMethods.OnLeader_Duplicate(m_cptr);
+      ON_Leader* pPtr = OpenNURBS.NativeMethods.OnLeader_Duplicate(m_cptr);
       if( null == pPtr )
         return null;
       return new OnLeader(pPtr, true, null); /* false == isConst, true == delete, null==owner */
@@ -117,7 +129,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static unsafe OnLeader  Cast(OnObject from)
     {
-      OpenNURBS.ON_Leader* pPtr = OpenNURBS.NativeMethods.OnLeader_Cast(from.m_ptr);
+      ON_Leader* pPtr = OpenNURBS.NativeMethods.OnLeader_Cast(from.m_ptr);
       if( null == pPtr )
         return null;
       return new OnLeader(pPtr, false, from); /* false == isConst, false == delete, from==owner */
@@ -128,7 +140,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static unsafe IOnLeader        ConstCast(IOnObject  from)
     {
-      OpenNURBS.ON_Leader* pPtr = OpenNURBS.NativeMethods.OnLeader_ConstCast(((OnObject)from).m_cptr);
+      ON_Leader* pPtr = OpenNURBS.NativeMethods.OnLeader_ConstCast(((OnObject)from).m_cptr);
       if( null == pPtr )
         return null;
       return new OnLeader(pPtr, from); 

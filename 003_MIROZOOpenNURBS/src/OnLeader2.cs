@@ -12,6 +12,18 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_Leader2* m_ptr; // pointer to non-const object
     internal unsafe ON_Leader2* m_cptr; // pointer to const object
 
+    internal unsafe OnLeader2(ON_Leader2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnLeader2(ON_Leader2* ptr, bool handleDelete, object owner) : base((ON_Annotation2*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     protected unsafe OnLeader2(System.ValueType s) : base(s)
     {
       bool success = false;
@@ -270,5 +282,19 @@ namespace MIROZO.OpenNURBS
     }
   }
   #endregion /* DisposeSection */
+
+    public unsafe On2dPoint Dim2dPoint(int point_index)
+    {
+      On2dPoint rc = new On2dPoint();
+      Module1.ON_Leader2_Dim2dPoint(m_cptr, point_index, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint Dim3dPoint(int point_index)
+    {
+      On3dPoint rc = new On3dPoint();
+      Module1.ON_Leader2_Dim3dPoint(m_cptr, point_index, rc.m_ptr);
+      return rc;
+    }
   }
 }

@@ -501,5 +501,45 @@ namespace MIROZO.OpenNURBS {
 	  this.Dispose(true);
 	  GC.SuppressFinalize(this);
 	}
+
+      public unsafe OnBoundingBox BoundingBox()
+      {
+        OnBoundingBox rc = new OnBoundingBox();
+        Module1.ON_Line_BoundingBox(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector Direction()
+      {
+        On3dVector rc = new On3dVector();
+        Module1.ON_Line_Direction(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector Tangent()
+      {
+        On3dVector rc = new On3dVector();
+        Module1.ON_Line_Tangent(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAt(double t)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Line_PointAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint ClosestPointTo(IOn3dPoint test_point)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Line_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe bool ClosestPointTo(IOn3dPoint test_point, ref double t)
+      {
+        return Module1.ON_Line_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, ref t);
+      }
     }
 }

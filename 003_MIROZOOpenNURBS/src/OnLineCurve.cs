@@ -36,6 +36,18 @@ public partial class OnLineCurve : OnCurve, IOnLineCurve
   /// </summary>
   internal unsafe ON_LineCurve* m_ptr;
   internal unsafe ON_LineCurve* ConstPtr;
+
+  internal unsafe OnLineCurve(ON_LineCurve* ptr, object owner) : base((ON_Curve*)ptr, owner)
+  {
+    ConstPtr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnLineCurve(ON_LineCurve* ptr, bool handleDelete, object owner) : base((ON_Curve*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    ConstPtr = ptr;
+  }
   protected unsafe OnLineCurve(ValueType s)
     : base(s)
   {
@@ -291,5 +303,20 @@ public partial class OnLineCurve : OnCurve, IOnLineCurve
     }
     return new OnLineCurve(ptr, from);
   }
+
+	public unsafe int Dimension()
+	{
+		return UnsafeNativeMethods.ON_LineCurve_Dimension(ConstPtr);
+	}
+
+	public unsafe bool IsDeformable()
+	{
+		return UnsafeNativeMethods.ON_LineCurve_IsDeformable(ConstPtr);
+	}
+
+	public unsafe bool IsMorphable()
+	{
+		return UnsafeNativeMethods.ON_LineCurve_IsMorphable(ConstPtr);
+	}
 }
 }

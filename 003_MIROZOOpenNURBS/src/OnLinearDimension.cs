@@ -11,6 +11,18 @@ namespace MIROZO.OpenNURBS
         new internal ON_LinearDimension* m_ptr;
         new internal ON_LinearDimension* m_cptr;
 
+        internal unsafe OnLinearDimension(ON_LinearDimension* ptr, object owner) : base((ON_Annotation*)ptr, owner)
+        {
+          m_cptr = ptr;
+          m_ptr = null;
+        }
+
+        internal unsafe OnLinearDimension(ON_LinearDimension* ptr, bool handleDelete, object owner) : base((ON_Annotation*)ptr, handleDelete, owner)
+        {
+          m_ptr = ptr;
+          m_cptr = ptr;
+        }
+
         /// <summary>
         /// Pointers start null, and SetNativePointers attaches them later.
         /// </summary>

@@ -14,6 +14,18 @@ internal unsafe ON_LinearDimension2 * m_ptr;
 /// null before use.
 /// </summary>
 internal unsafe ON_LinearDimension2 * ConstPointer;
+
+internal unsafe OnLinearDimension2(ON_LinearDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
+{
+  ConstPointer = ptr;
+  m_ptr = null;
+}
+
+internal unsafe OnLinearDimension2(ON_LinearDimension2* ptr, bool handleDelete, object owner) : base((ON_Annotation2*)ptr, handleDelete, owner)
+{
+  m_ptr = ptr;
+  ConstPointer = ptr;
+}
 /// <summary>
 /// Both pointers start null. If initialisation fails, the base is disposed so that a half-built
 /// wrapper never survives.
@@ -191,5 +203,24 @@ else
 base.Dispose (false);
 }
 }
+
+  public unsafe On2dPoint Dim2dPoint(int point_index)
+  {
+    On2dPoint rc = new On2dPoint();
+    Module1.ON_LinearDimension2_Dim2dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Dim3dPoint(int point_index)
+  {
+    On3dPoint rc = new On3dPoint();
+    Module1.ON_LinearDimension2_Dim3dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe int GetDimensionLineSegments(System.Drawing.Rectangle gdi_text_rect, int gdi_height_of_I, IOnXform gdi_to_world, IOnDimStyle dimstyle, double dimscale, IOnViewport vp, double[] a, ref bool bInside)
+  {
+    return Module1.ON_LinearDimension2_GetDimensionLineSegments(ConstPointer, gdi_text_rect, gdi_height_of_I, gdi_to_world == null ? null : ((OnXform)gdi_to_world).m_cptr, dimstyle == null ? null : ((OnDimStyle)dimstyle).m_cptr, dimscale, vp == null ? null : ((OnViewport)vp).m_cptr, a, ref bInside);
+  }
 }
 }

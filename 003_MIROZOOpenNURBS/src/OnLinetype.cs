@@ -14,6 +14,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal ON_Linetype* m_ptr;
     internal ON_Linetype* m_cptr;
+
+    internal unsafe OnLinetype(ON_Linetype* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnLinetype(ON_Linetype* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     internal void SetPointers(ON_Linetype* cptr, ON_Linetype* ptr)
     {
       m_cptr = cptr;
@@ -231,5 +243,12 @@ namespace MIROZO.OpenNURBS
         base.Dispose(false);
     }
 
+
+    public unsafe OnLinetypeSegment Segment(int index)
+    {
+      OnLinetypeSegment rc = new OnLinetypeSegment();
+      Module1.ON_Linetype_Segment(m_cptr, index, rc.m_ptr);
+      return rc;
+    }
   }
 }

@@ -245,7 +245,7 @@ namespace MIROZO.OpenNURBS
     {
       get {
         ON_Localizer* cptr = m_cptr;
-        return (IOnLocalizer.TYPE) *(int*)(cptr + 0x00);
+        return (IOnLocalizer.TYPE)(*(int*)(cptr + 0x00));
       }
       set {
         ON_Localizer* ptr = m_ptr;

@@ -423,5 +423,11 @@ namespace MIROZO.OpenNURBS
       GC.SuppressFinalize(this);
     }
     #endregion
+
+    public unsafe IOnMappingChannel MappingChannel(ref System.Guid mapping_id)
+    {
+      ON_MappingChannel* p = Module1.ON_MappingRef_MappingChannel(m_cptr, ref mapping_id);
+      return p == null ? null : new OnMappingChannel(p, this);
+    }
   }
 }

@@ -1471,5 +1471,71 @@ namespace MIROZO.OpenNURBS
       // effect.
       System.GC.SuppressFinalize(this);
     }
+
+    public unsafe On3dPoint Centroid()
+    {
+      On3dPoint rc = new On3dPoint();
+      Module1.ON_MassProperties_Centroid(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector WorldCoordFirstMoments()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_MassProperties_WorldCoordFirstMoments(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector WorldCoordSecondMoments()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_MassProperties_WorldCoordSecondMoments(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector WorldCoordMomentsOfInertia()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_MassProperties_WorldCoordMomentsOfInertia(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector WorldCoordRadiiOfGyration()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_MassProperties_WorldCoordRadiiOfGyration(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool WorldCoordPrincipalMoments(ref double pxx, ref On3dVector Ax, ref double pyy, ref On3dVector Ay, ref double pzz, ref On3dVector Az)
+    {
+      return Module1.ON_MassProperties_WorldCoordPrincipalMoments(m_cptr, ref pxx, Ax.m_ptr, ref pyy, Ay.m_ptr, ref pzz, Az.m_ptr);
+    }
+
+    public unsafe On3dVector CentroidCoordSecondMoments()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_MassProperties_CentroidCoordSecondMoments(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector CentroidCoordMomentsOfInertia()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_MassProperties_CentroidCoordMomentsOfInertia(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector CentroidCoordRadiiOfGyration()
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_MassProperties_CentroidCoordRadiiOfGyration(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool CentroidCoordPrincipalMoments(ref double pxx, ref On3dVector Ax, ref double pyy, ref On3dVector Ay, ref double pzz, ref On3dVector Az)
+    {
+      return Module1.ON_MassProperties_CentroidCoordPrincipalMoments(m_cptr, ref pxx, Ax.m_ptr, ref pyy, Ay.m_ptr, ref pzz, Az.m_ptr);
+    }
   } // End OnMassProperties class
 } // End namespace

@@ -14,6 +14,22 @@ namespace MIROZO.OpenNURBS
   {
     internal unsafe ON_Material* m_ptr;
     internal unsafe ON_Material* m_cptr;
+
+    public unsafe OnMaterial() : this(Module1.ON_Material_New((ON_Material*)Module1.@new((uint)sizeof(ON_Material))), true, null)
+    {
+    }
+
+    internal unsafe OnMaterial(ON_Material* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnMaterial(ON_Material* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     internal unsafe void SetPointers(ON_Material * cptr, ON_Material* ptr) {  m_cptr = cptr; m_ptr = ptr; base.m_cptr = (ON_Object *) cptr; base.m_ptr = (ON_Object *) ptr; }
     
 	[return: MarshalAs(UnmanagedType.U1)]
@@ -56,8 +72,8 @@ namespace MIROZO.OpenNURBS
 
     public System.Guid m_material_id {get{return Module1.CopyFromON_UUID(&((ON_Material*) m_cptr)->m_material_id);}}
     public int m_material_index {get{return ((ON_Material*) m_cptr)->m_material_index;} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_material_index" ); ((ON_Material*) m_ptr)->m_material_index =value;}}
-    public string m_material_name {get{return new string( Module1.ftv ( &((ON_Material*) m_cptr)->m_material_name));}}
-    public string m_flamingo_library {get{return new string( Module1.ftv ( &((ON_Material*) m_cptr)->m_flamingo_library));}}IOnColor IOnMaterial.m_ambient {get{return new OnColor( &((ON_Material*)m_cptr)->m_ambient, this);}} public OnColor m_ambient{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_ambient,this); return new OnColor(&((ON_Material*)m_ptr)->m_ambient,false,this);} }IOnColor IOnMaterial.m_diffuse {get{return new OnColor( &((ON_Material*)m_cptr)->m_diffuse, this);}} public OnColor m_diffuse{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_diffuse,this); return new OnColor(&((ON_Material*)m_ptr)->m_diffuse,false,this);} }IOnColor IOnMaterial.m_emission {get{return new OnColor( &((ON_Material*)m_cptr)->m_emission, this);}} public OnColor m_emission{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_emission,this); return new OnColor(&((ON_Material*)m_ptr)->m_emission,false,this);} }IOnColor IOnMaterial.m_specular {get{return new OnColor( &((ON_Material*)m_cptr)->m_specular, this);}} public OnColor m_specular{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_specular,this); return new OnColor(&((ON_Material*)m_ptr)->m_specular,false,this);} }IOnColor IOnMaterial.m_reflection {get{return new OnColor( &((ON_Material*)m_cptr)->m_reflection, this);}} public OnColor m_reflection{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_reflection,this); return new OnColor(&((ON_Material*)m_ptr)->m_reflection,false,this);} }IOnColor IOnMaterial.m_transparent {get{return new OnColor( &((ON_Material*)m_cptr)->m_transparent, this);}} public OnColor m_transparent{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_transparent,this); return new OnColor(&((ON_Material*)m_ptr)->m_transparent,false,this);} }
+    public string m_material_name {get{return new string( Module1.ftv ( &((ON_Material*) m_cptr)->m_material_name));} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_material_name" ); Module1.ON_wString_Set(&((ON_Material*) m_ptr)->m_material_name, value);}}
+    public string m_flamingo_library {get{return new string( Module1.ftv ( &((ON_Material*) m_cptr)->m_flamingo_library));}}IOnColor IOnMaterial.m_ambient {get{return new OnColor( &((ON_Material*)m_cptr)->m_ambient, this);}} public OnColor m_ambient{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_ambient,this); return new OnColor(&((ON_Material*)m_ptr)->m_ambient,false,this);} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_ambient" ); ((ON_Material*) m_ptr)->m_ambient = *value.m_cptr;} }IOnColor IOnMaterial.m_diffuse {get{return new OnColor( &((ON_Material*)m_cptr)->m_diffuse, this);}} public OnColor m_diffuse{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_diffuse,this); return new OnColor(&((ON_Material*)m_ptr)->m_diffuse,false,this);} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_diffuse" ); ((ON_Material*) m_ptr)->m_diffuse = *value.m_cptr;} }IOnColor IOnMaterial.m_emission {get{return new OnColor( &((ON_Material*)m_cptr)->m_emission, this);}} public OnColor m_emission{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_emission,this); return new OnColor(&((ON_Material*)m_ptr)->m_emission,false,this);} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_emission" ); ((ON_Material*) m_ptr)->m_emission = *value.m_cptr;} }IOnColor IOnMaterial.m_specular {get{return new OnColor( &((ON_Material*)m_cptr)->m_specular, this);}} public OnColor m_specular{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_specular,this); return new OnColor(&((ON_Material*)m_ptr)->m_specular,false,this);} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_specular" ); ((ON_Material*) m_ptr)->m_specular = *value.m_cptr;} }IOnColor IOnMaterial.m_reflection {get{return new OnColor( &((ON_Material*)m_cptr)->m_reflection, this);}} public OnColor m_reflection{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_reflection,this); return new OnColor(&((ON_Material*)m_ptr)->m_reflection,false,this);} }IOnColor IOnMaterial.m_transparent {get{return new OnColor( &((ON_Material*)m_cptr)->m_transparent, this);}} public OnColor m_transparent{get {if ( m_ptr==null ) return new OnColor( &((ON_Material*)m_cptr)->m_transparent,this); return new OnColor(&((ON_Material*)m_ptr)->m_transparent,false,this);} }
     public double m_index_of_refraction {get{return ((ON_Material*) m_cptr)->m_index_of_refraction;} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_index_of_refraction" ); ((ON_Material*) m_ptr)->m_index_of_refraction =value;}}
     public double m_reflectivity {get{return ((ON_Material*) m_cptr)->m_reflectivity;} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_reflectivity" ); ((ON_Material*) m_ptr)->m_reflectivity =value;}}
     public double m_shine {get{return ((ON_Material*) m_cptr)->m_shine;} set{if (m_ptr == null) throw new ConstException ("OnMaterial","property_m_shine" ); ((ON_Material*) m_ptr)->m_shine =value;}}
@@ -99,6 +115,21 @@ namespace MIROZO.OpenNURBS
     public unsafe static IOnMaterial ConstCast(IOnObject  from){ON_Material * ptr=Module1.gzu(((OnObject)from).m_cptr); if(ptr==null) return null; return new OnMaterial(ptr,from);}
     
 	  protected override void Dispose([MarshalAs (UnmanagedType.U1)] bool disposing) { if (disposing){try {ClearPointers();} finally {base.Dispose(true);}}else{	base.Dispose(disposing);}}
+
+    public unsafe int FindTexture(string filename, IOnTexture.TYPE type)
+    {
+      return Module1.ON_Material_FindTexture(m_cptr, filename, type);
+    }
+
+    public unsafe int FindTexture(string filename, IOnTexture.TYPE type, int i0)
+    {
+      return Module1.ON_Material_FindTexture(m_cptr, filename, type, i0);
+    }
+
+    public unsafe int FindTexture(System.Guid texture_id)
+    {
+      return Module1.ON_Material_FindTexture(m_cptr, texture_id);
+    }
   }
 
 #pragma warning restore 1591

@@ -7,8 +7,8 @@ namespace MIROZO.OpenNURBS
   public partial class OnMatrix : IOnMatrix, IDisposable
   {
     #region members
-    unsafe internal OpenNURBS.ON_Matrix* m_ptr;
-    unsafe internal OpenNURBS.ON_Matrix* m_cptr;
+    unsafe internal ON_Matrix* m_ptr;
+    unsafe internal ON_Matrix* m_cptr;
     internal object m_pOwnerObject = null;
     internal bool m_bDoDelete;
     #endregion
@@ -20,11 +20,11 @@ namespace MIROZO.OpenNURBS
     unsafe public OnMatrix(IOnXform arg1)
     {
       m_bDoDelete = true;
-      OpenNURBS.ON_Matrix* ptr;
-      OpenNURBS.ON_Xform* pXform = ((OnXform) arg1).m_cptr;
+      ON_Matrix* ptr;
+      ON_Xform* pXform = ((OnXform) arg1).m_cptr;
       // Allocates 48 bytes of native memory for the matrix. The size must match the native matrix
       // object, or the in-place construction below would overrun the block.
-      OpenNURBS.ON_Matrix* pLtPtr = (OpenNURBS.ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
+      ON_Matrix* pLtPtr = (ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
       bool ok = false;
       try
       {
@@ -67,8 +67,8 @@ namespace MIROZO.OpenNURBS
     )
     {
       m_bDoDelete = true;
-      OpenNURBS.ON_Matrix* ptr;
-      OpenNURBS.ON_Matrix* pLtPtr = (OpenNURBS.ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
+      ON_Matrix* ptr;
+      ON_Matrix* pLtPtr = (ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
       bool ok = false;
       try
       {
@@ -103,8 +103,8 @@ namespace MIROZO.OpenNURBS
     )
     {
       m_bDoDelete = true;
-      OpenNURBS.ON_Matrix* ptr;
-      OpenNURBS.ON_Matrix* pLtPtr = (OpenNURBS.ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
+      ON_Matrix* ptr;
+      ON_Matrix* pLtPtr = (ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
       bool ok = false;
       try
       {
@@ -136,8 +136,8 @@ namespace MIROZO.OpenNURBS
     unsafe public OnMatrix()
     {
       m_bDoDelete = true;
-      OpenNURBS.ON_Matrix* ptr;
-      OpenNURBS.ON_Matrix* pLtPtr = (OpenNURBS.ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
+      ON_Matrix* ptr;
+      ON_Matrix* pLtPtr = (ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
       bool ok = false;
       try
       {
@@ -172,9 +172,9 @@ namespace MIROZO.OpenNURBS
       // of the source is read, so a const wrapper can still be copied.
       OnMatrix pTemp1 = (OnMatrix)other;
       m_bDoDelete = true;
-      OpenNURBS.ON_Matrix* ptr;
-      OpenNURBS.ON_Matrix* pOther = pTemp1.m_cptr;
-      OpenNURBS.ON_Matrix* pLtPtr = (OpenNURBS.ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
+      ON_Matrix* ptr;
+      ON_Matrix* pOther = pTemp1.m_cptr;
+      ON_Matrix* pLtPtr = (ON_Matrix*) OpenNURBS.Module1.@new((UInt32)48);
       bool ok = false;
       try
       {
@@ -215,7 +215,7 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// If owner is non-null, then we won't do our own cleanup.
     /// </summary>
-    unsafe internal OnMatrix(OpenNURBS.ON_Matrix* ptr, object owner)
+    unsafe internal OnMatrix(ON_Matrix* ptr, object owner)
     {
       // this is const object intended to wrap a pointer to something
       // that will get deleted by someone else. We do not want to inadvertantly
@@ -233,7 +233,7 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// constructor intended to wrap raw pointers generated internally
     /// </summary>
-    unsafe internal OnMatrix(OpenNURBS.ON_Matrix* ptr, bool handleDelete)
+    unsafe internal OnMatrix(ON_Matrix* ptr, bool handleDelete)
     {
       m_bDoDelete = handleDelete;
       m_ptr = ptr;
@@ -244,7 +244,7 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// constructor intended to wrap raw pointers generated internally
     /// </summary>
-    unsafe internal OnMatrix(OpenNURBS.ON_Matrix* ptr, bool handleDelete, object owner)
+    unsafe internal OnMatrix(ON_Matrix* ptr, bool handleDelete, object owner)
     {
       m_bDoDelete = handleDelete;
       m_ptr = ptr;
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal virtual void ReleaseOwnership() { m_bDoDelete = false; }
 
-    unsafe internal void SetPointers(OpenNURBS.ON_Matrix* cptr, OpenNURBS.ON_Matrix* ptr)
+    unsafe internal void SetPointers(ON_Matrix* cptr, ON_Matrix* ptr)
     {
       m_cptr = cptr;
       m_ptr = ptr;
@@ -285,7 +285,7 @@ namespace MIROZO.OpenNURBS
       // native object is never silently replaced.
       if (null == m_cptr && null == m_ptr && (ptr != IntPtr.Zero))
       {
-        m_cptr = (OpenNURBS.ON_Matrix*)ptr.ToPointer();
+        m_cptr = (ON_Matrix*)ptr.ToPointer();
         // With bConstOnly true, m_ptr stays null and the wrapper stays read-only.
         if (!bConstOnly)
           m_ptr = m_cptr;
@@ -339,18 +339,18 @@ namespace MIROZO.OpenNURBS
       // A const wrapper never deletes and keeps no owner, so doDelete and owner are ignored on
       // this path.
       if (isConst)
-        return new OnMatrix((OpenNURBS.ON_Matrix*)ptr.ToPointer(), null);
+        return new OnMatrix((ON_Matrix*)ptr.ToPointer(), null);
       else
-        return new OnMatrix((OpenNURBS.ON_Matrix*)ptr.ToPointer(), doDelete, owner);
+        return new OnMatrix((ON_Matrix*)ptr.ToPointer(), doDelete, owner);
     }
     unsafe public static OnMatrix WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete)
     {
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnMatrix((OpenNURBS.ON_Matrix*)ptr.ToPointer(), null);
+        return new OnMatrix((ON_Matrix*)ptr.ToPointer(), null);
       else
-        return new OnMatrix((OpenNURBS.ON_Matrix*)ptr.ToPointer(), doDelete);
+        return new OnMatrix((ON_Matrix*)ptr.ToPointer(), doDelete);
     }
     #endregion
 
@@ -359,10 +359,10 @@ namespace MIROZO.OpenNURBS
     {
       // Mutating methods check m_ptr rather than m_cptr, so calling them on a const wrapper throws
       // ConstException instead of writing to memory it does not own.
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "EmergencyDestroy");
-      OpenNURBS.Module1.frh((OpenNURBS.ON_Matrix*)p);
+      OpenNURBS.Module1.frh((ON_Matrix*)p);
     }
 
     unsafe public bool IsValid()
@@ -404,18 +404,18 @@ namespace MIROZO.OpenNURBS
 
     unsafe public void RowScale(int dest_row, double s)
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "RowScale");
-      OpenNURBS.Module1.frp((OpenNURBS.ON_Matrix*)p, dest_row, s);
+      OpenNURBS.Module1.frp((ON_Matrix*)p, dest_row, s);
     }
 
     unsafe public void ColScale(int dest_col, double s)
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "ColScale");
-      OpenNURBS.Module1.frq((OpenNURBS.ON_Matrix*)p, dest_col, s);
+      OpenNURBS.Module1.frq((ON_Matrix*)p, dest_col, s);
     }
 
     unsafe public void RowOp(
@@ -424,10 +424,10 @@ namespace MIROZO.OpenNURBS
       int src_row
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "RowOp");
-      OpenNURBS.Module1.frr((OpenNURBS.ON_Matrix*)p, dest_row, s, src_row);
+      OpenNURBS.Module1.frr((ON_Matrix*)p, dest_row, s, src_row);
     }
 
     unsafe public void ColOp(
@@ -436,10 +436,10 @@ namespace MIROZO.OpenNURBS
       int src_col
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "ColOp");
-      OpenNURBS.Module1.frs((OpenNURBS.ON_Matrix*)p, dest_col, s, src_col);
+      OpenNURBS.Module1.frs((ON_Matrix*)p, dest_col, s, src_col);
     }
 
     unsafe public bool Create(
@@ -449,10 +449,10 @@ namespace MIROZO.OpenNURBS
       int col_index1
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Create");
-      bool rc = OpenNURBS.Module1.frt((OpenNURBS.ON_Matrix*)p, row_index0, row_index1, col_index0, col_index1);
+      bool rc = OpenNURBS.Module1.frt((ON_Matrix*)p, row_index0, row_index1, col_index0, col_index1);
     
       return rc;
     }
@@ -462,53 +462,53 @@ namespace MIROZO.OpenNURBS
       int columns
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Create");
-      bool rc = OpenNURBS.Module1.frt((OpenNURBS.ON_Matrix*)p, rows, columns);
+      bool rc = OpenNURBS.Module1.frt((ON_Matrix*)p, rows, columns);
     
       return rc;
     }
 
     unsafe public void Destroy()
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Destroy");
-      OpenNURBS.Module1.fru((OpenNURBS.ON_Matrix*)p);
+      OpenNURBS.Module1.fru((ON_Matrix*)p);
     }
 
     unsafe public void Zero()
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Zero");
-      OpenNURBS.Module1.frv((OpenNURBS.ON_Matrix*)p);
+      OpenNURBS.Module1.frv((ON_Matrix*)p);
     }
 
     unsafe public void SetDiagonal(IArraydouble arg1)
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "SetDiagonal");
       Arraydouble pTemp1 = (Arraydouble)arg1;
-      OpenNURBS.Module1.frw((OpenNURBS.ON_Matrix*)p, pTemp1.m_cptr);
+      OpenNURBS.Module1.frw((ON_Matrix*)p, pTemp1.m_cptr);
     }
 
     unsafe public void SetDiagonal(double d)
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "SetDiagonal");
-      OpenNURBS.Module1.frw((OpenNURBS.ON_Matrix*)p, d);
+      OpenNURBS.Module1.frw((ON_Matrix*)p, d);
     }
 
     unsafe public bool Transpose()
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Transpose");
-      bool rc = OpenNURBS.Module1.frx((OpenNURBS.ON_Matrix*)p);
+      bool rc = OpenNURBS.Module1.frx((ON_Matrix*)p);
     
       return rc;
     }
@@ -518,10 +518,10 @@ namespace MIROZO.OpenNURBS
       int row1
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "SwapRows");
-      bool rc = OpenNURBS.Module1.fry((OpenNURBS.ON_Matrix*)p, row0, row1);
+      bool rc = OpenNURBS.Module1.fry((ON_Matrix*)p, row0, row1);
     
       return rc;
     }
@@ -531,20 +531,20 @@ namespace MIROZO.OpenNURBS
       int col1
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "SwapCols");
-      bool rc = OpenNURBS.Module1.frz((OpenNURBS.ON_Matrix*)p, col0, col1);
+      bool rc = OpenNURBS.Module1.frz((ON_Matrix*)p, col0, col1);
     
       return rc;
     }
 
     unsafe public bool Invert(double zero_tolerance)
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Invert");
-      bool rc = OpenNURBS.Module1.fsa((OpenNURBS.ON_Matrix*)p, zero_tolerance);
+      bool rc = OpenNURBS.Module1.fsa((ON_Matrix*)p, zero_tolerance);
     
       return rc;
     }
@@ -554,14 +554,14 @@ namespace MIROZO.OpenNURBS
       IOnMatrix arg2
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Multiply");
       // The operands are only read, so their const pointers are enough. Each argument must be an
       // OnMatrix, or the cast throws.
-      OpenNURBS.ON_Matrix* pA = ((OnMatrix) arg1).m_cptr;
-      OpenNURBS.ON_Matrix* pB = ((OnMatrix) arg2).m_cptr;
-      bool rc = OpenNURBS.Module1.fsb((OpenNURBS.ON_Matrix*)p, pA, pB);
+      ON_Matrix* pA = ((OnMatrix) arg1).m_cptr;
+      ON_Matrix* pB = ((OnMatrix) arg2).m_cptr;
+      bool rc = OpenNURBS.Module1.fsb((ON_Matrix*)p, pA, pB);
     
       return rc;
     }
@@ -571,22 +571,22 @@ namespace MIROZO.OpenNURBS
       IOnMatrix arg2
     )
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Add");
-      OpenNURBS.ON_Matrix* pA = ((OnMatrix) arg1).m_cptr;
-      OpenNURBS.ON_Matrix* pB = ((OnMatrix) arg2).m_cptr;
-      bool rc = OpenNURBS.Module1.fsc((OpenNURBS.ON_Matrix*)p, pA, pB);
+      ON_Matrix* pA = ((OnMatrix) arg1).m_cptr;
+      ON_Matrix* pB = ((OnMatrix) arg2).m_cptr;
+      bool rc = OpenNURBS.Module1.fsc((ON_Matrix*)p, pA, pB);
     
       return rc;
     }
 
     unsafe public bool Scale(double arg1)
     {
-      OpenNURBS.ON_Matrix* p = m_ptr;
+      ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Scale");
-      bool rc = OpenNURBS.Module1.fsd((OpenNURBS.ON_Matrix*)p, arg1);
+      bool rc = OpenNURBS.Module1.fsd((ON_Matrix*)p, arg1);
     
       return rc;
     }
@@ -606,15 +606,14 @@ namespace MIROZO.OpenNURBS
         return false;
       }
 
-      OpenNURBS.NativeArrayOn3dPoint* B1;
+      NativeArrayOn3dPoint* B1;
 
       B1 = B.m_ptr;
-      // Reads the element pointer stored 4 bytes into the native point array. This offset assumes
-      // a 32-bit layout, so it must change if the native array layout or pointer size changes.
-      OpenNURBS.ON_3dPoint* Bptr = *(OpenNURBS.ON_3dPoint**)((byte*)B1 + 4);
+      // Reads the element buffer through the handle stored 4 bytes into the native point array.
+      ON_3dPoint* Bptr = Handles.Ptr<ON_3dPoint>(*(int*)((byte*)B1 + 4));
 
       X = new ArrayOn3dPoint();
-      OpenNURBS.NativeArrayOn3dPoint* X1;
+      NativeArrayOn3dPoint* X1;
       X1 = X.m_ptr;
 
       // The column count of this matrix sets how many solution points X must hold.
@@ -629,7 +628,7 @@ namespace MIROZO.OpenNURBS
       OpenNURBS.Module1.bnr(X1, count);
       // Same 4-byte offset as for B. It is read only after the capacity call, because setting the
       // capacity can reallocate the element buffer and leave an earlier pointer stale.
-      OpenNURBS.ON_3dPoint* Xptr = *(OpenNURBS.ON_3dPoint**)((byte*)X1 + 4);
+      ON_3dPoint* Xptr = Handles.Ptr<ON_3dPoint>(*(int*)((byte*)X1 + 4));
       bool rc = OpenNURBS.Module1.fsf(m_cptr, zero_tolerance, Bsize, Bptr, Xptr);
       return rc;
     }
@@ -660,6 +659,25 @@ namespace MIROZO.OpenNURBS
     #endregion
 
     #region dispose pattern
+    private void DisposeNative()
+    {
+      FinalizeNative();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void FinalizeNative()
+    {
+      ON_Matrix* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.fru(ptr);
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     virtual protected void Dispose(bool a)
     {
       // Disposing is true only on an explicit Dispose call. The finalizer path must not touch
@@ -684,5 +702,17 @@ namespace MIROZO.OpenNURBS
       GC.SuppressFinalize(this);
     }
     #endregion
+
+    public double this[int index1, int index2] { get { return get_m(index1, index2); } }
+
+    public unsafe double get_m(int index1, int index2)
+    {
+      return Module1.ON_Matrix_get_m(m_cptr, index1, index2);
+    }
+
+    public unsafe bool BackSolve(double zero_tolerance, int pt_dim, int Bsize, int Bpt_stride, double[] Bpt, int Xpt_stride, out double[] Xpt)
+    {
+      return Module1.ON_Matrix_BackSolve(m_cptr, zero_tolerance, pt_dim, Bsize, Bpt_stride, Bpt, Xpt_stride, out Xpt);
+    }
   }
 }

@@ -3,6 +3,7 @@ using System.Runtime.InteropServices;
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
     /// <summary>
     /// Triangle and quad meshes.
     ///  Vertices are stored in an array.  Normals, texture coordinates,
@@ -29,6 +30,11 @@ namespace MIROZO.OpenNURBS
         private On3fPointArray _m_V;
         private ArrayOnMeshFace _m_F;
         private On3fVectorArray _m_N;
+
+        public unsafe OnMesh(int initial_face_array_capacity, int initial_vertex_array_capacity, [MarshalAs(UnmanagedType.U1)] bool has_vertex_normals, [MarshalAs(UnmanagedType.U1)] bool has_texture_coordinates)
+          : this(Module1.ON_Mesh_New((ON_Mesh*)Module1.@new((uint)sizeof(ON_Mesh)), initial_face_array_capacity, initial_vertex_array_capacity, has_vertex_normals, has_texture_coordinates), true, null)
+        {
+        }
 
         /// <summary>
         /// Read-only wrapper. m_ptr stays null, so every setter and editing method on this instance
@@ -667,6 +673,12 @@ namespace MIROZO.OpenNURBS
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
+        public bool SetVertex(int index, double x, double y, double z)
+        {
+            return SetVertex(index, new On3dPoint(x, y, z));
+        }
+
+        [return: MarshalAs(UnmanagedType.U1)]
         public unsafe bool SetVertexNormal(int index, IOn3fVector unit_normal)
         {
             ON_Mesh* ptr = m_ptr;
@@ -684,6 +696,12 @@ namespace MIROZO.OpenNURBS
                 throw new ConstException("OnMesh", "SetVertexNormal");
             ON_3dVector* _unit_normal = ((On3dVector)unit_normal).m_cptr;
             return ON_MeshCLR.ONC_ON_Mesh_SetVertexNormal(ptr, index, _unit_normal);
+        }
+
+        [return: MarshalAs(UnmanagedType.U1)]
+        public bool SetVertexNormal(int index, double x, double y, double z)
+        {
+            return SetVertexNormal(index, new On3dVector(x, y, z));
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -1475,5 +1493,102 @@ namespace MIROZO.OpenNURBS
             } else
                 base.Dispose(false);
         }
+
+      public unsafe OnMeshVertexRef VertexRef(int mesh_V_index)
+      {
+        ON_MeshVertexRef* p = ON_MeshCLR.ON_Mesh_VertexRef(m_cptr, mesh_V_index);
+        return p == null ? null : new OnMeshVertexRef(p, true, null);
+      }
+
+      public unsafe OnMeshVertexRef VertexRef(IOnCOMPONENT_INDEX ci)
+      {
+        ON_MeshVertexRef* p = ON_MeshCLR.ON_Mesh_VertexRef(m_cptr, ci == null ? null : ((OnCOMPONENT_INDEX)ci).m_cptr);
+        return p == null ? null : new OnMeshVertexRef(p, true, null);
+      }
+
+      public unsafe OnMeshEdgeRef EdgeRef(int tope_index)
+      {
+        ON_MeshEdgeRef* p = ON_MeshCLR.ON_Mesh_EdgeRef(m_cptr, tope_index);
+        return p == null ? null : new OnMeshEdgeRef(p, true, null);
+      }
+
+      public unsafe OnMeshEdgeRef EdgeRef(IOnCOMPONENT_INDEX ci)
+      {
+        ON_MeshEdgeRef* p = ON_MeshCLR.ON_Mesh_EdgeRef(m_cptr, ci == null ? null : ((OnCOMPONENT_INDEX)ci).m_cptr);
+        return p == null ? null : new OnMeshEdgeRef(p, true, null);
+      }
+
+      public unsafe OnMeshFaceRef FaceRef(int mesh_F_index)
+      {
+        ON_MeshFaceRef* p = ON_MeshCLR.ON_Mesh_FaceRef(m_cptr, mesh_F_index);
+        return p == null ? null : new OnMeshFaceRef(p, true, null);
+      }
+
+      public unsafe OnMeshFaceRef FaceRef(IOnCOMPONENT_INDEX ci)
+      {
+        ON_MeshFaceRef* p = ON_MeshCLR.ON_Mesh_FaceRef(m_cptr, ci == null ? null : ((OnCOMPONENT_INDEX)ci).m_cptr);
+        return p == null ? null : new OnMeshFaceRef(p, true, null);
+      }
+
+      public unsafe IOnTextureCoordinates CachedTextureCoordinates(ref System.Guid mapping_id)
+      {
+        ON_TextureCoordinates* p = ON_MeshCLR.ON_Mesh_CachedTextureCoordinates(m_cptr, ref mapping_id);
+        return p == null ? null : new OnTextureCoordinates(p, this);
+      }
+
+      public unsafe bool IsManifold(bool bTopologicalTest, ref bool pbIsOriented)
+      {
+        return ON_MeshCLR.ON_Mesh_IsManifold(m_cptr, bTopologicalTest, ref pbIsOriented);
+      }
+
+      public unsafe bool IsManifold(bool bTopologicalTest, ref bool pbIsOriented, ref bool pbHasBoundary)
+      {
+        return ON_MeshCLR.ON_Mesh_IsManifold(m_cptr, bTopologicalTest, ref pbIsOriented, ref pbHasBoundary);
+      }
+
+      public unsafe double Area(ref double error_estimate)
+      {
+        return ON_MeshCLR.ON_Mesh_Area(m_cptr, ref error_estimate);
+      }
+
+      public unsafe On3dPoint AreaCentroid()
+      {
+        On3dPoint rc = new On3dPoint();
+        ON_MeshCLR.ON_Mesh_AreaCentroid(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint AreaCentroid(ref double area)
+      {
+        On3dPoint rc = new On3dPoint();
+        ON_MeshCLR.ON_Mesh_AreaCentroid(m_cptr, ref area, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe double Volume(IOn3dPoint base_point, ref double error_estimate)
+      {
+        return ON_MeshCLR.ON_Mesh_Volume(m_cptr, base_point == null ? null : ((On3dPoint)base_point).constPointer, ref error_estimate);
+      }
+
+      public unsafe On3dPoint VolumeCentroid()
+      {
+        On3dPoint rc = new On3dPoint();
+        ON_MeshCLR.ON_Mesh_VolumeCentroid(m_cptr, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint VolumeCentroid(IOn3dPoint base_point)
+      {
+        On3dPoint rc = new On3dPoint();
+        ON_MeshCLR.ON_Mesh_VolumeCentroid(m_cptr, base_point == null ? null : ((On3dPoint)base_point).constPointer, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint VolumeCentroid(IOn3dPoint base_point, ref double volume)
+      {
+        On3dPoint rc = new On3dPoint();
+        ON_MeshCLR.ON_Mesh_VolumeCentroid(m_cptr, base_point == null ? null : ((On3dPoint)base_point).constPointer, ref volume, rc.m_ptr);
+        return rc;
+      }
     }
 }

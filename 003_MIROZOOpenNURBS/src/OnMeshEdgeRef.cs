@@ -145,7 +145,7 @@ namespace MIROZO.OpenNURBS
                 // The returned OnMesh is owned by this edge reference, and a null native mesh
                 // gives null.
                 old_managed_ON_Mesh* a0 = ConstNativePointer->m_mesh;
-                if (0 == (uint)a0) return null;
+                if (null == a0) return null;
                 return new OnMesh(a0, this);
             }
         }
@@ -163,7 +163,7 @@ namespace MIROZO.OpenNURBS
             {
                 ON_MeshEdgeRef* a0 = m_ptr;
                 // Rejects writes on read-only wrappers.
-                if (0 == (uint)a0) throw new ConstException("OnMeshEdgeRef", "property_m_top_ei");
+                if (null == a0) throw new ConstException("OnMeshEdgeRef", "property_m_top_ei");
                 a0->m_top_ei = value;
             }
         }
@@ -173,7 +173,7 @@ namespace MIROZO.OpenNURBS
         public unsafe IOnMeshTopology MeshTopology()
         {
             ON_MeshTopology* a0 = NativeMethods.ON_MeshEdgeRef_MeshTopology(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshTopology(a0, this);
         }
 
@@ -182,7 +182,7 @@ namespace MIROZO.OpenNURBS
             // Returns null when the native call finds no topology edge. Otherwise the wrapper is
             // owned by this reference.
             ON_MeshTopologyEdge* a0 = NativeMethods.ON_MeshEdgeRef_MeshTopologyEdge(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshTopologyEdge(a0, this);
         }
 
@@ -193,7 +193,7 @@ namespace MIROZO.OpenNURBS
         public unsafe OnMeshEdgeRef Duplicate()
         {
             ON_MeshEdgeRef* a0 = NativeMethods.ON_MeshEdgeRef_Duplicate(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             // Duplicate returns an unowned writable wrapper flagged for delete.
             return new OnMeshEdgeRef(a0, true, null);
         }
@@ -208,7 +208,7 @@ namespace MIROZO.OpenNURBS
         public static unsafe OnMeshEdgeRef Cast(OnObject from)
         {
             ON_MeshEdgeRef* ptr = NativeMethods.ON_MeshEdgeRef_Cast(from.m_ptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             // Shares the native object with from, which stays its owner. The wrapper does not
             // delete it.
             return new OnMeshEdgeRef(ptr, false, from);
@@ -225,7 +225,7 @@ namespace MIROZO.OpenNURBS
         {
             // The result is read-only because only the const pointer of from is passed on.
             ON_MeshEdgeRef* ptr = NativeMethods.ON_MeshEdgeRef_ConstCast(((OnObject)from).m_cptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             return new OnMeshEdgeRef(ptr, from);
         }
 
@@ -244,5 +244,12 @@ namespace MIROZO.OpenNURBS
                 base.Dispose(false);
             }
         }
+
+      public unsafe OnLine Line()
+      {
+        OnLine rc = new OnLine();
+        NativeMethods.ON_MeshEdgeRef_Line(ConstNativePointer, rc.m_ptr);
+        return rc;
+      }
     }
 }

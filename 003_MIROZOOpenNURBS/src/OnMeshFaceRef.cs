@@ -144,7 +144,7 @@ namespace MIROZO.OpenNURBS
                 // Null when no mesh is attached. Otherwise the mesh wrapper is owned by this
                 // reference.
                 old_managed_ON_Mesh* a0 = ConstNativePointer->m_mesh;
-                if (0 == (uint)a0) return null;
+                if (null == a0) return null;
                 return new OnMesh(a0, this);
             }
         }
@@ -162,7 +162,7 @@ namespace MIROZO.OpenNURBS
             {
                 ON_MeshFaceRef* a0 = m_ptr;
                 // Throws on a read-only wrapper instead of writing.
-                if (0 == (uint)a0) throw new ConstException("OnMeshFaceRef", "property_m_mesh_fi");
+                if (null == a0) throw new ConstException("OnMeshFaceRef", "property_m_mesh_fi");
                 a0->m_mesh_fi = value;
             }
         }
@@ -172,7 +172,7 @@ namespace MIROZO.OpenNURBS
         public unsafe IOnMeshTopology MeshTopology()
         {
             ON_MeshTopology* a0 = NativeMethods.ON_MeshFaceRef_MeshTopology(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshTopology(a0, this);
         }
 
@@ -181,7 +181,7 @@ namespace MIROZO.OpenNURBS
             // Returns the mesh face owned by this reference, or null when the native call gives
             // none.
             ON_MeshFace* a0 = NativeMethods.ON_MeshFaceRef_MeshFace(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshFace(a0, this);
         }
 
@@ -190,7 +190,7 @@ namespace MIROZO.OpenNURBS
             // Returns the topology face owned by this reference, or null when the native call
             // gives none.
             ON_MeshTopologyFace* a0 = NativeMethods.ON_MeshFaceRef_MeshTopologyFace(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshTopologyFace(a0, this);
         }
 
@@ -201,7 +201,7 @@ namespace MIROZO.OpenNURBS
         public unsafe OnMeshFaceRef Duplicate()
         {
             ON_MeshFaceRef* a0 = NativeMethods.ON_MeshFaceRef_Duplicate(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             // The copy is unowned, writable and flagged for delete.
             return new OnMeshFaceRef(a0, true, null);
         }
@@ -216,7 +216,7 @@ namespace MIROZO.OpenNURBS
         public static unsafe OnMeshFaceRef Cast(OnObject from)
         {
             ON_MeshFaceRef* ptr = NativeMethods.ON_MeshFaceRef_Cast(from.m_ptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             // Writable alias of from, not deleted by this wrapper, with from kept as owner.
             return new OnMeshFaceRef(ptr, false, from);
         }
@@ -232,7 +232,7 @@ namespace MIROZO.OpenNURBS
         {
             // Passes the const pointer of from, so the result rejects writes.
             ON_MeshFaceRef* ptr = NativeMethods.ON_MeshFaceRef_ConstCast(((OnObject)from).m_cptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             return new OnMeshFaceRef(ptr, from);
         }
 

@@ -162,7 +162,7 @@ namespace MIROZO.OpenNURBS
         // The first int field is read as the mesh reference; zero yields null instead of an
         // OnMesh.
         if ((*(int*)m_cptr) == 0 ) return null;
-        return new OnMesh( ((*(int*)m_cptr)), this);
+        return new OnMesh( Handles.Ptr<ON_Mesh>(*(int*)m_cptr), this);
       }
     }
     unsafe IArrayint IOnMeshTopology.m_topv_map
@@ -344,6 +344,61 @@ namespace MIROZO.OpenNURBS
     {
       Dispose(true);
       GC.SuppressFinalize(this);
+    }
+
+    public unsafe OnMeshVertexRef VertexRef(int topv_index)
+    {
+      ON_MeshVertexRef* p = Module1.ON_MeshTopology_VertexRef(m_cptr, topv_index);
+      return p == null ? null : new OnMeshVertexRef(p, true, null);
+    }
+
+    public unsafe OnMeshVertexRef VertexRef(IOnCOMPONENT_INDEX ci)
+    {
+      ON_MeshVertexRef* p = Module1.ON_MeshTopology_VertexRef(m_cptr, ci == null ? null : ((OnCOMPONENT_INDEX)ci).m_cptr);
+      return p == null ? null : new OnMeshVertexRef(p, true, null);
+    }
+
+    public unsafe OnMeshEdgeRef EdgeRef(int tope_index)
+    {
+      ON_MeshEdgeRef* p = Module1.ON_MeshTopology_EdgeRef(m_cptr, tope_index);
+      return p == null ? null : new OnMeshEdgeRef(p, true, null);
+    }
+
+    public unsafe OnMeshEdgeRef EdgeRef(IOnCOMPONENT_INDEX ci)
+    {
+      ON_MeshEdgeRef* p = Module1.ON_MeshTopology_EdgeRef(m_cptr, ci == null ? null : ((OnCOMPONENT_INDEX)ci).m_cptr);
+      return p == null ? null : new OnMeshEdgeRef(p, true, null);
+    }
+
+    public unsafe OnMeshFaceRef FaceRef(int topf_index)
+    {
+      ON_MeshFaceRef* p = Module1.ON_MeshTopology_FaceRef(m_cptr, topf_index);
+      return p == null ? null : new OnMeshFaceRef(p, true, null);
+    }
+
+    public unsafe OnMeshFaceRef FaceRef(IOnCOMPONENT_INDEX ci)
+    {
+      ON_MeshFaceRef* p = Module1.ON_MeshTopology_FaceRef(m_cptr, ci == null ? null : ((OnCOMPONENT_INDEX)ci).m_cptr);
+      return p == null ? null : new OnMeshFaceRef(p, true, null);
+    }
+
+    public unsafe On3fPoint TopVertexPoint(int topv_index)
+    {
+      On3fPoint rc = new On3fPoint();
+      Module1.ON_MeshTopology_TopVertexPoint(m_cptr, topv_index, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnLine TopEdgeLine(int tope_index)
+    {
+      OnLine rc = new OnLine();
+      Module1.ON_MeshTopology_TopEdgeLine(m_cptr, tope_index, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool GetTopFaceVertices(int arg1, int[] arg2)
+    {
+      return Module1.ON_MeshTopology_GetTopFaceVertices(m_cptr, arg1, arg2);
     }
   }
 }

@@ -152,7 +152,7 @@ namespace MIROZO.OpenNURBS
                 // A null native mesh gives null. Otherwise the new OnMesh takes this wrapper as
                 // its owner.
                 old_managed_ON_Mesh* a0 = ConstNativePointer->m_mesh;
-                if (0 == (uint)a0) return null;
+                if (null == a0) return null;
                 return new OnMesh(a0, this);
             }
         }
@@ -170,7 +170,7 @@ namespace MIROZO.OpenNURBS
             {
                 ON_MeshVertexRef* a0 = m_ptr;
                 // Writing is refused on read-only wrappers, whose m_ptr is null.
-                if (0 == (uint)a0) throw new ConstException("OnMeshVertexRef", "property_m_mesh_vi");
+                if (null == a0) throw new ConstException("OnMeshVertexRef", "property_m_mesh_vi");
                 a0->m_mesh_vi = value;
             }
         }
@@ -187,7 +187,7 @@ namespace MIROZO.OpenNURBS
             set
             {
                 ON_MeshVertexRef* a0 = m_ptr;
-                if (0 == (uint)a0) throw new ConstException("OnMeshVertexRef", "property_m_top_vi");
+                if (null == a0) throw new ConstException("OnMeshVertexRef", "property_m_top_vi");
                 a0->m_top_vi = value;
             }
         }
@@ -199,14 +199,14 @@ namespace MIROZO.OpenNURBS
             // The topology wrapper is owned by this reference and gets null when the native call
             // returns none.
             ON_MeshTopology* a0 = NativeMethods.ON_MeshVertexRef_MeshTopology(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshTopology(a0, this);
         }
 
         public unsafe IOnMeshTopologyVertex MeshTopologyVertex()
         {
             ON_MeshTopologyVertex* a0 = NativeMethods.ON_MeshVertexRef_MeshTopologyVertex(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshTopologyVertex(a0, this);
         }
 
@@ -219,7 +219,7 @@ namespace MIROZO.OpenNURBS
             // The copy is a new writable wrapper with handleDelete true and no owner, independent
             // of this instance.
             ON_MeshVertexRef* a0 = NativeMethods.ON_MeshVertexRef_Duplicate(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             return new OnMeshVertexRef(a0, true, null);
         }
         /// <summary>
@@ -235,7 +235,7 @@ namespace MIROZO.OpenNURBS
             // The result shares the native object of from, is writable, is not marked for delete,
             // and keeps from as its owner.
             ON_MeshVertexRef* ptr = NativeMethods.ON_MeshVertexRef_Cast(from.m_ptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             return new OnMeshVertexRef(ptr, false, from);
         }
         /// <summary>
@@ -251,7 +251,7 @@ namespace MIROZO.OpenNURBS
             // Reads the const pointer of from and returns a read-only wrapper, so setters on the
             // result throw.
             ON_MeshVertexRef* ptr = NativeMethods.ON_MeshVertexRef_ConstCast(((OnObject)from).m_cptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             return new OnMeshVertexRef(ptr, from);
         }
 
@@ -271,5 +271,12 @@ namespace MIROZO.OpenNURBS
                 base.Dispose(false);
             }
         }
+
+      public unsafe On3dPoint Point()
+      {
+        On3dPoint rc = new On3dPoint();
+        NativeMethods.ON_MeshVertexRef_Point(ConstNativePointer, rc.m_ptr);
+        return rc;
+      }
     }
 }

@@ -709,6 +709,13 @@ namespace MIROZO.OpenNURBS
 				base.Dispose(false);
 		}
 		#endregion
+
+		public unsafe On3dPoint MorphPoint(IOn3dPoint point)
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_MorphControl_MorphPoint(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, rc.m_ptr);
+			return rc;
+		}
 	}
 	#endregion
 }

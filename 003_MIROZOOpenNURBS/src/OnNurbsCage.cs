@@ -441,5 +441,26 @@ if (disposing) { try { ClearPointers(); } finally { base.Dispose(true); } }
 else { base.Dispose(false); }
 }
 
+
+  public unsafe OnInterval Domain(int dir)
+  {
+    OnInterval rc = new OnInterval();
+    NativeMethods.ON_NurbsCage_Domain(ConstNativePointer, dir, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint PointAt(IOn3dPoint rst)
+  {
+    On3dPoint rc = new On3dPoint();
+    NativeMethods.ON_NurbsCage_PointAt(ConstNativePointer, rst == null ? null : ((On3dPoint)rst).constPointer, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint PointAt(double r, double s, double t)
+  {
+    On3dPoint rc = new On3dPoint();
+    NativeMethods.ON_NurbsCage_PointAt(ConstNativePointer, r, s, t, rc.m_ptr);
+    return rc;
+  }
 }//end class OnNurbsCage 
 }//end namespace MIROZO.OpenNURBS 

@@ -7,6 +7,18 @@ public partial class OnNurbsCurve : MIROZO.OpenNURBS.OnCurve, MIROZO.OpenNURBS.I
 {
   internal unsafe ON_NurbsCurve* m_ptr;
   internal unsafe ON_NurbsCurve* m_cptr;
+
+  internal unsafe OnNurbsCurve(ON_NurbsCurve* ptr, object owner) : base((ON_Curve*)ptr, owner)
+  {
+    m_cptr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnNurbsCurve(ON_NurbsCurve* ptr, bool handleDelete, object owner) : base((ON_Curve*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    m_cptr = ptr;
+  }
   protected unsafe OnNurbsCurve (ValueType s): base(s)
 {
   // If the field setup throws, flag0 stays false and the base is disposed in the finally block, so
@@ -315,7 +327,7 @@ public unsafe void EmergencyDestroy ()
 /// Each conversion allocates a new native curve and copies arg1 into it, so edits to the result
 /// never reach arg1. A null argument gives null.
 /// </summary>
-public static unsafe implicit operator MIROZO.OpenNURBS.OnNurbsCurve (MIROZO.OpenNURBS.IOnBezierCurve arg1)
+public static unsafe MIROZO.OpenNURBS.OnNurbsCurve op_Implicit(MIROZO.OpenNURBS.IOnBezierCurve arg1)
 {
   if (arg1 != null) {
     ON_NurbsCurve* ptr0;
@@ -329,7 +341,7 @@ public static unsafe implicit operator MIROZO.OpenNURBS.OnNurbsCurve (MIROZO.Ope
     return null;
   }
 }
-public static unsafe implicit operator MIROZO.OpenNURBS.OnNurbsCurve (MIROZO.OpenNURBS.IOnNurbsCurve arg1)
+public static unsafe MIROZO.OpenNURBS.OnNurbsCurve op_Implicit(MIROZO.OpenNURBS.IOnNurbsCurve arg1)
 {
   if (arg1 != null) {
     ON_NurbsCurve* ptr0;
@@ -779,5 +791,30 @@ protected override void Dispose ([MarshalAs(UnmanagedType.U1)] bool disposing)
     base.Dispose(false);
   }
 }
+
+  public unsafe int Dimension()
+  {
+    return Module1.ON_NurbsCurve_Dimension(m_cptr);
+  }
+
+  public unsafe bool IsDeformable()
+  {
+    return Module1.ON_NurbsCurve_IsDeformable(m_cptr);
+  }
+
+  public unsafe bool IsMorphable()
+  {
+    return Module1.ON_NurbsCurve_IsMorphable(m_cptr);
+  }
+
+  public unsafe bool GetCV(int cv_index, OnEnumerations.point_style style, ref double[] arg3)
+  {
+    return Module1.ON_NurbsCurve_GetCV(m_cptr, cv_index, style, ref arg3);
+  }
+
+  public unsafe bool GetGrevilleAbcissae(ref double[] g)
+  {
+    return Module1.ON_NurbsCurve_GetGrevilleAbcissae(m_cptr, ref g);
+  }
 }
 }

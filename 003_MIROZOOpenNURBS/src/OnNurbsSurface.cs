@@ -17,6 +17,18 @@ namespace MIROZO.OpenNURBS {
     /// for read-only wrappers.
     /// </summary>
     internal unsafe ON_NurbsSurface* m_cptr;// const pointer to ON_NurbsSurface
+
+    internal unsafe OnNurbsSurface(ON_NurbsSurface* ptr, object owner) : base((ON_Surface*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnNurbsSurface(ON_NurbsSurface* ptr, bool handleDelete, object owner) : base((ON_Surface*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     #endregion
 
     #region Constructors & Destructors
@@ -284,7 +296,7 @@ namespace MIROZO.OpenNURBS {
     /// Each implicit conversion allocates a new native surface copied from the argument. It never
     /// shares the argument's native object.
     /// </summary>
-    public static unsafe implicit operator OnNurbsSurface(IOnBezierSurface arg1){
+    public static unsafe OnNurbsSurface op_Implicit(IOnBezierSurface arg1){
       if( arg1==null ) return null;
       OnBezierSurface rhc_1 = (OnBezierSurface)arg1;
       ON_BezierSurface* rhc_2 = rhc_1.m_cptr;
@@ -296,7 +308,7 @@ namespace MIROZO.OpenNURBS {
     /// This holds even when the argument is already an OnNurbsSurface: the result is a separate
     /// copy that owns its own native object.
     /// </summary>
-    public static unsafe implicit operator OnNurbsSurface(IOnNurbsSurface arg1){
+    public static unsafe OnNurbsSurface op_Implicit(IOnNurbsSurface arg1){
       if( arg1==null ) return null;
       OnNurbsSurface rhc_1 = (OnNurbsSurface)arg1;
       ON_NurbsSurface* rhc_2 = rhc_1.m_cptr;
@@ -638,6 +650,26 @@ namespace MIROZO.OpenNURBS {
       }
     }
     #endregion
+
+    public unsafe int Dimension()
+    {
+      return Module1.ON_NurbsSurface_Dimension(m_cptr);
+    }
+
+    public unsafe bool IsDeformable()
+    {
+      return Module1.ON_NurbsSurface_IsDeformable(m_cptr);
+    }
+
+    public unsafe bool IsMorphable()
+    {
+      return Module1.ON_NurbsSurface_IsMorphable(m_cptr);
+    }
+
+    public unsafe bool GetGrevilleAbcissae(int dir, ref double[] g)
+    {
+      return Module1.ON_NurbsSurface_GetGrevilleAbcissae(m_cptr, dir, ref g);
+    }
   }// End Class OnNurbsSurface
 }// End MIROZO.OpenNurbs namespace
 #endregion

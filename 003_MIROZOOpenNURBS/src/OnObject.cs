@@ -97,6 +97,11 @@ namespace MIROZO.OpenNURBS
         return new OnObject((ON_Object*)ptr.ToPointer(), doDelete, owner);
     }
 
+    internal static unsafe Guid CopyFromON_UUID(IntPtr uuid)
+    {
+      return Module1.CopyFromON_UUID((_GUID*)uuid.ToPointer());
+    }
+
     public static unsafe OnObject WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)]bool isConst, [MarshalAs(UnmanagedType.U1)]bool doDelete)
     {
       if (ptr == IntPtr.Zero)
@@ -199,6 +204,24 @@ namespace MIROZO.OpenNURBS
 
     #region IDisposable Members
 
+    private void DeleteOnDispose()
+    {
+      DeleteOnFinalize();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void DeleteOnFinalize()
+    {
+      ON_Object* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        UnsafeNativeMethods.ON_Object_Delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     protected virtual void Dispose([MarshalAs(UnmanagedType.U1)]bool bDisposing)
     {
       if (bDisposing)
@@ -213,5 +236,67 @@ namespace MIROZO.OpenNURBS
       GC.SuppressFinalize(this);
     }
     #endregion
+
+    public unsafe bool IsValid()
+    {
+      return UnsafeNativeMethods.ON_Object_IsValid(m_cptr);
+    }
+
+    public unsafe bool IsValid(OnTextLog text_log)
+    {
+      return UnsafeNativeMethods.ON_Object_IsValid(m_cptr, text_log == null ? null : text_log.m_ptr);
+    }
+
+    public unsafe void Dump(ref OnTextLog arg1)
+    {
+      UnsafeNativeMethods.ON_Object_Dump(m_cptr, arg1.m_ptr);
+    }
+
+    public unsafe uint SizeOf()
+    {
+      return UnsafeNativeMethods.ON_Object_SizeOf(m_cptr);
+    }
+
+    public unsafe uint DataCRC(uint current_remainder)
+    {
+      return UnsafeNativeMethods.ON_Object_DataCRC(m_cptr, current_remainder);
+    }
+
+    public unsafe bool Write(ref OnBinaryArchive binary_archive)
+    {
+      return UnsafeNativeMethods.ON_Object_Write(m_cptr, binary_archive.m_ptr);
+    }
+
+    public unsafe OnEnumerations.object_type ObjectType()
+    {
+      return UnsafeNativeMethods.ON_Object_ObjectType(m_cptr);
+    }
+
+    public unsafe System.Guid ModelObjectId()
+    {
+      return UnsafeNativeMethods.ON_Object_ModelObjectId(m_cptr);
+    }
+
+    public unsafe bool SetUserString(string key, string string_value)
+    {
+      if (m_ptr == null) throw new ConstException("OnObject", "SetUserString");
+      return UnsafeNativeMethods.ON_Object_SetUserString(m_ptr, key, string_value);
+    }
+
+    public unsafe bool GetUserString(string key, ref string string_value)
+    {
+      return UnsafeNativeMethods.ON_Object_GetUserString(m_cptr, key, ref string_value);
+    }
+
+    public unsafe int GetUserStringKeys(ref string[] user_string_keys)
+    {
+      return UnsafeNativeMethods.ON_Object_GetUserStringKeys(m_cptr, ref user_string_keys);
+    }
+
+    public unsafe IOnClassId ClassId()
+    {
+      ON_ClassId* p = UnsafeNativeMethods.ON_Object_ClassId(m_cptr);
+      return p == null ? null : new OnClassId(p, this);
+    }
   }
 }

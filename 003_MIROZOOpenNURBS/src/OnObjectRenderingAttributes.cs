@@ -11,6 +11,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_ObjectRenderingAttributes* m_ptr;  // Pointer to C++ class
     internal unsafe ON_ObjectRenderingAttributes* m_cptr; // Pointer to C++ const class
+
+    internal unsafe OnObjectRenderingAttributes(ON_ObjectRenderingAttributes* ptr, object owner) : base((ON_RenderingAttributes*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnObjectRenderingAttributes(ON_ObjectRenderingAttributes* ptr, bool handleDelete, object owner) : base((ON_RenderingAttributes*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
         internal unsafe void SetPointers( ON_ObjectRenderingAttributes* cptr , ON_ObjectRenderingAttributes* ptr )
         {
             m_cptr = cptr;
@@ -246,5 +258,23 @@ namespace MIROZO.OpenNURBS
         { base.Dispose(false); }
     }
 
+
+	public unsafe IOnMappingRef MappingRef(ref System.Guid plugin_id)
+	{
+		ON_MappingRef* p = UnsafeNativeMethods.ON_ObjectRenderingAttributes_MappingRef(m_cptr, ref plugin_id);
+		return p == null ? null : new OnMappingRef(p, this);
+	}
+
+	public unsafe IOnMappingChannel MappingChannel(ref System.Guid plugin_id, ref System.Guid mapping_id)
+	{
+		ON_MappingChannel* p = UnsafeNativeMethods.ON_ObjectRenderingAttributes_MappingChannel(m_cptr, ref plugin_id, ref mapping_id);
+		return p == null ? null : new OnMappingChannel(p, this);
+	}
+
+	public unsafe IOnMappingChannel MappingChannel(ref System.Guid plugin_id, int mapping_channel_id)
+	{
+		ON_MappingChannel* p = UnsafeNativeMethods.ON_ObjectRenderingAttributes_MappingChannel(m_cptr, ref plugin_id, mapping_channel_id);
+		return p == null ? null : new OnMappingChannel(p, this);
+	}
 }
 }

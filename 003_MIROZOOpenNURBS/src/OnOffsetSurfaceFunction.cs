@@ -345,5 +345,24 @@ namespace MIROZO.OpenNURBS
 			this.Dispose(true);
 			GC.SuppressFinalize(this);
 		}
+
+		public unsafe On2dPoint OffsetSurfaceParameter(int i)
+		{
+			On2dPoint rc = new On2dPoint();
+			Module1.ON_OffsetSurfaceFunction_OffsetSurfaceParameter(m_cptr, i, rc.m_ptr);
+			return rc;
+		}
+
+		public unsafe bool EvaluateDistance(double s, double t, int num_der, out double[] value)
+		{
+			return Module1.ON_OffsetSurfaceFunction_EvaluateDistance(m_cptr, s, t, num_der, out value);
+		}
+
+		public unsafe On3dPoint PointAt(double s, double t)
+		{
+			On3dPoint rc = new On3dPoint();
+			Module1.ON_OffsetSurfaceFunction_PointAt(m_cptr, s, t, rc.m_ptr);
+			return rc;
+		}
 	}
 }

@@ -9,6 +9,18 @@ public partial class OnOrdinateDimension2 : OnAnnotation2, IOnOrdinateDimension2
 /// </summary>
 internal unsafe ON_OrdinateDimension2 * m_ptr;
 internal unsafe ON_OrdinateDimension2 * ConstPointer;
+
+internal unsafe OnOrdinateDimension2(ON_OrdinateDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
+{
+  ConstPointer = ptr;
+  m_ptr = null;
+}
+
+internal unsafe OnOrdinateDimension2(ON_OrdinateDimension2* ptr, bool handleDelete, object owner) : base((ON_Annotation2*)ptr, handleDelete, owner)
+{
+  m_ptr = ptr;
+  ConstPointer = ptr;
+}
 protected unsafe OnOrdinateDimension2(ValueType s):base(s)
 {
 bool succeeded=false;
@@ -254,5 +266,33 @@ else
 base.Dispose (false);
 }
 }
+
+  public unsafe On2dPoint Dim2dPoint(int point_index)
+  {
+    On2dPoint rc = new On2dPoint();
+    Module1.ON_OrdinateDimension2_Dim2dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On2dPoint Dim2dPoint(int point_index, double default_offset)
+  {
+    On2dPoint rc = new On2dPoint();
+    Module1.ON_OrdinateDimension2_Dim2dPoint(ConstPointer, point_index, default_offset, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Dim3dPoint(int point_index)
+  {
+    On3dPoint rc = new On3dPoint();
+    Module1.ON_OrdinateDimension2_Dim3dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Dim3dPoint(int point_index, double default_offset)
+  {
+    On3dPoint rc = new On3dPoint();
+    Module1.ON_OrdinateDimension2_Dim3dPoint(ConstPointer, point_index, default_offset, rc.m_ptr);
+    return rc;
+  }
 }
 }

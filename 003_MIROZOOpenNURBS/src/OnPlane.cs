@@ -717,5 +717,43 @@ namespace MIROZO.OpenNURBS
       Dispose(true);
       GC.SuppressFinalize(this);
     }
+
+    public unsafe On3dPoint PointAt(double u, double v, double w)
+    {
+      On3dPoint rc = new On3dPoint();
+      Native.ON_Plane_PointAt(m_cptr, u, v, w, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint PointAt(double u, double v)
+    {
+      On3dPoint rc = new On3dPoint();
+      Native.ON_Plane_PointAt(m_cptr, u, v, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnLine IsoLine(int dir, double c)
+    {
+      OnLine rc = new OnLine();
+      Native.ON_Plane_IsoLine(m_cptr, dir, c, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool GetDistanceToBoundingBox(IOnBoundingBox box, ref double min, ref double max)
+    {
+      return Native.ON_Plane_GetDistanceToBoundingBox(m_cptr, box == null ? null : ((OnBoundingBox)box).m_cptr, ref min, ref max);
+    }
+
+    public unsafe On3dPoint ClosestPointTo(IOn3dPoint point)
+    {
+      On3dPoint rc = new On3dPoint();
+      Native.ON_Plane_ClosestPointTo(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool ClosestPointTo(IOn3dPoint world_point, ref double u, ref double v)
+    {
+      return Native.ON_Plane_ClosestPointTo(m_cptr, world_point == null ? null : ((On3dPoint)world_point).constPointer, ref u, ref v);
+    }
   }
 }

@@ -12,6 +12,18 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_PlaneEquation* m_ptr;
     internal unsafe ON_PlaneEquation* m_cptr;
 
+    internal unsafe OnPlaneEquation(ON_PlaneEquation* ptr, object owner) : base((ON_3dVector*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnPlaneEquation(ON_PlaneEquation* ptr, bool handleDelete, object owner) : base((ON_3dVector*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
 
     /// <summary>
     /// Both this class's pointers and the base vector's pointers are set together, so the inherited
@@ -203,5 +215,12 @@ namespace MIROZO.OpenNURBS
       base.Dispose(false);
     }
 #endregion
+
+    public unsafe On3dPoint ClosestPointTo(IOn3dPoint point)
+    {
+      On3dPoint rc = new On3dPoint();
+      Module1.ON_PlaneEquation_ClosestPointTo(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, rc.m_ptr);
+      return rc;
+    }
   }
 }

@@ -30,6 +30,18 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		internal unsafe ON_PlaneSurface* m_cptr;
 
+		internal unsafe OnPlaneSurface(ON_PlaneSurface* ptr, object owner) : base((ON_Surface*)ptr, owner)
+		{
+		  m_cptr = ptr;
+		  m_ptr = null;
+		}
+
+		internal unsafe OnPlaneSurface(ON_PlaneSurface* ptr, bool handleDelete, object owner) : base((ON_Surface*)ptr, handleDelete, owner)
+		{
+		  m_ptr = ptr;
+		  m_cptr = ptr;
+		}
+
 		#endregion
 
 		#region constructors
@@ -314,6 +326,18 @@ namespace MIROZO.OpenNURBS
 				base.Dispose(false);
 		}
 		#endregion
+
+		public unsafe int Dimension()
+		{
+			return Module1.ON_PlaneSurface_Dimension(m_cptr);
+		}
+
+		public unsafe OnInterval Extents(int dir)
+		{
+			OnInterval rc = new OnInterval();
+			Module1.ON_PlaneSurface_Extents(m_cptr, dir, rc.m_ptr);
+			return rc;
+		}
 	}
 	#endregion
 }

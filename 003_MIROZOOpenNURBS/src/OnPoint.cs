@@ -20,6 +20,8 @@ namespace MIROZO.OpenNURBS
   /// </summary>
   internal unsafe ON_Point* PointConstPtr;
 
+  protected OnPoint(ValueType s) : base(s) { }
+
   #region constructors
   /// <summary>
   /// Builds a read-only wrapper: only the const pointer is kept and m_ptr stays null, so mutating

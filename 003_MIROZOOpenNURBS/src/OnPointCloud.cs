@@ -639,5 +639,22 @@ namespace MIROZO.OpenNURBS
    else
      base.Dispose(false); // let the base destructor take a crack at freeing memory.
   }
+
+   public unsafe On3dPoint Point(IOnCOMPONENT_INDEX ci)
+   {
+     On3dPoint rc = new On3dPoint();
+     NativeMethods.ON_PointCloud_Point(PointCloudConstPtr, ci == null ? null : ((OnCOMPONENT_INDEX)ci).m_cptr, rc.m_ptr);
+     return rc;
+   }
+
+   public unsafe bool GetClosestPoint(IOn3dPoint P, ref int closest_point_index)
+   {
+     return NativeMethods.ON_PointCloud_GetClosestPoint(PointCloudConstPtr, P == null ? null : ((On3dPoint)P).constPointer, ref closest_point_index);
+   }
+
+   public unsafe bool GetClosestPoint(IOn3dPoint P, ref int closest_point_index, double maximum_distance)
+   {
+     return NativeMethods.ON_PointCloud_GetClosestPoint(PointCloudConstPtr, P == null ? null : ((On3dPoint)P).constPointer, ref closest_point_index, maximum_distance);
+   }
  }
 }

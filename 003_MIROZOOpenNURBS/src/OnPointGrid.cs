@@ -139,10 +139,10 @@ namespace MIROZO.OpenNURBS
                 ON_PointGrid* a0 = m_ptr;
                 // The indexer needs a writable grid even for reading, so it throws on a read-only
                 // instance.
-                if (0 == (uint)a0) throw new ConstException("OnPointGrid", "indexer");
+                if (null == a0) throw new ConstException("OnPointGrid", "indexer");
                 ON_3dPoint* a2 = NativeMethods.ON_PointGrid_Point(a0, j);
                 // The returned point is owned by this grid and not deleted by its own wrapper.
-                if (0 == (uint)a2) return null;
+                if (null == a2) return null;
                 return new On3dPoint(a2, false, this);
             }
         }
@@ -153,7 +153,7 @@ namespace MIROZO.OpenNURBS
         public unsafe void Initialize()
         {
             ON_PointGrid* a0 = m_ptr;
-            if (0 == (uint)a0) throw new ConstException("OnPointGrid", "Initialize");
+            if (null == a0) throw new ConstException("OnPointGrid", "Initialize");
             a0->Initialize();
         }
 
@@ -164,7 +164,7 @@ namespace MIROZO.OpenNURBS
         public unsafe bool Create(int point_count0, int point_count1)
         {
             ON_PointGrid* a0 = m_ptr;
-            if (0 == (uint)a0) throw new ConstException("OnPointGrid", "Create");
+            if (null == a0) throw new ConstException("OnPointGrid", "Create");
             // Maps the native result to a bool: true only when the native call returns exactly 1.
             return (bool)(1 == a0->Create(point_count0, point_count1));
         }
@@ -176,7 +176,7 @@ namespace MIROZO.OpenNURBS
         public unsafe void Destroy()
         {
             ON_PointGrid* a0 = m_ptr;
-            if (0 == (uint)a0) throw new ConstException("OnPointGrid", "Destroy");
+            if (null == a0) throw new ConstException("OnPointGrid", "Destroy");
             a0->Destroy();
         }
 
@@ -186,7 +186,7 @@ namespace MIROZO.OpenNURBS
         public unsafe void EmergencyDestroy()
         {
             ON_PointGrid* a0 = m_ptr;
-            if (0 == (uint)a0) throw new ConstException("OnPointGrid", "EmergencyDestroy");
+            if (null == a0) throw new ConstException("OnPointGrid", "EmergencyDestroy");
             a0->EmergencyDestroy();
         }
 
@@ -197,7 +197,7 @@ namespace MIROZO.OpenNURBS
         public unsafe OnPointGrid Duplicate()
         {
             ON_PointGrid* a0 = NativeMethods.ON_PointGrid_Duplicate(ConstNativePointer);
-            if (0 == (uint)a0) return null;
+            if (null == a0) return null;
             // The copy is unowned, writable and flagged for delete.
             return new OnPointGrid(a0, true, null);
         }
@@ -246,7 +246,7 @@ namespace MIROZO.OpenNURBS
         {
             // Requires a writable grid. The new point is read through the const pointer of arg3.
             ON_PointGrid* a0 = m_ptr;
-            if (0 == (uint)a0) throw new ConstException("OnPointGrid", "SetPoint");
+            if (null == a0) throw new ConstException("OnPointGrid", "SetPoint");
             ON_3dPoint* a2 = ((On3dPoint)arg3).constPointer;
             return (bool)(1 == NativeMethods.ON_PointGrid_SetPoint(a0, i, j, a2));
         }
@@ -272,7 +272,7 @@ namespace MIROZO.OpenNURBS
         public unsafe bool Reverse(int dir)
         {
             ON_PointGrid* a0 = m_ptr;
-            if (0 == (uint)a0) throw new ConstException("OnPointGrid", "Reverse");
+            if (null == a0) throw new ConstException("OnPointGrid", "Reverse");
             return (bool)(1 == a0->Reverse(dir));
         }
 
@@ -283,7 +283,7 @@ namespace MIROZO.OpenNURBS
         public unsafe bool Transpose()
         {
             ON_PointGrid* a0 = m_ptr;
-            if (0 == (uint)a0) throw new ConstException("OnPointGrid", "Transpose");
+            if (null == a0) throw new ConstException("OnPointGrid", "Transpose");
             return (bool)(1 == a0->Transpose());
         }
         /// <summary>
@@ -297,7 +297,7 @@ namespace MIROZO.OpenNURBS
         public static unsafe OnPointGrid Cast(OnObject from)
         {
             ON_PointGrid* ptr = NativeMethods.ON_PointGrid_Cast(from.m_ptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             // Writable alias of from, not deleted here, with from kept as owner.
             return new OnPointGrid(ptr, false, from);
         }
@@ -313,7 +313,7 @@ namespace MIROZO.OpenNURBS
         {
             // The result is read-only, so its mutating members throw.
             ON_PointGrid* ptr = NativeMethods.ON_PointGrid_ConstCast(((OnObject)from).m_cptr);
-            if (0 == (uint)ptr) return null;
+            if (null == ptr) return null;
             return new OnPointGrid(ptr, from);
         }
 
@@ -332,5 +332,12 @@ namespace MIROZO.OpenNURBS
                 base.Dispose(false);
             }
         }
+
+      public unsafe On3dPoint Point(int arg1, int arg2)
+      {
+        On3dPoint rc = new On3dPoint();
+        NativeMethods.ON_PointGrid_Point(ConstNativePointer, arg1, arg2, rc.m_ptr);
+        return rc;
+      }
     }
 }

@@ -22,6 +22,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_PolyCurve* m_ptr;
     internal unsafe ON_PolyCurve* m_cptr;
+
+    internal unsafe OnPolyCurve(ON_PolyCurve* ptr, object owner) : base((ON_Curve*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnPolyCurve(ON_PolyCurve* ptr, bool handleDelete, object owner) : base((ON_Curve*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     #endregion
 
     #region constructors
@@ -155,6 +167,15 @@ namespace MIROZO.OpenNURBS
       // Query methods use the read pointer, so they also work on const wrappers.
       return Module1.hnq(m_cptr);
     }
+    public unsafe IOnCurve[] SegmentCurves()
+    {
+      ON_Curve*[] a = Module1.ON_PolyCurve_SegmentCurves(m_cptr);
+      IOnCurve[] rc = new IOnCurve[a.Length];
+      for (int i = 0; i < a.Length; i++)
+        rc[i] = a[i] == null ? null : new OnCurve(a[i], this);
+      return rc;
+    }
+
     public unsafe OnCurve SegmentCurve(int segment_index)
     {
       // A null native result gives a null wrapper. The returned segment is borrowed from this
@@ -409,6 +430,33 @@ namespace MIROZO.OpenNURBS
       }
       else
         base.Dispose(false);
+    }
+
+    public unsafe int Dimension()
+    {
+      return Module1.ON_PolyCurve_Dimension(m_cptr);
+    }
+
+    public unsafe bool IsDeformable()
+    {
+      return Module1.ON_PolyCurve_IsDeformable(m_cptr);
+    }
+
+    public unsafe bool IsMorphable()
+    {
+      return Module1.ON_PolyCurve_IsMorphable(m_cptr);
+    }
+
+    public unsafe OnInterval SegmentDomain(int segment_index)
+    {
+      OnInterval rc = new OnInterval();
+      Module1.ON_PolyCurve_SegmentDomain(m_cptr, segment_index, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool ParameterSearch(double t, ref int index, bool bEnableSnap)
+    {
+      return Module1.ON_PolyCurve_ParameterSearch(m_cptr, t, ref index, bEnableSnap);
     }
   }
 }

@@ -179,5 +179,57 @@ namespace MIROZO.OpenNURBS {
 			base.Dispose(false);
 		}
 	}
+
+      public unsafe On3dVector SegmentDirection(int segment_index)
+      {
+        On3dVector rc = new On3dVector();
+        Module1.ON_Polyline_SegmentDirection(m_cptr, segment_index, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector SegmentTangent(int segment_index)
+      {
+        On3dVector rc = new On3dVector();
+        Module1.ON_Polyline_SegmentTangent(m_cptr, segment_index, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint PointAt(double t)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Polyline_PointAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector DerivativeAt(double t)
+      {
+        On3dVector rc = new On3dVector();
+        Module1.ON_Polyline_DerivativeAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dVector TangentAt(double t)
+      {
+        On3dVector rc = new On3dVector();
+        Module1.ON_Polyline_TangentAt(m_cptr, t, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe On3dPoint ClosestPointTo(IOn3dPoint test_point)
+      {
+        On3dPoint rc = new On3dPoint();
+        Module1.ON_Polyline_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, rc.m_ptr);
+        return rc;
+      }
+
+      public unsafe bool ClosestPointTo(IOn3dPoint test_point, ref double t, int segment_index0, int segment_index1)
+      {
+        return Module1.ON_Polyline_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, ref t, segment_index0, segment_index1);
+      }
+
+      public unsafe bool ClosestPointTo(IOn3dPoint test_point, ref double t)
+      {
+        return Module1.ON_Polyline_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, ref t);
+      }
     }
 }

@@ -37,6 +37,18 @@ public partial class OnPolylineCurve : OnCurve, IOnPolylineCurve
   /// </summary>
   internal unsafe ON_PolylineCurve* m_ptr;
   internal unsafe ON_PolylineCurve* ConstPtr;
+
+  internal unsafe OnPolylineCurve(ON_PolylineCurve* ptr, object owner) : base((ON_Curve*)ptr, owner)
+  {
+    ConstPtr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnPolylineCurve(ON_PolylineCurve* ptr, bool handleDelete, object owner) : base((ON_Curve*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    ConstPtr = ptr;
+  }
   protected unsafe OnPolylineCurve(ValueType s)
     : base(s)
   {
@@ -379,5 +391,25 @@ public partial class OnPolylineCurve : OnCurve, IOnPolylineCurve
     }
     return new OnPolylineCurve(ptr, from);
   }
+
+	public unsafe int Dimension()
+	{
+		return UnsafeNativeMethods.ON_PolylineCurve_Dimension(ConstPtr);
+	}
+
+	public unsafe bool IsDeformable()
+	{
+		return UnsafeNativeMethods.ON_PolylineCurve_IsDeformable(ConstPtr);
+	}
+
+	public unsafe bool IsMorphable()
+	{
+		return UnsafeNativeMethods.ON_PolylineCurve_IsMorphable(ConstPtr);
+	}
+
+	public unsafe bool ParameterSearch(double t, ref int index, bool bEnableSnap)
+	{
+		return UnsafeNativeMethods.ON_PolylineCurve_ParameterSearch(ConstPtr, t, ref index, bEnableSnap);
+	}
 }
 }

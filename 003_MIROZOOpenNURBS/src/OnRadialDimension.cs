@@ -11,6 +11,18 @@ namespace MIROZO.OpenNURBS
         new internal ON_RadialDimension* m_ptr;
         new internal ON_RadialDimension* m_cptr;
 
+        internal unsafe OnRadialDimension(ON_RadialDimension* ptr, object owner) : base((ON_Annotation*)ptr, owner)
+        {
+          m_cptr = ptr;
+          m_ptr = null;
+        }
+
+        internal unsafe OnRadialDimension(ON_RadialDimension* ptr, bool handleDelete, object owner) : base((ON_Annotation*)ptr, handleDelete, owner)
+        {
+          m_ptr = ptr;
+          m_cptr = ptr;
+        }
+
         /// <summary>
         /// Pointers start null, and SetNativePointers attaches them later.
         /// </summary>

@@ -10,6 +10,18 @@ public partial class OnRadialDimension2 : OnAnnotation2, IOnRadialDimension2
 /// </summary>
 internal unsafe ON_RadialDimension2 * m_ptr;
 internal unsafe ON_RadialDimension2 * ConstPointer;
+
+internal unsafe OnRadialDimension2(ON_RadialDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
+{
+  ConstPointer = ptr;
+  m_ptr = null;
+}
+
+internal unsafe OnRadialDimension2(ON_RadialDimension2* ptr, bool handleDelete, object owner) : base((ON_Annotation2*)ptr, handleDelete, owner)
+{
+  m_ptr = ptr;
+  ConstPointer = ptr;
+}
 protected unsafe OnRadialDimension2(ValueType s):base(s)
 {
 bool succeeded=false;
@@ -204,5 +216,19 @@ else
 base.Dispose (false);
 }
 }
+
+  public unsafe On2dPoint Dim2dPoint(int point_index)
+  {
+    On2dPoint rc = new On2dPoint();
+    Module1.ON_RadialDimension2_Dim2dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
+
+  public unsafe On3dPoint Dim3dPoint(int point_index)
+  {
+    On3dPoint rc = new On3dPoint();
+    Module1.ON_RadialDimension2_Dim3dPoint(ConstPointer, point_index, rc.m_ptr);
+    return rc;
+  }
 }
 }

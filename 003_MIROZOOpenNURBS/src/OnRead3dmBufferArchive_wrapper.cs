@@ -10,6 +10,18 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_Read3dmBufferArchive* m_ptr;
     internal unsafe ON_Read3dmBufferArchive* m_cptr;
 
+    internal unsafe OnRead3dmBufferArchive(ON_Read3dmBufferArchive* ptr, object owner) : base((ON_BinaryArchive*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnRead3dmBufferArchive(ON_Read3dmBufferArchive* ptr, bool handleDelete, object owner) : base((ON_BinaryArchive*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Used by internal code to set the native pointers
     /// </summary>

@@ -296,5 +296,11 @@ namespace MIROZO.OpenNURBS
       GC.SuppressFinalize(this);
     }
 
+
+  public unsafe IOnMaterialRef MaterialRef(ref System.Guid plugin_id)
+  {
+    ON_MaterialRef* p = UnsafeNativeMethods.ON_RenderingAttributes_MaterialRef(m_cptr, ref plugin_id);
+    return p == null ? null : new OnMaterialRef(p, this);
+  }
 }
 }

@@ -14,6 +14,18 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
   unsafe internal ON_RevSurface* m_ptr;
   unsafe internal ON_RevSurface* m_cptr;
 
+  internal unsafe OnRevSurface(ON_RevSurface* ptr, object owner) : base((ON_Surface*)ptr, owner)
+  {
+    m_cptr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnRevSurface(ON_RevSurface* ptr, bool handleDelete, object owner) : base((ON_Surface*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    m_cptr = ptr;
+  }
+
   /// <summary>
   /// Both pointers start null. If the base constructor's work here fails before breturn is set, the
   /// base is disposed so a half-built wrapper holds nothing.
@@ -78,7 +90,7 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
     {
       // The curve pointer is read from byte offset 16 of the native object. These offsets must
       // match the native layout exactly, or every accessor reads the wrong field.
-      ON_Curve* p = *(ON_Curve**)((byte*)m_cptr + 16); if (p == null) return null;
+      ON_Curve* p = Handles.Ptr<ON_Curve>(*(int*)((byte*)m_cptr + 16)); if (p == null) return null;
     
       return new OnCurve(p, this);
     }
@@ -88,12 +100,12 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
   {
     get
     {
-      ON_Curve* p = *(ON_Curve**)((byte*)m_cptr + 16); if (p == null) return null;
+      ON_Curve* p = Handles.Ptr<ON_Curve>(*(int*)((byte*)m_cptr + 16)); if (p == null) return null;
       // A read-only wrapper returns a read-only curve. Otherwise the curve is wrapped writable
       // with delete disabled, so the surface keeps ownership of it.
       ON_RevSurface* ptr=m_ptr; if (ptr == null) return new OnCurve(p, this);
     
-      return new OnCurve(*(ON_Curve**)((byte*)ptr + 16), false, this);
+      return new OnCurve(Handles.Ptr<ON_Curve>(*(int*)((byte*)ptr + 16)), false, this);
     }
   }
 
@@ -367,6 +379,11 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
     }
     else
       base.Dispose(false);
+  }
+
+  public unsafe int Dimension()
+  {
+    return NativeMethods.ON_RevSurface_Dimension(m_cptr);
   }
 }
 #endregion

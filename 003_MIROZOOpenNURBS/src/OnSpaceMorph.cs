@@ -260,6 +260,24 @@ namespace MIROZO.OpenNURBS
 
     #region delete, Dispose(bool)
 
+    private void ReleaseCPointers()
+    {
+      ReleaseCPointersFromDestructor();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void ReleaseCPointersFromDestructor()
+    {
+      ON_SpaceMorph* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     protected virtual void Dispose(bool a)
     {
       if (a)
@@ -279,6 +297,37 @@ namespace MIROZO.OpenNURBS
     }
     
     #endregion
+
+    public unsafe On4dPoint MorphPoint(IOn4dPoint point)
+    {
+      On4dPoint rc = new On4dPoint();
+      Module1.ON_SpaceMorph_MorphPoint(m_cptr, point == null ? null : ((On4dPoint)point).m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint MorphPoint(IOn3dPoint point)
+    {
+      On3dPoint rc = new On3dPoint();
+      Module1.ON_SpaceMorph_MorphPoint(m_cptr, point == null ? null : ((On3dPoint)point).constPointer, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool Ev1Der(IOn3dPoint rst, ref On3dPoint xyz, ref On3dVector Dr, ref On3dVector Ds, ref On3dVector Dt)
+    {
+      return Module1.ON_SpaceMorph_Ev1Der(m_cptr, rst == null ? null : ((On3dPoint)rst).constPointer, xyz.m_ptr, Dr.m_ptr, Ds.m_ptr, Dt.m_ptr);
+    }
+
+    public unsafe bool IsIdentity(IOnBoundingBox bbox)
+    {
+      return Module1.ON_SpaceMorph_IsIdentity(m_cptr, bbox == null ? null : ((OnBoundingBox)bbox).m_cptr);
+    }
+
+    public unsafe On3dVector MorphVector(IOn3dPoint tail_point, IOn3dVector vector)
+    {
+      On3dVector rc = new On3dVector();
+      Module1.ON_SpaceMorph_MorphVector(m_cptr, tail_point == null ? null : ((On3dPoint)tail_point).constPointer, vector == null ? null : ((On3dVector)vector).m_cptr, rc.m_ptr);
+      return rc;
+    }
   }
   #endregion
 }

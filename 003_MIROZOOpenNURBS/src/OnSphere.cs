@@ -415,5 +415,87 @@ namespace MIROZO.OpenNURBS
       return onRevSurface1;
     }
     #endregion
+
+    public unsafe OnCircle LatitudeRadians(double latitude_radians)
+    {
+      OnCircle rc = new OnCircle();
+      Module.ON_Sphere_LatitudeRadians(m_cptr, latitude_radians, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnCircle LatitudeDegrees(double latitude_degrees)
+    {
+      OnCircle rc = new OnCircle();
+      Module.ON_Sphere_LatitudeDegrees(m_cptr, latitude_degrees, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnCircle LongitudeRadians(double longitude_radians)
+    {
+      OnCircle rc = new OnCircle();
+      Module.ON_Sphere_LongitudeRadians(m_cptr, longitude_radians, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnCircle LongitudeDegrees(double longitude_degrees)
+    {
+      OnCircle rc = new OnCircle();
+      Module.ON_Sphere_LongitudeDegrees(m_cptr, longitude_degrees, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint Center()
+    {
+      On3dPoint rc = new On3dPoint();
+      Module.ON_Sphere_Center(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint NorthPole()
+    {
+      On3dPoint rc = new On3dPoint();
+      Module.ON_Sphere_NorthPole(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint SouthPole()
+    {
+      On3dPoint rc = new On3dPoint();
+      Module.ON_Sphere_SouthPole(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint PointAt(double longitude_radians, double latitude_radians)
+    {
+      On3dPoint rc = new On3dPoint();
+      Module.ON_Sphere_PointAt(m_cptr, longitude_radians, latitude_radians, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dVector NormalAt(double longitude_radians, double latitude_radians)
+    {
+      On3dVector rc = new On3dVector();
+      Module.ON_Sphere_NormalAt(m_cptr, longitude_radians, latitude_radians, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe OnBoundingBox BoundingBox()
+    {
+      OnBoundingBox rc = new OnBoundingBox();
+      Module.ON_Sphere_BoundingBox(m_cptr, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe On3dPoint ClosestPointTo(IOn3dPoint test_point)
+    {
+      On3dPoint rc = new On3dPoint();
+      Module.ON_Sphere_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, rc.m_ptr);
+      return rc;
+    }
+
+    public unsafe bool ClosestPointTo(IOn3dPoint test_point, ref double longitude_radians, ref double latitude_radians)
+    {
+      return Module.ON_Sphere_ClosestPointTo(m_cptr, test_point == null ? null : ((On3dPoint)test_point).constPointer, ref longitude_radians, ref latitude_radians);
+    }
   }
 }

@@ -14,6 +14,18 @@ public partial class OnSumSurface : OnSurface, IOnSumSurface
   unsafe internal ON_SumSurface* m_ptr;
   unsafe internal ON_SumSurface* m_cptr;
 
+  internal unsafe OnSumSurface(ON_SumSurface* ptr, object owner) : base((ON_Surface*)ptr, owner)
+  {
+    m_cptr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnSumSurface(ON_SumSurface* ptr, bool handleDelete, object owner) : base((ON_Surface*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    m_cptr = ptr;
+  }
+
   unsafe protected OnSumSurface(System.ValueType s) : base(s) { bool breturn=false; try { m_ptr = null; m_cptr = null; breturn=true; } finally { if(!breturn) base.Dispose(true); } }
 
   unsafe internal void SetPointers(ON_SumSurface* cptr, ON_SumSurface* ptr)
@@ -72,16 +84,15 @@ public partial class OnSumSurface : OnSurface, IOnSumSurface
       {
         case 0:
         {
-      // The two curve pointers are 4 bytes apart at offsets 16 and 20, which assumes 32-bit native
-      // pointers.
-      ON_Curve* p = *(ON_Curve**)((byte*)m_cptr + 16+4*0); if (p == null) return null;
+      // The two curve handles are 4 bytes apart at offsets 16 and 20.
+      ON_Curve* p = Handles.Ptr<ON_Curve>(*(int*)((byte*)m_cptr + 16+4*0)); if (p == null) return null;
     
       return new OnCurve(p, this);
         }
 
         case 1:
         {
-      ON_Curve* p = *(ON_Curve**)((byte*)m_cptr + 16+4*1); if (p == null) return null;
+      ON_Curve* p = Handles.Ptr<ON_Curve>(*(int*)((byte*)m_cptr + 16+4*1)); if (p == null) return null;
     
       return new OnCurve(p, this);
         }
@@ -264,6 +275,16 @@ ON_SumSurface* p=m_ptr;
     }
     else
       base.Dispose(false);
+  }
+
+  public unsafe int Dimension()
+  {
+    return NativeMethods.ON_SumSurface_Dimension(m_cptr);
+  }
+
+  public unsafe bool IsDeformable()
+  {
+    return NativeMethods.ON_SumSurface_IsDeformable(m_cptr);
   }
 }
 #endregion

@@ -268,6 +268,23 @@ namespace MIROZO.OpenNURBS
       }
     }
 
+    public unsafe OnSurface this[int index]
+    {
+      get
+      {
+        ON_Surface* p = UnsafeNativeMethods.ON_SurfaceArray_Get(m_cptr, index);
+        if (p == null)
+          return null;
+        return m_ptr == null ? new OnSurface(p, this) : new OnSurface(p, false, this);
+      }
+    }
+
+    IOnSurface IOnSurfaceArray.this[int index] { get { return this[index]; } }
+
+    public IOnSurface First() { return Count() > 0 ? this[0] : null; }
+
+    public IOnSurface Last() { return Count() > 0 ? this[Count() - 1] : null; }
+
     /// <summary>
     /// <para>Check Count</para>
     /// </summary>
@@ -404,6 +421,25 @@ namespace MIROZO.OpenNURBS
     public virtual IEnumerator GetEnumerator()
     {
       return new SurfaceArrayEnumerator(this);
+    }
+
+    private void Destruct()
+    {
+      FinalizeNative();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void FinalizeNative()
+    {
+      ON_SurfaceArray* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        UnsafeNativeMethods.ON_SurfaceArray_Destroy(ptr);
+        UnsafeNativeMethods.ON_SurfaceArray_delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
     }
 
     /// <summary>

@@ -23,6 +23,18 @@ namespace MIROZO.OpenNURBS
   /// until pointers are attached.
   /// </summary>
   internal unsafe ON_SurfaceProxy* SurfaceProxyConstPtr;
+
+  internal unsafe OnSurfaceProxy(ON_SurfaceProxy* ptr, object owner) : base((ON_Surface*)ptr, owner)
+  {
+    SurfaceProxyConstPtr = ptr;
+    m_ptr = null;
+  }
+
+  internal unsafe OnSurfaceProxy(ON_SurfaceProxy* ptr, bool handleDelete, object owner) : base((ON_Surface*)ptr, handleDelete, owner)
+  {
+    m_ptr = ptr;
+    SurfaceProxyConstPtr = ptr;
+  }
   #region virtual overrides
   #endregion
 
@@ -238,5 +250,10 @@ namespace MIROZO.OpenNURBS
    else
      base.Dispose(false); // let the base destructor take a crack at freeing memory.
   }
+
+   public unsafe int Dimension()
+   {
+     return NativeMethods.ON_SurfaceProxy_Dimension(SurfaceProxyConstPtr);
+   }
  }
 }

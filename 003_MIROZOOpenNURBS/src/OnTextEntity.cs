@@ -7,12 +7,24 @@ namespace MIROZO.OpenNURBS
       /// Writable native pointer. It stays null for read-only wrappers, so every setter throws
       /// ConstException on such a wrapper.
       /// </summary>
-      internal unsafe OpenNURBS.ON_TextEntity* m_ptr;
+      internal unsafe ON_TextEntity* m_ptr;
       /// <summary>
       /// Read pointer. It is set for both const and writable wrappers, and getters go through it
       /// without a null check.
       /// </summary>
-      internal unsafe OpenNURBS.ON_TextEntity* m_cptr;
+      internal unsafe ON_TextEntity* m_cptr;
+
+      internal unsafe OnTextEntity(ON_TextEntity* ptr, object owner) : base((ON_Annotation*)ptr, owner)
+      {
+        m_cptr = ptr;
+        m_ptr = null;
+      }
+
+      internal unsafe OnTextEntity(ON_TextEntity* ptr, bool handleDelete, object owner) : base((ON_Annotation*)ptr, handleDelete, owner)
+      {
+        m_ptr = ptr;
+        m_cptr = ptr;
+      }
 
       /// <summary>
       /// If the base constructor succeeded but this body throws, the base part is disposed so it is
@@ -39,16 +51,16 @@ namespace MIROZO.OpenNURBS
       /// Each class in the hierarchy keeps its own typed pointer pair. All levels are assigned here
       /// so base-class members see the same native object.
       /// </summary>
-      internal unsafe void SetPointers(OpenNURBS.ON_TextEntity* cptr, OpenNURBS.ON_TextEntity* ptr)
+      internal unsafe void SetPointers(ON_TextEntity* cptr, ON_TextEntity* ptr)
         {
           m_cptr = cptr;
       m_ptr = ptr;
-      base.m_cptr = (OpenNURBS.ON_Annotation*)cptr;
-      base.m_ptr = (OpenNURBS.ON_Annotation*)ptr;
-          ((OnGeometry) this ).m_cptr = (OpenNURBS.ON_Geometry*)cptr;
-      ((OnGeometry) this ).m_ptr = (OpenNURBS.ON_Geometry*)ptr;
-          ((OnObject) this ).m_cptr = (OpenNURBS.ON_Object*)cptr;
-      ((OnObject) this ).m_ptr = (OpenNURBS.ON_Object*)ptr;
+      base.m_cptr = (ON_Annotation*)cptr;
+      base.m_ptr = (ON_Annotation*)ptr;
+          ((OnGeometry) this ).m_cptr = (ON_Geometry*)cptr;
+      ((OnGeometry) this ).m_ptr = (ON_Geometry*)ptr;
+          ((OnObject) this ).m_cptr = (ON_Object*)cptr;
+      ((OnObject) this ).m_ptr = (ON_Object*)ptr;
 
         }
 
@@ -58,10 +70,10 @@ namespace MIROZO.OpenNURBS
         // A pointer is adopted only when this wrapper has none yet and ptr is non-zero. Otherwise
         // it returns false and leaves the existing pointers untouched.
         if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
-          m_cptr = (OpenNURBS.ON_TextEntity*)ptr.ToPointer();
+          m_cptr = (ON_TextEntity*)ptr.ToPointer();
           // When bConstOnly is true, m_ptr stays null and the wrapper is read-only.
           if(!bConstOnly)
-            m_ptr = (OpenNURBS.ON_TextEntity*)ptr.ToPointer();
+            m_ptr = (ON_TextEntity*)ptr.ToPointer();
           base.SetNativePointers(ptr, bConstOnly);
           return true;
         }
@@ -77,9 +89,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnTextEntity((OpenNURBS.ON_TextEntity*)ptr.ToPointer(), null);
+          return new OnTextEntity((ON_TextEntity*)ptr.ToPointer(), null);
         else
-          return new OnTextEntity((OpenNURBS.ON_TextEntity*)ptr.ToPointer(), doDelete, owner);
+          return new OnTextEntity((ON_TextEntity*)ptr.ToPointer(), doDelete, owner);
 
       }
       public static unsafe OnTextEntity WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete)
@@ -87,9 +99,9 @@ namespace MIROZO.OpenNURBS
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnTextEntity((OpenNURBS.ON_TextEntity*)ptr.ToPointer(), null);
+          return new OnTextEntity((ON_TextEntity*)ptr.ToPointer(), null);
         else
-          return new OnTextEntity((OpenNURBS.ON_TextEntity*)ptr.ToPointer(), doDelete, null);
+          return new OnTextEntity((ON_TextEntity*)ptr.ToPointer(), doDelete, null);
       }
 
       /// <summary>
@@ -104,7 +116,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe void EmergencyDestroy()
     {
-      OpenNURBS.ON_TextEntity* p = m_ptr;
+      ON_TextEntity* p = m_ptr;
       if( null == p)
         throw new OpenNURBS.ConstException("OnTextEntity", "EmergencyDestroy");
       OpenNURBS.NativeMethods.OnTextEntity_EmergencyDestroy(p);
@@ -116,7 +128,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe void SetFontWeight(int weight)
     {
-      OpenNURBS.ON_TextEntity* p = m_ptr;
+      ON_TextEntity* p = m_ptr;
       if( null == p)
         throw new OpenNURBS.ConstException("OnTextEntity", "SetFontWeight");
 {*((int*)((System.IntPtr)p + 188)) = weight;}
@@ -134,7 +146,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe void SetHeight(double height)
     {
-      OpenNURBS.ON_TextEntity* p = m_ptr;
+      ON_TextEntity* p = m_ptr;
       if( null == p)
         throw new OpenNURBS.ConstException("OnTextEntity", "SetHeight");
 {*((double*)((System.IntPtr)p + 192)) = height;}
@@ -150,7 +162,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe OnTextEntity Duplicate()
     {
-      OpenNURBS.ON_TextEntity* pPtr = OpenNURBS.NativeMethods.OnTextEntity_Duplicate(m_cptr);
+      ON_TextEntity* pPtr = OpenNURBS.NativeMethods.OnTextEntity_Duplicate(m_cptr);
       if( null == pPtr )
         return null;
       return new OnTextEntity(pPtr, true, null); /* false == isConst, true == delete, null==owner */
@@ -161,7 +173,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static unsafe OnTextEntity  Cast(OnObject from)
     {
-      OpenNURBS.ON_TextEntity* pPtr = OpenNURBS.NativeMethods.OnTextEntity_Cast(from.m_ptr);
+      ON_TextEntity* pPtr = OpenNURBS.NativeMethods.OnTextEntity_Cast(from.m_ptr);
       if( null == pPtr )
         return null;
       return new OnTextEntity(pPtr, false, from); /* false == isConst, false == delete, from==owner */
@@ -173,7 +185,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static unsafe IOnTextEntity        ConstCast(IOnObject  from)
     {
-      OpenNURBS.ON_TextEntity* pPtr = OpenNURBS.NativeMethods.OnTextEntity_ConstCast(((OnObject)from).m_cptr);
+      ON_TextEntity* pPtr = OpenNURBS.NativeMethods.OnTextEntity_ConstCast(((OnObject)from).m_cptr);
       if( null == pPtr )
         return null;
       return new OnTextEntity(pPtr, from); 
@@ -200,5 +212,10 @@ namespace MIROZO.OpenNURBS
     }
 
 
+
+    public unsafe string FaceName()
+    {
+      return NativeMethods.ON_TextEntity_FaceName(m_cptr);
+    }
   }
 }

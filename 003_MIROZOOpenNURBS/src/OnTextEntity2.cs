@@ -12,6 +12,18 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_TextEntity2* m_ptr; // pointer to non-const object
     internal unsafe ON_TextEntity2* m_cptr; // pointer to const object
 
+    internal unsafe OnTextEntity2(ON_TextEntity2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnTextEntity2(ON_TextEntity2* ptr, bool handleDelete, object owner) : base((ON_Annotation2*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
+
     /// <summary>
     /// Starts with both pointers null so that SetNativePointers can attach a native object later.
     /// If the setup fails, the base is disposed.

@@ -316,6 +316,16 @@ namespace MIROZO.OpenNURBS
       PrintString(str);
     }
 
+    unsafe void PrintString(string s) {
+      ON_TextLog* p = m_ptr;
+      if (null == p) { throw new ConstException("OnTextLog", "PrintString"); }
+      I9(p, s);
+    }
+
+    public unsafe void GetDoubleFormat(ref string arg1) { arg1 = ON_TextLog_GetDoubleFormat(m_cptr); }
+
+    public unsafe void GetFloatFormat(ref string arg1) { arg1 = ON_TextLog_GetFloatFormat(m_cptr); }
+
     /// <summary>
     ///print newline
     /// </summary>
@@ -390,6 +400,24 @@ namespace MIROZO.OpenNURBS
     /// </summary>
 
     public static unsafe OnTextLog operator <<( OnTextLog arg1, sbyte arg2 ) { I13(arg1.m_ptr, arg2); return arg1; }
+
+    private void kbs()
+    {
+      kbt();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void kbt()
+    {
+      ON_TextLog* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        Module1.ON_TextLog_Delete(ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
 
     /// <summary>
     /// Both paths release the native log; only the disposing path may also touch other managed

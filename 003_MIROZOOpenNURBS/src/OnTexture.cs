@@ -14,6 +14,22 @@ namespace MIROZO.OpenNURBS
   {
     internal unsafe ON_Texture* m_ptr;
     internal unsafe ON_Texture* m_cptr;
+
+    public unsafe OnTexture() : this(Module1.ON_Texture_New((ON_Texture*)Module1.@new((uint)sizeof(ON_Texture))), true, null)
+    {
+    }
+
+    internal unsafe OnTexture(ON_Texture* ptr, object owner) : base((ON_Object*)ptr, owner)
+    {
+      m_cptr = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnTexture(ON_Texture* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      m_cptr = ptr;
+    }
     internal unsafe void SetPointers(ON_Texture * cptr, ON_Texture* ptr) {  m_cptr = cptr; m_ptr = ptr; base.m_cptr = (ON_Object *) cptr; base.m_ptr = (ON_Object *) ptr; }
     
 	[return: MarshalAs(UnmanagedType.U1)]
@@ -56,7 +72,7 @@ namespace MIROZO.OpenNURBS
 
     public System.Guid m_texture_id {get{return Module1.CopyFromON_UUID(&((ON_Texture*) m_cptr)->m_texture_id);}}
     public int m_mapping_channel_id {get{return ((ON_Texture*) m_cptr)->m_mapping_channel_id;} set{if (m_ptr == null) throw new ConstException ("OnTexture","property_m_mapping_channel_id" ); ((ON_Texture*) m_ptr)->m_mapping_channel_id =value;}}
-    public string m_filename {get{return new string( Module1.ftv ( &((ON_Texture*) m_cptr)->m_filename));}}
+    public string m_filename {get{return new string( Module1.ftv ( &((ON_Texture*) m_cptr)->m_filename));} set{if (m_ptr == null) throw new ConstException ("OnTexture","property_m_filename" ); Module1.ON_wString_Set(&((ON_Texture*) m_ptr)->m_filename, value);}}
     public bool m_filename_bRelativePath {[return: MarshalAs (UnmanagedType.U1)]get{return ((ON_Texture*) m_cptr)->m_filename_bRelativePath;} [param: MarshalAs (UnmanagedType.U1)]set{if (m_ptr == null) throw new ConstException ("OnTexture","property_m_filename_bRelativePath" ); ((ON_Texture*) m_ptr)->m_filename_bRelativePath =value;}}
     public bool m_bOn {[return: MarshalAs (UnmanagedType.U1)]get{return ((ON_Texture*) m_cptr)->m_bOn;} [param: MarshalAs (UnmanagedType.U1)]set{if (m_ptr == null) throw new ConstException ("OnTexture","property_m_bOn" ); ((ON_Texture*) m_ptr)->m_bOn =value;}}public IOnTexture.TYPE m_type { get { return (IOnTexture.TYPE) ( (ON_Texture*)m_cptr)->m_type;} set { if (m_ptr == null) throw new ConstException("OnTexture", "property_m_type"); ((ON_Texture*)m_ptr)->m_type = (int)value; } }public IOnTexture.MODE m_mode { get { return (IOnTexture.MODE) ( (ON_Texture*)m_cptr)->m_mode;} set { if (m_ptr == null) throw new ConstException("OnTexture", "property_m_mode"); ((ON_Texture*)m_ptr)->m_mode = (int)value; } }public IOnTexture.FILTER m_minfilter { get { return (IOnTexture.FILTER) ( (ON_Texture*)m_cptr)->m_minfilter;} set { if (m_ptr == null) throw new ConstException("OnTexture", "property_m_minfilter"); ((ON_Texture*)m_ptr)->m_minfilter = (int)value; } }public IOnTexture.FILTER m_magfilter { get { return (IOnTexture.FILTER) ( (ON_Texture*)m_cptr)->m_magfilter;} set { if (m_ptr == null) throw new ConstException("OnTexture", "property_m_magfilter"); ((ON_Texture*)m_ptr)->m_magfilter = (int)value; } }public IOnTexture.WRAP m_wrapu { get { return (IOnTexture.WRAP) ( (ON_Texture*)m_cptr)->m_wrapu;} set { if (m_ptr == null) throw new ConstException("OnTexture", "property_m_wrapu"); ((ON_Texture*)m_ptr)->m_wrapu = (int)value; } }public IOnTexture.WRAP m_wrapv { get { return (IOnTexture.WRAP) ( (ON_Texture*)m_cptr)->m_wrapv;} set { if (m_ptr == null) throw new ConstException("OnTexture", "property_m_wrapv"); ((ON_Texture*)m_ptr)->m_wrapv = (int)value; } }public IOnTexture.WRAP m_wrapw { get { return (IOnTexture.WRAP) ( (ON_Texture*)m_cptr)->m_wrapw;} set { if (m_ptr == null) throw new ConstException("OnTexture", "property_m_wrapw"); ((ON_Texture*)m_ptr)->m_wrapw = (int)value; } }    public bool m_bApply_uvw {[return: MarshalAs (UnmanagedType.U1)]get{return ((ON_Texture*) m_cptr)->m_bApply_uvw;} [param: MarshalAs (UnmanagedType.U1)]set{if (m_ptr == null) throw new ConstException ("OnTexture","property_m_bApply_uvw" ); ((ON_Texture*) m_ptr)->m_bApply_uvw =value;}}IOnXform IOnTexture.m_uvw {get{return new OnXform( &((ON_Texture*)m_cptr)->m_uvw, this);}} public OnXform m_uvw{get {if ( m_ptr==null ) return new OnXform( &((ON_Texture*)m_cptr)->m_uvw,this); return new OnXform(&((ON_Texture*)m_ptr)->m_uvw,false,this);} }IOnColor IOnTexture.m_border_color {get{return new OnColor( &((ON_Texture*)m_cptr)->m_border_color, this);}} public OnColor m_border_color{get {if ( m_ptr==null ) return new OnColor( &((ON_Texture*)m_cptr)->m_border_color,this); return new OnColor(&((ON_Texture*)m_ptr)->m_border_color,false,this);} }IOnColor IOnTexture.m_transparent_color {get{return new OnColor( &((ON_Texture*)m_cptr)->m_transparent_color, this);}} public OnColor m_transparent_color{get {if ( m_ptr==null ) return new OnColor( &((ON_Texture*)m_cptr)->m_transparent_color,this); return new OnColor(&((ON_Texture*)m_ptr)->m_transparent_color,false,this);} }
     public System.Guid m_transparency_texture_id {get{return Module1.CopyFromON_UUID(&((ON_Texture*) m_cptr)->m_transparency_texture_id);}}IOnInterval IOnTexture.m_bump_scale {get{return new OnInterval( &((ON_Texture*)m_cptr)->m_bump_scale, this);}} public OnInterval m_bump_scale{get {if ( m_ptr==null ) return new OnInterval( &((ON_Texture*)m_cptr)->m_bump_scale,this); return new OnInterval(&((ON_Texture*)m_ptr)->m_bump_scale,false,this);} }
@@ -88,6 +104,11 @@ namespace MIROZO.OpenNURBS
     public unsafe static OnTexture Cast(OnObject  from){ON_Texture * ptr=Module1.ksq((from).m_ptr);if(ptr==null) return null; return new OnTexture(ptr,false,from);}
     public unsafe static IOnTexture ConstCast(IOnObject  from){ON_Texture * ptr=Module1.hqw(((OnObject)from).m_cptr); if(ptr==null) return null; return new OnTexture(ptr,from);}
     
+
+	  	public unsafe bool IsTiled(int dir, ref double count, ref double offset)
+	  	{
+	  		return Module1.ON_Texture_IsTiled(m_cptr, dir, ref count, ref offset);
+	  	}
 	  protected override void Dispose([MarshalAs (UnmanagedType.U1)] bool disposing) { if (disposing){try {ClearPointers();} finally {base.Dispose(true);}}else{	base.Dispose(disposing);}}  }
 
 #pragma warning restore 1591

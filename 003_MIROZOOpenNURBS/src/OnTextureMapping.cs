@@ -15,6 +15,18 @@ namespace MIROZO.OpenNURBS
         // SHARED SETUP: wrapper class around an opaque openNurbs pointer
         internal unsafe ON_TextureMapping* m_ptr;
         internal unsafe ON_TextureMapping* m_cptr;
+
+        internal unsafe OnTextureMapping(ON_TextureMapping* ptr, object owner) : base((ON_Object*)ptr, owner)
+        {
+          m_cptr = ptr;
+          m_ptr = null;
+        }
+
+        internal unsafe OnTextureMapping(ON_TextureMapping* ptr, bool handleDelete, object owner) : base((ON_Object*)ptr, handleDelete, owner)
+        {
+          m_ptr = ptr;
+          m_cptr = ptr;
+        }
         /// <summary>
         /// Keeps the const and mutable pointers in step with the OnObject base, so base members and
         /// this class see the same native object. A null ptr marks the wrapper as read-only.

@@ -3,6 +3,7 @@ using System.Runtime.InteropServices;
 
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
     /// <summary>
     /// Wraps a native unit system. m_cptr is used for reads and m_ptr for writes; a null m_ptr
     /// marks a read-only view, and setters then throw ConstException. m_bDoDelete decides whether

@@ -263,6 +263,24 @@ public abstract partial class OnUserData : IOnUserData, System.IDisposable
     }
   }
 
+    private void call_OnUserData_dctor_0()
+    {
+      call_OnUserData_dctor_1();
+      GC.SuppressFinalize(this);
+    }
+
+    private unsafe void call_OnUserData_dctor_1()
+    {
+      ON_UserData* ptr = m_ptr;
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+      {
+        UnsafeNativeMethods.ON_Object_Delete((ON_Object*)ptr);
+      }
+      m_bDoDelete = false;
+      m_ptr = null;
+      m_cptr = null;
+    }
+
     /// <summary>
     /// Both branches call the native teardown; disposing selects the variant used on an explicit
     /// Dispose rather than from the finalizer.
@@ -285,6 +303,8 @@ public abstract partial class OnUserData : IOnUserData, System.IDisposable
 
 partial class ExistingOnUserData : OnUserData
 {
+    internal unsafe ExistingOnUserData(ON_UserData* ptr, bool handleDelete, object owner) : base(ptr, handleDelete, owner) { }
+
     public override void CopyFrom(OnUserData other)
     {
         // do nothing

@@ -2,6 +2,7 @@ using System;
 using System.Runtime.InteropServices;
 namespace MIROZO.OpenNURBS
 {
+  using ON = OnEnumerations;
   /// <summary>
   /// Static bridge to the native geometry kernel: constants, enum converters and thin forwarding
   /// calls. Wrappers built with the true flag own their native object.
@@ -193,6 +194,12 @@ namespace MIROZO.OpenNURBS
       return Module1.jdc();
     }
 
+    public unsafe static OnFileHandle OpenFile(string filename, string filemode)
+    {
+      _iobuf* fp = Module1.ON_OpenFile(filename, filemode);
+      return fp == null ? null : new OnFileHandle(fp);
+    }
+
     /// <summary>
     /// Closes the native file and then zeroes the handle, so the wrapper no longer holds the closed
     /// pointer; the native result is returned whatever it is.
@@ -200,7 +207,7 @@ namespace MIROZO.OpenNURBS
     public unsafe static int CloseFile(OnFileHandle file)
     {
       int result = Module1.jde(file.m_ptr);
-      file.m_ptr = 0;
+      file.m_ptr = null;
       return result;
     }
 

@@ -238,6 +238,25 @@ namespace MIROZO.OpenNURBS
         }
 
 
+        private void jzq()
+        {
+          jzr();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void jzr()
+        {
+          ON_UuidIndexList* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
         /// <summary>
         /// Disposal and finalization use separate release paths; Dispose() then suppresses the
         /// finalizer so release runs once.

@@ -310,6 +310,25 @@ namespace MIROZO.OpenNURBS
             return Module1.hsu(list, nativeArchive);
         }
 
+        private void jzo()
+        {
+          jzp();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void jzp()
+        {
+          ON_UuidList* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ON_SimpleArray_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          m_cptr = null;
+        }
+
         /// <summary>
         /// Explicit disposal and finalization take separate release paths; Dispose() suppresses
         /// finalization afterwards so the release is not run twice.

@@ -13,6 +13,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_WindowsBitmap* m_ptr;
     internal unsafe ON_WindowsBitmap* ConstNativePointer;
+
+    protected OnWindowsBitmap(ValueType s) : base(s) { }
     internal unsafe OnWindowsBitmap(ON_WindowsBitmap* ptr, object owner)
     : base((ON_Bitmap*)ptr, owner)
     {

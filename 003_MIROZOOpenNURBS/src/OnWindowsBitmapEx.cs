@@ -13,6 +13,18 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_WindowsBitmapEx* m_ptr;
     internal unsafe ON_WindowsBitmapEx* ConstNativePointer;
+
+    internal unsafe OnWindowsBitmapEx(ON_WindowsBitmapEx* ptr, object owner) : base((ON_WindowsBitmap*)ptr, owner)
+    {
+      ConstNativePointer = ptr;
+      m_ptr = null;
+    }
+
+    internal unsafe OnWindowsBitmapEx(ON_WindowsBitmapEx* ptr, bool handleDelete, object owner) : base((ON_WindowsBitmap*)ptr, handleDelete, owner)
+    {
+      m_ptr = ptr;
+      ConstNativePointer = ptr;
+    }
     /// <summary>
     /// Starts with null pointers. Binding happens later through SetNativePointers or SetPointers.
     /// </summary>

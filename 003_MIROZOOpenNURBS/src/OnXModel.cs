@@ -2,18 +2,18 @@ namespace MIROZO.OpenNURBS {
     using System;
     
     
-    public partial class OnXModel : IOnXModel, IDisposable {
+    public unsafe partial class OnXModel : IOnXModel, IDisposable {
         
         /// <summary>
         /// Writable native pointer; zero when this wrapper only views the model.
         /// </summary>
-        internal IntPtr m_ptr;
+        internal ONX_Model* m_ptr;
         
         /// <summary>
         /// Pointer used by getters, validation and dumps; set whenever a model is wrapped, writable
         /// or not.
         /// </summary>
-        internal IntPtr constNativePtr;
+        internal ONX_Model* constNativePtr;
         
         /// <summary>
         /// Held so the object that owns the native memory stays reachable while this wrapper is
@@ -31,7 +31,7 @@ namespace MIROZO.OpenNURBS {
         /// </summary>
         public OnXModel() {
             this.m_bDoDelete = true;
-            IntPtr modelPointer = Module1.ONX_Model_New();
+            ONX_Model* modelPointer = Module1.ONX_Model_New();
             this.m_ptr = modelPointer;
             this.constNativePtr = modelPointer;
         }
@@ -41,17 +41,17 @@ namespace MIROZO.OpenNURBS {
         /// SetNativePointers.
         /// </summary>
         protected OnXModel(System.ValueType s) {
-            this.m_ptr = IntPtr.Zero;
-            this.constNativePtr = IntPtr.Zero;
+            this.m_ptr = null;
+            this.constNativePtr = null;
         }
         
         /// <summary>
         /// Read-only view of a model owned elsewhere: m_ptr stays zero, so every setter throws, and
         /// the model is never deleted from here.
         /// </summary>
-        internal OnXModel(IntPtr ptr, object owner) {
+        internal OnXModel(ONX_Model* ptr, object owner) {
             this.constNativePtr = ptr;
-            this.m_ptr = IntPtr.Zero;
+            this.m_ptr = null;
             this.m_bDoDelete = false;
             this.m_pOwnerObject = owner;
         }
@@ -60,7 +60,7 @@ namespace MIROZO.OpenNURBS {
         /// Writable wrapper with no owner reference; handleDelete decides whether this wrapper
         /// frees the model.
         /// </summary>
-        internal OnXModel(IntPtr ptr, bool handleDelete) {
+        internal OnXModel(ONX_Model* ptr, bool handleDelete) {
             this.m_bDoDelete = handleDelete;
             this.m_ptr = ptr;
             this.constNativePtr = ptr;
@@ -70,7 +70,7 @@ namespace MIROZO.OpenNURBS {
         /// <summary>
         /// Writable wrapper that also keeps its owner alive.
         /// </summary>
-        internal OnXModel(IntPtr ptr, bool handleDelete, object owner) {
+        internal OnXModel(ONX_Model* ptr, bool handleDelete, object owner) {
             this.m_bDoDelete = handleDelete;
             this.m_ptr = ptr;
             this.constNativePtr = ptr;
@@ -89,7 +89,7 @@ namespace MIROZO.OpenNURBS {
         /// Sets both pointers directly with no checks; passing a zero ptr turns the wrapper
         /// read-only.
         /// </summary>
-        internal void SetPointers(IntPtr cptr, IntPtr ptr) {
+        internal void SetPointers(ONX_Model* cptr, ONX_Model* ptr) {
             this.constNativePtr = cptr;
             this.m_ptr = ptr;
         }
@@ -104,12 +104,12 @@ namespace MIROZO.OpenNURBS {
         /// wrapper stays read-only.
         /// </summary>
         protected bool SetNativePointers(IntPtr ptr, bool bConstOnly) {
-            if ((((this.constNativePtr == IntPtr.Zero) 
-                        && (this.m_ptr == IntPtr.Zero)) 
+            if ((((this.constNativePtr == null) 
+                        && (this.m_ptr == null)) 
                         && (ptr != IntPtr.Zero))) {
-                this.constNativePtr = ptr;
+                this.constNativePtr = (ONX_Model*)ptr;
                 if ((bConstOnly == false)) {
-                    this.m_ptr = ptr;
+                    this.m_ptr = (ONX_Model*)ptr;
                 }
                 return true;
             }
@@ -122,7 +122,7 @@ namespace MIROZO.OpenNURBS {
         
         public System.IntPtr InternalPointer {
             get {
-                return constNativePtr;
+                return (IntPtr)constNativePtr;
             }
         }
         
@@ -135,9 +135,9 @@ namespace MIROZO.OpenNURBS {
                 return null;
             }
             if ((isConst == true)) {
-                return new OnXModel(ptr, null);
+                return new OnXModel((ONX_Model*)ptr, null);
             }
-            return new OnXModel(ptr, doDelete, owner);
+            return new OnXModel((ONX_Model*)ptr, doDelete, owner);
         }
         
         /// <summary>
@@ -148,9 +148,9 @@ namespace MIROZO.OpenNURBS {
                 return null;
             }
             if ((isConst == true)) {
-                return new OnXModel(ptr, null);
+                return new OnXModel((ONX_Model*)ptr, null);
             }
-            return new OnXModel(ptr, doDelete, null);
+            return new OnXModel((ONX_Model*)ptr, doDelete, null);
         }
         
         public int m_3dm_file_version {
@@ -158,8 +158,8 @@ namespace MIROZO.OpenNURBS {
                 return Module1.ONX_Model_get_m_3dm_file_version(constNativePtr);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_3dm_file_version");
                 }
                 Module1.ONX_Model_set_m_3dm_file_version(natPtr, value);
@@ -171,8 +171,8 @@ namespace MIROZO.OpenNURBS {
                 return Module1.ONX_Model_get_m_3dm_opennurbs_version(constNativePtr);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_3dm_opennurbs_version");
                 }
                 Module1.ONX_Model_set_m_3dm_opennurbs_version(natPtr, value);
@@ -194,15 +194,15 @@ namespace MIROZO.OpenNURBS {
         /// </summary>
         public On3dmProperties m_properties {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new On3dmProperties(Module1.ONX_Model_get_m_properties(constNativePtr), this);
                 }
                 return new On3dmProperties(Module1.ONX_Model_get_m_properties(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_properties");
                 }
                 // Passes the value's m_cptr, so value must not be null.
@@ -218,15 +218,15 @@ namespace MIROZO.OpenNURBS {
         
         public On3dmSettings m_settings {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new On3dmSettings(Module1.ONX_Model_get_m_settings(constNativePtr), this);
                 }
                 return new On3dmSettings(Module1.ONX_Model_get_m_settings(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_settings");
                 }
                 // Here the value is passed through constPtr, not m_cptr.
@@ -250,21 +250,21 @@ namespace MIROZO.OpenNURBS {
         /// </summary>
         public ArrayOnTextureMapping m_mapping_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnTextureMapping(Module1.ONX_Model_get_m_mapping_table(constNativePtr), this);
                 }
                 return new ArrayOnTextureMapping(Module1.ONX_Model_get_m_mapping_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_mapping_table");
                 }
                 // Assigning a table to itself is skipped, because copying a table onto itself
                 // could clear it before it is read.
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_mapping_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_mapping_table(natPtr);
                 // Other tables are copied element by element into the model's existing table; the
                 // value's native table stays separate and owned by the caller.
                 if ((tablePtr != valuePtr)) {
@@ -281,19 +281,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnMaterial m_material_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnMaterial(Module1.ONX_Model_get_m_material_table(constNativePtr), this);
                 }
                 return new ArrayOnMaterial(Module1.ONX_Model_get_m_material_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_material_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_material_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_material_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_MaterialTable_op_assign(tablePtr, valuePtr);
                 }
@@ -308,19 +308,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnLinetype m_linetype_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnLinetype(Module1.ONX_Model_get_m_linetype_table(constNativePtr), this);
                 }
                 return new ArrayOnLinetype(Module1.ONX_Model_get_m_linetype_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_linetype_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_linetype_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_linetype_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_LinetypeTable_op_assign(tablePtr, valuePtr);
                 }
@@ -335,19 +335,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnLayer m_layer_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnLayer(Module1.ONX_Model_get_m_layer_table(constNativePtr), this);
                 }
                 return new ArrayOnLayer(Module1.ONX_Model_get_m_layer_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_layer_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_layer_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_layer_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_LayerTable_op_assign(tablePtr, valuePtr);
                 }
@@ -362,19 +362,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnGroup m_group_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnGroup(Module1.ONX_Model_get_m_group_table(constNativePtr), this);
                 }
                 return new ArrayOnGroup(Module1.ONX_Model_get_m_group_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_group_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_group_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_group_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_GroupTable_op_assign(tablePtr, valuePtr);
                 }
@@ -389,19 +389,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnFont m_font_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnFont(Module1.ONX_Model_get_m_font_table(constNativePtr), this);
                 }
                 return new ArrayOnFont(Module1.ONX_Model_get_m_font_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_font_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_font_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_font_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_FontTable_op_assign(tablePtr, valuePtr);
                 }
@@ -416,19 +416,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnDimStyle m_dimstyle_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnDimStyle(Module1.ONX_Model_get_m_dimstyle_table(constNativePtr), this);
                 }
                 return new ArrayOnDimStyle(Module1.ONX_Model_get_m_dimstyle_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_dimstyle_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_dimstyle_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_dimstyle_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_DimStyleTable_op_assign(tablePtr, valuePtr);
                 }
@@ -443,15 +443,15 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnXModel_RenderLight m_light_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnXModel_RenderLight(Module1.ONX_Model_get_m_light_table(constNativePtr), this);
                 }
                 return new ArrayOnXModel_RenderLight(Module1.ONX_Model_get_m_light_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_light_table");
                 }
                 // Unlike most other tables, the light table goes through a plain setter call with
@@ -468,19 +468,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnHatchPattern m_hatch_pattern_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnHatchPattern(Module1.ONX_Model_get_m_hatch_pattern_table(constNativePtr), this);
                 }
                 return new ArrayOnHatchPattern(Module1.ONX_Model_get_m_hatch_pattern_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_hatch_pattern_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_hatch_pattern_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_hatch_pattern_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_HatchPatternTable_op_assign(tablePtr, valuePtr);
                 }
@@ -495,19 +495,19 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnInstanceDefinition m_idef_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnInstanceDefinition(Module1.ONX_Model_get_m_idef_table(constNativePtr), this);
                 }
                 return new ArrayOnInstanceDefinition(Module1.ONX_Model_get_m_idef_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_idef_table");
                 }
-                IntPtr valuePtr = value.m_cptr;
-                IntPtr tablePtr = Module1.ONX_Model_get_m_idef_table(natPtr);
+                var valuePtr = value.m_cptr;
+                var tablePtr = Module1.ONX_Model_get_m_idef_table(natPtr);
                 if ((tablePtr != valuePtr)) {
                     Module1.ONX_Model_IDefTable_op_assign(tablePtr, valuePtr);
                 }
@@ -522,15 +522,15 @@ namespace MIROZO.OpenNURBS {
         
         public ArrayOnXModel_Object m_object_table {
             get {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     return new ArrayOnXModel_Object(Module1.ONX_Model_get_m_object_table(constNativePtr), this);
                 }
                 return new ArrayOnXModel_Object(Module1.ONX_Model_get_m_object_table(natPtr), false, this);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_object_table");
                 }
                 // Like the light table, the object table is handed to a setter with no
@@ -548,13 +548,30 @@ namespace MIROZO.OpenNURBS {
             }
         }
         
+        public long m_file_length {
+            get {
+                return (long)m_file_length_big;
+            }
+        }
+        
+        /// <summary>
+        /// Makes the tables consistent before writing: indices, ids, a default layer.
+        /// </summary>
+        public void Polish() {
+            var natPtr = m_ptr;
+            if ((natPtr == null)) {
+                throw new ConstException("OnXModel", "Polish");
+            }
+            Module1.ONX_Model_Polish(natPtr);
+        }
+        
         public int m_crc_error_count {
             get {
                 return Module1.ONX_Model_get_m_crc_error_count(constNativePtr);
             }
             set {
-                IntPtr natPtr = m_ptr;
-                if ((natPtr == IntPtr.Zero)) {
+                var natPtr = m_ptr;
+                if ((natPtr == null)) {
                     throw new ConstException("OnXModel", "property_m_crc_error_count");
                 }
                 Module1.ONX_Model_set_m_crc_error_count(natPtr, value);
@@ -566,8 +583,8 @@ namespace MIROZO.OpenNURBS {
         /// instead.
         /// </summary>
         public void Destroy() {
-            IntPtr natPtr = m_ptr;
-            if ((natPtr == IntPtr.Zero)) {
+            var natPtr = m_ptr;
+            if ((natPtr == null)) {
                 throw new ConstException("OnXModel", "Destroy");
             }
             Module1.ONX_Model_Destroy(natPtr);
@@ -577,25 +594,25 @@ namespace MIROZO.OpenNURBS {
         /// Needs a writable model. Reading with no error log passes a zero log pointer.
         /// </summary>
         public bool Read(ref OnBinaryArchive archive) {
-            IntPtr natPtr = m_ptr;
-            if ((natPtr == IntPtr.Zero)) {
+            var natPtr = m_ptr;
+            if ((natPtr == null)) {
                 throw new ConstException("OnXModel", "Read");
             }
-            IntPtr binaryArchivePtr = archive.m_ptr;
-            return Module1.ONX_Model_Read(natPtr, binaryArchivePtr, IntPtr.Zero);
+            var binaryArchivePtr = archive.m_ptr;
+            return Module1.ONX_Model_Read(natPtr, binaryArchivePtr, null);
         }
         
         /// <summary>
         /// A null error_log is allowed and is passed on as a zero pointer.
         /// </summary>
         public bool Read(ref OnBinaryArchive archive, OnTextLog error_log) {
-            IntPtr natPtr = m_ptr;
-            if ((natPtr == IntPtr.Zero)) {
+            var natPtr = m_ptr;
+            if ((natPtr == null)) {
                 throw new ConstException("OnXModel", "Read");
             }
-            IntPtr binaryArchivePtr = archive.m_ptr;
-            IntPtr textLogPtr = default(System.IntPtr);
-            textLogPtr = IntPtr.Zero;
+            var binaryArchivePtr = archive.m_ptr;
+            ON_TextLog* textLogPtr = null;
+            textLogPtr = null;
             if ((error_log != null)) {
                 textLogPtr = error_log.m_ptr;
             }
@@ -607,39 +624,39 @@ namespace MIROZO.OpenNURBS {
         /// pass zero pointers for the last two arguments.
         /// </summary>
         public bool Write(OnBinaryArchive archive) {
-            IntPtr natPtr = m_ptr;
-            if ((natPtr == IntPtr.Zero)) {
+            var natPtr = m_ptr;
+            if ((natPtr == null)) {
                 throw new ConstException("OnXModel", "Write");
             }
-            IntPtr binaryArchivePtr = archive.m_ptr;
-            return Module1.ONX_Model_Write_1(natPtr, binaryArchivePtr, 5, IntPtr.Zero, IntPtr.Zero);
+            var binaryArchivePtr = archive.m_ptr;
+            return Module1.ONX_Model_Write_1(natPtr, binaryArchivePtr, 5, null, null);
         }
         
         /// <summary>
         /// The version is passed to native code unchecked.
         /// </summary>
         public bool Write(OnBinaryArchive archive, int version) {
-            IntPtr natPtr = m_ptr;
-            if ((natPtr == IntPtr.Zero)) {
+            var natPtr = m_ptr;
+            if ((natPtr == null)) {
                 throw new ConstException("OnXModel", "Write");
             }
-            IntPtr binaryArchivePtr = archive.m_ptr;
-            return Module1.ONX_Model_Write_1(natPtr, binaryArchivePtr, version, IntPtr.Zero, IntPtr.Zero);
+            var binaryArchivePtr = archive.m_ptr;
+            return Module1.ONX_Model_Write_1(natPtr, binaryArchivePtr, version, null, null);
         }
         
         /// <summary>
         /// Validation only reads, so it works on read-only views too.
         /// </summary>
         public bool IsValid() {
-            return Module1.ONX_Model_IsValid(constNativePtr, IntPtr.Zero);
+            return Module1.ONX_Model_IsValid(constNativePtr, null);
         }
         
         /// <summary>
         /// A null text_log is allowed and means no report is written.
         /// </summary>
         public bool IsValid(OnTextLog text_log) {
-            IntPtr textLogPtr = default(System.IntPtr);
-            textLogPtr = IntPtr.Zero;
+            ON_TextLog* textLogPtr = null;
+            textLogPtr = null;
             if ((text_log != null)) {
                 textLogPtr = text_log.m_ptr;
             }
@@ -747,13 +764,32 @@ namespace MIROZO.OpenNURBS {
         /// Changes native state, so it needs the writable pointer.
         /// </summary>
         public void DestroyCache() {
-            IntPtr natPtr = m_ptr;
-            if ((natPtr == IntPtr.Zero)) {
+            var natPtr = m_ptr;
+            if ((natPtr == null)) {
                 throw new ConstException("OnXModel", "DestroyCache");
             }
             Module1.ONX_Model_DestroyCache(natPtr);
         }
         
+        private void DisposeHandlesOnly()
+        {
+          DisposeUnmanaged();
+          GC.SuppressFinalize(this);
+        }
+
+        private unsafe void DisposeUnmanaged()
+        {
+          ONX_Model* ptr = m_ptr;
+          if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
+          {
+            Module1.ONX_Model_Destroy(ptr);
+            Module1.delete(ptr);
+          }
+          m_bDoDelete = false;
+          m_ptr = null;
+          constNativePtr = null;
+        }
+
         /// <summary>
         /// An explicit Dispose releases handles only; the finalizer path calls DisposeUnmanaged.
         /// </summary>

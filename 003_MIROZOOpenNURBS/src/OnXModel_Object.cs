@@ -212,7 +212,7 @@ namespace MIROZO.OpenNURBS
       get {
         // The object pointer is stored at offset 4; the returned wrapper neither owns it nor keeps
         // an owner.
-        ON_Object * tmp2 = *(ON_Object **)((byte *)m_cptr + 4);
+        ON_Object * tmp2 = Handles.Ptr<ON_Object>(*(int*)((byte *)m_cptr + 4));
         if(tmp2 == null) return null;
         return new OnObject(tmp2, null);
       }
@@ -224,9 +224,9 @@ namespace MIROZO.OpenNURBS
         if(value != null) {
           // Throws InvalidCastException for an IOnObject that is not OnObject.
           OnObject tmp2 = (OnObject)value;
-          *(ON_Object **)((byte *)tmp + 4) = tmp2.m_cptr;
+          *(int*)((byte *)tmp + 4) = Handles.Of(tmp2.m_cptr);
         }else {
-          *(ON_Object **)((byte *)tmp + 4) = null;
+          *(int*)((byte *)tmp + 4) = 0;
         }
         this.m_pObjectHolder = value;
       }

@@ -95,6 +95,7 @@ namespace MIROZO.OpenNURBS
 		int Count();
 		int Capacity();
 		uint SizeOfArray();
+		MIROZO.OpenNURBS.IOn2fPoint Get(int index);
 		MIROZO.OpenNURBS.IOn2fPoint First();
 		MIROZO.OpenNURBS.IOn2fPoint Last();
 		int Search(MIROZO.OpenNURBS.IOn2fPoint item);
@@ -273,6 +274,7 @@ namespace MIROZO.OpenNURBS
 		int Count();
 		int Capacity();
 		uint SizeOfArray();
+		MIROZO.OpenNURBS.IOn3fPoint Get(int index);
 		MIROZO.OpenNURBS.IOn3fPoint First();
 		MIROZO.OpenNURBS.IOn3fPoint Last();
 		int Search(MIROZO.OpenNURBS.IOn3fPoint item);

@@ -804,6 +804,7 @@ namespace MIROZO.OpenNURBS
     Int32 Count();
     Int32 Capacity();
     UInt32 SizeOfArray();
+    IOnMeshFace Get(Int32 index);
     IOnMeshFace First();
     IOnMeshFace Last();
 

@@ -6,8 +6,8 @@ using Microsoft.VisualC;
 /// <summary>
 /// Size must match the native layout: 16 bytes for the interval, 4 for the string handle.
 /// </summary>
-[StructLayout(LayoutKind.Sequential, Size=16), NativeCppClass, DebugInfoInPDB, MiscellaneousBits(64)]
-internal unsafe struct ON_Interval
+[StructLayout(LayoutKind.Explicit, Size=16), NativeCppClass, DebugInfoInPDB, MiscellaneousBits(64)]
+internal unsafe partial struct ON_Interval
 {
 	[SpecialName]
 	public unsafe static void Initialize(ON_Interval* interval)
@@ -16,8 +16,8 @@ internal unsafe struct ON_Interval
 		return;
 	}
 }
-[StructLayout(LayoutKind.Sequential, Size=4), NativeCppClass, MiscellaneousBits(64), DebugInfoInPDB]
-internal unsafe struct ON_wString
+[StructLayout(LayoutKind.Explicit, Size=4), NativeCppClass, MiscellaneousBits(64), DebugInfoInPDB]
+internal unsafe partial struct ON_wString
 {
 	[SpecialName]
 	public unsafe static void Assign(ON_wString* target, ON_wString* source)

@@ -225,6 +225,16 @@ private unsafe void DestroyOnFinalize()
 				Dispose(true);
 				GC.SuppressFinalize(this);
 			}
+
+			public unsafe int[] m_topei
+			{
+				get { return Module1.ON_MeshTopologyVertex_m_topei(ConstNativePointer); }
+			}
+
+			public unsafe int[] m_vi
+			{
+				get { return Module1.ON_MeshTopologyVertex_m_vi(ConstNativePointer); }
+			}
 		}
 
 		/// <summary>
@@ -425,6 +435,11 @@ private unsafe void DestroyOnFinalize()
 			{
 				Dispose(true);
 				GC.SuppressFinalize(this);
+			}
+
+			public unsafe int[] m_topfi
+			{
+				get { return Module1.ON_MeshTopologyEdge_m_topfi(ConstNativePointer); }
 			}
 		}
 

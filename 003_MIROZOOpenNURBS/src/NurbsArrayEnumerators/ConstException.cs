@@ -1,4 +1,4 @@
-namespace NurbsArrayEnumerators
+namespace MIROZO.OpenNURBS
 {
     /// <summary>
     /// Raised when a mutating call reaches an object that may only be read; carries which class and

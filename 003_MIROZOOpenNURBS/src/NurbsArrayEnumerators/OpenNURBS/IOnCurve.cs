@@ -1,7 +1,7 @@
 using System.Runtime.InteropServices;
-using NurbsArrayEnumerators.OpenNURBS.ValueTypes;
+using MIROZO.OpenNURBS.ValueTypes;
 
-namespace NurbsArrayEnumerators.OpenNURBS
+namespace MIROZO.OpenNURBS
 {
   /// <summary>
   /// Read-only contract for a curve. Parameters passed by ref must be initialized by the caller

@@ -1,9 +1,9 @@
 using System;
 using System.Collections.Generic;
-using NurbsArrayEnumerators.OpenNURBS.ValueTypes;
+using MIROZO.OpenNURBS.ValueTypes;
 using System.Collections;
 
-namespace NurbsArrayEnumerators.OpenNURBS
+namespace MIROZO.OpenNURBS
 {
   /// <summary>
   /// An indexed, enumerable view of a curve collection. Count and Capacity are exposed both as

@@ -1,8 +1,8 @@
-using NurbsArrayEnumerators.OpenNURBS.ValueTypes;
+using MIROZO.OpenNURBS.ValueTypes;
 
-namespace NurbsArrayEnumerators.OpenNURBS
+namespace MIROZO.OpenNURBS
 {
-  public interface IOnCurveOnSurface : IOnCurve
+  public partial interface IOnCurveOnSurface : IOnCurve
   {
     /// <summary>
     /// Dimension is declared here even though IOnCurve itself declares no Dimension member.

@@ -1,7 +1,7 @@
-using NurbsArrayEnumerators.OpenNURBS.ValueTypes;
+using MIROZO.OpenNURBS.ValueTypes;
 using System.Runtime.InteropServices;
 
-namespace NurbsArrayEnumerators.OpenNURBS
+namespace MIROZO.OpenNURBS
 {
   public interface IOnCurveProxy : IOnCurve
   {

@@ -1,7 +1,7 @@
 using System.Runtime.InteropServices;
-using NurbsArrayEnumerators.OpenNURBS;
+using MIROZO.OpenNURBS;
 
-namespace NurbsArrayEnumerators.OpenNURBS
+namespace MIROZO.OpenNURBS
 {
   public interface IOnCylinder 
   {

@@ -1,7 +1,7 @@
-using NurbsArrayEnumerators.OpenNURBS.ValueTypes;
-using NurbsArrayEnumerators.OpenNURBS;
+using MIROZO.OpenNURBS.ValueTypes;
+using MIROZO.OpenNURBS;
 
-namespace NurbsArrayEnumerators.OpenNURBS
+namespace MIROZO.OpenNURBS
 {
   /// <summary>
   /// Read-only contract for a layout detail view. It exposes a scale ratio, a view and a NURBS

@@ -1,0 +1,67 @@
+namespace MIROZO.OpenNURBS {
+    /// <summary>
+    /// A model table: native array of ON_Layer held in place (16-byte header: +4 buffer handle,
+    /// +8 count, +12 capacity). The model owns the table, so this wrapper never frees it.
+    /// </summary>
+    public partial class ArrayOnLayer : IArrayOnLayer {
+        internal System.IntPtr m_ptr;
+        internal System.IntPtr m_cptr;
+        internal object m_pOwnerObject;
+        internal ArrayOnLayer(System.IntPtr ptr, object owner) {
+            m_cptr = ptr;
+            m_pOwnerObject = owner;
+        }
+        internal ArrayOnLayer(System.IntPtr ptr, bool handleDelete, object owner) {
+            m_ptr = ptr;
+            m_cptr = ptr;
+            m_pOwnerObject = owner;
+        }
+        public unsafe int m_count { get { return ((NativeArrayHeader*)m_cptr)->m_count; } }
+        public unsafe int m_capacity { get { return ((NativeArrayHeader*)m_cptr)->m_capacity; } }
+        public int Count() {
+            return m_count;
+        }
+        public int Capacity() {
+            return m_capacity;
+        }
+        public unsafe uint SizeOfArray() {
+            return (uint)(m_capacity * sizeof(ON_Layer));
+        }
+        /// <summary>
+        /// Wraps element index in place, tied to this array (writable when the array is); null when
+        /// index is out of range.
+        /// </summary>
+        public unsafe IOnLayer this[int index] {
+            get {
+                NativeArrayHeader* p = (NativeArrayHeader*)m_cptr;
+                if (index < 0 || index >= p->m_count) {
+                    return null;
+                }
+                ON_Layer* e = (ON_Layer*)p->m_a + index;
+                return m_ptr == System.IntPtr.Zero ? new OnLayer(e, (object)this) : new OnLayer(e, false, (object)this);
+            }
+        }
+        public void Reserve(int capacity) {
+            if (m_ptr == System.IntPtr.Zero) throw new ConstException("ArrayOnLayer", "Reserve");
+            Module1.ONX_Model_LayerTable_Reserve(m_ptr, capacity);
+        }
+        /// <summary>
+        /// Appends a copy of x.
+        /// </summary>
+        public unsafe void Append(IOnLayer x) {
+            if (m_ptr == System.IntPtr.Zero) throw new ConstException("ArrayOnLayer", "Append");
+            Module1.ONX_Model_LayerTable_Append(m_ptr, (ON_Layer*)((OnLayer)x).m_cptr);
+        }
+        public IOnLayer First() {
+            return this[0];
+        }
+        public IOnLayer Last() {
+            return this[m_count - 1];
+        }
+        public virtual System.Collections.IEnumerator GetEnumerator() {
+            for (int i = 0; i < Count(); i++) {
+                yield return this[i];
+            }
+        }
+    }
+}

@@ -1,0 +1,65 @@
+namespace MIROZO.OpenNURBS {
+    /// <summary>
+    /// A model table: native array of ONX_Model_Object held in place (16-byte header: +4 buffer handle,
+    /// +8 count, +12 capacity). The model owns the table, so this wrapper never frees it.
+    /// </summary>
+    public partial class ArrayOnXModel_Object : IArrayOnXModel_Object {
+        internal System.IntPtr m_ptr;
+        internal System.IntPtr m_cptr;
+        internal object m_pOwnerObject;
+        internal ArrayOnXModel_Object(System.IntPtr ptr, object owner) {
+            m_cptr = ptr;
+            m_pOwnerObject = owner;
+        }
+        internal ArrayOnXModel_Object(System.IntPtr ptr, bool handleDelete, object owner) {
+            m_ptr = ptr;
+            m_cptr = ptr;
+            m_pOwnerObject = owner;
+        }
+        public unsafe int m_count { get { return ((NativeArrayHeader*)m_cptr)->m_count; } }
+        public unsafe int m_capacity { get { return ((NativeArrayHeader*)m_cptr)->m_capacity; } }
+        public int Count() {
+            return m_count;
+        }
+        public int Capacity() {
+            return m_capacity;
+        }
+        public unsafe uint SizeOfArray() {
+            return (uint)(m_capacity * sizeof(ONX_Model_Object));
+        }
+        /// <summary>
+        /// Wraps element index in place, tied to this array (writable when the array is); null when
+        /// index is out of range.
+        /// </summary>
+        public unsafe IOnXModel_Object this[int index] {
+            get {
+                NativeArrayHeader* p = (NativeArrayHeader*)m_cptr;
+                if (index < 0 || index >= p->m_count) {
+                    return null;
+                }
+                ONX_Model_Object* e = (ONX_Model_Object*)p->m_a + index;
+                return m_ptr == System.IntPtr.Zero ? new OnXModel_Object(e, (object)this) : new OnXModel_Object(e, false, (object)this);
+            }
+        }
+        public void Reserve(int capacity) {
+            if (m_ptr == System.IntPtr.Zero) throw new ConstException("ArrayOnXModel_Object", "Reserve");
+            Module1.ONX_Model_ObjectTable_Reserve(m_ptr, capacity);
+        }
+        /// <summary>
+        /// Appends a copy of x.
+        /// </summary>
+        public unsafe void Append(IOnXModel_Object x) {
+            if (m_ptr == System.IntPtr.Zero) throw new ConstException("ArrayOnXModel_Object", "Append");
+            Module1.ONX_Model_ObjectTable_Append(m_ptr, (ONX_Model_Object*)((OnXModel_Object)x).m_cptr);
+        }
+        public IOnXModel_Object First() {
+            return this[0];
+        }
+        public IOnXModel_Object Last() {
+            return this[m_count - 1];
+        }
+        public virtual System.Collections.IEnumerator GetEnumerator() {
+            return new NurbsArrayEnumerators.XModelObjectArrayEnumerator(this);
+        }
+    }
+}

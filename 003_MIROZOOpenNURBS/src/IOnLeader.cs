@@ -1,0 +1,9 @@
+namespace MIROZO.OpenNURBS
+{
+  /// <summary>
+  /// Read-only view of a leader annotation.
+  /// </summary>
+  public interface IOnLeader : IOnAnnotation
+  {
+  }
+}
