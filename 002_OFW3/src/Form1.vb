@@ -5,6 +5,7 @@ Public Class Form1
     Private ExportVnb As Integer
     Private ExportInb As Integer
     Private PartNode As TreeNode
+    Private Path3dm As String
 
     Private Sub OpenOToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenOToolStripMenuItem.Click
         OpenFileDialog1.Filter = "O files (*.o)|*.o|All files (*.*)|*.*"
@@ -160,8 +161,34 @@ Public Class Form1
         TsLPath.Text = Tb_x.Count & " vertices written to " & OPath
     End Sub
 
-    'The 3DM jobs (read3dmtoO, writeOto3dm) join here with the wrapper: Open3dmToolStripMenuItem,
-    'Export3dmToolStripMenuItem and Lsb_3dmlayer's selection.
+    Private Sub Export3dmToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Export3dmToolStripMenuItem.Click
+        SaveFileDialog1.Filter = "3DM files (*.3dm)|*.3dm"
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then Export3dm(SaveFileDialog1.FileName)
+    End Sub
+
+    Public Sub Export3dm(ByVal path As String)
+        ReadOvertex(OPath, o_SelectVerticeOffset, o_SelectVerticeNb, o_SelectIndiceOffset, 0, o_SelectPartFormat, o_SelectIndiceNb)
+        write3dm(path, TextBox19.Text.TrimEnd(Chr(0)), o_SelectPart)
+    End Sub
+
+    Private Sub Open3dmToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Open3dmToolStripMenuItem.Click
+        OpenFileDialog1.Filter = "3DM files (*.3dm)|*.3dm|All files (*.*)|*.*"
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then Open3dm(OpenFileDialog1.FileName)
+    End Sub
+
+    Public Sub Open3dm(ByVal path As String)
+        Path3dm = path
+        TsLPath.Text = path
+        Lsb_3dmlayer.Items.Clear()
+        Read3DMfile(path)
+    End Sub
+
+    'read3DMLayer loops over TextBox40's object count, which Open3dm set for the same file
+    Private Sub Lsb_3dmlayer_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Lsb_3dmlayer.SelectedIndexChanged
+        Lsb_3dm.Items.Clear()
+        Lsb_3dmind.Items.Clear()
+        If Lsb_3dmlayer.SelectedIndex >= 0 Then read3DMLayer(Path3dm, Lsb_3dmlayer.SelectedIndex)
+    End Sub
 
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
         Close()

@@ -171,16 +171,16 @@ Module read3dmtoO
                     For j = 0 To som - 1
                         tri = CType(mesh_3dm.m_F.Get(j), OnMeshFace)
                         If tri.IsTriangle() Then
-                            t0 = tri.get_vi(0)
-                            t1 = tri.get_vi(1)
-                            t2 = tri.get_vi(2)
+                            t0 = tri.vi(0)
+                            t1 = tri.vi(1)
+                            t2 = tri.vi(2)
                             Form1.Lsb_3dmind.Items.Add(t0 & " ; " & t1 & " ; " & t2)
                         End If
                         If tri.IsQuad() Then
-                            q0 = tri.get_vi(0)
-                            q1 = tri.get_vi(1)
-                            q2 = tri.get_vi(2)
-                            q3 = tri.get_vi(3)
+                            q0 = tri.vi(0)
+                            q1 = tri.vi(1)
+                            q2 = tri.vi(2)
+                            q3 = tri.vi(3)
                             Form1.Lsb_3dmind.Items.Add(q0 & " ; " & q1 & " ; " & q2 & " ; " & q3)
                         End If
 

@@ -354,6 +354,8 @@ Module writeOto3dm
 
         bOK = False
 
+        ' Strip joins repeat an index, which makes degenerate faces.
+        mymesh.CullDegenerateFaces()
         If (mymesh.IsValid()) Then
 
             If (Not (mymesh.HasVertexNormals())) Then

@@ -139,4 +139,38 @@ Public Class JobTests
         Assert.Equal({1600.0F, 5.0F}, {Tb_x(5), Tb_x(6)})
     End Sub
 
+    Private Function Export3dm(ByVal k As Integer) As String
+        Pick(k)
+        Dim p As String = Path.Combine(Dir, "p" & k & ".3dm")
+        Dismissing(Sub() F.Export3dm(p))
+        F.Open3dm(p)
+        Return p
+    End Function
+
+    <Fact>
+    Public Sub Export3dmWritesVersionOfMenu()
+        F.RhinoToolStripMenuItem.PerformClick()
+        Export3dm(1)
+        F.RhinoToolStripMenuItem.PerformClick()
+        Assert.Equal({"4", "part 1 tx01"}, {F.TextBox41.Text, F.Lsb_3dmlayer.Items(0)})
+    End Sub
+
+    <Fact>
+    Public Sub Open3dmShowsCountsAndLayers()
+        F.Lsb_3dmlayer.Items.Add("old")
+        Dim p As String = Export3dm(1)
+        Assert.Equal({"1", "1", "0", "0", "1", "3", FileLen(p).ToString},
+                     {F.TextBox29.Text, F.TextBox32.Text, F.TextBox38.Text, F.TextBox39.Text, F.TextBox40.Text, F.TextBox41.Text, F.TextBox42.Text})
+        Assert.Equal({"part 1 tx01"}, F.Lsb_3dmlayer.Items.Cast(Of String)())
+    End Sub
+
+    <Fact>
+    Public Sub SelectedLayerListsMesh()
+        Export3dm(1)
+        F.Lsb_3dmlayer.SelectedIndex = 0
+        Assert.Equal({"7", "3", "1"}, {F.TextBox43.Text, F.TextBox44.Text, F.TextBox47.Text})
+        Assert.Equal("11.000000 ; -0.010000 ; 0.000000 ; 0.000000 ; 1.000000", F.Lsb_3dm.Items(0))
+        Assert.Equal({"2 ; 1 ; 0", "1 ; 2 ; 3", "6 ; 5 ; 4"}, F.Lsb_3dmind.Items.Cast(Of String)())
+    End Sub
+
 End Class
