@@ -502,10 +502,8 @@ namespace MIROZO.OpenNURBS
                     if (p2 != null)
                     {
                         
-                        // The packed 32-bit value is handed straight to Color.FromArgb, so the
-                        // byte order of ToUInt32 decides which channel lands where.
                         uint value = p2->ToUInt32();
-                        return Color.FromArgb((int)value);
+                        return ColorTranslator.FromWin32((int)value);
                     }
                 }
                 // Unlike the IOnColor accessors, which return null, an index outside 0..Count-1

@@ -15,6 +15,7 @@ internal unsafe ON_Font* m_ptr;
 /// </summary>
 internal unsafe ON_Font* m_cptr;
 
+public unsafe OnFont() : this(Module1.ON_Font_New((ON_Font*)Module1.@new((uint)sizeof(ON_Font))), true, null) { }
 internal unsafe OnFont(ON_Font* ptr, object owner) : base((ON_Object*)ptr, owner)
 {
   m_cptr = ptr;

@@ -11,6 +11,7 @@ public partial class OnAngularDimension2 : OnAnnotation2, IOnAngularDimension2
 internal unsafe ON_AngularDimension2 * m_ptr;
 internal unsafe ON_AngularDimension2 * ConstPointer;
 
+public unsafe OnAngularDimension2() : this(Module1.ON_AngularDimension2_New((ON_AngularDimension2*)Module1.@new((uint)sizeof(ON_AngularDimension2))), true, null) { }
 internal unsafe OnAngularDimension2(ON_AngularDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
 {
   ConstPointer = ptr;

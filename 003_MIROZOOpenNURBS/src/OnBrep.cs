@@ -59,6 +59,10 @@ namespace MIROZO.OpenNURBS
       }
     }
 
+    public unsafe OnBrep() : this(Module1.ON_Brep_New((ON_Brep*)Module1.@new((uint)sizeof(ON_Brep))), true, null)
+    {
+    }
+
     /// <summary>
     /// Keeps four pointer pairs in step: this class, OnGeometry and OnObject each hold their own
     /// copy. Updating only some of them would let base-class members act on a different native

@@ -21,6 +21,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		internal unsafe ON_DimStyle* m_cptr;
 
+		public unsafe OnDimStyle() : this(Module1.ON_DimStyle_New((ON_DimStyle*)Module1.@new((uint)sizeof(ON_DimStyle))), true, null) { }
 		internal unsafe OnDimStyle(ON_DimStyle* ptr, object owner) : base((ON_Object*)ptr, owner)
 		{
 		  m_cptr = ptr;

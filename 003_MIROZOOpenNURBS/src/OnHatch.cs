@@ -11,6 +11,7 @@ namespace MIROZO.OpenNURBS
 		/// If the pointer setup throws, the finally block disposes the base so a half-built wrapper
 		/// does not keep its native reference.
 		/// </summary>
+		public unsafe OnHatch() : this(Module1.ON_Hatch_New((ON_Hatch*)Module1.@new((uint)sizeof(ON_Hatch))), true, null) { }
 		unsafe internal OnHatch(ON_Hatch* ptr, object owner) : base((ON_Geometry*)ptr, owner) 
 		{
 			bool fPassed=false;

@@ -14,6 +14,7 @@ namespace MIROZO.OpenNURBS
 		internal unsafe ON_HatchPattern* m_ptr;
 		internal unsafe ON_HatchPattern* m_cptr;
 
+		public unsafe OnHatchPattern() : this(Module1.ON_HatchPattern_New((ON_HatchPattern*)Module1.@new((uint)sizeof(ON_HatchPattern))), true, null) { }
 		internal unsafe OnHatchPattern(ON_HatchPattern* ptr, object owner) : base((ON_Object*)ptr, owner)
 		{
 		  m_cptr = ptr;

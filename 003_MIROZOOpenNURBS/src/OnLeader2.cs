@@ -12,6 +12,7 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_Leader2* m_ptr; // pointer to non-const object
     internal unsafe ON_Leader2* m_cptr; // pointer to const object
 
+    public unsafe OnLeader2() : this(Module1.ON_Leader2_New((ON_Leader2*)Module1.@new((uint)sizeof(ON_Leader2))), true, null) { }
     internal unsafe OnLeader2(ON_Leader2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
     {
       m_cptr = ptr;

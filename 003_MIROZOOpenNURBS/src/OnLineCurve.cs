@@ -48,6 +48,8 @@ public partial class OnLineCurve : OnCurve, IOnLineCurve
     m_ptr = ptr;
     ConstPtr = ptr;
   }
+  public unsafe OnLineCurve(On3dPoint from, On3dPoint to) : this(Module1.ON_LineCurve_New(from.constPointer, to.constPointer), true, null) { }
+  public unsafe OnLineCurve(On2dPoint from, On2dPoint to) : this(Module1.ON_LineCurve_New(from.m_cptr, to.m_cptr), true, null) { }
   protected unsafe OnLineCurve(ValueType s)
     : base(s)
   {

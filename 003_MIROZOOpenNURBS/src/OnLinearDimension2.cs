@@ -15,6 +15,7 @@ internal unsafe ON_LinearDimension2 * m_ptr;
 /// </summary>
 internal unsafe ON_LinearDimension2 * ConstPointer;
 
+public unsafe OnLinearDimension2() : this(Module1.ON_LinearDimension2_New((ON_LinearDimension2*)Module1.@new((uint)sizeof(ON_LinearDimension2))), true, null) { }
 internal unsafe OnLinearDimension2(ON_LinearDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
 {
   ConstPointer = ptr;

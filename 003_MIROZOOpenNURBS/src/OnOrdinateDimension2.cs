@@ -10,6 +10,7 @@ public partial class OnOrdinateDimension2 : OnAnnotation2, IOnOrdinateDimension2
 internal unsafe ON_OrdinateDimension2 * m_ptr;
 internal unsafe ON_OrdinateDimension2 * ConstPointer;
 
+public unsafe OnOrdinateDimension2() : this(Module1.ON_OrdinateDimension2_New((ON_OrdinateDimension2*)Module1.@new((uint)sizeof(ON_OrdinateDimension2))), true, null) { }
 internal unsafe OnOrdinateDimension2(ON_OrdinateDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
 {
   ConstPointer = ptr;

@@ -41,6 +41,7 @@ namespace MIROZO.OpenNURBS
 		  m_ptr = ptr;
 		  m_cptr = ptr;
 		}
+		public unsafe OnPlaneSurface(OnPlane plane) : this(Module1.ON_PlaneSurface_New(plane.m_cptr), true, null) { }
 
 		#endregion
 

@@ -37,6 +37,7 @@ namespace MIROZO.OpenNURBS
     #endregion
 
     #region constructors
+    public unsafe OnPolyCurve() : this(Module1.ON_PolyCurve_New(), true, null) { }
     protected unsafe OnPolyCurve(System.ValueType s)
       : base(s)
     {

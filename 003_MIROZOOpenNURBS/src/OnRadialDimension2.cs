@@ -11,6 +11,7 @@ public partial class OnRadialDimension2 : OnAnnotation2, IOnRadialDimension2
 internal unsafe ON_RadialDimension2 * m_ptr;
 internal unsafe ON_RadialDimension2 * ConstPointer;
 
+public unsafe OnRadialDimension2() : this(Module1.ON_RadialDimension2_New((ON_RadialDimension2*)Module1.@new((uint)sizeof(ON_RadialDimension2))), true, null) { }
 internal unsafe OnRadialDimension2(ON_RadialDimension2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
 {
   ConstPointer = ptr;

@@ -10,6 +10,7 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// Read-only wrapper: only m_cptr is set, and the owner keeps the native object alive.
     /// </summary>
+    public unsafe OnTextDot() : this(Module1.ON_TextDot_New((ON_TextDot*)Module1.@new((uint)sizeof(ON_TextDot))), true, null) { }
     internal unsafe OnTextDot(ON_TextDot* ptr, object owner) : base((ON_Geometry*)ptr, owner)
     {
       bool success = false;

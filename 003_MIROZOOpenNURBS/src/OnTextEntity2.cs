@@ -12,6 +12,7 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_TextEntity2* m_ptr; // pointer to non-const object
     internal unsafe ON_TextEntity2* m_cptr; // pointer to const object
 
+    public unsafe OnTextEntity2() : this(Module1.ON_TextEntity2_New((ON_TextEntity2*)Module1.@new((uint)sizeof(ON_TextEntity2))), true, null) { }
     internal unsafe OnTextEntity2(ON_TextEntity2* ptr, object owner) : base((ON_Annotation2*)ptr, owner)
     {
       m_cptr = ptr;

@@ -49,7 +49,8 @@ internal sealed unsafe class ONClass
     public readonly int Tag, ObjectType, Mark;
     public readonly Guid Uuid;
     public readonly void* Id;
-    public readonly sbyte* AsciiName;
+    /// <summary>The name as a NUL-terminated UTF-16 buffer (ON_ClassId::ClassName).</summary>
+    public readonly char* CName;
     /// <summary>Bytes of an object of the class (0: the size of its heap block).</summary>
     public int Size;
     readonly Dictionary<string, Delegate> fns = new Dictionary<string, Delegate>();
@@ -60,8 +61,8 @@ internal sealed unsafe class ONClass
         using (var md5 = MD5.Create()) Uuid = new Guid(md5.ComputeHash(Encoding.ASCII.GetBytes(name)));
         Tag = Handles.OfObject(this);
         Id = NativeHeap.New(4); *(int*)Id = Tag;
-        AsciiName = (sbyte*)NativeHeap.New(name.Length + 1);
-        for (int i = 0; i < name.Length; i++) AsciiName[i] = (sbyte)name[i];
+        CName = (char*)NativeHeap.New(2 * name.Length + 2);
+        for (int i = 0; i < name.Length; i++) CName[i] = name[i];
         all[name] = this; order.Add(this);
     }
 
@@ -100,7 +101,8 @@ internal sealed unsafe class ONClass
     static T Find<T>(void* p, string name = null) where T : Delegate => Of(p)?.Find<T>(name);
 
     // ON_ClassId
-    public static sbyte* BaseClassName(void* id) => FromId(id)?.Base?.AsciiName;
+    public static char* ClassName(void* id) => FromId(id) is ONClass c ? c.CName : null;
+    public static char* BaseClassName(void* id) => FromId(id)?.Base is ONClass b ? b.CName : null;
     public static void* BaseClass(void* id) => FromId(id)?.Base?.Id;
     public static int IncrementMark() => ++mark;
     public static int GetMark(void* id) => FromId(id)?.Mark ?? 0;

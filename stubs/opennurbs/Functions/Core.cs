@@ -11,7 +11,7 @@ static unsafe partial class OnNative
     public static ON_Viewport* ON_Viewport_Cast(ON_Object* a) => (ON_Viewport*)ONClass.Cast(a, "ON_Viewport");
     public static ON_BrepRegion* ON_BrepRegion_Cast(ON_Object* a) => (ON_BrepRegion*)ONClass.Cast(a, "ON_BrepRegion");
     public static ON_TextEntity* ON_TextEntity_Cast(ON_Object* a) => (ON_TextEntity*)ONClass.Cast(a, "ON_TextEntity");
-    public static string ON_TextEntity_FaceName(ON_TextEntity* a) => throw new NotImplementedException();
+    public static string ON_TextEntity_FaceName(ON_TextEntity* a) => WString.Get(&a->m_facename);
     public static Guid ON_UUID_Get(_GUID* a) => Uuid.Get(a);
     public static ON_UuidPair* ON_UuidPair_New(ON_UuidPair* a) => (ON_UuidPair*)Uuid.InitPair(a);
     public static void ON_UUID_Set(ref Guid a, _GUID* b) => Uuid.Set(ref a, b);
@@ -56,7 +56,7 @@ static unsafe partial class OnNative
     public static ON_ClassId* ON_Object_ClassId(ON_Object* a) => (ON_ClassId*)ONClass.ClassId(a);
     public static ON_PlaneSurface* ON_PlaneSurface_Cast(ON_Object* a) => (ON_PlaneSurface*)ONClass.Cast(a, "ON_PlaneSurface");
     public static int ON_PlaneSurface_Dimension(ON_PlaneSurface* a) => ONClass.Dimension(a);
-    public static void ON_PlaneSurface_Extents(ON_PlaneSurface* a, int b, ON_Interval* c) => throw new NotImplementedException();
+    public static void ON_PlaneSurface_Extents(ON_PlaneSurface* a, int b, ON_Interval* c) { double* e = (double*)((byte*)a + 176 + 16 * b); c->m_t[0] = e[0]; c->m_t[1] = e[1]; }
     public static _GUID* ON_UuidList_get_m_viewport_ids(ON_UuidList* a) => (_GUID*)Uuid.Array(a);
     public static int ON_UuidList_Count(ON_UuidList* a) => Uuid.Count(a);
     public static ON_OrdinateDimension2* ON_OrdinateDimension2_Cast(ON_Object* a) => (ON_OrdinateDimension2*)ONClass.Cast(a, "ON_OrdinateDimension2");
@@ -171,9 +171,9 @@ static unsafe partial class OnNative
     public static ON_DimStyle* ON_DimStyle_Cast(ON_Object* a) => (ON_DimStyle*)ONClass.Cast(a, "ON_DimStyle");
     public static ON_PolylineCurve* ON_PolylineCurve_Cast(ON_Object* a) => (ON_PolylineCurve*)ONClass.Cast(a, "ON_PolylineCurve");
     public static ON_Hatch* ON_Hatch_Cast(ON_Object* a) => (ON_Hatch*)ONClass.Cast(a, "ON_Hatch");
-    public static void ON_AnnotationArrow_Vector(ON_AnnotationArrow* a, ON_3dVector* b) => throw new NotImplementedException();
-    public static void ON_AnnotationArrow_Head(ON_AnnotationArrow* a, ON_3dPoint* b) => throw new NotImplementedException();
-    public static void ON_AnnotationArrow_Tail(ON_AnnotationArrow* a, ON_3dPoint* b) => throw new NotImplementedException();
+    public static void ON_AnnotationArrow_Vector(ON_AnnotationArrow* a, ON_3dVector* b) => VG.R(b) = VG.R(&a->m_head) - VG.R(&a->m_tail);
+    public static void ON_AnnotationArrow_Head(ON_AnnotationArrow* a, ON_3dPoint* b) => *b = a->m_head;
+    public static void ON_AnnotationArrow_Tail(ON_AnnotationArrow* a, ON_3dPoint* b) => *b = a->m_tail;
     public static ON_WindowsBitmap* ON_WindowsBitmap_Cast(ON_Object* a) => (ON_WindowsBitmap*)ONClass.Cast(a, "ON_WindowsBitmap");
     public static ON_Sum* ON_Sum_New() => (ON_Sum*)Sum.New();
     public static void ON_Sum_Dtor(ON_Sum* a) => Sum.Delete(a);
@@ -188,8 +188,8 @@ static unsafe partial class OnNative
     public static int ON_ClassId_IncrementMark() => ONClass.IncrementMark();
     public static int ON_ClassId_Purge(int a) => ONClass.Purge(a);
     public static void ON_ClassId_Dump(ON_TextLog* a) => ONClass.DumpAll(a);
-    public static char* ON_ClassId_ClassName(ON_ClassId* a) => (char*)(ONClass.FromId(a) is ONClass k ? k.AsciiName : null);
-    public static char* ON_ClassId_BaseClassName(ON_ClassId* a) => (char*)ONClass.BaseClassName(a);
+    public static char* ON_ClassId_ClassName(ON_ClassId* a) => ONClass.ClassName(a);
+    public static char* ON_ClassId_BaseClassName(ON_ClassId* a) => ONClass.BaseClassName(a);
     public static ON_ClassId* ON_ClassId_BaseClass(ON_ClassId* a) => (ON_ClassId*)ONClass.BaseClass(a);
     public static int ON_ClassId_IsDerivedFrom(ON_ClassId* a, ON_ClassId* b) => (ONClass.FromId(a)?.IsDerivedFrom(ONClass.FromId(b)) ?? false) ? 1 : 0;
     public static ON_Object* ON_ClassId_New_Create(ON_ClassId* a) => (ON_Object*)ONClass.Create(a);

@@ -60,7 +60,7 @@ unsafe partial struct ON_MassProperties
     public static ON_MassProperties* ON_MassProperties_new() => OnNative.ON_MassProperties_New();
     public static ON_MassProperties* ON_MassProperties_Internal_ON_MassProperties(ON_MassProperties* a) => OnNative.ON_MassProperties_Internal_ON_MassProperties(a);
     public static void ON_MassProperties_delete(ON_MassProperties* a) => OnNative.ON_MassProperties_Dtor_Delete(a);
-    public static void ON_MassProperties_destructor(ON_MassProperties* a) => OnNative.ON_MassProperties_Dtor_Delete(a);
+    public static void ON_MassProperties_destructor(ON_MassProperties* a) => OnNative.ON_MassProperties_Dtor(a);
     public static void ON_MassProperties_Create(ON_MassProperties* a) => OnNative.ON_MassProperties_New_Create(a);
     public static void ON_MassProperties_Dump(ON_MassProperties* a, ON_TextLog* b) => OnNative.ON_MassProperties_Dump(a, b);
     public static double ON_MassProperties_Length(ON_MassProperties* a) => OnNative.ON_MassProperties_Length(a);
@@ -325,10 +325,10 @@ static unsafe class OnBare
     public static void onc_property_set_On2dPoint_y(ON_2dPoint* a, double b) => OnNative.ON_2dPoint_onc_property_set_On2dPoint_y(a, b);
     public static void On2dPoint___op_MultiplicationAssignment(ON_2dPoint* a, double b) => OnNative.ON_2dPoint_op_MulAssign(a, b);
     public static void On2dPoint___op_DivisionAssignment(ON_2dPoint* a, double b) => OnNative.ON_2dPoint_op_DivAssign(a, b);
-    public static void On2dPoint___op_AdditionAssignment_Vector(ON_2dPoint* a, ON_2dVector* b) => OnNative.ON_2dPoint_op_Vector(a, b);
-    public static void On2dPoint___op_AdditionAssignment_Point(ON_2dPoint* a, ON_2dPoint* b) => OnNative.ON_2dPoint_op_Point(a, b);
-    public static void On2dPoint___op_SubtractionAssignment_Vector(ON_2dPoint* a, ON_2dVector* b) => OnNative.ON_2dPoint_op_Vector(a, b);
-    public static void On2dPoint___op_SubtractionAssignment_Point(ON_2dPoint* a, ON_2dPoint* b) => OnNative.ON_2dPoint_op_Point(a, b);
+    public static void On2dPoint___op_AdditionAssignment_Vector(ON_2dPoint* a, ON_2dVector* b) => OnNative.ON_2dPoint_op_AddAssign(a, b);
+    public static void On2dPoint___op_AdditionAssignment_Point(ON_2dPoint* a, ON_2dPoint* b) => OnNative.ON_2dPoint_op_AddAssign(a, b);
+    public static void On2dPoint___op_SubtractionAssignment_Vector(ON_2dPoint* a, ON_2dVector* b) => OnNative.ON_2dPoint_op_SubAssign(a, b);
+    public static void On2dPoint___op_SubtractionAssignment_Point(ON_2dPoint* a, ON_2dPoint* b) => OnNative.ON_2dPoint_op_SubAssign(a, b);
     public static double On2dPoint___op_Multiplication_4dPoint(ON_2dPoint* a, ON_4dPoint* b) => OnNative.ON_2dPoint_op_4dPoint(a, b);
     public static double On2dPoint___op_Multiplication_Vector(ON_2dPoint* a, ON_2dVector* b) => OnNative.ON_2dPoint_op_Vector(a, b);
     public static double On2dPoint___op_Multiplication_Point(ON_2dPoint* a, ON_2dPoint* b) => OnNative.ON_2dPoint_op_Point(a, b);
@@ -600,9 +600,9 @@ static unsafe class NativeMethods
     public static ON_SumSurface* ON_SumSurface_New() => OnNative.ON_SumSurface_New();
     public static ON_SumSurface* ON_SumSurface_New(ON_SumSurface* a) => OnNative.ON_SumSurface_New(a);
     public static int ON_SumSurface_Create_SWIG_9(ON_SumSurface* a, ON_Curve* b, ON_Curve* c) => OnNative.ON_SumSurface_Create(a, b, c);
-    public static int ON_SumSurface_Create_SWIG_10(ON_SumSurface* a, ON_Curve* b, ON_Curve* c) => OnNative.ON_SumSurface_Create(a, b, c);
+    public static int ON_SumSurface_Create_SWIG_10(ON_SumSurface* a, ON_Curve* b, ON_Curve* c) => OnNative.ON_SumSurface_Create(a, (ON_Curve*)ONClass.Duplicate(b), (ON_Curve*)ONClass.Duplicate(c));
     public static int ON_SumSurface_Create_SWIG_11(ON_SumSurface* a, ON_Curve* b, ON_3dVector c) => OnNative.ON_SumSurface_Create(a, b, c);
-    public static int ON_SumSurface_Create_SWIG_12(ON_SumSurface* a, ON_Curve* b, ON_3dVector c) => OnNative.ON_SumSurface_Create(a, b, c);
+    public static int ON_SumSurface_Create_SWIG_12(ON_SumSurface* a, ON_Curve* b, ON_3dVector c) => OnNative.ON_SumSurface_Create(a, (ON_Curve*)ONClass.Duplicate(b), c);
     public static void ON_SumSurface_Destroy(ON_SumSurface* a) => OnNative.ON_SumSurface_Destroy(a);
     public static void ON_SumSurface_EmergencyDestroy(ON_SumSurface* a) => OnNative.ON_SumSurface_EmergencyDestroy(a);
     public static ON_SumSurface* ON_SumSurface_Duplicate(ON_SumSurface* a) => OnNative.ON_SumSurface_Duplicate(a);

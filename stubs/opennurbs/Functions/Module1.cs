@@ -12,6 +12,17 @@ static unsafe class Module1
     public static ON_BezierCage* ON_BezierCage_ctor(ON_BezierCage* a, ON_BoundingBox* b, int c, int d, int e) => OnNative.ON_BezierCage_New(a, b, c, d, e);
     public static ON_BezierCage* ON_BezierCage_ctor(ON_BezierCage* a, int b, bool c, int d, int e, int f) => OnNative.ON_BezierCage_New(a, b, c, d, e, f);
     public static void delete(void* a) => NativeHeap.Delete(a);
+    public static ON_LinearDimension2* ON_LinearDimension2_New(ON_LinearDimension2* a) => OnNative.ON_LinearDimension2_New(a);
+    public static ON_RadialDimension2* ON_RadialDimension2_New(ON_RadialDimension2* a) => OnNative.ON_RadialDimension2_New(a);
+    public static ON_AngularDimension2* ON_AngularDimension2_New(ON_AngularDimension2* a) => OnNative.ON_AngularDimension2_New(a);
+    public static ON_OrdinateDimension2* ON_OrdinateDimension2_New(ON_OrdinateDimension2* a) => OnNative.ON_OrdinateDimension2_New(a);
+    public static ON_Leader2* ON_Leader2_New(ON_Leader2* a) => OnNative.ON_Leader2_New(a);
+    public static ON_TextEntity2* ON_TextEntity2_New(ON_TextEntity2* a) => OnNative.ON_TextEntity2_New(a);
+    public static ON_TextDot* ON_TextDot_New(ON_TextDot* a) => OnNative.ON_TextDot_New(a);
+    public static ON_Hatch* ON_Hatch_New(ON_Hatch* a) => OnNative.ON_Hatch_New(a);
+    public static ON_DimStyle* ON_DimStyle_New(ON_DimStyle* a) => OnNative.ON_DimStyle_New(a);
+    public static ON_HatchPattern* ON_HatchPattern_New(ON_HatchPattern* a) => OnNative.ON_HatchPattern_New(a);
+    public static ON_Font* ON_Font_New(ON_Font* a) => OnNative.ON_Font_New(a);
     public static void ON_BezierCage_dtor(ON_BezierCage* a) => OnNative.ON_BezierCage_Dtor_Delete(a);
     public static bool ON_BezierCage_IsValid(ON_BezierCage* a) => OnNative.ON_BezierCage_IsValid(a);
     public static void ON_BezierCage_Dump(ON_BezierCage* a, ON_TextLog* b) => OnNative.ON_BezierCage_Dump(a, b);
@@ -135,6 +146,7 @@ static unsafe class Module1
     public static bool ixw(ON_BrepRegion* a) => OnNative.ON_BrepRegion_IsFinite(a);
     public static ON_BoundingBox* ixx(ON_BrepRegion* a) => OnNative.ON_BrepRegion_BoundingBox(a);
     public static ON_Brep* idm(ON_Brep* a) => OnNative.ON_Brep_New_Copy(a);
+    public static ON_Brep* ON_Brep_New(ON_Brep* a) => OnNative.ON_Brep_New(a);
     public static ON_Brep* ixy(ON_BrepRegion* a, ON_Brep* b) => OnNative.ON_BrepRegion_RegionBoundaryBrep(a, b);
     public static bool ixz(ON_BrepRegion* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => OnNative.ON_BrepRegion_AreaMassProperties(a, b, c, d, e, f, g, h);
     public static bool iya(ON_BrepRegion* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => OnNative.ON_BrepRegion_VolumeMassProperties(a, b, c, d, e, f, g, h, i);
@@ -1905,10 +1917,10 @@ static unsafe class Module1
     public static ON_Color* fho(ON_Color* a, uint b) => OnNative.ON_Color_New(a, b);
     public static ON_Color* fho(ON_Color* a, int b, int c, int d) => OnNative.ON_Color_New(a, b, c, d);
     public static ON_Color* fho(ON_Color* a, int b, int c, int d, int e) => OnNative.ON_Color_New(a, b, c, d, e);
-    public static int icv(ON_Color* a) => OnNative.ON_Color_op_implicit(a);
+    public static int icv(ON_Color* a) => OnNative.ON_Color_Alpha(a);
     public static int ics(ON_Color* a) => OnNative.ON_Color_op_implicit(a);
-    public static int ict(ON_Color* a) => OnNative.ON_Color_op_implicit(a);
-    public static int icu(ON_Color* a) => OnNative.ON_Color_op_implicit(a);
+    public static int ict(ON_Color* a) => OnNative.ON_Color_Green(a);
+    public static int icu(ON_Color* a) => OnNative.ON_Color_Blue(a);
     public static int icr(ON_Color* a, ON_Color* b) => OnNative.ON_Color_Compare(a, b);
     public static double icw(ON_Color* a) => OnNative.ON_Color_FractionRed(a);
     public static double icx(ON_Color* a) => OnNative.ON_Color_FractionGreen(a);
@@ -2037,5 +2049,9 @@ static unsafe class Module1
     public static double bbj => Globals.ON_Font_m_default_linefeed_ratio;
     public static int bbk => Globals.ON_Font_m_metrics_char;
     public static bool g_InShutDown => Globals.g_InShutDown;
+    public static ON_LineCurve* ON_LineCurve_New(ON_3dPoint* a, ON_3dPoint* b) => OnNative.ON_LineCurve_New(a, b);
+    public static ON_LineCurve* ON_LineCurve_New(ON_2dPoint* a, ON_2dPoint* b) => OnNative.ON_LineCurve_New(a, b);
+    public static ON_PolyCurve* ON_PolyCurve_New() => OnNative.ON_PolyCurve_New();
+    public static ON_PlaneSurface* ON_PlaneSurface_New(ON_Plane* a) => OnNative.ON_PlaneSurface_New(a);
 }
 }

@@ -5,7 +5,8 @@ using System;
 /// ON_3dmObjectAttributes (176 bytes; public fields at the offsets the wrapper reads): +12 uuid, +28 name, +32 url,
 /// +36 layer, +40 linetype, +44 material index, +84 color, +88 plot color, +96 plot weight, +104 decoration,
 /// +108 wire density, +112 viewport id, +128 active space; private: +132 visible, +133 mode, +134 color source,
-/// +135 plot color source, +136 plot weight source, +137 material source, +138 linetype source, +140 group list (16).
+/// +135 plot color source, +136 plot weight source, +137 material source, +138 linetype source, +139 display mode, +140 group list (16),
+/// +156 display material references (16).
 /// </summary>
 internal static unsafe class Components
 {
@@ -18,6 +19,160 @@ internal static unsafe class Components
         Hook("ON_Texture", p => WString.Unshare(&((ON_Texture*)p)->m_filename), p => WString.Destroy(&((ON_Texture*)p)->m_filename));
         Hook("ON_Material", UnshareMaterial, DestroyMaterial);
         Hook("ON_3dmObjectAttributes", UnshareAttributes, DestroyAttributes);
+        Hook("ON_Light", p => WString.Unshare(&((ON_Light*)p)->m_light_name), p => WString.Destroy(&((ON_Light*)p)->m_light_name));
+        foreach (string c in new[] { "ON_Linetype", "ON_Group", "ON_Font", "ON_DimStyle", "ON_HatchPattern", "ON_InstanceDefinition" }) Archive.Hook(c);
+    }
+
+    public static int Compare(ON_Material* a, ON_Material* b)
+    {
+        int c = string.CompareOrdinal(WString.Get(&a->m_material_name), WString.Get(&b->m_material_name));
+        for (int k = 40; c == 0 && k < 96; k += 4) c = ((uint*)((byte*)a + k))[0].CompareTo(((uint*)((byte*)b + k))[0]);
+        for (int i = 0; c == 0 && i < Math.Min(NativeArray.Count(&a->m_textures), NativeArray.Count(&b->m_textures)); i++)
+            c = Compare((ON_Texture*)NativeArray.At(&a->m_textures, sizeof(ON_Texture), i), (ON_Texture*)NativeArray.At(&b->m_textures, sizeof(ON_Texture), i));
+        return c != 0 ? Math.Sign(c) : NativeArray.Count(&a->m_textures).CompareTo(NativeArray.Count(&b->m_textures));
+    }
+    public static int Compare(ON_Texture* a, ON_Texture* b)
+    {
+        int c = string.Compare(WString.Get(&a->m_filename), WString.Get(&b->m_filename), StringComparison.OrdinalIgnoreCase);
+        for (int k = 36; c == 0 && k < 200; k += 4) c = ((uint*)((byte*)a + k))[0].CompareTo(((uint*)((byte*)b + k))[0]);
+        return Math.Sign(c);
+    }
+    /// <summary>ON_Material::FindTexture: by id, or the first at or after i0 with the file name and type (0: any type); -1 if none.</summary>
+    public static int FindTexture(ON_Material* m, string file, int type, int i0, Guid id)
+    {
+        for (int i = Math.Max(i0, 0); i < NativeArray.Count(&m->m_textures); i++)
+        {
+            var t = (ON_Texture*)NativeArray.At(&m->m_textures, sizeof(ON_Texture), i);
+            if (file == null ? *(Guid*)&t->m_texture_id == id
+                : string.Equals(WString.Get(&t->m_filename), file, StringComparison.OrdinalIgnoreCase) && (type == 0 || t->m_type == type)) return i;
+        }
+        return -1;
+    }
+    /// <summary>m_uvw = S * m_uvw, S the identity with S[i][j] = s and S[i][3] = t (reverse: -1, 1; tile: count, offset).</summary>
+    public static bool Uvw(ON_Texture* tx, int i, int j, double s, double t)
+    {
+        if (i < 0 || i > 2) return false;
+        double* m = (double*)&tx->m_uvw;
+        for (int k = 0; k < 4; k++) m[4 * i + k] = s * m[4 * j + k] + t * m[12 + k];
+        return true;
+    }
+    public static bool Swap(ON_Texture* tx, int i, int j)
+    {
+        if (i < 0 || i > 2 || j < 0 || j > 2) return false;
+        double* m = (double*)&tx->m_uvw;
+        for (int k = 0; k < 4; k++) { double x = m[4 * i + k]; m[4 * i + k] = m[4 * j + k]; m[4 * j + k] = x; }
+        return true;
+    }
+
+    // ON_DimStyle: bit f of m_valid tells whether field f (ON_DimStyle::eField) is set
+    public static void Valid(ON_DimStyle* d, int f, bool on) { if (f >= 0 && f < 32) d->m_valid = on ? d->m_valid | 1 << f : d->m_valid & ~(1 << f); }
+    public static void DimStyleDefaults(ON_DimStyle* d)
+    {
+        foreach (int o in new[] { 160, 164, 168, 172 }) WString.Destroy((ON_wString*)((byte*)d + o));
+        for (int k = 40; k < sizeof(ON_DimStyle); k++) ((byte*)d)[k] = 0;
+        d->m_extextension = d->m_extoffset = d->m_centermark = 0.5; d->m_arrowsize = d->m_leaderarrowsize = d->m_textheight = d->m_lengthfactor = 1;
+        d->m_textgap = 0.25; d->m_textalign = 1; d->m_angleresolution = d->m_lengthresolution = 2; d->m_fontindex = -1;
+        d->m_alternate_lengthfactor = 25.4; d->m_alternate_lengthresolution = d->m_alternate_angleresolution = 2;
+        d->m_valid = -1;
+    }
+    // field offsets in ON_DimStyle::eField order (strings at 12 and 160-172; bools at 128, 204, 205)
+    static readonly int[] DimFields = { 12, 16, 40, 48, 56, 64, 72, 80, 88, 92, 96, 100, 104, 108, 112, 116, 120, 128, 136, 144, 148, 152, 156, 160, 164, 168, 172, 184, 192, 200, 204, 205 };
+    /// <summary>ON_DimStyle::Composite: the fields set in the override replace this style's.</summary>
+    public static void Composite(ON_DimStyle* d, ON_DimStyle* o)
+    {
+        for (int f = 0; f < DimFields.Length; f++)
+        {
+            if ((o->m_valid >> f & 1) == 0) continue;
+            int at = DimFields[f];
+            int n = at == 12 || at >= 160 && at <= 172 ? -1 : at == 128 || at >= 204 ? 1 : f >= 8 && f <= 15 || f >= 19 && f <= 22 || at == 16 || at == 200 ? 4 : 8;
+            if (n < 0) WString.Assign((ON_wString*)((byte*)d + at), (ON_wString*)((byte*)o + at)); else NativeHeap.Copy((byte*)d + at, (byte*)o + at, n);
+            Valid(d, f, true);
+        }
+    }
+
+    // ON_HistoryRecord: +52 antecedents (ON_UuidList), +100 values (handles of (id, items) pairs)
+    public static object[] Values(void* r, int id)
+    {
+        void* h = (byte*)r + 100;
+        for (int i = 0; i < NativeArray.Count(h); i++)
+            if (Handles.Obj(((int*)NativeArray.Items(h))[i]) is Tuple<int, object[]> v && v.Item1 == id) return v.Item2;
+        return null;
+    }
+    public static bool Value<T>(void* r, int id, ref T x)
+    {
+        object[] v = Values(r, id);
+        if (v == null || v.Length != 1 || !(v[0] is T)) return false;
+        x = (T)v[0];
+        return true;
+    }
+    public static bool Value<T>(void* r, int id, T* x) where T : unmanaged { T v = default; if (!Value(r, id, ref v)) return false; *x = v; return true; }
+    public static T[] ValueArray<T>(void* r, int id) => Array.ConvertAll(Values(r, id) ?? new object[0], o => o is T t ? t : default);
+    public static int ValueArray<T>(void* r, int id, void* list) where T : unmanaged
+    {
+        T[] v = ValueArray<T>(r, id);
+        NativeArray.Empty(list);
+        fixed (T* p = v) for (int i = 0; i < v.Length; i++) NativeArray.Append(list, sizeof(T), p + i);
+        return v.Length;
+    }
+    /// <summary>A geometry value (held as its pointer) of the given class.</summary>
+    public static bool Geometry(void* r, int id, string cls, out void* g)
+    {
+        IntPtr p = IntPtr.Zero;
+        g = Value(r, id, ref p) ? ONClass.Cast((void*)p, cls) : null;
+        return g != null;
+    }
+    public static int ValueReport(void* r, void* log)
+    {
+        void* h = (byte*)r + 100;
+        for (int i = 0; i < NativeArray.Count(h); i++)
+            if (Handles.Obj(((int*)NativeArray.Items(h))[i]) is Tuple<int, object[]> v) TextLog.Print(log, $"value {v.Item1}: {v.Item2.Length} item(s)\n");
+        return NativeArray.Count(h);
+    }
+
+    // ON_HatchPattern lines and ON_HatchLine dashes
+    public static int AddHatchLine(ON_HatchPattern* p, ON_HatchLine* l) { Archive.New<ON_HatchLine>(NativeArray.AppendNew(&p->m_lines, sizeof(ON_HatchLine)), l); return NativeArray.Count(&p->m_lines) - 1; }
+    public static ON_HatchLine* HatchLine(ON_HatchPattern* p, int i) => i >= 0 && i < NativeArray.Count(&p->m_lines) ? (ON_HatchLine*)NativeArray.At(&p->m_lines, sizeof(ON_HatchLine), i) : null;
+    public static bool RemoveHatchLine(ON_HatchPattern* p, int i)
+    {
+        if (HatchLine(p, i) == null) return false;
+        Archive.Destroy<ON_HatchLine>(HatchLine(p, i));
+        NativeArray.Remove(&p->m_lines, sizeof(ON_HatchLine), i);
+        return true;
+    }
+    public static double PatternLength(ON_HatchLine* l)
+    {
+        double d = 0;
+        for (int i = 0; i < NativeArray.Count(&l->m_dashes); i++) d += Math.Abs(((double*)NativeArray.Items(&l->m_dashes))[i]);
+        return d;
+    }
+    public static bool SameHatchLine(ON_HatchLine* a, ON_HatchLine* b) =>
+        a->m_angle == b->m_angle && a->m_base.x == b->m_base.x && a->m_base.y == b->m_base.y && a->m_offset.x == b->m_offset.x && a->m_offset.y == b->m_offset.y
+        && NativeArray.Count(&a->m_dashes) == NativeArray.Count(&b->m_dashes) && Same(&a->m_dashes, &b->m_dashes, 8);
+
+    // ON_Linetype: +36 its segments
+    public static void* Segments(ON_Linetype* l) => &l->m_segments;
+    public static double PatternLength(ON_Linetype* l)
+    {
+        double d = 0;
+        for (int i = 0; i < NativeArray.Count(&l->m_segments); i++) d += ((ON_LinetypeSegment*)NativeArray.At(&l->m_segments, sizeof(ON_LinetypeSegment), i))->m_length;
+        return d;
+    }
+    public static bool SetSegment(ON_Linetype* l, int i, double length, int type)
+    {
+        if (i < 0 || i >= NativeArray.Count(&l->m_segments)) return false;
+        var g = (ON_LinetypeSegment*)NativeArray.At(&l->m_segments, sizeof(ON_LinetypeSegment), i);
+        g->m_length = length; g->m_seg_type = type;
+        return true;
+    }
+
+    /// <summary>ON_Light::Default: an enabled camera directional light, white, looking down -z.</summary>
+    public static void DefaultLight(ON_Light* l)
+    {
+        WString.Destroy(&l->m_light_name);
+        for (int k = 12; k < sizeof(ON_Light); k++) ((byte*)l)[k] = 0;
+        l->m_bOn = 1; l->m_style = 4; l->m_intensity = 1; l->m_hotspot = 1; l->m_shadow_intensity = 1; l->m_spot_angle = Math.PI;
+        *(uint*)&l->m_diffuse = *(uint*)&l->m_specular = 0xFFFFFF;
+        l->m_direction.z = -1; l->m_attenuation.x = 1;
     }
 
     static void Hook(string cls, DestroyFn copy, DestroyFn destroy)
@@ -140,6 +295,83 @@ internal static unsafe class Components
     public static void SetName(void* a, string s) => WString.Set(Name(a), s);
     public static string GetName(void* a) => WString.Get(Name(a));
 
-    static void UnshareAttributes(void* a) { WString.Unshare(Name(a)); WString.Unshare(Url(a)); NativeArray.Unshare((byte*)a + 140, 4); }
-    static void DestroyAttributes(void* a) { WString.Destroy(Name(a)); WString.Destroy(Url(a)); NativeArray.Destroy((byte*)a + 140); }
+    static void UnshareAttributes(void* a) { WString.Unshare(Name(a)); WString.Unshare(Url(a)); NativeArray.Unshare((byte*)a + 140, 4); NativeArray.Unshare(Refs(a), 32); }
+    static void DestroyAttributes(void* a) { WString.Destroy(Name(a)); WString.Destroy(Url(a)); NativeArray.Destroy((byte*)a + 140); NativeArray.Destroy(Refs(a)); }
+    public static void DefaultAttributes(ON_3dmObjectAttributes* a) { DestroyAttributes(a); for (int k = 12; k < AttributesSize; k++) ((byte*)a)[k] = 0; NewAttributes(a); }
+    public static bool SameAttributes(void* a, void* b)
+    {
+        for (int k = 12; k < 140; k++) if (k != 28 && k != 32 && ((byte*)a)[k] != ((byte*)b)[k]) return false;
+        return GetName(a) == GetName(b) && WString.Get(Url(a)) == WString.Get(Url(b)) && Same((byte*)a + 140, (byte*)b + 140, 4) && Same(Refs(a), Refs(b), 32);
+    }
+    static bool Same(void* x, void* y, int es)
+    {
+        int n = NativeArray.Count(x);
+        if (n != NativeArray.Count(y)) return false;
+        for (int k = 0; k < n * es; k++) if (NativeArray.Items(x)[k] != NativeArray.Items(y)[k]) return false;
+        return true;
+    }
+
+    // groups: +140 the group indices (the last is the top group)
+    public static void* Groups(void* a) => (byte*)a + 140;
+    public static int FindGroup(void* a, int g) { for (int i = 0; i < NativeArray.Count(Groups(a)); i++) if (((int*)NativeArray.Items(Groups(a)))[i] == g) return i; return -1; }
+    public static void AddToGroup(void* a, int g) { if (g >= 0 && FindGroup(a, g) < 0) NativeArray.Append(Groups(a), 4, &g); }
+    public static void RemoveFromGroup(void* a, int g) { int i = FindGroup(a, g); if (i >= 0) NativeArray.Remove(Groups(a), 4, i); }
+    public static int IsInGroups(void* a, void* list)
+    {
+        for (int i = 0; i < NativeArray.Count(list); i++) if (FindGroup(a, ((int*)NativeArray.Items(list))[i]) >= 0) return 1;
+        return 0;
+    }
+
+    /// <summary>Attributes set "from parent" take the parent's value; returns the bits of what was applied (1 visibility, 2 color, 4 material, 8 plot color, 16 plot weight, 32 linetype).</summary>
+    public static uint ApplyParentalControl(byte* a, byte* p, uint limits)
+    {
+        uint done = 0;
+        if ((limits & 1) != 0 && p[132] == 0) { a[132] = 0; done |= 1; }
+        if ((limits & 2) != 0 && a[134] == 3) { *Int(a, 84) = *Int(p, 84); done |= 2; }
+        if ((limits & 4) != 0 && a[137] == 3) { *Int(a, 44) = *Int(p, 44); done |= 4; }
+        if ((limits & 8) != 0 && a[135] == 3) { *Int(a, 88) = *Int(p, 88); done |= 8; }
+        if ((limits & 16) != 0 && a[136] == 3) { *(double*)(a + 96) = *(double*)(p + 96); done |= 16; }
+        if ((limits & 32) != 0 && a[138] == 3) { *Int(a, 40) = *Int(p, 40); done |= 32; }
+        return done;
+    }
+
+    // display material references: +156 an array of ON_DisplayMaterialRef (viewport id, display material id)
+    static void* Refs(void* a) => (byte*)a + 156;
+    public static int RefCount(void* a) => NativeArray.Count(Refs(a));
+    public static void RemoveRefs(void* a) => NativeArray.Empty(Refs(a));
+    public static bool FindRef(void* a, Guid viewport, Guid material, ON_DisplayMaterialRef* found)
+    {
+        for (int i = 0; i < RefCount(a); i++)
+        {
+            var r = (Guid*)NativeArray.At(Refs(a), 32, i);
+            if ((viewport == Guid.Empty || r[0] == viewport) && (material == Guid.Empty || r[1] == material) && (viewport != Guid.Empty || material != Guid.Empty))
+            {
+                if (found != null) *found = *(ON_DisplayMaterialRef*)r;
+                return true;
+            }
+        }
+        return false;
+    }
+    /// <summary>Adds the reference, or replaces the display material of its viewport.</summary>
+    public static bool AddRef(void* a, ON_DisplayMaterialRef m)
+    {
+        var g = (Guid*)&m;
+        if (g[1] == Guid.Empty) return false;
+        for (int i = 0; i < RefCount(a); i++) { var r = (Guid*)NativeArray.At(Refs(a), 32, i); if (r[0] == g[0]) { r[1] = g[1]; return true; } }
+        NativeArray.Append(Refs(a), 32, &m);
+        return true;
+    }
+}
+
+internal unsafe partial struct ON_Linetype { [System.Runtime.InteropServices.FieldOffset(36)] public NativeLinetypeSegmentArray m_segments; }
+internal unsafe partial struct ON_3dmObjectAttributes
+{
+    [System.Runtime.InteropServices.FieldOffset(140)] public IntArrayNative m_group;
+    [System.Runtime.InteropServices.FieldOffset(156)] public DisplayMaterialRefArray m_dmref;
+}
+[System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Explicit, Size = 16)]
+internal unsafe struct DisplayMaterialRefArray
+{
+    [System.Runtime.InteropServices.FieldOffset(4)] public int m_a_h;
+    public ON_DisplayMaterialRef* m_a => Handles.Ptr<ON_DisplayMaterialRef>(m_a_h);
 }

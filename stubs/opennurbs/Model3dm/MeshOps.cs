@@ -8,15 +8,15 @@ internal static unsafe class MeshOps
     static MeshOps()
     {
         ONClass c = ONClass.Get("ON_Mesh");
-        c.Set<CopyFn>((d, s) => Arrays((ON_Mesh*)d, (a, es) => NativeArray.Unshare(a, es)));
-        c.Set<DestroyFn>(p => Arrays((ON_Mesh*)p, (a, es) => NativeArray.Destroy(a)));
+        c.Set<CopyFn>((d, s) => { Arrays((ON_Mesh*)d, (a, es) => NativeArray.Unshare(a, es)); MeshX.Copied((ON_Mesh*)d); });
+        c.Set<DestroyFn>(p => { Arrays((ON_Mesh*)p, (a, es) => NativeArray.Destroy(a)); MeshX.Destroyed((ON_Mesh*)p); });
         c.Set<IsValidFn>((p, log) => IsValid((ON_Mesh*)p));
         c.Set<TransformFn>((p, x) => Transform((ON_Mesh*)p, x));
         c.Set<BBoxFn>((p, min, max) => BBox((ON_Mesh*)p, min, max));
     }
 
-    delegate void ArrayFn(void* a, int es);
-    static void Arrays(ON_Mesh* m, ArrayFn f)
+    internal delegate void ArrayFn(void* a, int es);
+    internal static void Arrays(ON_Mesh* m, ArrayFn f)
     {
         f(&m->m_V, 12); f(&m->m_F, 16); f(&m->m_N, 12); f(&m->m_FN, 12); f(&m->m_T, 8); f(&m->m_S, 16); f(&m->m_C, 4); f(&m->m_H, 1);
     }
@@ -46,7 +46,7 @@ internal static unsafe class MeshOps
         return true;
     }
     /// <summary>Makes a per-vertex array as long as m_V (new entries zero).</summary>
-    static void PerVertex(ON_Mesh* m, void* a, int es)
+    internal static void PerVertex(ON_Mesh* m, void* a, int es)
     {
         int n = VCount(m);
         if (NativeArray.Count(a) == n) return;
@@ -88,7 +88,7 @@ internal static unsafe class MeshOps
     public static bool HasVertexNormals(ON_Mesh* m) => VCount(m) > 0 && NativeArray.Count(&m->m_N) == VCount(m);
     public static bool HasTextureCoordinates(ON_Mesh* m) => VCount(m) > 0 && NativeArray.Count(&m->m_T) == VCount(m);
 
-    static bool FaceValid(int* f, int n)
+    internal static bool FaceValid(int* f, int n)
     {
         for (int k = 0; k < 4; k++) if (f[k] < 0 || f[k] >= n) return false;
         return f[0] != f[1] && f[1] != f[2] && f[2] != f[0] && (f[2] == f[3] || (f[3] != f[0] && f[3] != f[1]));
@@ -105,12 +105,12 @@ internal static unsafe class MeshOps
         return true;
     }
 
-    static void Sub(float* a, float* b, double* r) { for (int k = 0; k < 3; k++) r[k] = a[k] - b[k]; }
-    static void Cross(double* a, double* b, double* r) { r[0] = a[1] * b[2] - a[2] * b[1]; r[1] = a[2] * b[0] - a[0] * b[2]; r[2] = a[0] * b[1] - a[1] * b[0]; }
-    static bool Unitize(double* v) { double l = Math.Sqrt(v[0] * v[0] + v[1] * v[1] + v[2] * v[2]); if (l <= 0) return false; for (int k = 0; k < 3; k++) v[k] /= l; return true; }
+    internal static void Sub(float* a, float* b, double* r) { for (int k = 0; k < 3; k++) r[k] = a[k] - b[k]; }
+    internal static void Cross(double* a, double* b, double* r) { r[0] = a[1] * b[2] - a[2] * b[1]; r[1] = a[2] * b[0] - a[0] * b[2]; r[2] = a[0] * b[1] - a[1] * b[0]; }
+    internal static bool Unitize(double* v) { double l = Math.Sqrt(v[0] * v[0] + v[1] * v[1] + v[2] * v[2]); if (l <= 0) return false; for (int k = 0; k < 3; k++) v[k] /= l; return true; }
 
     /// <summary>Face normal: cross product of the diagonals (of the triangle's edges for a triangle), not unitized.</summary>
-    static void FaceNormal(ON_Mesh* m, int* f, double* r)
+    internal static void FaceNormal(ON_Mesh* m, int* f, double* r)
     {
         double* a = stackalloc double[3]; double* b = stackalloc double[3];
         Sub(V(m, f[2]), V(m, f[0]), a);

@@ -7,7 +7,7 @@ using Rhino.FileIO;
 
 /// <summary>
 /// ONX_Model (256 bytes): +0 m_3dm_file_version, +4 m_3dm_opennurbs_version, +8 long m_file_length, +16 m_crc_error_count,
-/// +20 handle of its ON_3dmProperties (made on first use),
+/// +20 handle of its ON_3dmProperties, +24 of its ON_3dmSettings (made on first use),
 /// +32 fourteen 16-byte table headers in the order of <see cref="T"/>. ONX_Model_Object (192): +0 byte m_bDeleteObject,
 /// +4 handle m_object, +8 m_attributes. ONX_Model_RenderLight (400): +0 m_light, +224 m_attributes.
 /// ON_BinaryFile (64): +0 archive mode, +4 the FILE* (a stream handle), +8 3dm version read or written.
@@ -51,10 +51,11 @@ internal static unsafe class Model3dm
             for (int i = 0; i < Count(model, t); i++) DestroyElement(t, At(model, t, i));
             NativeArray.Destroy(Table(model, t));
         }
-        void* pr = Handles.Ptr(*Int(model, 20));
+        void* pr = Handles.Ptr(*Int(model, 20)), st = Handles.Ptr(*Int(model, 24));
         if (pr != null) { ClearProperties(pr); NativeHeap.Delete(pr); }
+        if (st != null) { Archive.Destroy<ON_3dmSettings>(st); NativeHeap.Delete(st); }
         *(long*)((byte*)model + 8) = 0;
-        *Int(model, 0) = *Int(model, 4) = *Int(model, 16) = *Int(model, 20) = 0;
+        *Int(model, 0) = *Int(model, 4) = *Int(model, 16) = *Int(model, 20) = *Int(model, 24) = 0;
     }
 
     // m_properties: revision history, notes and application (their strings are the model's own)
@@ -63,6 +64,12 @@ internal static unsafe class Model3dm
     {
         if (*Int(model, 20) == 0) *Int(model, 20) = Handles.Of(NativeHeap.New(sizeof(ON_3dmProperties)));
         return (ON_3dmProperties*)Handles.Ptr(*Int(model, 20));
+    }
+    /// <summary>m_settings (+24: its handle), made with the defaults on first use.</summary>
+    public static ON_3dmSettings* Settings(void* model)
+    {
+        if (*Int(model, 24) == 0) *Int(model, 24) = Handles.Of(Settings3dm.Default((ON_3dmSettings*)NativeHeap.New(sizeof(ON_3dmSettings))));
+        return (ON_3dmSettings*)Handles.Ptr(*Int(model, 24));
     }
     static void ClearProperties(void* p) { foreach (int o in PropertyStrings) WString.Destroy((ON_wString*)((byte*)p + o)); }
     /// <summary>m_properties = src (the preview image is not copied).</summary>
@@ -84,6 +91,8 @@ internal static unsafe class Model3dm
         else ONClass.Destroy(e);
     }
 
+    /// <summary>operator= of an ON_Object of es bytes.</summary>
+    public static void Assign(void* dst, void* src, int es) { if (dst != src) { ONClass.Destroy(dst); CopyInto(dst, src, es); } }
     // table elements: copy construction in place
     static void CopyInto(void* dst, void* src, int es)
     {
@@ -102,6 +111,64 @@ internal static unsafe class Model3dm
         else CopyInto(e, x, Size(t));
     }
 
+    /// <summary>table = a copy of src (operator= of the ON_ClassArray).</summary>
+    public static void AssignTable(void* table, T t, void* src)
+    {
+        if (table == src) return;
+        for (int i = 0; i < NativeArray.Count(table); i++) DestroyElement(t, NativeArray.At(table, Size(t), i));
+        NativeArray.Empty(table);
+        NativeArray.Reserve(table, Size(t), NativeArray.Count(src));
+        for (int i = 0; i < NativeArray.Count(src); i++) Append(table, t, NativeArray.At(src, Size(t), i));
+    }
+
+    /// <summary>ONX_Model::GetRenderMaterial / GetLinetype: a copy of the table entry (by index, or as the attributes choose it), else the default.</summary>
+    public static void GetRenderMaterial(void* model, int i, ON_Material* m)
+    {
+        ONClass.Destroy(m);
+        if (i >= 0 && i < Count(model, T.Material)) CopyInto(m, At(model, T.Material, i), Size(T.Material));
+        else { for (int k = 12; k < Size(T.Material); k++) ((byte*)m)[k] = 0; Components.NewMaterial(m); }
+    }
+    public static int MaterialIndex(void* model, byte* a)
+    {
+        int li = *Int(a, 36);
+        return Components.MaterialSource(a) == 1 ? *Int(a, 44) : li >= 0 && li < Count(model, T.Layer) ? ((ON_Layer*)At(model, T.Layer, li))->m_material_index : -1;
+    }
+    public static void GetLinetype(void* model, int i, ON_Linetype* l)
+    {
+        ONClass.Destroy(l);
+        if (i >= 0 && i < Count(model, T.Linetype)) CopyInto(l, At(model, T.Linetype, i), Size(T.Linetype));
+        else { for (int k = 12; k < Size(T.Linetype); k++) ((byte*)l)[k] = 0; l->m_linetype_index = -1; }
+    }
+    public static int LinetypeIndex(void* model, byte* a)
+    {
+        int li = *Int(a, 36);
+        return a[138] == 1 ? *Int(a, 40) : li >= 0 && li < Count(model, T.Layer) ? ((ON_Layer*)At(model, T.Layer, li))->m_linetype_index : -1;
+    }
+
+    /// <summary>ONX_Model::Dump*: a table's count and one line per element (its class and name).</summary>
+    public static void DumpTable(void* model, T t, void* log)
+    {
+        int n = Count(model, t);
+        Log(log, $"{t} table: {n} item{(n == 1 ? "" : "s")}");
+        TextLog.PushIndent(log);
+        for (int i = 0; i < n; i++) Log(log, $"{i}: {Describe(t, At(model, t, i))}");
+        TextLog.PopIndent(log);
+    }
+    static string Describe(T t, byte* e)
+    {
+        if (t == T.Object) return Describe(e);
+        if (Size(t) == 4) return ONClass.Of(Handles.Ptr(*(int*)e))?.Name;
+        int name = t == T.Material ? 32 : t == T.Layer ? 96 : t == T.Light ? 32 : t == T.Linetype ? 32 : t == T.HatchPattern ? 16 : t == T.Group || t == T.Font ? 12 : 0;
+        return ONClass.Of(e)?.Name + (name > 0 ? " \"" + WString.Get((ON_wString*)(e + name)) + "\"" : "");
+    }
+    public static string Describe(byte* o) => $"{ONClass.Of(Handles.Ptr(*Int(o, 4)))?.Name ?? "no object"} \"{Components.GetName(o + 8)}\" on layer {*Int(o, 8 + 36)}";
+    public static void Dump(void* model, void* log, bool all)
+    {
+        Log(log, $"File version: {*Int(model, 0)}\nFile length: {*(long*)((byte*)model + 8)} bytes");
+        foreach (T t in Enum.GetValues(typeof(T)))
+            if (all) DumpTable(model, t, log); else Log(log, $"{t} table: {Count(model, t)} items");
+    }
+
     public static ONX_Model_Object* ObjectNew(void* a) { Components.NewAttributes((ON_3dmObjectAttributes*)((byte*)a + 8)); return (ONX_Model_Object*)a; }
     public static ONX_Model_Object* ObjectNew(void* a, void* b)
     {
@@ -118,6 +185,7 @@ internal static unsafe class Model3dm
     public static ONX_Model_RenderLight* LightNew(void* a)
     {
         ONClass.Init(a, "ON_Light");
+        Components.DefaultLight((ON_Light*)a);
         Components.NewAttributes((ON_3dmObjectAttributes*)((byte*)a + LightAttributes));
         return (ONX_Model_RenderLight*)a;
     }
@@ -218,10 +286,19 @@ internal static unsafe class Model3dm
         {
             byte* o = At(model, T.Object, i);
             var g = Handles.Ptr(*Int(o, 4));
-            Rhino.Geometry.Mesh mesh = ONClass.Cast(g, "ON_Mesh") != null ? ToRhino((ON_Mesh*)g) : null;
-            if (mesh == null) { Log(log, $"ONX_Model::Write - m_object_table[{i}]: no 3dm form for this object."); continue; }
-            f.Objects.AddMesh(mesh, ToRhino(o + 8));
+            Rhino.Geometry.GeometryBase r = ToRhino(g);
+            if (r == null) { Log(log, $"ONX_Model::Write - m_object_table[{i}]: no 3dm form for this object."); continue; }
+            Ann.Add(f.Objects, r, ToRhino(o + 8));
             written++;
+        }
+        if (Count(model, T.Light) > 0) Log(log, "ONX_Model::Write - the light table is not written (no 3dm form for lights).");
+        var st = (ON_3dmSettings*)Handles.Ptr(*Int(model, 24));
+        if (st != null)
+        {
+            ON_3dmUnitsAndTolerances* u = &st->m_ModelUnitsAndTolerances;
+            f.Settings.ModelUnitSystem = (Rhino.UnitSystem)u->m_unit_system.m_unit_system;
+            f.Settings.ModelAbsoluteTolerance = u->m_absolute_tolerance; f.Settings.ModelAngleToleranceRadians = u->m_angle_tolerance;
+            f.Settings.ModelRelativeTolerance = u->m_relative_tolerance; f.Settings.ModelUrl = WString.Get(&st->m_model_URL);
         }
         byte[] bytes = f.ToByteArray(new File3dmWriteOptions { Version = version });
         if (bytes == null || bytes.Length == 0) { Log(log, $"ONX_Model::Write - version {version} can not be written."); return false; }
@@ -230,6 +307,20 @@ internal static unsafe class Model3dm
         *Int(archive, 8) = version;
         *Int(model, 0) = version;
         return written == Count(model, T.Object);
+    }
+
+    /// <summary>ON_WriteOneObjectArchive: a model holding the object alone (on a default layer), written as a 3dm file.</summary>
+    public static bool WriteOne(void* archive, int version, void* o)
+    {
+        ONX_Model* m = New();
+        byte* e = NativeArray.AppendNew(Table(m, T.Object), ObjectSize);
+        ObjectNew(e);
+        *Int(e, 4) = Handles.Of(o);
+        Polish(m);
+        bool ok = Write(m, archive, version, null);
+        Destroy(m);
+        NativeHeap.Delete(m);
+        return ok;
     }
 
     static R.Material ToRhino(ON_Material* m)
@@ -249,12 +340,97 @@ internal static unsafe class Model3dm
         return r;
     }
 
+    static void FromRhino(ON_Light* l, Rhino.Geometry.Light r)
+    {
+        WString.Set(&l->m_light_name, r.Name);
+        l->m_bOn = r.IsEnabled ? 1 : 0; l->m_style = (int)r.LightStyle;
+        *(Rhino.Geometry.Point3d*)&l->m_location = r.Location; *(Rhino.Geometry.Vector3d*)&l->m_direction = r.Direction;
+        FromColor(&l->m_ambient, r.Ambient); FromColor(&l->m_diffuse, r.Diffuse); FromColor(&l->m_specular, r.Specular);
+        l->m_intensity = r.Intensity; l->m_spot_angle = r.SpotAngleRadians; l->m_spot_exponent = r.SpotExponent; l->m_hotspot = r.HotSpot;
+        *(Rhino.Geometry.Vector3d*)&l->m_length = r.Length; *(Rhino.Geometry.Vector3d*)&l->m_width = r.Width; l->m_shadow_intensity = r.ShadowIntensity;
+        *(Guid*)&l->m_light_id = r.Id;
+    }
+
     static R.ObjectAttributes ToRhino(byte* a) => new R.ObjectAttributes
     {
         Name = Components.GetName(a), LayerIndex = *Int(a, 36), MaterialIndex = *Int(a, 44),
         MaterialSource = (R.ObjectMaterialSource)Components.MaterialSource(a), ObjectColor = ToColor(a + 84),
         ColorSource = (R.ObjectColorSource)a[134], Visible = a[132] != 0,
     };
+
+    /// <summary>The 3dm form of an annotation, mesh or brep, or of a curve or surface as NURBS; null for other objects.</summary>
+    static Rhino.Geometry.GeometryBase ToRhino(void* g)
+    {
+        if (Ann.ToRhino(g) is Rhino.Geometry.GeometryBase an) return an;
+        if (ONClass.Cast(g, "ON_Mesh") != null) return ToRhino((ON_Mesh*)g);
+        if (ONClass.Cast(g, "ON_Brep") != null) return BrepOps.ToRhino((ON_Brep*)g, p => ToRhino((void*)p));
+        bool curve = ONClass.Cast(g, "ON_Curve") != null;
+        if (!curve && ONClass.Cast(g, "ON_Surface") == null) return null;
+        void* n = ONClass.Cast(g, curve ? "ON_NurbsCurve" : "ON_NurbsSurface");
+        bool own = n == null;
+        if (own && (curve ? Crv.NurbForm(g, (ON_NurbsCurve*)(n = Crv.NewNurbs())) : Srf.NurbForm(g, (ON_NurbsSurface*)(n = Srf.NewNurbs()))) == 0) { ONClass.Delete(n); return null; }
+        Rhino.Geometry.GeometryBase r = curve ? (Rhino.Geometry.GeometryBase)ToRhino((ON_NurbsCurve*)n) : ToRhino((ON_NurbsSurface*)n);
+        if (own) ONClass.Delete(n);
+        return r;
+    }
+    static void* FromRhino(Rhino.Geometry.GeometryBase r)
+    {
+        void* an = Ann.FromRhino(r);
+        if (an != null) return an;
+        if (r is Rhino.Geometry.Mesh m) return FromRhino(m);
+        if (r is Rhino.Geometry.Brep br) return BrepOps.FromRhino(br, x => (IntPtr)FromRhino(x));
+        if (r is Rhino.Geometry.Curve c) return FromRhino(c.ToNurbsCurve());
+        if (r is Rhino.Geometry.Surface s) return FromRhino(s.ToNurbsSurface());
+        return null;
+    }
+    static Rhino.Geometry.Point3d Euclid(double* cv, int dim, bool rat, out double w)
+    {
+        w = rat ? cv[dim] : 1;
+        return new Rhino.Geometry.Point3d(cv[0] / w, dim > 1 ? cv[1] / w : 0, dim > 2 ? cv[2] / w : 0);
+    }
+    static void Homogeneous(double* cv, int dim, bool rat, Rhino.Geometry.ControlPoint p)
+    {
+        double w = rat ? p.Weight : 1;
+        cv[0] = p.Location.X * w;
+        if (dim > 1) cv[1] = p.Location.Y * w;
+        if (dim > 2) cv[2] = p.Location.Z * w;
+        if (rat) cv[dim] = w;
+    }
+    internal static Rhino.Geometry.NurbsCurve ToRhino(ON_NurbsCurve* c)
+    {
+        bool rat = c->m_is_rat != 0;
+        var r = new Rhino.Geometry.NurbsCurve(c->m_dim, rat, c->m_order, c->m_cv_count);
+        for (int i = 0; i < Crv.KnotCount(c); i++) r.Knots[i] = Crv.Knot(c)[i];
+        for (int i = 0; i < c->m_cv_count; i++) r.Points.SetPoint(i, Euclid(Crv.CV(c, i), c->m_dim, rat, out double w), w);
+        return r;
+    }
+    internal static ON_NurbsCurve* FromRhino(Rhino.Geometry.NurbsCurve r)
+    {
+        ON_NurbsCurve* c = Crv.NewNurbs(r.Dimension, r.IsRational, r.Order, r.Points.Count);
+        for (int i = 0; i < Crv.KnotCount(c); i++) Crv.Knot(c)[i] = r.Knots[i];
+        for (int i = 0; i < c->m_cv_count; i++) Homogeneous(Crv.CV(c, i), c->m_dim, r.IsRational, r.Points[i]);
+        return c;
+    }
+    static Rhino.Geometry.NurbsSurface ToRhino(ON_NurbsSurface* s)
+    {
+        bool rat = s->m_is_rat != 0;
+        var r = Rhino.Geometry.NurbsSurface.Create(s->m_dim, rat, s->m_order[0], s->m_order[1], s->m_cv_count[0], s->m_cv_count[1]);
+        for (int i = 0; i < Srf.KnotCount(s, 0); i++) r.KnotsU[i] = Srf.Knot(s, 0)[i];
+        for (int i = 0; i < Srf.KnotCount(s, 1); i++) r.KnotsV[i] = Srf.Knot(s, 1)[i];
+        for (int i = 0; i < s->m_cv_count[0]; i++)
+            for (int j = 0; j < s->m_cv_count[1]; j++) r.Points.SetPoint(i, j, Euclid(Srf.CV(s, i, j), s->m_dim, rat, out double w), w);
+        return r;
+    }
+    static ON_NurbsSurface* FromRhino(Rhino.Geometry.NurbsSurface r)
+    {
+        ON_NurbsSurface* s = Srf.NewNurbs();
+        Srf.Create(s, 3, r.IsRational, r.OrderU, r.OrderV, r.Points.CountU, r.Points.CountV);
+        for (int i = 0; i < Srf.KnotCount(s, 0); i++) Srf.Knot(s, 0)[i] = r.KnotsU[i];
+        for (int i = 0; i < Srf.KnotCount(s, 1); i++) Srf.Knot(s, 1)[i] = r.KnotsV[i];
+        for (int i = 0; i < s->m_cv_count[0]; i++)
+            for (int j = 0; j < s->m_cv_count[1]; j++) Homogeneous(Srf.CV(s, i, j), 3, r.IsRational, r.Points.GetControlPoint(i, j));
+        return s;
+    }
 
     static Rhino.Geometry.Mesh ToRhino(ON_Mesh* m)
     {
@@ -286,6 +462,10 @@ internal static unsafe class Model3dm
         int v = f.ArchiveVersion;
         *Int(model, 0) = *Int(archive, 8) = v >= 50 ? v / 10 : v;
         *(long*)((byte*)model + 8) = len;
+        ON_3dmUnitsAndTolerances* u = &Settings(model)->m_ModelUnitsAndTolerances;
+        u->m_unit_system.m_unit_system = (int)f.Settings.ModelUnitSystem;
+        u->m_absolute_tolerance = f.Settings.ModelAbsoluteTolerance; u->m_angle_tolerance = f.Settings.ModelAngleToleranceRadians;
+        u->m_relative_tolerance = f.Settings.ModelRelativeTolerance; WString.Set(&Settings(model)->m_model_URL, f.Settings.ModelUrl);
         ON_3dmProperties* pr = Properties(model);
         ON_3dmNotes* n = &pr->m_Notes;
         WString.Set(&n->m_notes, f.Notes.Notes);
@@ -346,11 +526,13 @@ internal static unsafe class Model3dm
         foreach (File3dmObject ro in f.Objects)
         {
             bool light = ro.Geometry is Rhino.Geometry.Light;
-            if (!light && !(ro.Geometry is Rhino.Geometry.Mesh)) { Log(log, $"ONX_Model::Read - object {ro.Id}: no replacement for {ro.Geometry?.GetType().Name}."); continue; }
+            void* g = light ? null : FromRhino(ro.Geometry);
+            if (!light && g == null) { Log(log, $"ONX_Model::Read - object {ro.Id}: no replacement for {ro.Geometry?.GetType().Name}."); continue; }
             byte* e = NativeArray.AppendNew(Table(model, light ? T.Light : T.Object), light ? LightSize : ObjectSize);
             byte* a = e + (light ? LightAttributes : 8);
             if (light) LightNew(e); else ObjectNew(e);
-            if (!light) { *e = 1; *Int(e, 4) = Handles.Of(FromRhino((Rhino.Geometry.Mesh)ro.Geometry)); }
+            if (!light) { *e = 1; *Int(e, 4) = Handles.Of(g); }
+            else { FromRhino((ON_Light*)e, (Rhino.Geometry.Light)ro.Geometry); ((ON_Light*)e)->m_light_index = Count(model, T.Light) - 1; }
             R.ObjectAttributes ra = ro.Attributes;
             *(Guid*)(a + 12) = ra.ObjectId;
             Components.SetName(a, ra.Name);

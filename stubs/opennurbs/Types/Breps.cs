@@ -32,16 +32,16 @@ internal unsafe partial struct ON_BrepLoop
 {
     public enum TYPE { unknown = 0, outer = 1, inner = 2, slit = 3, crvonsrf = 4, ptonsrf = 5, type_count = 6 }
     [FieldOffset(12)] public int m_loop_index; [FieldOffset(16)] public IntArrayNative m_ti; [FieldOffset(32)] public TYPE m_type; [FieldOffset(36)] public int m_fi; [FieldOffset(40)] public ON_BoundingBox m_pbox;
-    public ON_Brep* Brep() => throw new NotImplementedException();
-    public ON_BrepFace* Face() => throw new NotImplementedException();
-    public ON_BrepTrim* Trim(int lti) => throw new NotImplementedException();
-    public void CopyFrom(ON_BrepLoop* src) => throw new NotImplementedException();
-    public int TrimCount() => throw new NotImplementedException();
-    public int IndexOfTrim(ON_BrepTrim* trim) => throw new NotImplementedException();
-    public int SurfaceIndexOf() => throw new NotImplementedException();
-    public ON_Surface* SurfaceOf() => throw new NotImplementedException();
-    public bool TransformTrim(ON_Xform* xform) => throw new NotImplementedException();
-    public ON_BrepLoop* Duplicate() => throw new NotImplementedException();
+    public ON_Brep* Brep() { fixed (ON_BrepLoop* p = &this) return BrepOps.Owner(p, BrepOps.LB); }
+    public ON_BrepFace* Face() => BrepOps.Fc(Brep(), m_fi);
+    public ON_BrepTrim* Trim(int lti) { fixed (IntArrayNative* t = &m_ti) return BrepOps.Tr(Brep(), BrepOps.Get(t, lti)); }
+    public void CopyFrom(ON_BrepLoop* src) { fixed (ON_BrepLoop* p = &this) BrepOps.CopyEl(p, src, BrepOps.L); }
+    public int TrimCount() => m_ti.m_count;
+    public int IndexOfTrim(ON_BrepTrim* trim) { for (int k = 0; trim != null && k < m_ti.m_count; k++) if (m_ti.m_a[k] == trim->m_trim_index) return k; return -1; }
+    public int SurfaceIndexOf() => Face() == null ? -1 : Face()->m_si;
+    public ON_Surface* SurfaceOf() => (ON_Surface*)BrepOps.Geo(Brep(), BrepOps.S, SurfaceIndexOf());
+    public bool TransformTrim(ON_Xform* xform) { fixed (ON_BrepLoop* p = &this) return BrepOps.TransformTrim(p, (double*)xform); }
+    public ON_BrepLoop* Duplicate() { fixed (ON_BrepLoop* p = &this) return (ON_BrepLoop*)ONClass.Duplicate(p); }
 }
 /// <summary>ON_SurfaceProxy (24 bytes), then the face; +72 m_bbox, +120 m_domain[2], +152.. mesh handles, +164 handle of the brep.</summary>
 [StructLayout(LayoutKind.Explicit, Size = 176)]
@@ -49,33 +49,35 @@ internal unsafe partial struct ON_BrepFace
 {
     [FieldOffset(24)] public int m_face_index; [FieldOffset(28)] public IntArrayNative m_li; [FieldOffset(44)] public int m_si; [FieldOffset(48)] public bool m_bRev;
     [FieldOffset(52)] public int m_face_material_channel; [FieldOffset(56)] public _GUID m_uuid;
-    public ON_Brep* Brep() => throw new NotImplementedException();
-    public void CopyFrom(ON_BrepFace* src) => throw new NotImplementedException();
-    public ON_BrepLoop* Loop(int fli) => throw new NotImplementedException();
-    public int LoopCount() => throw new NotImplementedException();
-    public ON_BrepLoop* OuterLoop() => throw new NotImplementedException();
-    public ON_BrepFaceSide* FaceSide(int dir) => throw new NotImplementedException();
-    public bool SetDomain(ON_Interval udom, ON_Interval vdom) => throw new NotImplementedException();
-    public bool SetMesh(mesh_type mt, ON_Mesh* mesh) => throw new NotImplementedException();
-    public ON_Mesh* Mesh(mesh_type mt) => throw new NotImplementedException();
-    public void DestroyMesh(mesh_type mt, bool bDeleteMesh) => throw new NotImplementedException();
-    public bool TransformTrim(ON_Xform* xform) => throw new NotImplementedException();
-    public bool ChangeSurface(int si) => throw new NotImplementedException();
-    public int SurfaceIndexOf() => throw new NotImplementedException();
-    public ON_Surface* SurfaceOf() => throw new NotImplementedException();
-    public ON_BrepFace* Duplicate() => throw new NotImplementedException();
+    public ON_Brep* Brep() { fixed (ON_BrepFace* p = &this) return BrepOps.Owner(p, BrepOps.FB); }
+    public void CopyFrom(ON_BrepFace* src) { fixed (ON_BrepFace* p = &this) BrepOps.CopyEl(p, src, BrepOps.F); }
+    public ON_BrepLoop* Loop(int fli) { fixed (IntArrayNative* l = &m_li) return BrepOps.Lp(Brep(), BrepOps.Get(l, fli)); }
+    public int LoopCount() => m_li.m_count;
+    public ON_BrepLoop* OuterLoop() { for (int k = 0; k < m_li.m_count; k++) if (Loop(k)->m_type == ON_BrepLoop.TYPE.outer) return Loop(k); return null; }
+    public ON_BrepFaceSide* FaceSide(int dir) { ON_Brep* b = Brep(); return b == null || m_face_index < 0 ? null : BrepOps.Topology(b)->m_FS.m_a + 2 * m_face_index + (dir == 1 ? 0 : 1); }
+    public bool SetDomain(ON_Interval udom, ON_Interval vdom) { fixed (ON_BrepFace* p = &this) return BrepOps.SetDomain(p, &udom, &vdom); }
+    public bool SetMesh(mesh_type mt, ON_Mesh* mesh) { int* m = MeshSlot(mt); if (m == null) return false; if (*m != Handles.Of(mesh)) ONClass.Delete(Handles.Ptr(*m)); *m = Handles.Of(mesh); return true; }
+    public ON_Mesh* Mesh(mesh_type mt) { int* m = MeshSlot(mt); if (m != null) return Handles.Ptr<ON_Mesh>(*m); for (int k = 1; k <= 3; k++) if (Mesh((mesh_type)k) != null) return Mesh((mesh_type)k); return null; }
+    /// <summary>The render, analysis or preview mesh slot (+152..+160); null for the other types.</summary>
+    int* MeshSlot(mesh_type mt) { fixed (ON_BrepFace* p = &this) return mt >= mesh_type.render_mesh && mt <= mesh_type.preview_mesh ? (int*)((byte*)p + 148) + (int)mt : null; }
+    public void DestroyMesh(mesh_type mt, bool bDeleteMesh) { for (int k = 1; k <= 3; k++) if (mt == (mesh_type)k || MeshSlot(mt) == null) { int* m = MeshSlot((mesh_type)k); if (bDeleteMesh) ONClass.Delete(Handles.Ptr(*m)); *m = 0; } }
+    public bool TransformTrim(ON_Xform* xform) { bool rc = true; for (int k = 0; k < m_li.m_count; k++) rc &= Loop(k)->TransformTrim(xform); return rc; }
+    public bool ChangeSurface(int si) { fixed (ON_BrepFace* p = &this) return BrepOps.ChangeSurface(p, si); }
+    public int SurfaceIndexOf() => m_si;
+    public ON_Surface* SurfaceOf() => (ON_Surface*)BrepOps.Geo(Brep(), BrepOps.S, m_si);
+    public ON_BrepFace* Duplicate() { fixed (ON_BrepFace* p = &this) return (ON_BrepFace*)ONClass.Duplicate(p); }
 }
 /// <summary>+28 handle of the region topology.</summary>
 [StructLayout(LayoutKind.Explicit, Size = 48)]
 internal unsafe partial struct ON_BrepFaceSide
 {
     [FieldOffset(12)] public int m_faceside_index; [FieldOffset(16)] public int m_ri; [FieldOffset(20)] public int m_fi; [FieldOffset(24)] public int m_srf_dir;
-    public ON_Brep* Brep() => throw new NotImplementedException();
-    public ON_BrepRegionTopology* RegionTopology() => throw new NotImplementedException();
-    public ON_BrepRegion* Region() => throw new NotImplementedException();
-    public ON_BrepFace* Face() => throw new NotImplementedException();
-    public int SurfaceNormalDirection() => throw new NotImplementedException();
-    public ON_BrepFaceSide* Duplicate() => throw new NotImplementedException();
+    public ON_Brep* Brep() => RegionTopology() == null ? null : Handles.Ptr<ON_Brep>(*(int*)((byte*)RegionTopology() + 32));
+    public ON_BrepRegionTopology* RegionTopology() { fixed (ON_BrepFaceSide* p = &this) return Handles.Ptr<ON_BrepRegionTopology>(*(int*)((byte*)p + 28)); }
+    public ON_BrepRegion* Region() => RegionTopology() == null || m_ri < 0 || m_ri >= RegionTopology()->m_R.m_count ? null : RegionTopology()->m_R.m_a + m_ri;
+    public ON_BrepFace* Face() => BrepOps.Fc(Brep(), m_fi);
+    public int SurfaceNormalDirection() => m_srf_dir;
+    public ON_BrepFaceSide* Duplicate() { fixed (ON_BrepFaceSide* p = &this) return (ON_BrepFaceSide*)ONClass.Duplicate(p); }
 }
 [StructLayout(LayoutKind.Explicit, Size = 104)]
 internal partial struct ON_BrepRegion { [FieldOffset(24)] public int m_region_index; [FieldOffset(28)] public IntArrayNative m_fsi; [FieldOffset(44)] public int m_type; [FieldOffset(48)] public ON_BoundingBox m_bbox; }

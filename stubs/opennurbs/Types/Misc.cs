@@ -39,7 +39,18 @@ internal partial struct ON_TextureMapping
     [FieldOffset(184)] public ON_Xform m_Nxyz; [FieldOffset(312)] public ON_Xform m_uvw;
 }
 
-[StructLayout(LayoutKind.Explicit, Size = 552)] internal partial struct ON_Viewport { }
+[StructLayout(LayoutKind.Explicit, Size = 552)]
+internal partial struct ON_Viewport
+{
+    [FieldOffset(12)] public bool m_bValidCamera; [FieldOffset(13)] public bool m_bValidFrustum; [FieldOffset(14)] public bool m_bValidPort; [FieldOffset(16)] public int m_projection;
+    [FieldOffset(24)] public ON_3dPoint m_CamLoc; [FieldOffset(48)] public ON_3dVector m_CamDir; [FieldOffset(72)] public ON_3dVector m_CamUp; [FieldOffset(96)] public ON_3dVector m_CamX;
+    [FieldOffset(120)] public ON_3dVector m_CamY; [FieldOffset(144)] public ON_3dVector m_CamZ; [FieldOffset(168)] public double m_frus_left; [FieldOffset(176)] public double m_frus_right;
+    [FieldOffset(184)] public double m_frus_bottom; [FieldOffset(192)] public double m_frus_top; [FieldOffset(200)] public double m_frus_near; [FieldOffset(208)] public double m_frus_far;
+    [FieldOffset(216)] public int m_port_left; [FieldOffset(220)] public int m_port_right; [FieldOffset(224)] public int m_port_bottom; [FieldOffset(228)] public int m_port_top;
+    [FieldOffset(232)] public int m_port_near; [FieldOffset(236)] public int m_port_far; [FieldOffset(240)] public ON_Xform m_clip_mods; [FieldOffset(368)] public ON_Xform m_clip_mods_inverse;
+    [FieldOffset(496)] public ON_3dPoint m_target_point; [FieldOffset(520)] public _GUID m_viewport_id; [FieldOffset(536)] public double m_PerspectiveMinNearOverFar;
+    [FieldOffset(544)] public double m_PerspectiveMinNearDist;
+}
 [StructLayout(LayoutKind.Explicit, Size = 160)]
 internal partial struct ON_3dmConstructionPlane
 {
@@ -160,10 +171,34 @@ internal partial struct ON_PointCloud
 internal unsafe partial struct ON_PointGrid
 {
     [FieldOffset(12)] public fixed int m_point_count[2]; [FieldOffset(20)] public int m_point_stride0; [FieldOffset(24)] public ON_3dPointArray m_point;
-    public void Initialize() => throw new NotImplementedException();
-    public int Create(int point_count0, int point_count1) => throw new NotImplementedException();
-    public void Destroy() => throw new NotImplementedException();
-    public void EmergencyDestroy() => throw new NotImplementedException();
-    public int Reverse(int dir) => throw new NotImplementedException();
-    public int Transpose() => throw new NotImplementedException();
+    public void Initialize() { m_point_count[0] = m_point_count[1] = m_point_stride0 = 0; m_point = default; }
+    public int Create(int point_count0, int point_count1)
+    {
+        if (point_count0 < 1 || point_count1 < 1) return 0;
+        Destroy(); m_point_count[0] = point_count0; m_point_count[1] = point_count1; m_point_stride0 = point_count1;
+        fixed (ON_3dPointArray* a = &m_point) { NativeArray.SetCapacity(a, 24, point_count0 * point_count1); NativeArray.Zero(a, 24); a->m_count = point_count0 * point_count1; }
+        return 1;
+    }
+    public void Destroy() { fixed (ON_3dPointArray* a = &m_point) NativeArray.Destroy(a); Initialize(); }
+    public void EmergencyDestroy() => Initialize();
+    public int Reverse(int dir)
+    {
+        if (dir < 0 || dir > 1 || m_point.m_a == null) return 0;
+        int n0 = m_point_count[0], n1 = m_point_count[1];
+        for (int i = 0; i < n0; i++) for (int j = 0; j < n1; j++)
+        {
+            int k = i * m_point_stride0 + j, m = dir == 0 ? (n0 - 1 - i) * m_point_stride0 + j : i * m_point_stride0 + n1 - 1 - j;
+            if (k < m) { ON_3dPoint t = m_point.m_a[k]; m_point.m_a[k] = m_point.m_a[m]; m_point.m_a[m] = t; }
+        }
+        return 1;
+    }
+    public int Transpose()
+    {
+        if (m_point.m_a == null) return 0;
+        int n0 = m_point_count[0], n1 = m_point_count[1]; var t = new ON_3dPoint[n0 * n1];
+        for (int i = 0; i < n0; i++) for (int j = 0; j < n1; j++) t[j * n0 + i] = m_point.m_a[i * m_point_stride0 + j];
+        for (int k = 0; k < t.Length; k++) m_point.m_a[k] = t[k];
+        m_point_count[0] = n1; m_point_count[1] = n0; m_point_stride0 = n0;
+        return 1;
+    }
 }

@@ -1,0 +1,262 @@
+using System;
+using System.IO;
+using MIROZO.OpenNURBS;
+using Xunit;
+using R = Rhino;
+
+namespace OpenNURBS.Tests
+{
+    public class ModelTests
+    {
+        static string Temp(string ext = ".3dm") => Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ext);
+
+        static OnXModel ReadModel(string path, out bool ok)
+        {
+            var model = new OnXModel();
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))
+            {
+                OnBinaryArchive archive = new OnBinaryFile(IOn.archive_mode.read3dm, fp);
+                ok = model.Read(ref archive);
+            }
+            return model;
+        }
+
+        static bool WriteModel(OnXModel model, string path, int version)
+        {
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "wb"))
+                return model.Write(new OnBinaryFile(IOn.archive_mode.write3dm, fp), version);
+        }
+
+        static OnBinaryFile Archive(OnFileHandle fp, bool write) => new OnBinaryFile(write ? IOn.archive_mode.write : IOn.archive_mode.read, fp);
+
+        static OnXModel_Object Item(OnObject geometry, string name, int layer, int material)
+        {
+            var a = new On3dmObjectAttributes { m_name = name, m_layer_index = layer, m_material_index = material };
+            if (material >= 0) a.SetMaterialSource(IOn.object_material_source.material_from_object);
+            return new OnXModel_Object { m_object = geometry, m_attributes = a };
+        }
+
+        static OnMesh Triangle()
+        {
+            var mesh = new OnMesh(1, 3, false, false);
+            for (int i = 0; i < 3; i++) mesh.SetVertex(i, i % 2, i / 2, 0);
+            mesh.SetTriangle(0, 0, 1, 2);
+            return mesh;
+        }
+
+        [Fact]
+        public void ReadsA3dmFile()
+        {
+            string path = Temp();
+            var f = new R.FileIO.File3dm();
+            f.AllLayers.Add(new R.DocObjects.Layer { Name = "walls" });
+            f.AllMaterials.Add(new R.DocObjects.Material { Name = "brick" });
+            var mesh = new R.Geometry.Mesh();
+            mesh.Vertices.Add(0, 0, 0); mesh.Vertices.Add(1, 0, 0); mesh.Vertices.Add(0, 1, 0);
+            mesh.Faces.AddFace(0, 1, 2);
+            f.Objects.AddMesh(mesh, new R.DocObjects.ObjectAttributes { Name = "tri", LayerIndex = 0, MaterialIndex = 0 });
+            Assert.True(f.Write(path, 4));
+
+            OnXModel m = ReadModel(path, out bool ok);
+            Assert.True(ok);
+            Assert.Equal(4, m.m_3dm_file_version);
+            Assert.Equal(new FileInfo(path).Length, m.m_file_length);
+            Assert.Equal("walls", m.m_layer_table[0].m_name);
+            Assert.Equal("brick", m.m_material_table[0].m_material_name);
+            IOnXModel_Object o = m.m_object_table[0];
+            Assert.Equal("tri", o.m_attributes.m_name);
+            Assert.Equal(0, o.m_attributes.m_material_index);
+            Assert.Equal(3, OnMesh.ConstCast(o.m_object).VertexCount());
+        }
+
+        [Fact]
+        public void BuildsWritesAndReadsBackAModel()
+        {
+            var model = new OnXModel();
+            var material = new OnMaterial { m_material_name = "red" };
+            material.AddTexture(new OnTexture { m_filename = "part.bmp" });
+            model.m_material_table.Append(material);
+            var layer = new OnLayer();
+            layer.SetLayerIndex(0);
+            layer.SetLayerName("part 1");
+            model.m_layer_table.Append(layer);
+            var light = new OnXModel_RenderLight();
+            light.m_light.SetStyle(IOn.light_style.world_point_light);
+            model.m_light_table.Append(light);
+            model.m_object_table.Append(Item(Triangle(), "mesh", 0, 0));
+            var curve = OnNurbsCurve.New(3, false, 4, 4);
+            for (int i = 0; i < 4; i++) curve.SetCV(i, new On3dPoint(i, i % 2, 0));
+            curve.MakeClampedUniformKnotVector();
+            model.m_object_table.Append(Item(curve, "curve", 0, -1));
+            model.Polish();
+            Assert.True(model.IsValid());
+            string path = Temp();
+            Assert.True(WriteModel(model, path, 4));
+
+            OnXModel back = ReadModel(path, out bool ok);
+            Assert.True(ok);
+            Assert.Equal("red", back.m_material_table[0].m_material_name);
+            Assert.Equal("part.bmp", back.m_material_table[0].m_textures[0].m_filename);
+            Assert.Equal("part 1", back.m_layer_table[0].m_name);
+            IOnXModel_Object o = back.m_object_table[0];
+            Assert.Equal("mesh", o.m_attributes.m_name);
+            Assert.Equal(IOn.object_material_source.material_from_object, o.m_attributes.MaterialSource());
+            Assert.Equal(1, OnMesh.ConstCast(o.m_object).FaceCount());
+            IOnNurbsCurve c = OnNurbsCurve.ConstCast(back.m_object_table[1].m_object);
+            Assert.Equal(4, c.CVCount());
+            Assert.Equal(3, c.Degree());
+        }
+
+        [Fact]
+        public void ComponentsWriteAndReadThemselvesThroughAnArchive()
+        {
+            string path = Temp(".bin");
+            var layer = new OnLayer();
+            layer.SetLayerName("pipes");
+            layer.SetLayerIndex(2);
+            var material = new OnMaterial { m_material_name = "steel", m_shine = 40 };
+            material.AddTexture(new OnTexture { m_filename = "steel.bmp" });
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "wb"))
+            {
+                OnBinaryFile a = Archive(fp, true);
+                Assert.True(a.BeginWrite3dmLayerTable() && a.Write3dmLayer(layer) && a.EndWrite3dmLayerTable());
+                Assert.True(a.WriteObject(layer) && a.WriteObject(material) && a.WriteObject(material));
+            }
+            OnObject l = new OnLayer(), m = new OnMaterial(), other = new OnLayer();
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))
+            {
+                OnBinaryFile a = Archive(fp, false);
+                Assert.False(a.BeginRead3dmMaterialTable());
+                Assert.True(a.BeginRead3dmLayerTable() && a.EndRead3dmLayerTable());
+                Assert.Equal(1, a.ReadObject(ref l));
+                Assert.Equal(3, a.ReadObject(ref other));
+                Assert.Equal(1, a.ReadObject(ref m));
+                Assert.True(a.AtEnd());
+            }
+            Assert.Equal("pipes", ((OnLayer)l).m_name);
+            Assert.Equal(2, ((OnLayer)l).LayerIndex());
+            Assert.Equal("steel", ((OnMaterial)m).m_material_name);
+            Assert.Equal(40, ((OnMaterial)m).m_shine);
+            Assert.Equal("steel.bmp", ((OnMaterial)m).m_textures[0].m_filename);
+        }
+
+        [Fact]
+        public void SettingsAndPropertiesGoThroughArchivesAndModels()
+        {
+            var s = new On3dmSettings();
+            On3dmUnitsAndTolerances u = s.m_ModelUnitsAndTolerances;
+            Assert.Equal(IOn.unit_system.millimeters, u.m_unit_system.m_unit_system);
+            Assert.Equal(0.001, u.m_absolute_tolerance);
+            u.m_unit_system.m_unit_system = IOn.unit_system.inches;
+            u.m_absolute_tolerance = 0.01;
+            Assert.Equal(0.0254, u.Scale(IOn.unit_system.meters), 12);
+            var p = new On3dmProperties();
+            p.m_Notes.m_bVisible = true;
+
+            string path = Temp(".bin");
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "wb"))
+                Assert.True(Archive(fp, true).Write3dmProperties(p) && Archive(fp, true).Write3dmSettings(s));
+            var p2 = new On3dmProperties();
+            var s2 = new On3dmSettings();
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))
+            {
+                OnBinaryFile a = Archive(fp, false);
+                Assert.False(a.Read3dmSettings(ref s2));
+                Assert.True(a.Read3dmProperties(ref p2) && a.Read3dmSettings(ref s2));
+            }
+            Assert.True(p2.m_Notes.m_bVisible);
+            Assert.Equal(IOn.unit_system.inches, s2.m_ModelUnitsAndTolerances.m_unit_system.m_unit_system);
+            Assert.Equal(0.01, s2.m_ModelUnitsAndTolerances.m_absolute_tolerance);
+
+            var model = new OnXModel { m_settings = s };
+            model.m_object_table.Append(Item(Triangle(), "t", 0, -1));
+            model.Polish();
+            string file = Temp();
+            Assert.True(WriteModel(model, file, 4));
+            OnXModel back = ReadModel(file, out bool ok);
+            Assert.True(ok);
+            Assert.Equal(IOn.unit_system.inches, back.m_settings.m_ModelUnitsAndTolerances.m_unit_system.m_unit_system);
+            Assert.Equal(0.01, back.m_settings.m_ModelUnitsAndTolerances.m_absolute_tolerance);
+        }
+
+        [Fact]
+        public void ArchivesByHandReadBackChunksAndValuesInOrder()
+        {
+            string path = Temp(".bin");
+            const uint longChunk = 0x40008001, shortChunk = 0x80000002;
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "wb"))
+            {
+                OnBinaryFile a = Archive(fp, true);
+                Assert.True(a.WritePoint(new On3dPoint(1, 2, 3)) && a.WriteInterval(new OnInterval(4, 5)));
+                Assert.True(a.BeginWrite3dmChunk(longChunk, 1, 0) && a.WriteColor(new OnColor(10, 20, 30)) && a.EndWrite3dmChunk());
+                Assert.True(a.BeginWrite3dmChunk(shortChunk, 42) && a.EndWrite3dmChunk());
+                Assert.False(a.EndWrite3dmChunk());
+            }
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))
+            {
+                OnBinaryFile a = Archive(fp, false);
+                var p = new On3dPoint();
+                var i = new OnInterval();
+                Assert.True(a.ReadPoint(ref p) && a.ReadInterval(ref i));
+                Assert.Equal(2, p.y);
+                Assert.Equal(5, i[1]);
+                var goo = new On3dmGoo();
+                Assert.True(a.Read3dmGoo(ref goo));
+                Assert.Equal(longChunk, goo.m_typecode);
+                Assert.Equal(5, goo.m_value);
+                Assert.True(a.Seek3dmChunkFromCurrentPosition(shortChunk));
+                Assert.True(a.Read3dmGoo(ref goo));
+                Assert.Equal(42, goo.m_value);
+                Assert.True(a.AtEnd());
+                Assert.False(a.Seek3dmChunkFromCurrentPosition(longChunk));
+                var c = new OnColor();
+                Assert.False(a.ReadColor(ref c));
+            }
+        }
+
+        [Fact]
+        public void MissingAndForeignFilesAreNotRead()
+        {
+            Assert.Null(OnUtil.OpenFile(Temp(), "rb"));
+            string path = Temp(".txt");
+            File.WriteAllText(path, "not a 3dm file");
+            OnXModel m = ReadModel(path, out bool ok);
+            Assert.False(ok);
+            Assert.Equal(0, m.m_layer_table.Count());
+            Assert.Equal(0, m.m_object_table.Count());
+        }
+
+        [Fact]
+        public void WritesTheVersionAsked()
+        {
+            foreach (int version in new[] { 3, 4, 5 })
+            {
+                var model = new OnXModel();
+                model.m_object_table.Append(Item(Triangle(), "t", 0, -1));
+                model.Polish();
+                string path = Temp();
+                Assert.True(WriteModel(model, path, version));
+                Assert.Equal(version, ReadModel(path, out bool ok).m_3dm_file_version);
+                Assert.True(ok);
+            }
+        }
+
+        [Fact]
+        public void PolishSetsLayerAndMaterialIndices()
+        {
+            var model = new OnXModel();
+            Assert.True(model.IsValid());
+            model.m_material_table.Append(new OnMaterial());
+            model.m_layer_table.Append(new OnLayer());
+            model.m_layer_table.Append(new OnLayer());
+            model.m_object_table.Append(Item(Triangle(), "t", 7, 3));
+            Assert.False(model.IsValid());
+            model.Polish();
+            Assert.True(model.IsValid());
+            Assert.Equal(1, model.m_layer_table[1].LayerIndex());
+            Assert.Equal(0, model.m_material_table[0].m_material_index);
+            Assert.Equal(0, model.m_object_table[0].m_attributes.m_layer_index);
+            Assert.Equal(-1, model.m_object_table[0].m_attributes.m_material_index);
+        }
+    }
+}

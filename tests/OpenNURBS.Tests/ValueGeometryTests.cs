@@ -1,0 +1,194 @@
+using System;
+using MIROZO.OpenNURBS;
+using Xunit;
+
+namespace OpenNURBS.Tests
+{
+    public class ValueGeometryTests
+    {
+        const double Tol = 1e-9;
+        static void Near(double expected, double actual) => Assert.InRange(actual, expected - Tol, expected + Tol);
+        static void Near(double x, double y, double z, IOn3dPoint p) { Near(x, p.x); Near(y, p.y); Near(z, p.z); }
+
+        [Fact]
+        public void Job1_PointsVectorsAndIntervals()
+        {
+            var p = new On3dPoint(1, 2, 2);
+            Near(3, p.DistanceTo(new On3dPoint(0, 0, 0)));
+            var v = new On3dVector(3, 0, 4);
+            Near(5, v.Length());
+            Assert.True(v.Unitize());
+            Near(0.6, v.x); Near(0.8, v.z);
+            Near(3, new On3dVector(1, 1, 1) * new On3dVector(1, 1, 1));
+            Assert.Equal(1, new On3dVector(1, 0, 0).IsParallelTo(new On3dVector(2, 0, 0), Math.PI / 180));
+            Assert.Equal(-1, new On3dVector(1, 0, 0).IsParallelTo(new On3dVector(-2, 0, 0), Math.PI / 180));
+            Assert.True(new On3dVector(1, 0, 0).IsPerpendicularTo(new On3dVector(0, 0, 3), Math.PI / 180));
+            Assert.True(new On3dPoint(1, 2, 3) < new On3dPoint(1, 3, 0));
+
+            var i = new OnInterval(2, 6);
+            Near(4, i.ParameterAt(0.5));
+            Near(0.25, i.NormalizedParameterAt(3));
+            Assert.True(i.Intersection(new OnInterval(4, 10)));
+            Near(4, i.Min()); Near(6, i.Max());
+            Assert.True(i.Union(new OnInterval(-1, 0)));
+            Near(-1, i.Min()); Near(6, i.Max());
+        }
+
+        [Fact]
+        public void Job1_DegenerateVectorsAndIntervals()
+        {
+            var z = new On3dVector(0, 0, 0);
+            Assert.False(z.Unitize());
+            Assert.True(z.IsZero());
+            Assert.Equal(0, z.IsParallelTo(new On3dVector(1, 0, 0), 0.1));
+            Assert.False(new OnInterval().IsValid());
+            var i = new OnInterval(0, 1);
+            Assert.False(i.Intersection(new OnInterval(2, 3)));
+            Assert.True(i.IsEmptySet());
+            var d = new OnInterval(5, 1);
+            Assert.True(d.IsDecreasing());
+            Assert.True(d.MakeIncreasing());
+            Near(1, d.Min());
+        }
+
+        [Fact]
+        public void Job2_Transforms()
+        {
+            var r = new OnXform();
+            r.Rotation(Math.PI / 2, new On3dVector(0, 0, 1), new On3dPoint(1, 0, 0));
+            var p = new On3dPoint(2, 0, 0);
+            p.Transform(r);
+            Near(1, 1, 0, p);
+            var inv = new OnXform();
+            inv.Rotation(Math.PI / 2, new On3dVector(0, 0, 1), new On3dPoint(1, 0, 0));
+            Assert.True(inv.Invert());
+            p.Transform(inv);
+            Near(2, 0, 0, p);
+
+            var m = new OnXform();
+            m.Mirror(new On3dPoint(0, 0, 1), new On3dVector(0, 0, 2));
+            var q = new On3dPoint(1, 2, 3);
+            q.Transform(m);
+            Near(1, 2, -1, q);
+            Near(-1, m.Determinant());
+
+            var s = new OnXform();
+            s.Scale(new On3dPoint(1, 1, 1), 2);
+            var box = new OnBoundingBox(new On3dPoint(0, 0, 0), new On3dPoint(1, 1, 1));
+            Assert.True(box.Transform(s));
+            Near(-1, -1, -1, box.Min()); Near(1, 1, 1, box.Max());
+
+            var plane = new OnPlane();
+            var t = new OnXform();
+            t.Translation(0, 0, 5);
+            Assert.True(plane.Transform(t));
+            Near(5, plane.DistanceTo(new On3dPoint(3, 4, 10)));
+
+            var cb = new OnXform();
+            Assert.True(cb.ChangeBasis(new OnPlane(new On3dPoint(0, 0, 1), new On3dVector(0, 0, 1)), new OnPlane()));
+            var c = new On3dPoint(1, 2, 3);
+            c.Transform(cb);
+            Near(1, 2, 4, c);
+        }
+
+        [Fact]
+        public void Job2_SingularTransformDoesNotInvert()
+        {
+            var x = new OnXform();
+            x.PlanarProjection(new OnPlane());
+            Near(0, x.Determinant());
+            Assert.False(x.Invert());
+            Assert.Equal(3, x.Rank());
+        }
+
+        [Fact]
+        public void Job3_PlanesAndConics()
+        {
+            var plane = new OnPlane(new On3dPoint(0, 0, 1), new On3dPoint(1, 0, 1), new On3dPoint(0, 1, 1));
+            Assert.True(plane.IsValid());
+            Near(2, plane.DistanceTo(new On3dPoint(5, 5, 3)));
+            Near(5, 5, 1, plane.ClosestPointTo(new On3dPoint(5, 5, 3)));
+
+            var c = new OnCircle(new On3dPoint(1, 0, 0), new On3dPoint(0, 1, 0), new On3dPoint(-1, 0, 0));
+            Assert.True(c.IsValid());
+            Near(2 * Math.PI, c.Circumference());
+            Near(0, 0, 0, c.Center());
+            var t = c.TangentAt(0);
+            Near(0, t * new On3dVector(1, 0, 0));
+
+            var nc = OnNurbsCurve.New();
+            Assert.Equal(2, c.GetNurbForm(ref nc));
+            double t3 = 0;
+            Assert.True(c.GetNurbFormParameterFromRadian(Math.PI / 3, ref t3));
+            var q = c.PointAt(Math.PI / 3);
+            Near(q.x, q.y, q.z, nc.PointAt(t3));
+
+            var e = new OnEllipse(new OnPlane(), 2, 1);
+            Assert.True(e.IsValid());
+            Near(0, 1, 0, e.PointAt(Math.PI / 2));
+        }
+
+        [Fact]
+        public void Job3_CollinearPointsMakeNoCircleOrPlane()
+        {
+            var c = new OnCircle();
+            Assert.False(c.Create(new On3dPoint(0, 0, 0), new On3dPoint(1, 0, 0), new On3dPoint(2, 0, 0)));
+            var p = new OnPlane();
+            Assert.False(p.CreateFromPoints(new On3dPoint(0, 0, 0), new On3dPoint(1, 1, 1), new On3dPoint(2, 2, 2)));
+            Assert.False(new OnCircle(new On3dPoint(0, 0, 0), 0).IsValid());
+        }
+
+        [Fact]
+        public void Job4_SolidsAndBoxes()
+        {
+            var s = new OnSphere(new On3dPoint(1, 1, 1), 2);
+            Near(1, 1, 3, s.NorthPole());
+            Near(1, 1, -1, s.ClosestPointTo(new On3dPoint(1, 1, -5)));
+            Near(1, s.NormalAt(0, 0).x);
+
+            var cyl = new OnCylinder(new OnCircle(new OnPlane(), 1), 3);
+            Assert.True(cyl.IsFinite());
+            Near(3, cyl.GetHeight());
+            Near(1, 0, 2, cyl.PointAt(0, 2));
+
+            var cone = new OnCone(new OnPlane(), 2, 1);
+            Near(0, 0, 2, cone.BasePoint());
+            Near(Math.Atan(0.5), cone.AngleInRadians());
+
+            var box = new OnBox(new OnBoundingBox(new On3dPoint(0, 0, 0), new On3dPoint(1, 2, 3)));
+            Near(6, box.Volume());
+            Near(0.5, 1, 1.5, box.Center());
+
+            var a = new OnBoundingBox(new On3dPoint(0, 0, 0), new On3dPoint(1, 1, 1));
+            var b = new OnBoundingBox(new On3dPoint(2, 2, 2), new On3dPoint(3, 3, 3));
+            Assert.True(a.IsDisjoint(b));
+            Near(Math.Sqrt(3), a.MinimumDistanceTo(b));
+            Assert.True(a.Union(b));
+            Assert.True(a.Includes(b, false));
+            Near(3, 3, 3, a.Corner(1, 1, 1));
+            Assert.True(a.Intersection(new OnLine(new On3dPoint(-1, 1, 1), new On3dPoint(0, 1, 1))));
+            Assert.False(a.Intersection(new OnLine(new On3dPoint(-1, 5, 1), new On3dPoint(0, 5, 1))));
+        }
+
+        [Fact]
+        public void Job5_Matrices()
+        {
+            var m = new OnMatrix(2, 2);
+            m.SetDiagonal(2);
+            m.RowOp(0, 1, 1);
+            var inv = new OnMatrix(m);
+            Assert.True(inv.Invert(0));
+            var prod = new OnMatrix();
+            Assert.True(prod.Multiply(m, inv));
+            Near(1, prod[0, 0]); Near(0, prod[0, 1]); Near(1, prod[1, 1]);
+            Assert.True(m.Transpose());
+            Near(2, m[1, 0]);
+
+            var sing = new OnMatrix(2, 2);
+            sing.SetDiagonal(1);
+            sing.RowScale(1, 0);
+            Assert.False(sing.Invert(1e-12));
+            Assert.False(new OnMatrix(2, 3).Multiply(new OnMatrix(2, 3), new OnMatrix(2, 3)));
+        }
+    }
+}
