@@ -186,7 +186,7 @@ namespace OpenNURBS.Tests
             Assert.Equal(1, a.IntersectCurve(new OnLineCurve(new On3dPoint(1, -1, 0), new On3dPoint(1, 1, 0)), ref x));
             Assert.Equal(IOnX_EVENT.TYPE.ccx_point, x[0].m_type);
             Assert.Equal(1, x[0].get_m_a(0), 9);
-            Assert.Equal(0.5, x[0].get_m_b(0), 9);
+            Assert.Equal(1, x[0].get_m_b(0), 9);
             Assert.Equal(0, a.IntersectCurve(new OnLineCurve(new On3dPoint(0, 1, 0), new On3dPoint(4, 1, 0)), ref x));
             Assert.Equal(1, a.IntersectCurve(new OnLineCurve(new On3dPoint(2, 0, 0), new On3dPoint(6, 0, 0)), ref x));
             Assert.Equal(IOnX_EVENT.TYPE.ccx_overlap, x[1].m_type);

@@ -138,6 +138,14 @@ namespace OpenNURBS.Tests
             Assert.Equal("steel", ((OnMaterial)m).m_material_name);
             Assert.Equal(40, ((OnMaterial)m).m_shine);
             Assert.Equal("steel.bmp", ((OnMaterial)m).m_textures[0].m_filename);
+
+            var model = new OnXModel();
+            model.m_layer_table.Append((OnLayer)l);
+            var text = new StringWriter();
+            model.DumpLayerTable(new OnTextLog(text));
+            Assert.Contains("pipes", text.ToString());
+            Assert.True(new OnLayer().IsVisible());
+            Assert.Equal(-1, new OnLayer().LayerIndex());
         }
 
         [Fact]

@@ -171,6 +171,18 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void Job4_RevolutionFormsAndBreps()
+        {
+            var rev = new OnSphere(new On3dPoint(0, 0, 0), 2).RevSurfaceForm();
+            Near(0, 0, 2, rev.PointAt(0, Math.PI / 2));
+            var cyl = new OnCylinder(new OnCircle(new OnPlane(), 1), 2);
+            Assert.True(OnUtil.ON_BrepCylinder(cyl, true, true).IsSolid());
+            Assert.False(OnUtil.ON_BrepCylinder(cyl, false, false).IsSolid());
+            Assert.True(OnUtil.ON_BrepCone(new OnCone(new OnPlane(), 2, 1), true).IsSolid());
+            Assert.True(OnUtil.ON_BrepSphere(new OnSphere(new On3dPoint(), 1)).IsValidTopology());
+        }
+
+        [Fact]
         public void Job5_Matrices()
         {
             var m = new OnMatrix(2, 2);

@@ -93,8 +93,8 @@ static unsafe partial class OnNative
     public static bool ON_Brep_IsValidForV2(ON_Brep* a, ON_BrepEdge* b) => BrepOps.ValidForV2(a, b, BrepOps.C3);
     public static bool ON_Brep_IsValidForV2(ON_Brep* a, ON_BrepTrim* b) => BrepOps.ValidForV2(a, b, BrepOps.C2);
     public static bool ON_Brep_MakeValidForV2(ON_Brep* a) => BrepOps.MakeValidForV2(a);
-    public static void ON_Brep_RebuildTrimsForV2(ON_Brep* a, ON_BrepFace* b, ON_NurbsSurface* c) => throw new NotImplementedException();
-    public static bool ON_Brep_SplitKinkyFaces(ON_Brep* a, double b, bool c) => throw new NotImplementedException();
+    public static void ON_Brep_RebuildTrimsForV2(ON_Brep* a, ON_BrepFace* b, ON_NurbsSurface* c) { if (b != null) BrepOps.RebuildTrimsV2(a, b); }
+    public static bool ON_Brep_SplitKinkyFaces(ON_Brep* a, double b, bool c) => BrepOps.SplitFaces(a, (s, dir) => BrepOps.Kink((void*)s, dir, b));
     public static int ON_Brep_AddTrimCurve(ON_Brep* a, ON_Curve* b) => BrepOps.AddGeo(a, BrepOps.C2, b);
     public static int ON_Brep_AddEdgeCurve(ON_Brep* a, ON_Curve* b) => BrepOps.AddGeo(a, BrepOps.C3, b);
     public static int ON_Brep_AddSurface(ON_Brep* a, ON_Surface* b) => BrepOps.AddGeo(a, BrepOps.S, b);
@@ -156,7 +156,7 @@ static unsafe partial class OnNative
     public static bool ON_Brep_IsSurface(ON_Brep* a) => BrepOps.N(a, BrepOps.F) == 1 && ON_Brep_FaceIsSurface(a, 0);
     public static bool ON_Brep_FaceIsSurface(ON_Brep* a, int b) => BrepOps.Fc(a, b) != null && BrepOps.Fc(a, b)->m_li.m_count == 1 && ON_Brep_LoopIsSurfaceBoundary(a, BrepOps.Fc(a, b)->m_li.m_a[0]);
     public static bool ON_Brep_LoopIsSurfaceBoundary(ON_Brep* a, int b) { ON_BrepLoop* l = BrepOps.Lp(a, b); if (l == null) return false; for (int k = 0; k < l->m_ti.m_count; k++) if (l->Trim(k)->m_iso < 3 || l->Trim(k)->m_type == 2 && l->Trim(k)->m_ei < 0) return false; return l->m_ti.m_count > 0; }
-    public static bool ON_Brep_FlipReversedSurfaces(ON_Brep* a) => throw new NotImplementedException();
+    public static bool ON_Brep_FlipReversedSurfaces(ON_Brep* a) => BrepOps.FlipReversedSurfaces(a);
     public static bool ON_Brep_SetTrimDomain(ON_Brep* a, int b, ON_Interval* c) { ON_BrepTrim* t = BrepOps.Tr(a, b); if (t == null || c->m_t[0] >= c->m_t[1]) return false; *(ON_Interval*)((byte*)t + 40) = *c; return true; }
     public static bool ON_Brep_SetEdgeDomain(ON_Brep* a, int b, ON_Interval* c) { ON_BrepEdge* e = BrepOps.Ed(a, b); if (e == null || c->m_t[0] >= c->m_t[1]) return false; *(ON_Interval*)((byte*)e + 40) = *c; return true; }
     public static void ON_Brep_Flip(ON_Brep* a) { for (int i = 0; i < BrepOps.N(a, BrepOps.F); i++) ON_Brep_FlipFace(a, BrepOps.Fc(a, i)); }
@@ -164,14 +164,14 @@ static unsafe partial class OnNative
     public static void ON_Brep_FlipLoop(ON_Brep* a, ON_BrepLoop* b) => BrepOps.FlipLoop(a, b);
     public static int ON_Brep_LoopDirection(ON_Brep* a, ON_BrepLoop* b) { double s = BrepOps.Area(a, b); return s > 0 ? 1 : s < 0 ? -1 : 0; }
     public static bool ON_Brep_SortFaceLoops(ON_Brep* a, ON_BrepFace* b) => BrepOps.SortLoops(a, b);
-    public static bool ON_Brep_RebuildEdges(ON_Brep* a, ON_BrepFace* b, double c, int d, int e) => throw new NotImplementedException();
+    public static bool ON_Brep_RebuildEdges(ON_Brep* a, ON_BrepFace* b, double c, int d, int e) => b != null && BrepOps.RebuildEdges(a, b, c, d != 0, e != 0);
     public static bool ON_Brep_JoinEdges(ON_Brep* a, ON_BrepEdge* b, ON_BrepEdge* c, double d, int e) => BrepOps.JoinEdges(a, b, c, d);
     public static bool ON_Brep_CombineCoincidentVertices(ON_Brep* a, ON_BrepVertex* b, ON_BrepVertex* c) => b != null && c != null && BrepOps.ChangeVertex(a, c->m_vertex_index, b->m_vertex_index, true);
     public static bool ON_Brep_CombineCoincidentEdges(ON_Brep* a, ON_BrepEdge* b, ON_BrepEdge* c) => BrepOps.CombineEdges(a, b, c);
-    public static ON_BrepEdge* ON_Brep_CombineContiguousEdges(ON_Brep* a, int b, int c, double d) => throw new NotImplementedException();
-    public static bool ON_Brep_SplitEdge(ON_Brep* a, int b, double c, NativeDoubleArray* d, int e, bool f) => throw new NotImplementedException();
-    public static bool ON_Brep_SplitClosedFaces(ON_Brep* a, int b) => throw new NotImplementedException();
-    public static bool ON_Brep_SplitBipolarFaces(ON_Brep* a) => throw new NotImplementedException();
+    public static ON_BrepEdge* ON_Brep_CombineContiguousEdges(ON_Brep* a, int b, int c, double d) => BrepOps.Combine(a, b, c, d);
+    public static bool ON_Brep_SplitEdge(ON_Brep* a, int b, double c, NativeDoubleArray* d, int e, bool f) { bool rc = BrepOps.SplitEdge(a, b, c, d == null ? null : d->m_a, d == null ? 0 : d->m_count, e); if (rc && f) ON_Brep_SetTolerancesBoxesAndFlags(a, 1, 0, 0, 0, 1, 1, 0, 1); return rc; }
+    public static bool ON_Brep_SplitClosedFaces(ON_Brep* a, int b) => BrepOps.SplitFaces(a, (s, dir) => OnNative.ON_Surface_IsClosed((ON_Surface*)s, dir) && Srf.Degree((void*)s, dir) >= b ? (Srf.T((void*)s, dir, 0) + Srf.T((void*)s, dir, 1)) / 2 : double.NaN);
+    public static bool ON_Brep_SplitBipolarFaces(ON_Brep* a) => BrepOps.SplitFaces(a, (s, dir) => OnNative.ON_Surface_IsSingular((ON_Surface*)s, dir == 0 ? 3 : 0) && OnNative.ON_Surface_IsSingular((ON_Surface*)s, dir == 0 ? 1 : 2) ? (Srf.T((void*)s, dir, 0) + Srf.T((void*)s, dir, 1)) / 2 : double.NaN);
     public static void ON_Brep_DeleteVertex(ON_Brep* a, ON_BrepVertex* b) => BrepOps.DeleteVertex(a, b);
     public static void ON_Brep_DeleteEdge(ON_Brep* a, ON_BrepEdge* b, int c) => BrepOps.DeleteEdge(a, b, c != 0);
     public static void ON_Brep_DeleteTrim(ON_Brep* a, ON_BrepTrim* b, int c) => BrepOps.DeleteTrim(a, b, c != 0);
@@ -194,8 +194,8 @@ static unsafe partial class OnNative
     public static bool ON_Brep_StandardizeFaceSurface(ON_Brep* a, int b) => BrepOps.StandardizeFace(a, b);
     public static void ON_Brep_StardardizeFaceSurfaces(ON_Brep* a) { for (int i = 0; i < BrepOps.N(a, BrepOps.F); i++) BrepOps.StandardizeFace(a, i); }
     public static void ON_Brep_Standardize(ON_Brep* a) { ON_Brep_StandardizeEdgeCurves(a, true); ON_Brep_StandardizeTrimCurves(a); ON_Brep_StardardizeFaceSurfaces(a); BrepOps.Cull(a, BrepOps.C3, BrepOps.C2, BrepOps.S); }
-    public static bool ON_Brep_ShrinkSurface(ON_Brep* a, ON_BrepFace* b, int c) => throw new NotImplementedException();
-    public static bool ON_Brep_ShrinkSurfaces(ON_Brep* a) => throw new NotImplementedException();
+    public static bool ON_Brep_ShrinkSurface(ON_Brep* a, ON_BrepFace* b, int c) => BrepOps.Shrink(a, b, c);
+    public static bool ON_Brep_ShrinkSurfaces(ON_Brep* a) { bool rc = false; for (int i = 0; i < BrepOps.N(a, BrepOps.F); i++) rc |= BrepOps.Fc(a, i)->m_face_index >= 0 && BrepOps.Shrink(a, BrepOps.Fc(a, i), 0); return rc; }
     public static bool ON_Brep_Compact(ON_Brep* a) => BrepOps.Cull(a, BrepOps.F, BrepOps.L, BrepOps.T, BrepOps.E, BrepOps.V, BrepOps.C3, BrepOps.C2, BrepOps.S);
     public static bool ON_Brep_CullUnusedFaces(ON_Brep* a) => BrepOps.Cull(a, BrepOps.F);
     public static bool ON_Brep_CullUnusedLoops(ON_Brep* a) => BrepOps.Cull(a, BrepOps.L);
@@ -222,12 +222,12 @@ static unsafe partial class OnNative
     public static ON_BrepLoop* ON_Brep_Loop(ON_Brep* a, int b) => BrepOps.Lp(a, b);
     public static ON_BrepFace* ON_Brep_Face(ON_Brep* a, ON_COMPONENT_INDEX b) => b.m_type == ON_COMPONENT_INDEX.TYPE.brep_face ? BrepOps.Fc(a, b.m_index) : null;
     public static ON_BrepFace* ON_Brep_Face(ON_Brep* a, int b) => BrepOps.Fc(a, b);
-    public static bool ON_Brep_RemoveSlits(ON_Brep* a) => throw new NotImplementedException();
-    public static bool ON_Brep_RemoveSlits(ON_Brep* a, ON_BrepFace* b) => throw new NotImplementedException();
-    public static bool ON_Brep_RemoveNesting(ON_Brep* a, bool b, bool c, bool d) => throw new NotImplementedException();
+    public static bool ON_Brep_RemoveSlits(ON_Brep* a) { bool rc = false; for (int i = 0; i < BrepOps.N(a, BrepOps.F); i++) if (BrepOps.Fc(a, i)->m_face_index >= 0) rc |= BrepOps.RemoveSlits(a, BrepOps.Fc(a, i)); return rc; }
+    public static bool ON_Brep_RemoveSlits(ON_Brep* a, ON_BrepFace* b) => b != null && BrepOps.RemoveSlits(a, b);
+    public static bool ON_Brep_RemoveNesting(ON_Brep* a, bool b, bool c, bool d) { bool rc = false; foreach (int k in new[] { BrepOps.C3, BrepOps.C2 }) { if (k == BrepOps.C3 ? !c : !d) continue; for (int i = 0; i < BrepOps.N(a, k); i++) { var p = (ON_PolyCurve*)ONClass.Cast(BrepOps.Geo(a, k, i), "ON_PolyCurve"); if (p == null) continue; rc |= ON_PolyCurve_RemoveNestingEx(p); if (b && ON_PolyCurve_Count(p) == 1) { *(int*)BrepOps.At(a, k, i) = Handles.Of(ON_PolyCurve_HarvestSegment(p, 0)); ONClass.Delete(p); rc = true; } } } return rc; }
     public static bool ON_Brep_CollapseEdge(ON_Brep* a, int b, bool c, int d) { ON_BrepEdge* e = BrepOps.Ed(a, b); if (e == null || e->m_edge_index < 0) return false; int v0 = e->m_vi[0], v1 = e->m_vi[1], v = d >= 0 ? d : v0; BrepOps.DeleteEdge(a, e, false); return BrepOps.ChangeVertex(a, v0, v, true) && BrepOps.ChangeVertex(a, v1, v, true); }
     public static bool ON_Brep_ChangeVertex(ON_Brep* a, int b, int c, bool d) => BrepOps.ChangeVertex(a, b, c, d);
-    public static bool ON_Brep_CloseTrimGap(ON_Brep* a, ON_BrepTrim* b, ON_BrepTrim* c) => throw new NotImplementedException();
+    public static bool ON_Brep_CloseTrimGap(ON_Brep* a, ON_BrepTrim* b, ON_BrepTrim* c) => b != null && c != null && BrepOps.CloseGap(a, b, c);
     public static int ON_Brep_RemoveWireEdges(ON_Brep* a, bool b) => BrepOps.RemoveWireEdges(a, b);
     public static int ON_Brep_RemoveWireVertices(ON_Brep* a) => BrepOps.RemoveWireVertices(a);
     public static void ON_Brep_Clear_vertex_user_i(ON_Brep* a) => BrepOps.ClearUser(a, BrepOps.V);
@@ -320,7 +320,9 @@ internal static unsafe partial class BrepOps
     {
         Srf.Init();
         ONClass c = ONClass.Get("ON_Brep");
+        c.Size = sizeof(ON_Brep);
         c.Set<CopyFn>((d, s) => Copied((ON_Brep*)d));
+        c.Set<DumpFn>((p, log) => TextLog.Print(log, $"ON_Brep:\n  surfaces:  {N(p, S)}\n  3d curve:  {N(p, C3)}\n  2d curves: {N(p, C2)}\n  vertices:  {N(p, V)}\n  edges:     {N(p, E)}\n  trims:     {N(p, T)}\n  loops:     {N(p, L)}\n  faces:     {N(p, F)}\n"));
         c.Set<DestroyFn>(p => Destroy((ON_Brep*)p));
         c.Set<IsValidFn>((p, log) => IsValidTopology((ON_Brep*)p, log) && IsValidGeometry((ON_Brep*)p, log) && IsValidFlags((ON_Brep*)p, log));
         c.Set<TransformFn>((p, x) => Transform((ON_Brep*)p, x));
@@ -667,6 +669,7 @@ internal static unsafe partial class BrepOps
         *(int*)((byte*)f + 16) = Handles.Of(s);
         Empty((double*)((byte*)f + 72));
         ONClass.GetBBox(s, (double*)((byte*)f + 72), (double*)((byte*)f + 96), false);
+        for (int k = 0; k < 2; k++) OnNative.ON_Surface_Domain((ON_Surface*)s, k, (ON_Interval*)((byte*)f + 120 + 16 * k));
         Empty((double*)((byte*)b + 160));
         return true;
     }
@@ -818,23 +821,22 @@ internal static unsafe partial class BrepOps
     }
     public static bool IsSolid(ON_Brep* b) => IsManifold(b, out bool o, out bool bd) && o && !bd;
 
-    /// <summary>+1 when a solid's faces point out, -1 when in (sign of the volume its loop polygons enclose), 0 when not a solid.</summary>
+    /// <summary>+1 when a solid's faces point out, -1 when in (sign of the volume its tessellation encloses), 0 when not a solid.</summary>
     public static int SolidOrientation(ON_Brep* b)
     {
         if (!IsSolid(b)) return 0;
+        ON_Mesh* m = Tessellate(b);
         double vol = 0;
-        for (int i = 0; i < N(b, L); i++)
+        for (int i = 0; i < MeshOps.FCount(m); i++)
         {
-            ON_BrepLoop* l = Lp(b, i);
-            if (l->m_loop_index < 0 || l->m_ti.m_count < 3) continue;
-            double* p0 = (double*)&Vx(b, Tr(b, Get(&l->m_ti, 0))->m_vi[0])->point;
-            for (int k = 1; k + 1 < l->m_ti.m_count; k++)
+            int* q = MeshOps.F(m, i);
+            for (int t = 0; t < (q[2] == q[3] ? 1 : 2); t++)
             {
-                double* p = (double*)&Vx(b, Tr(b, Get(&l->m_ti, k))->m_vi[0])->point, q = (double*)&Vx(b, Tr(b, Get(&l->m_ti, k + 1))->m_vi[0])->point;
-                double v = p0[0] * (p[1] * q[2] - p[2] * q[1]) - p0[1] * (p[0] * q[2] - p[2] * q[0]) + p0[2] * (p[0] * q[1] - p[1] * q[0]);
-                vol += Fc(b, l->m_fi)->m_bRev ? -v : v;
+                float* p = MeshOps.V(m, q[0]), u = MeshOps.V(m, q[t + 1]), w = MeshOps.V(m, q[t + 2]);
+                vol += p[0] * (u[1] * w[2] - u[2] * w[1]) - p[1] * (u[0] * w[2] - u[2] * w[0]) + p[2] * (u[0] * w[1] - u[1] * w[0]);
             }
         }
+        ONClass.Delete(m);
         return vol > 0 ? 1 : vol < 0 ? -1 : 0;
     }
 
@@ -1657,8 +1659,8 @@ internal static unsafe partial class BrepOps
 
 internal static unsafe partial class BrepOps
 {
-    /// <summary>All faces as one mesh: one quad a planar face, a 32 x 32 grid a curved one (trims are not cut out).</summary>
-    public static ON_Mesh* Tessellate(ON_Brep* b, int[] faces = null)
+    /// <summary>All faces as one mesh: one quad a planar face, an n x n grid a curved one (trims are not cut out).</summary>
+    public static ON_Mesh* Tessellate(ON_Brep* b, int[] faces = null, int n = 32)
     {
         ON_Mesh* all = MeshOps.New((ON_Mesh*)NativeHeap.New(sizeof(ON_Mesh)), 0, 0, false, false);
         for (int i = 0; i < N(b, F); i++)
@@ -1666,7 +1668,7 @@ internal static unsafe partial class BrepOps
             if (faces != null && Array.IndexOf(faces, i) < 0) continue;
             ON_BrepFace* f = Fc(b, i);
             if (f->SurfaceOf() == null || f->m_face_index < 0) continue;
-            ON_Mesh* m = FaceMesh(b, f, null, OnNative.ON_Surface_IsPlanar(f->SurfaceOf()) ? 1 : 32);
+            ON_Mesh* m = FaceMesh(b, f, null, OnNative.ON_Surface_IsPlanar(f->SurfaceOf()) ? 1 : n);
             int nv = MeshOps.VCount(all), nf = MeshOps.FCount(all);
             for (int k = 0; k < MeshOps.VCount(m); k++) { float* v = MeshOps.V(m, k); MeshOps.SetVertex(all, nv + k, v[0], v[1], v[2]); }
             for (int k = 0; k < MeshOps.FCount(m); k++) { int* q = MeshOps.F(m, k); MeshOps.SetQuad(all, nf + k, nv + q[0], nv + q[1], nv + q[2], nv + q[3]); }
@@ -1674,12 +1676,20 @@ internal static unsafe partial class BrepOps
         }
         return all;
     }
+    /// <summary>Mass properties of the tessellation on 32 and 64 grids, extrapolated (the chord error falls with the square of the grid step).</summary>
     public static bool Mass(ON_Brep* b, int[] faces, ON_MassProperties* mp, ON_3dPoint* bp, bool volume, bool c, bool d, bool e, bool f)
     {
-        ON_Mesh* m = Tessellate(b, faces);
-        bool rc = MeshX.MassProperties(m, mp, bp, volume, c, d, e, f);
-        ONClass.Delete(m);
-        return rc;
+        ON_MassProperties coarse;
+        for (int n = 32; n <= 64; n *= 2)
+        {
+            ON_Mesh* m = Tessellate(b, faces, n);
+            bool rc = MeshX.MassProperties(m, n == 32 ? &coarse : mp, bp, volume, c, d, e, f);
+            ONClass.Delete(m);
+            if (!rc) return false;
+        }
+        double* x = (double*)((byte*)mp + 16), y = (double*)((byte*)&coarse + 16);
+        for (int k = 0; k < 46; k += 2) { double v = (4 * x[k] - y[k]) / 3; x[k + 1] = Math.Abs(x[k] - y[k]) / 3; x[k] = v; }
+        return true;
     }
 
     /// <summary>Odd number of crossings of a ray from p with the tessellated faces (within tol of a face counts as inside unless strictly inside is asked).</summary>
@@ -2008,4 +2018,324 @@ internal static unsafe partial class BrepOps
         return ok;
     }
     public static System.Collections.Generic.List<int> LoopTrims(ON_Brep* b, int li) { var r = new System.Collections.Generic.List<int>(); for (int k = 0; Lp(b, li) != null && k < Lp(b, li)->m_ti.m_count; k++) r.Add(Lp(b, li)->m_ti.m_a[k]); return r; }
+}
+
+/// <summary>Splitting, shrinking and cleaning faces, edges and trims.</summary>
+internal static unsafe partial class BrepOps
+{
+    /// <summary>Replaces a face whose loop is its surface's boundary by the faces on the two pieces of its surface split at t in dir, joined to the brep's boundary edges.</summary>
+    public static bool SplitFace(ON_Brep* b, int fi, int dir, double t)
+    {
+        ON_BrepFace* f = Fc(b, fi);
+        ON_Surface* s = f == null ? null : f->SurfaceOf(), s0 = null, s1 = null;
+        if (s == null || !OnNative.ON_Brep_FaceIsSurface(b, fi) || !OnNative.ON_Surface_Split(s, dir, t, ref s0, ref s1)) return false;
+        bool rev = f->m_bRev;
+        DeleteFace(b, f, true);
+        int ne = N(b, E);
+        foreach (var p in new[] { s0, s1 }) { int nf = NewFace(b, AddGeo(b, S, p))->m_face_index; Fc(b, nf)->m_bRev = rev; NewOuterLoop(b, nf); }
+        double tol = 1e-9 * (1 + Dist((double*)((byte*)b + 160), (double*)((byte*)b + 184)));
+        for (int i = ne; i < N(b, E); i++)
+            for (int j = 0; j < N(b, E) && Ed(b, i)->m_edge_index >= 0; j++)
+                if (j != i && Ed(b, j)->m_edge_index >= 0 && Ed(b, j)->m_ti.m_count == 1 && Ed(b, i)->m_ti.m_count == 1 && SameCurve(b, Ed(b, i), Ed(b, j), tol)) JoinEdges(b, Ed(b, j), Ed(b, i), tol);
+        RemoveWireVertices(b);
+        return true;
+    }
+    /// <summary>Edges whose ends and midpoints coincide (either way round).</summary>
+    static bool SameCurve(ON_Brep* b, ON_BrepEdge* e, ON_BrepEdge* o, double tol)
+    {
+        double* p = stackalloc double[3], q = stackalloc double[3];
+        double* d = (double*)((byte*)e + 24), c = (double*)((byte*)o + 24);
+        OnNative.ON_Curve_PointAt((ON_Curve*)Geo(b, C3, e->m_c3i), (d[0] + d[1]) / 2, (ON_3dPoint*)p);
+        OnNative.ON_Curve_PointAt((ON_Curve*)Geo(b, C3, o->m_c3i), (c[0] + c[1]) / 2, (ON_3dPoint*)q);
+        double* a0 = (double*)&Vx(b, e->m_vi[0])->point, a1 = (double*)&Vx(b, e->m_vi[1])->point, b0 = (double*)&Vx(b, o->m_vi[0])->point, b1 = (double*)&Vx(b, o->m_vi[1])->point;
+        return Dist(p, q) <= tol && (Dist(a0, b0) <= tol && Dist(a1, b1) <= tol || Dist(a0, b1) <= tol && Dist(a1, b0) <= tol);
+    }
+
+    /// <summary>Parameter of an interior full-multiplicity knot of a NURBS surface in dir where the rows turn by more than angle; NaN if none.</summary>
+    public static double Kink(void* s, int dir, double angle)
+    {
+        var n = (ON_NurbsSurface*)ONClass.Cast(s, "ON_NurbsSurface");
+        if (n == null) return double.NaN;
+        int o = n->m_order[dir], c = n->m_cv_count[dir], m = n->m_cv_count[1 - dir];
+        double* k = Srf.Knot(n, dir);
+        for (int j = 1; j + 1 < c; j++)
+        {
+            double t = k[j + o - 2];
+            int mult = 0;
+            for (int i = 0; i < Srf.KnotCount(n, dir); i++) if (k[i] == t) mult++;
+            if (mult < o - 1 || t <= k[o - 2] || t >= k[c - 1]) continue;
+            for (int r = 0; r < m; r++)
+            {
+                Vec P(int i) => Srf.CVPoint(n, dir == 0 ? i : r, dir == 0 ? r : i);
+                Vec u = P(j) - P(j - 1), v = P(j + 1) - P(j);
+                if (u.Length > 0 && v.Length > 0 && Math.Acos(Math.Max(-1, Math.Min(1, (u.X * v.X + u.Y * v.Y + u.Z * v.Z) / (u.Length * v.Length)))) > angle) return t;
+            }
+        }
+        return double.NaN;
+    }
+
+    /// <summary>Splits faces until test gives no parameter; false when a face that needs it cannot be split.</summary>
+    public static bool SplitFaces(ON_Brep* b, Func<IntPtr, int, double> test)
+    {
+        bool ok = true, split = false;
+        for (int fi = 0; fi < N(b, F); fi++)
+            for (int dir = 0; dir < 2 && Fc(b, fi)->m_face_index >= 0; dir++)
+            {
+                double t = test((IntPtr)Fc(b, fi)->SurfaceOf(), dir);
+                if (double.IsNaN(t)) continue;
+                if (!SplitFace(b, fi, dir, t)) ok = false; else split = true;
+                break;
+            }
+        if (split) OnNative.ON_Brep_Compact(b);
+        return ok;
+    }
+
+    /// <summary>Transposes the surface of each reversed face (NURBS form) and mirrors its trims, so that no face is reversed.</summary>
+    public static bool FlipReversedSurfaces(ON_Brep* b)
+    {
+        bool ok = true;
+        double* x = stackalloc double[16];
+        x[1] = x[4] = x[10] = x[15] = 1;
+        for (int fi = 0; fi < N(b, F); fi++)
+        {
+            ON_BrepFace* f = Fc(b, fi);
+            if (f->m_face_index < 0 || !f->m_bRev) continue;
+            void* s = f->SurfaceOf();
+            var n = (ON_NurbsSurface*)ONClass.Cast(s, "ON_NurbsSurface");
+            if (n == null || UseCount(b, F, 44, f->m_si, 2) > 1)
+            {
+                n = OnNative.ON_Surface_NurbsSurface((ON_Surface*)s, null, 0, null, null);
+                if (n == null) { ok = false; continue; }
+                f->ChangeSurface(AddGeo(b, S, n));
+                f = Fc(b, fi);
+            }
+            Srf.Transpose(n);
+            for (int k = 0; k < f->m_li.m_count; k++)
+            {
+                ON_BrepLoop* l = f->Loop(k);
+                TransformTrim(l, x);
+                FlipLoop(b, l);
+                for (int j = 0; j < l->m_ti.m_count; j++) { ON_BrepTrim* t = l->Trim(j); int iso = t->m_iso; t->m_iso = iso == 1 || iso == 2 ? 3 - iso : iso >= 3 ? new[] { 4, 3, 6, 5 }[iso - 3] : iso; }
+            }
+            double* d = (double*)((byte*)f + 120);
+            for (int k = 0; k < 2; k++) { double t = d[k]; d[k] = d[k + 2]; d[k + 2] = t; }
+            f->m_bRev = false;
+        }
+        return ok;
+    }
+
+    /// <summary>Shrinks a face's surface (split off where its trims' box leaves room), except on the disabled sides (1 west, 2 south, 4 east, 8 north).</summary>
+    public static bool Shrink(ON_Brep* b, ON_BrepFace* f, int disable)
+    {
+        ON_BrepLoop* l = f == null ? null : f->OuterLoop();
+        var s = l == null ? null : f->SurfaceOf();
+        if (s == null || UseCount(b, F, 44, f->m_si, 2) > 1) return false;
+        double* box = (double*)&l->m_pbox, d = (double*)((byte*)f + 120);
+        bool rc = false;
+        for (int k = 0; k < 4; k++)
+        {
+            int dir = k % 2 == 0 ? 0 : 1, end = k < 2 ? 0 : 1;
+            if ((disable & (k == 0 ? 1 : k == 1 ? 2 : k == 2 ? 4 : 8)) != 0) continue;
+            double t = box[end * 3 + dir], tol = 1e-9 * (d[2 * dir + 1] - d[2 * dir]);
+            if (!(t > d[2 * dir] + tol && t < d[2 * dir + 1] - tol)) continue;
+            ON_Surface* s0 = null, s1 = null;
+            if (!OnNative.ON_Surface_Split(s, dir, t, ref s0, ref s1)) continue;
+            ONClass.Delete(end == 0 ? s0 : s1);
+            ONClass.Delete(s);
+            s = end == 0 ? s1 : s0;
+            *(int*)At(b, S, f->m_si) = Handles.Of(s);
+            f->ChangeSurface(f->m_si);
+            rc = true;
+        }
+        return rc;
+    }
+
+    /// <summary>Removes pairs of consecutive trims of a loop that run back and forth along one edge.</summary>
+    public static bool RemoveSlits(ON_Brep* b, ON_BrepFace* f)
+    {
+        bool rc = false;
+        for (int k = 0; k < f->m_li.m_count; k++)
+        {
+            ON_BrepLoop* l = f->Loop(k);
+            for (int j = 0; l->m_ti.m_count >= 2 && j < l->m_ti.m_count; j++)
+            {
+                ON_BrepTrim* t = l->Trim(j), u = l->Trim((j + 1) % l->m_ti.m_count);
+                if (t->m_ei < 0 || t->m_ei != u->m_ei || t->m_bRev3d == u->m_bRev3d) continue;
+                DeleteTrim(b, u, true); DeleteTrim(b, t, true);
+                rc = true; j = -1;
+            }
+            if (l->m_ti.m_count == 0) { DeleteLoop(b, l, true); k--; }
+        }
+        return rc;
+    }
+
+    /// <summary>Moves the end of t0 and the start of t1 (2d, as NURBS curves of their own) to their midpoint.</summary>
+    public static bool CloseGap(ON_Brep* b, ON_BrepTrim* t0, ON_BrepTrim* t1)
+    {
+        double* p = stackalloc double[3], q = stackalloc double[3];
+        if (!TrimEnd(b, t0, 1, p) || !TrimEnd(b, t1, 0, q)) return false;
+        if (p[0] == q[0] && p[1] == q[1]) return true;
+        for (int k = 0; k < 2; k++)
+        {
+            ON_BrepTrim* t = k == 0 ? t0 : t1;
+            var n = NurbsOf(Geo(b, C2, t->m_c2i), (double*)((byte*)t + 24), *((byte*)t + 20) != 0);
+            if (n == null) return false;
+            Crv.SetDomain(n, ((double*)((byte*)t + 40))[0], ((double*)((byte*)t + 40))[1]);
+            double* cv = Crv.CV(n, k == 0 ? n->m_cv_count - 1 : 0), w = stackalloc double[1];
+            *w = n->m_is_rat != 0 ? cv[n->m_dim] : 1;
+            for (int j = 0; j < 2; j++) cv[j] = (p[j] + q[j]) / 2 * *w;
+            *((byte*)t + 20) = 0;
+            SetCurve(b, t, C2, AddGeo(b, C2, n), null);
+        }
+        return true;
+    }
+
+    /// <summary>Splits edge ei at edge_t (a new vertex there, or vertex vi) and each of its trims at its parameter in tt.</summary>
+    public static bool SplitEdge(ON_Brep* b, int ei, double et, double* tt, int ntt, int vi)
+    {
+        ON_BrepEdge* e = Ed(b, ei);
+        if (e == null || ntt != e->m_ti.m_count) return false;
+        double* d = (double*)((byte*)e + 40), r = (double*)((byte*)e + 24);
+        if (!(et > d[0] && et < d[1])) return false;
+        double rt = r[0] + (et - d[0]) / (d[1] - d[0]) * (r[1] - r[0]), d1 = d[1], r1 = r[1];
+        if (vi < 0) { ON_3dPoint p; OnNative.ON_Curve_PointAt((ON_Curve*)Geo(b, C3, e->m_c3i), rt, &p); vi = NewVertex(b, p, 0)->m_vertex_index; }
+        e = Ed(b, ei);
+        int end = e->m_vi[1], c3 = e->m_c3i;
+        double tol = e->m_tolerance;
+        int e2 = NewEdge(b, Vx(b, vi), Vx(b, end), c3, null, tol)->m_edge_index;
+        e = Ed(b, ei);
+        double* d2 = (double*)((byte*)Ed(b, e2) + 24);
+        d2[0] = rt; d2[1] = r1; d2[2] = et; d2[3] = d1;
+        ((double*)((byte*)e + 24))[1] = rt; ((double*)((byte*)e + 40))[1] = et;
+        Drop(&Vx(b, end)->m_ei, ei);
+        if (e->m_vi[0] == end) Add(&Vx(b, end)->m_ei, ei);
+        e->m_vi[1] = vi; Add(&Vx(b, vi)->m_ei, ei);
+        var trims = new int[ntt];
+        for (int k = 0; k < ntt; k++) trims[k] = Get(&e->m_ti, k);
+        for (int k = 0; k < ntt; k++)
+        {
+            ON_BrepTrim* t = Tr(b, trims[k]);
+            double* td = (double*)((byte*)t + 40), tr = (double*)((byte*)t + 24);
+            double tu = tt[k], ru = tr[0] + (tu - td[0]) / (td[1] - td[0]) * (tr[1] - tr[0]), td1 = td[1], tr1 = tr[1];
+            bool rev = t->m_bRev3d;
+            int li = t->m_li, c2 = t->m_c2i;
+            if (rev) Attach(t, e2, true); else t->m_vi[1] = vi;
+            ON_BrepTrim* n = NewTrim(b, Ed(b, rev ? ei : e2), rev, null, c2);
+            t = Tr(b, trims[k]);
+            n->m_li = li; n->m_iso = t->m_iso; n->m_tolerance[0] = t->m_tolerance[0]; n->m_tolerance[1] = t->m_tolerance[1];
+            double* nd = (double*)((byte*)n + 24);
+            nd[0] = ru; nd[1] = tr1; nd[2] = tu; nd[3] = td1;
+            ((double*)((byte*)t + 24))[1] = ru; ((double*)((byte*)t + 40))[1] = tu;
+            ON_BrepLoop* l = Lp(b, li);
+            if (l != null) { int at = l->IndexOfTrim(t) + 1, ni = n->m_trim_index; NativeArray.Insert(&l->m_ti, 4, at, &ni); }
+        }
+        SetTypes(b, Ed(b, ei)); SetTypes(b, Ed(b, e2));
+        return true;
+    }
+}
+
+internal static unsafe partial class BrepOps
+{
+    /// <summary>Each trim of the face on a NURBS curve of its own whose control points are in the parameters of the surface's NURBS form.</summary>
+    public static void RebuildTrimsV2(ON_Brep* b, ON_BrepFace* f)
+    {
+        ON_Surface* s = f->SurfaceOf();
+        for (int k = 0; s != null && k < f->m_li.m_count; k++)
+            for (int j = 0; j < f->Loop(k)->m_ti.m_count; j++)
+            {
+                ON_BrepTrim* t = f->Loop(k)->Trim(j);
+                if (!Standardize(b, t, C2)) continue;
+                void* c = Geo(b, C2, t->m_c2i);
+                var n = (ON_NurbsCurve*)ONClass.Cast(c, "ON_NurbsCurve");
+                if (n == null) { n = OnNative.ON_Curve_NurbsCurve((ON_Curve*)c, null, 0, null); if (n == null) continue; SetCurve(b, t, C2, AddGeo(b, C2, n), null); }
+                for (int i = 0; i < n->m_cv_count; i++)
+                {
+                    double* cv = Crv.CV(n, i), w = stackalloc double[3];
+                    w[0] = n->m_is_rat != 0 ? cv[n->m_dim] : 1;
+                    OnNative.ON_Surface_GetNurbFormParameterFromSurfaceParameter(s, cv[0] / w[0], cv[1] / w[0], ref w[1], ref w[2]);
+                    cv[0] = w[1] * w[0]; cv[1] = w[2] * w[0];
+                }
+            }
+    }
+
+    /// <summary>New 3d curves for the face's edges: polylines through the surface images of their trims, refined until within tol.</summary>
+    public static bool RebuildEdges(ON_Brep* b, ON_BrepFace* f, double tol, bool shared, bool vertices)
+    {
+        ON_Surface* s = f->SurfaceOf();
+        if (s == null) return false;
+        double* p = stackalloc double[3];
+        for (int k = 0; k < f->m_li.m_count; k++)
+            for (int j = 0; j < f->Loop(k)->m_ti.m_count; j++)
+            {
+                ON_BrepTrim* t = f->Loop(k)->Trim(j);
+                ON_BrepEdge* e = Ed(b, t->m_ei);
+                var c2 = (ON_Curve*)Geo(b, C2, t->m_c2i);
+                if (e == null || c2 == null || !shared && e->m_ti.m_count > 1) continue;
+                double* td = (double*)((byte*)t + 24);
+                Vec At(double x) { OnNative.ON_Curve_PointAt(c2, td[0] + (td[1] - td[0]) * (t->m_bRev3d ? 1 - x : x), (ON_3dPoint*)p); return Srf.At(s, p[0], p[1]); }
+                int n = 1;
+                while (n < 1024) { bool ok = true; for (int i = 0; i < n && ok; i++) ok = ((At((i + 0.5) / n) - (At((double)i / n) + At((i + 1.0) / n)) * 0.5)).Length <= tol; if (ok) break; n *= 2; }
+                ON_NurbsCurve* c = Crv.NewNurbs(3, false, 2, n + 1);
+                double* d = (double*)((byte*)e + 40);
+                for (int i = 0; i <= n; i++) { Crv.Knot(c)[i] = d[0] + (d[1] - d[0]) * i / n; At((double)i / n).To(Crv.CV(c, i)); }
+                *((byte*)e + 20) = 0;
+                SetCurve(b, e, C3, AddGeo(b, C3, c), null);
+                e = Ed(b, t->m_ei);
+                if (vertices) { At(0).To((double*)&Vx(b, e->m_vi[0])->point); At(1).To((double*)&Vx(b, e->m_vi[1])->point); }
+            }
+        Cull(b, C3);
+        return true;
+    }
+
+    /// <summary>Joins two edges that meet at a vertex of no other edge (turning by at most angle there) into one, their trims pairwise likewise.</summary>
+    public static ON_BrepEdge* Combine(ON_Brep* b, int i0, int i1, double angle)
+    {
+        ON_BrepEdge* e0 = Ed(b, i0), e1 = Ed(b, i1);
+        if (e0 == null || e1 == null || i0 == i1 || e0->m_ti.m_count != e1->m_ti.m_count) return null;
+        int v = e0->m_vi[1] == e1->m_vi[0] || e0->m_vi[1] == e1->m_vi[1] ? e0->m_vi[1] : e0->m_vi[0] == e1->m_vi[0] || e0->m_vi[0] == e1->m_vi[1] ? e0->m_vi[0] : -1;
+        if (v < 0 || Vx(b, v)->m_ei.m_count != 2 || e0->m_vi[0] == e0->m_vi[1] || e1->m_vi[0] == e1->m_vi[1]) return null;
+        bool r0 = e0->m_vi[0] == v, r1 = e1->m_vi[1] == v;
+        ON_NurbsCurve* a = NurbsOf(Geo(b, C3, e0->m_c3i), (double*)((byte*)e0 + 24), r0), c = NurbsOf(Geo(b, C3, e1->m_c3i), (double*)((byte*)e1 + 24), r1);
+        if (a == null || c == null) return null;
+        Vec ta = Crv.At(a, 1, 1), tc = Crv.At(c, 0, 1);
+        double cos = (ta.X * tc.X + ta.Y * tc.Y + ta.Z * tc.Z) / (ta.Length * tc.Length);
+        if (!(Math.Acos(Math.Max(-1, Math.Min(1, cos))) <= angle)) { ONClass.Delete(a); ONClass.Delete(c); return null; }
+        Crv.SetDomain(c, 1, 2);
+        int s0 = e0->m_vi[r0 ? 1 : 0], s1 = e1->m_vi[r1 ? 0 : 1], c3 = AddGeo(b, C3, Join(new[] { (ON_Curve*)a, (ON_Curve*)c }));
+        e0 = Ed(b, i0); e1 = Ed(b, i1);
+        var pairs = new System.Collections.Generic.List<int[]>();
+        for (int k = 0; k < e0->m_ti.m_count; k++)
+        {
+            ON_BrepTrim* t = Tr(b, Get(&e0->m_ti, k));
+            int nx = NextTrim(b, t->m_trim_index, 1), pv = NextTrim(b, t->m_trim_index, -1);
+            int o = Tr(b, nx) != null && Tr(b, nx)->m_ei == i1 ? nx : Tr(b, pv) != null && Tr(b, pv)->m_ei == i1 ? pv : -1;
+            if (o < 0) return null;
+            pairs.Add(o == nx ? new[] { t->m_trim_index, o } : new[] { o, t->m_trim_index });
+        }
+        var keep = new System.Collections.Generic.List<int>();
+        foreach (int[] pr in pairs)
+        {
+            ON_BrepTrim* t0 = Tr(b, pr[0]), t1 = Tr(b, pr[1]);
+            ON_NurbsCurve* x = NurbsOf(Geo(b, C2, t0->m_c2i), (double*)((byte*)t0 + 24), *((byte*)t0 + 20) != 0), y = NurbsOf(Geo(b, C2, t1->m_c2i), (double*)((byte*)t1 + 24), *((byte*)t1 + 20) != 0);
+            if (x == null || y == null) return null;
+            Crv.SetDomain(y, 1, 2);
+            int c2 = AddGeo(b, C2, Join(new[] { (ON_Curve*)x, (ON_Curve*)y }));
+            t0 = Tr(b, pr[0]);
+            *((byte*)t0 + 20) = 0;
+            SetCurve(b, t0, C2, c2, null);
+            DeleteTrim(b, Tr(b, pr[1]), false);
+            Detach(Tr(b, pr[0]), false, false);
+            keep.Add(pr[0]);
+        }
+        DeleteEdge(b, Ed(b, i1), false);
+        e0 = Ed(b, i0);
+        Drop(&Vx(b, e0->m_vi[0])->m_ei, i0); Drop(&Vx(b, e0->m_vi[1])->m_ei, i0);
+        e0->m_vi[0] = s0; e0->m_vi[1] = s1; Add(&Vx(b, s0)->m_ei, i0); Add(&Vx(b, s1)->m_ei, i0);
+        *((byte*)e0 + 20) = 0;
+        SetCurve(b, e0, C3, c3, null);
+        foreach (int ti in keep) Attach(Tr(b, ti), i0, Tr(b, ti)->m_vi[0] != s0);
+        Vx(b, v)->m_vertex_index = -1;
+        NativeArray.Empty(&Vx(b, v)->m_ei);
+        return Ed(b, i0);
+    }
 }

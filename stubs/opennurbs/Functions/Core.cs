@@ -47,7 +47,7 @@ static unsafe partial class OnNative
     public static void ON_Object_Dump(ON_Object* a, ON_TextLog* b) => ONClass.Dump(a, b);
     public static uint ON_Object_SizeOf(ON_Object* a) => (uint)ONClass.SizeOf(a);
     public static uint ON_Object_DataCRC(ON_Object* a, uint b) => ONClass.DataCRC(a, b);
-    public static bool ON_Object_Write(ON_Object* a, ON_BinaryArchive* b) => throw new NotImplementedException();
+    public static bool ON_Object_Write(ON_Object* a, ON_BinaryArchive* b) => Archive.WriteObjectData(a, b);
     public static MIROZO.OpenNURBS.OnEnumerations.object_type ON_Object_ObjectType(ON_Object* a) => (MIROZO.OpenNURBS.OnEnumerations.object_type)ONClass.ObjectTypeOf(a);
     public static Guid ON_Object_ModelObjectId(ON_Object* a) => throw new NotImplementedException();
     public static bool ON_Object_SetUserString(ON_Object* a, string b, string c) => UserStrings.Set(a, b, c);

@@ -59,7 +59,7 @@ static unsafe partial class OnNative
     public static bool ON_BezierCurve_GetBoundingBox(ON_BezierCurve* a, ON_BoundingBox* b, int c) { double* m = stackalloc double[6]; if (!Crv.CVBox(Bez.CV(a), a->m_order, a->m_cv_stride, a->m_dim, a->m_is_rat != 0, m, m + 3)) return false; bool g = c != 0 && b->m_min.x <= b->m_max.x; for (int i = 0; i < 3; i++) { (&b->m_min.x)[i] = g ? Math.Min((&b->m_min.x)[i], m[i]) : m[i]; (&b->m_max.x)[i] = g ? Math.Max((&b->m_max.x)[i], m[i + 3]) : m[i + 3]; } return true; }
     public static bool ON_BezierCurve_GetTightBoundingBox(ON_BezierCurve* a, ON_BoundingBox* b, int c, ON_Xform* d) { if (d == null) return ON_BezierCurve_GetBoundingBox(a, b, c); var t = Bez.New(); Bez.Assign(t, a); bool rc = ON_BezierCurve_Transform(t, d) && ON_BezierCurve_GetBoundingBox(t, b, c); Bez.Destroy(t); NativeHeap.Delete(t); return rc; }
     public static bool ON_BezierCurve_Transform(ON_BezierCurve* a, ON_Xform* b) => Crv.TransformCVs(Bez.CV(a), a->m_order, a->m_cv_stride, a->m_dim, a->m_is_rat != 0, b->m_xform);
-    public static bool ON_BezierCurve_Morph(ON_BezierCurve* a, ON_SpaceMorph* b) => false;
+    public static bool ON_BezierCurve_Morph(ON_BezierCurve* a, ON_SpaceMorph* b) { ON_4dPoint h; for (int i = 0; i < a->m_order; i++) { ON_BezierCurve_GetCV(a, i, &h); OnNative.ON_SpaceMorph_MorphPoint(b, &h, &h); if (!ON_BezierCurve_SetCV(a, i, &h)) return false; } return a->m_order > 0; }
     public static bool ON_BezierCurve_Rotate(ON_BezierCurve* a, double b, ON_3dVector* c, ON_3dPoint* d) => ON_BezierCurve_Rotate(a, Math.Sin(b), Math.Cos(b), c, d);
     public static bool ON_BezierCurve_Rotate(ON_BezierCurve* a, double b, double c, ON_3dVector* d, ON_3dPoint* e) { ON_Xform x; Crv.RotationXform(x.m_xform, b, c, &d->x, &e->x); return ON_BezierCurve_Transform(a, &x); }
     public static bool ON_BezierCurve_Translate(ON_BezierCurve* a, ON_3dVector* b) { ON_Xform x; x.m_xform[0] = x.m_xform[5] = x.m_xform[10] = x.m_xform[15] = 1; x.m_xform[3] = b->x; x.m_xform[7] = b->y; x.m_xform[11] = b->z; return ON_BezierCurve_Transform(a, &x); }
@@ -166,8 +166,8 @@ static unsafe partial class OnNative
     public static bool ON_NurbsCurve_ConvertSpanToBezier(ON_NurbsCurve* a, int b, ON_BezierCurve* c) { double[] s = Crv.SpanVector(a); if (b < 0 || b >= s.Length - 1) return false; var t = Crv.NewNurbs(); Crv.Assign(t, a); bool rc = Crv.TrimNurbs(t, 0, s[b], s[b + 1]) && Bez.FromNurbs(c, t); ONClass.Delete(t); return rc; }
     public static bool ON_NurbsCurve_HasBezierSpans(ON_NurbsCurve* a) { double* k = Crv.Knot(a); int o = a->m_order; for (int i = o - 2; i < a->m_cv_count - 1; i++) if (k[i] < k[i + 1] && ON_NurbsCurve_KnotMultiplicity(a, i + 1) < o - 1 && i + 1 < a->m_cv_count - 1) return false; return ON_NurbsCurve_IsClamped(a, 2); }
     public static bool ON_NurbsCurve_MakePiecewiseBezier(ON_NurbsCurve* a, bool b) { if (a->m_order < 2 || !ON_NurbsCurve_ClampEnd(a, 2)) return false; for (int i = a->m_order - 1; i < a->m_cv_count - 1; i++) Crv.InsertKnot(a, Crv.Knot(a)[i], a->m_order - 1); return true; }
-    public static bool ON_NurbsCurve_ChangeEndWeights(ON_NurbsCurve* a, double b, double c) => (b == 1 && c == 1 && a->m_is_rat == 0) || (ON_NurbsCurve_SetWeight(a, 0, b) != 0 && ON_NurbsCurve_SetWeight(a, a->m_cv_count - 1, c) != 0);
-    public static bool ON_NurbsCurve_Reparameterize(ON_NurbsCurve* a, double b) => b > 0 && b != 1 && Crv.MakeRational(a, true);
+    public static bool ON_NurbsCurve_ChangeEndWeights(ON_NurbsCurve* a, double b, double c) { if (!(b > 0 && c > 0) || !Crv.MakeRational(a, true)) return false; double s = b / ON_NurbsCurve_Weight(a, 0); for (int i = 0; i < a->m_cv_count * a->m_cv_stride; i++) Crv.CV(a)[i] *= s; return Crv.Reparameterize(a, Math.Pow(c / ON_NurbsCurve_Weight(a, a->m_cv_count - 1), 1.0 / (a->m_order - 1))); }
+    public static bool ON_NurbsCurve_Reparameterize(ON_NurbsCurve* a, double b) => Crv.Reparameterize(a, b);
     public static ON_NurbsCurve* ON_NurbsCurve_Duplicate(ON_NurbsCurve* a) => (ON_NurbsCurve*)ONClass.Duplicate(a);
     public static int ON_NurbsCurve_Dimension(ON_NurbsCurve* a) => ONClass.Dimension(a);
     public static bool ON_NurbsCurve_IsDeformable(ON_NurbsCurve* a) => ONClass.Test(a, "IsDeformable");
@@ -191,7 +191,7 @@ static unsafe partial class OnNative
     public static int ON_Curve_IntersectCurve(ON_Curve* a, ON_Curve* b, NativeIntersectionEvent* c, double d, double e, ON_Interval* f, ON_Interval* g) => b == null ? 0 : XEvents.CurveCurve(a, b, c, d, e, f, g);
     public static int ON_Curve_IntersectSurface(ON_Curve* a, ON_Surface* b, NativeIntersectionEvent* c, double d, double e, ON_Interval* f, ON_Interval* g, ON_Interval* h) => b == null ? 0 : XEvents.CurveSurface(a, b, c, d, e, f, g, h);
     public static bool ON_Curve_IsShort(ON_Curve* a, double b, ON_Interval* c) { double L = 0; return ON_Curve_GetLength(a, ref L, 1e-8, c) && L <= b; }
-    public static bool ON_Curve_RemoveShortSegments(ON_Curve* a, double b, bool c) => false;
+    public static bool ON_Curve_RemoveShortSegments(ON_Curve* a, double b, bool c) => ONClass.Cast(a, "ON_PolylineCurve") != null ? ON_PolylineCurve_RemoveShortSegments((ON_PolylineCurve*)a, b, c) : ONClass.Cast(a, "ON_PolyCurve") != null && ON_PolyCurve_RemoveShortSegments((ON_PolyCurve*)a, b, c);
     public static ON_NurbsCurve* ON_Curve_NurbsCurve(ON_Curve* a, ON_NurbsCurve* b, double c, ON_Interval* d) { var n = b != null ? b : Crv.NewNurbs(); if (ON_Curve_GetNurbForm(a, n, c, d) > 0) return n; if (b == null) ONClass.Delete(n); return null; }
     public static void ON_Curve_DestroyCurveTree(ON_Curve* a) { }
     public static bool ON_Curve_LengthMassProperties(ON_Curve* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Crv.LengthMass(a, b, c, d);
@@ -284,12 +284,12 @@ static unsafe partial class OnNative
     public static ON_Curve* ON_CurveArray_First(ON_CurveArray* a) => a->m_count > 0 ? ON_CurveArray_Get(a, 0) : null;
     public static ON_Curve* ON_CurveArray_Last(ON_CurveArray* a) => a->m_count > 0 ? ON_CurveArray_Get(a, a->m_count - 1) : null;
     public static ON_Curve* ON_TrimCurve(ON_Curve* a, ON_Interval b) { var c = (ON_Curve*)ONClass.Duplicate(a); if (Crv.Trim(c, b.m_t[0], b.m_t[1])) return c; ONClass.Delete(c); return null; }
-    public static bool ON_ForceMatchCurveEnds(ON_Curve* a, int b, ON_Curve* c, int d) => false;
+    public static bool ON_ForceMatchCurveEnds(ON_Curve* a, int b, ON_Curve* c, int d) { Vec p = Crv.At(a, b == 0 ? Crv.T0(a) : Crv.T1(a), 0, b == 0 ? 1 : -1), q = Crv.At(c, d == 0 ? Crv.T0(c) : Crv.T1(c), 0, d == 0 ? 1 : -1), m = (p + q) * 0.5; return Crv.SetEnd(a, b, m) && Crv.SetEnd(c, d, m); }
     public static void ON_NurbsCurve_op_Assign(ON_NurbsCurve* a, ON_NurbsCurve* b) => Crv.Assign(a, b);
     public static ON_CurveOnSurface* ON_CurveOnSurface_Duplicate(ON_CurveOnSurface* a) => (ON_CurveOnSurface*)ONClass.Duplicate(a);
     public static void ON_PolylineCurve_EmergencyDestroy(ON_PolylineCurve* a) { a->m_pline = default; a->m_t = default; }
     public static bool ON_PolylineCurve_IsShort(ON_PolylineCurve* a, double b, ON_Interval* c) => ON_Curve_IsShort((ON_Curve*)a, b, c);
-    public static bool ON_PolylineCurve_RemoveShortSegments(ON_PolylineCurve* a, double b, bool c) => false;
+    public static bool ON_PolylineCurve_RemoveShortSegments(ON_PolylineCurve* a, double b, bool c) { bool r = false; for (int i = a->m_pline.m_count - 2; i >= 0 && a->m_pline.m_count > 2; i--) if ((Vec.Of(&a->m_pline.m_a[i + 1].x) - Vec.Of(&a->m_pline.m_a[i].x)).Length <= b) { int k = i + 1 == a->m_pline.m_count - 1 ? i : i + 1; NativeArray.Remove(&a->m_pline, 24, k); NativeArray.Remove(&a->m_t, 8, k); r = true; } return r; }
     public static bool ON_PolylineCurve_Append(ON_PolylineCurve* a, ON_PolylineCurve* b) { if (b->m_pline.m_count < 2) return false; int m = a->m_pline.m_count; double s = m > 0 ? a->m_t.m_a[m - 1] - b->m_t.m_a[0] : 0; for (int i = m > 0 ? 1 : 0; i < b->m_pline.m_count; i++) { double t = b->m_t.m_a[i] + s; NativeArray.Append(&a->m_pline, 24, &b->m_pline.m_a[i]); NativeArray.Append(&a->m_t, 8, &t); } if (a->m_dim == 0) a->m_dim = b->m_dim; return true; }
     public static int ON_PolylineCurve_PointCount(ON_PolylineCurve* a) => a->m_pline.m_count;
     public static ON_PolylineCurve* ON_PolylineCurve_Duplicate(ON_PolylineCurve* a) => (ON_PolylineCurve*)ONClass.Duplicate(a);
@@ -938,7 +938,7 @@ internal static unsafe partial class Crv
             for (int d = 0; d < dim; d++) CV(n, i)[d] = d == 0 ? q.X : d == 1 ? q.Y : q.Z;
             CV(n, i)[dim] = ww;
         }
-        for (int i = 0; i < 2 * m + 2; i++) Knot(n)[i] = t0 + (t1 - t0) * ((i + 1) / 2) / m;
+        for (int i = 0; i < 2 * m + 2; i++) Knot(n)[i] = t0 + (t1 - t0) * (i / 2) / m;
         return 1;
     }
 
@@ -1395,5 +1395,40 @@ internal static unsafe partial class Crv
         for (int i = 0; i < dim; i++) { (&c->m_line.from.x)[i] = a[i]; (&c->m_line.to.x)[i] = b[i]; }
         c->m_t.m_t[1] = (Vec.Of(&c->m_line.to.x) - Vec.Of(&c->m_line.from.x)).Length; c->m_dim = dim;
         return c;
+    }
+}
+
+internal static unsafe partial class Crv
+{
+    /// <summary>Linear fractional reparameterization u = k s / (1 + (k-1) s) of the normalized domain: same shape, end weight ratio times k^degree.</summary>
+    public static bool Reparameterize(ON_NurbsCurve* c, double k)
+    {
+        if (!(k > 0) || c->m_order < 2 || !OnNative.ON_NurbsCurve_MakePiecewiseBezier(c, false) || !MakeRational(c, true)) return false;
+        int p = c->m_order - 1, spans = (c->m_cv_count - 1) / p, K = KnotCount(c);
+        double* kn = Knot(c); double t0 = kn[0], t1 = kn[K - 1], F = 1;
+        Func<double, double> inv = u => u / (k - (k - 1) * u);
+        for (int j = 0; j < spans; j++)
+        {
+            double a = (kn[j * p] - t0) / (t1 - t0), b = (kn[(j + 1) * p] - t0) / (t1 - t0), a2 = inv(a), b2 = inv(b);
+            double lam = k * (b2 - a2) / ((1 + (k - 1) * a2) * (1 + (k - 1) * a2) * (b - a)), f = F;
+            for (int i = 0; i <= p; i++, f *= lam) if (i > 0 || j == 0) for (int d = 0; d < c->m_cv_stride; d++) CV(c, j * p + i)[d] *= f;
+            F = f / lam;
+        }
+        for (int i = 0; i < K; i++) kn[i] = t0 + inv((kn[i] - t0) / (t1 - t0)) * (t1 - t0);
+        return true;
+    }
+}
+
+internal static unsafe partial class Crv
+{
+    /// <summary>Moves the start (end 0) or end (1) of a NURBS, line, polyline or poly curve to q.</summary>
+    public static bool SetEnd(void* p, int end, Vec q)
+    {
+        ONClass c = ONClass.Of(p);
+        if (c == C("ON_NurbsCurve")) { var n = (ON_NurbsCurve*)p; if (!OnNative.ON_NurbsCurve_ClampEnd(n, end)) return false; double* h = stackalloc double[4]; GetCV(n, end == 0 ? 0 : n->m_cv_count - 1, h); (q * h[3]).To(h); SetCV(n, end == 0 ? 0 : n->m_cv_count - 1, h); return true; }
+        if (c == C("ON_LineCurve")) { q.To(end == 0 ? &((ON_LineCurve*)p)->m_line.from.x : &((ON_LineCurve*)p)->m_line.to.x); return true; }
+        if (c == C("ON_PolylineCurve")) { var y = (ON_PolylineCurve*)p; if (y->m_pline.m_count < 2) return false; q.To(&y->m_pline.m_a[end == 0 ? 0 : y->m_pline.m_count - 1].x); return true; }
+        if (c == C("ON_PolyCurve")) return Segs(p)->m_count > 0 && SetEnd(Seg(p, end == 0 ? 0 : Segs(p)->m_count - 1), end, q);
+        return false;
     }
 }

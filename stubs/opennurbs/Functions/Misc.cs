@@ -3,9 +3,9 @@ using System;
 
 static unsafe partial class OnNative
 {
-    public static int ON_TensorProduct_DimensionA(ON_TensorProduct* a) => throw new NotImplementedException();
-    public static int ON_TensorProduct_DimensionB(ON_TensorProduct* a) => throw new NotImplementedException();
-    public static int ON_TensorProduct_DimensionC(ON_TensorProduct* a) => throw new NotImplementedException();
+    public static int ON_TensorProduct_DimensionA(ON_TensorProduct* a) => ONClass.Of(a)?.Find<IntFn>("DimensionA")?.Invoke(a) ?? 0;
+    public static int ON_TensorProduct_DimensionB(ON_TensorProduct* a) => ONClass.Of(a)?.Find<IntFn>("DimensionB")?.Invoke(a) ?? 0;
+    public static int ON_TensorProduct_DimensionC(ON_TensorProduct* a) => ONClass.Of(a)?.Find<IntFn>("DimensionC")?.Invoke(a) ?? 0;
     public static ON_SumSurface* ON_SumSurface_New() => Srf.NewSum();
     public static ON_SumSurface* ON_SumSurface_New(ON_SumSurface* a) => (ON_SumSurface*)ONClass.Duplicate(a);
     public static int ON_SumSurface_Create(ON_SumSurface* a, ON_Curve* b, ON_Curve* c) { if (b == null || c == null) return 0; ONClass.Destroy(a); a->m_curve_h[0] = Handles.Of(b); a->m_curve_h[1] = Handles.Of(c); (Crv.At(c, Crv.T0(c)) * -1).To(&a->m_basepoint.x); return 1; }

@@ -46,7 +46,7 @@ static unsafe partial class OnNative
     public static int ON_NurbsSurface_MakeNonRational(ON_NurbsSurface* a) => Srf.MakeRational(a, false) ? 1 : 0;
     public static int ON_NurbsSurface_IncreaseDegree(ON_NurbsSurface* a, int b, int c) => Srf.ViaRows(a, b, n => Crv.IncreaseDegree(n, c)) ? 1 : 0;
     public static int ON_NurbsSurface_ChangeDimension(ON_NurbsSurface* a, int b) { if (b < 1) return 0; if (b == a->m_dim) return 1; var t = Srf.NewNurbs(); Srf.Create(t, b, a->m_is_rat != 0, a->m_order[0], a->m_order[1], a->m_cv_count[0], a->m_cv_count[1]); for (int k = 0; k < 2; k++) for (int i = 0; i < Srf.KnotCount(a, k); i++) Srf.Knot(t, k)[i] = Srf.Knot(a, k)[i]; for (int i = 0; i < a->m_cv_count[0]; i++) for (int j = 0; j < a->m_cv_count[1]; j++) { for (int d = 0; d < Math.Min(b, a->m_dim); d++) Srf.CV(t, i, j)[d] = Srf.CV(a, i, j)[d]; if (a->m_is_rat != 0) Srf.CV(t, i, j)[b] = Srf.CV(a, i, j)[a->m_dim]; } Srf.Assign(a, t); ONClass.Delete(t); return 1; }
-    public static int ON_NurbsSurface_ChangeSurfaceSeam(ON_NurbsSurface* a, int b, double c) => 0;
+    public static int ON_NurbsSurface_ChangeSurfaceSeam(ON_NurbsSurface* a, int b, double c) { if (b < 0 || b > 1 || !Srf.IsClosed(a, b)) return 0; double t0 = Srf.T(a, b, 0), t1 = Srf.T(a, b, 1); if (c == t0 || c == t1) return 1; if (c < t0 || c > t1) return 0; return Srf.ViaRows(a, b, n => { var h = Crv.NewNurbs(); Crv.Assign(h, n); bool rc = Crv.TrimNurbs(n, 0, c, t1) && Crv.TrimNurbs(h, 0, t0, c) && Crv.SetNurbsDomain(h, 0, t1, t1 + c - t0) && Crv.Append(n, h); ONClass.Delete(h); return rc; }) ? 1 : 0; }
     public static int ON_NurbsSurface_TensorProduct(ON_NurbsSurface* a, ON_NurbsCurve* b, ON_NurbsCurve* c, ON_TensorProduct* d) => 0;
     public static int ON_NurbsSurface_ReserveKnotCapacity(ON_NurbsSurface* a, int b, int c) => c <= a->m_knot_capacity[b] || Crv.Grow(a, 48 + 4 * b, ref a->m_knot_capacity[b], c) ? 1 : 0;
     public static int ON_NurbsSurface_ReserveCVCapacity(ON_NurbsSurface* a, int b) => b <= a->m_cv_capacity || Crv.Grow(a, 68, ref a->m_cv_capacity, b) ? 1 : 0;
@@ -188,7 +188,7 @@ static unsafe partial class OnNative
     public static void ON_BezierSurface_EmergencyDestroy(ON_BezierSurface* a) { *(int*)((byte*)a + 24) = 0; BezS.Destroy(a); }
     public static bool ON_BezierSurface_GetBoundingBox(ON_BezierSurface* a, ON_BoundingBox* b, int c) { double* m = stackalloc double[6]; if (!Crv.CVBox(BezS.CV(a, 0, 0), a->m_order[0] * a->m_order[1], a->m_dim + a->m_is_rat, a->m_dim, a->m_is_rat != 0, m, m + 3)) return false; bool g = c != 0 && b->m_min.x <= b->m_max.x; for (int i = 0; i < 3; i++) { (&b->m_min.x)[i] = g ? Math.Min((&b->m_min.x)[i], m[i]) : m[i]; (&b->m_max.x)[i] = g ? Math.Max((&b->m_max.x)[i], m[i + 3]) : m[i + 3]; } return true; }
     public static bool ON_BezierSurface_Transform(ON_BezierSurface* a, ON_Xform* b) => Crv.TransformCVs(BezS.CV(a, 0, 0), a->m_order[0] * a->m_order[1], a->m_dim + a->m_is_rat, a->m_dim, a->m_is_rat != 0, b->m_xform);
-    public static bool ON_BezierSurface_Morph(ON_BezierSurface* a, ON_SpaceMorph* b) => false;
+    public static bool ON_BezierSurface_Morph(ON_BezierSurface* a, ON_SpaceMorph* b) { ON_4dPoint h; for (int i = 0; i < a->m_order[0]; i++) for (int j = 0; j < a->m_order[1]; j++) { ON_BezierSurface_GetCV(a, i, j, &h); OnNative.ON_SpaceMorph_MorphPoint(b, &h, &h); if (!ON_BezierSurface_SetCV(a, i, j, &h)) return false; } return a->m_order[0] > 0; }
     public static bool ON_BezierSurface_Rotate(ON_BezierSurface* a, double b, ON_3dVector* c, ON_3dPoint* d) => ON_BezierSurface_Rotate(a, Math.Sin(b), Math.Cos(b), c, d);
     public static bool ON_BezierSurface_Rotate(ON_BezierSurface* a, double b, double c, ON_3dVector* d, ON_3dPoint* e) { ON_Xform x; Crv.RotationXform(x.m_xform, b, c, &d->x, &e->x); return ON_BezierSurface_Transform(a, &x); }
     public static bool ON_BezierSurface_Translate(ON_BezierSurface* a, ON_3dVector* b) { ON_Xform x; x.m_xform[0] = x.m_xform[5] = x.m_xform[10] = x.m_xform[15] = 1; x.m_xform[3] = b->x; x.m_xform[7] = b->y; x.m_xform[11] = b->z; return ON_BezierSurface_Transform(a, &x); }
@@ -463,6 +463,8 @@ internal static unsafe partial class Srf
             return true;
         });
         pl.Set<BBoxFn>(NurbsBox);
+        pl.Set<CtorFn>(p => DefaultPlane((ON_PlaneSurface*)p));
+        ONClass.Get("ON_ClippingPlaneSurface").Size = 384;
 
         ONClass sm = ONClass.Get("ON_SumSurface");
         sm.Size = 96;
@@ -526,6 +528,7 @@ internal static unsafe partial class Srf
             ONClass.Delete(c); ONClass.Delete(an); NativeHeap.Delete(arc); return rc;
         });
         rv.Set<BBoxFn>(NurbsBox);
+        rv.Set<CtorFn>(p => ((ON_RevSurface*)p)->m_angle.m_t[1] = ((ON_RevSurface*)p)->m_t.m_t[1] = 2 * Math.PI);
 
         ONClass px = ONClass.Get("ON_SurfaceProxy");
         px.Size = 24;
@@ -1016,14 +1019,10 @@ internal static unsafe partial class Srf
     /// <summary>ON_PlaneSurface(plane): domain = extents = [0,1] x [0,1].</summary>
     public static ON_PlaneSurface* NewPlane(ON_Plane* pl)
     {
-        var p = (ON_PlaneSurface*)ONClass.Init(NativeHeap.New(208), "ON_PlaneSurface");
-        DefaultPlane(p); if (pl != null) p->m_plane = *pl;
+        var p = (ON_PlaneSurface*)ONClass.Create(ONClass.Get("ON_PlaneSurface").Id);
+        if (pl != null) p->m_plane = *pl;
         return p;
     }
     public static ON_SumSurface* NewSum() => (ON_SumSurface*)ONClass.Init(NativeHeap.New(96), "ON_SumSurface");
-    public static ON_RevSurface* NewRev()
-    {
-        var r = (ON_RevSurface*)ONClass.Init(NativeHeap.New(160), "ON_RevSurface");
-        r->m_angle.m_t[1] = r->m_t.m_t[1] = 2 * Math.PI; return r;
-    }
+    public static ON_RevSurface* NewRev() => (ON_RevSurface*)ONClass.Create(ONClass.Get("ON_RevSurface").Id);
 }

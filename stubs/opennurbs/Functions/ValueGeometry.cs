@@ -581,8 +581,8 @@ static unsafe partial class OnNative
     public static int ON_DebugWritePoint(ON_3dPoint* a) { System.Diagnostics.Debug.WriteLine($"{a->x} {a->y} {a->z}"); return 1; }
     public static ON_Brep* ON_BrepSphere(ON_Sphere* a, ON_Brep* b) { var s = ON_Sphere_RevSurfaceForm_s(a, null); return s == null ? null : (ON_Brep*)BrepOps.FromSurface(b, (ON_Surface*)s); }
     public static ON_Brep* ON_BrepTorus(ON_Torus* a, ON_Brep* b) { var s = ON_Torus_RevSurfaceForm_s(a, null); return s == null ? null : (ON_Brep*)BrepOps.FromSurface(b, (ON_Surface*)s); }
-    public static ON_Brep* ON_BrepCylinder(ON_Cylinder* a, int b, int c, ON_Brep* d) => throw new NotImplementedException();
-    public static ON_Brep* ON_BrepCone(ON_Cone* a, int b, ON_Brep* c) => throw new NotImplementedException();
+    public static ON_Brep* ON_BrepCylinder(ON_Cylinder* a, int b, int c, ON_Brep* d) { var s = ON_Cylinder_RevSurfaceForm(a, null); if (s == null) return null; d = (ON_Brep*)BrepOps.FromSurface(d, (ON_Surface*)s); if (b != 0) VG.Cap(d, &a->circle.plane, a->circle.radius, a->height[0], 0, false); if (c != 0) VG.Cap(d, &a->circle.plane, a->circle.radius, a->height[1], 2, true); return d; }
+    public static ON_Brep* ON_BrepCone(ON_Cone* a, int b, ON_Brep* c) { var s = ON_Cone_RevSurfaceForm(a, null); if (s == null) return null; c = (ON_Brep*)BrepOps.FromSurface(c, (ON_Surface*)s); if (b != 0) VG.Cap(c, &a->plane, a->radius, a->height, 2, a->height > 0); return c; }
     public static ON_Brep* ON_BrepTrimmedPlane(ON_Plane* a, ON_Curve* b, ON_Brep* c) => throw new NotImplementedException();
     public static double ON_DotProduct(ON_3dVector* a, ON_3dVector* b) => VG.R(a) * VG.R(b);
     public static double ON_DotProduct(ON_2dVector* a, ON_2dVector* b) => a->x * b->x + a->y * b->y;
@@ -1089,6 +1089,15 @@ internal static unsafe class VG
             ev.m_a[0] = ev.m_a[1] = t; ev.m_b[0] = ev.m_b[2] = u; ev.m_b[1] = ev.m_b[3] = v; NativeArray.Append(x, sizeof(ON_X_EVENT), &ev);
         }
         return x->m_count - n0;
+    }
+    /// <summary>Planar disk face (a surface of revolution of a radial line) closing the circular edge of trim ti of face loop 0; top: normal along +z.</summary>
+    internal static void Cap(ON_Brep* b, ON_Plane* p, double r, double h, int ti, bool top)
+    {
+        ON_BrepTrim* t = BrepOps.Tr(b, ti); int ei = t->m_ei, vr = t->m_vi[0]; V c = PAt(p, 0, 0, h), rim = PAt(p, r, 0, h);
+        var pl = *p; R(&pl.origin) = c; PUpd(&pl); var bb = new ON_BoundingBox(); var ci = new ON_Circle { plane = pl, radius = r }; OnNative.ON_Circle_BoundingBox(&ci, &bb);
+        var s = RevForm(null, &pl, top ? LineCurve(rim, c, 0, r) : LineCurve(c, rim, 0, r), bb);
+        int fi = BrepOps.NewFace(b, BrepOps.AddGeo(b, BrepOps.S, s))->m_face_index;
+        BrepOps.SideLoop(b, fi, top ? new[] { vr, vr, -1, -1 } : new[] { -1, -1, vr, vr }, top ? new[] { ei, -1, -2, -3 } : new[] { -2, -1, ei, -3 }, new[] { false, false, !top, false });
     }
     internal static V UnitV(int n, int i) { V v = default; if (i >= 0 && i < n) v[i] = 1; return v; }
     internal static void* Alloc<T>(T v) where T : unmanaged { T* p = (T*)NativeHeap.New(sizeof(T)); *p = v; return p; }

@@ -175,6 +175,9 @@ internal static unsafe class Components
         l->m_direction.z = -1; l->m_attenuation.x = 1;
     }
 
+    /// <summary>Runs the static constructor (the class hooks above).</summary>
+    public static void Init() { }
+
     static void Hook(string cls, DestroyFn copy, DestroyFn destroy)
     {
         ONClass c = ONClass.Get(cls);

@@ -41,7 +41,7 @@ internal static unsafe class Model3dm
         }
     }
 
-    public static ONX_Model* New() => (ONX_Model*)NativeHeap.New(32 + 16 * 14);
+    public static ONX_Model* New() { Components.Init(); return (ONX_Model*)NativeHeap.New(32 + 16 * 14); }
 
     /// <summary>ONX_Model::Destroy: empties every table (what the tables own goes with them).</summary>
     public static void Destroy(void* model)
@@ -158,7 +158,7 @@ internal static unsafe class Model3dm
     {
         if (t == T.Object) return Describe(e);
         if (Size(t) == 4) return ONClass.Of(Handles.Ptr(*(int*)e))?.Name;
-        int name = t == T.Material ? 32 : t == T.Layer ? 96 : t == T.Light ? 32 : t == T.Linetype ? 32 : t == T.HatchPattern ? 16 : t == T.Group || t == T.Font ? 12 : 0;
+        int name = t == T.Material ? 32 : t == T.Layer ? 96 : t == T.Light ? 32 : t == T.Linetype ? 32 : t == T.HatchPattern ? 16 : t == T.Group || t == T.Font || t == T.DimStyle ? 12 : 0;
         return ONClass.Of(e)?.Name + (name > 0 ? " \"" + WString.Get((ON_wString*)(e + name)) + "\"" : "");
     }
     public static string Describe(byte* o) => $"{ONClass.Of(Handles.Ptr(*Int(o, 4)))?.Name ?? "no object"} \"{Components.GetName(o + 8)}\" on layer {*Int(o, 8 + 36)}";
@@ -272,6 +272,40 @@ internal static unsafe class Model3dm
             f.ApplicationDetails = WString.Get(&pr->m_Application.m_application_details);
         }
         for (int i = 0; i < Count(model, T.Material); i++) f.AllMaterials.Add(ToRhino((ON_Material*)At(model, T.Material, i)));
+        for (int i = 0; i < Count(model, T.Linetype); i++)
+        {
+            var l = (ON_Linetype*)At(model, T.Linetype, i);
+            var rl = new R.Linetype { Name = WString.Get(&l->m_linetype_name) };
+            for (int k = 0; k < NativeArray.Count(&l->m_segments); k++)
+            {
+                var g = (ON_LinetypeSegment*)NativeArray.At(&l->m_segments, sizeof(ON_LinetypeSegment), k);
+                rl.AppendSegment(g->m_length, g->m_seg_type == 0);
+            }
+            f.AllLinetypes.Add(rl);
+        }
+        for (int i = 0; i < Count(model, T.DimStyle); i++)
+        {
+            var d = (ON_DimStyle*)At(model, T.DimStyle, i);
+            f.AllDimStyles.Add(new R.DimensionStyle
+            {
+                Name = WString.Get(&d->m_dimstyle_name), TextHeight = d->m_textheight, ArrowLength = d->m_arrowsize, TextGap = d->m_textgap,
+                ExtensionLineExtension = d->m_extextension, ExtensionLineOffset = d->m_extoffset, LengthFactor = d->m_lengthfactor,
+                LengthResolution = d->m_lengthresolution, AngleResolution = d->m_angleresolution, Prefix = WString.Get(&d->m_prefix), Suffix = WString.Get(&d->m_suffix),
+            });
+        }
+        for (int i = 0; i < Count(model, T.HatchPattern); i++)
+        {
+            var h = (ON_HatchPattern*)At(model, T.HatchPattern, i);
+            var rh = new R.HatchPattern { Name = WString.Get(&h->m_hatchpattern_name), Description = WString.Get(&h->m_description), FillType = (R.HatchPatternFillType)h->m_type };
+            for (int k = 0; k < NativeArray.Count(&h->m_lines); k++)
+            {
+                var hl = (ON_HatchLine*)NativeArray.At(&h->m_lines, sizeof(ON_HatchLine), k);
+                var rl = new R.HatchLine { Angle = hl->m_angle, BasePoint = new Rhino.Geometry.Point2d(hl->m_base.x, hl->m_base.y), Offset = new Rhino.Geometry.Vector2d(hl->m_offset.x, hl->m_offset.y) };
+                for (int j = 0; j < NativeArray.Count(&hl->m_dashes); j++) rl.AppendDash(((double*)NativeArray.Items(&hl->m_dashes))[j]);
+                rh.AddHatchLine(rl);
+            }
+            f.AllHatchPatterns.Add(rh);
+        }
         for (int i = 0; i < Count(model, T.Layer); i++)
         {
             var l = (ON_Layer*)At(model, T.Layer, i);
@@ -506,6 +540,12 @@ internal static unsafe class Model3dm
             var l = (ON_Linetype*)ONClass.Init(NativeArray.AppendNew(Table(model, T.Linetype), Size(T.Linetype)), "ON_Linetype");
             l->m_linetype_index = Count(model, T.Linetype) - 1;
             WString.Set(&l->m_linetype_name, rl.Name);
+            for (int k = 0; k < rl.SegmentCount; k++)
+            {
+                rl.GetSegment(k, out double sl, out bool solid);
+                var g = new ON_LinetypeSegment { m_length = sl, m_seg_type = solid ? 0 : 1 };
+                NativeArray.Append(&l->m_segments, sizeof(ON_LinetypeSegment), &g);
+            }
         }
         foreach (R.Layer rl in f.AllLayers)
         {
@@ -516,6 +556,30 @@ internal static unsafe class Model3dm
             FromColor(&l->m_color, rl.Color);
             *(byte*)&l->m_bVisible = (byte)(rl.IsVisible ? 1 : 0); *(byte*)&l->m_bLocked = (byte)(rl.IsLocked ? 1 : 0);
             l->m_material_index = rl.RenderMaterialIndex; l->m_linetype_index = rl.LinetypeIndex;
+        }
+        foreach (R.DimensionStyle rd in f.AllDimStyles)
+        {
+            var d = (ON_DimStyle*)ONClass.Init(NativeArray.AppendNew(Table(model, T.DimStyle), Size(T.DimStyle)), "ON_DimStyle");
+            Components.DimStyleDefaults(d);
+            d->m_dimstyle_index = Count(model, T.DimStyle) - 1;
+            *(Guid*)&d->m_dimstyle_id = rd.Id;
+            WString.Set(&d->m_dimstyle_name, rd.Name); WString.Set(&d->m_prefix, rd.Prefix); WString.Set(&d->m_suffix, rd.Suffix);
+            d->m_textheight = rd.TextHeight; d->m_arrowsize = rd.ArrowLength; d->m_textgap = rd.TextGap; d->m_extextension = rd.ExtensionLineExtension;
+            d->m_extoffset = rd.ExtensionLineOffset; d->m_lengthfactor = rd.LengthFactor; d->m_lengthresolution = rd.LengthResolution; d->m_angleresolution = rd.AngleResolution;
+        }
+        foreach (R.HatchPattern rh in f.AllHatchPatterns)
+        {
+            var h = (ON_HatchPattern*)ONClass.Init(NativeArray.AppendNew(Table(model, T.HatchPattern), Size(T.HatchPattern)), "ON_HatchPattern");
+            h->m_hatchpattern_index = Count(model, T.HatchPattern) - 1;
+            *(Guid*)&h->m_hatchpattern_id = rh.Id;
+            WString.Set(&h->m_hatchpattern_name, rh.Name); WString.Set(&h->m_description, rh.Description);
+            h->m_type = (int)rh.FillType;
+            foreach (R.HatchLine rl in rh.HatchLines)
+            {
+                var hl = (ON_HatchLine*)NativeArray.AppendNew(&h->m_lines, sizeof(ON_HatchLine));
+                hl->m_angle = rl.Angle; hl->m_base.x = rl.BasePoint.X; hl->m_base.y = rl.BasePoint.Y; hl->m_offset.x = rl.Offset.X; hl->m_offset.y = rl.Offset.Y;
+                foreach (double dash in rl.GetDashes) NativeArray.Append(&hl->m_dashes, 8, &dash);
+            }
         }
         foreach (R.Group rg in f.AllGroups)
         {
