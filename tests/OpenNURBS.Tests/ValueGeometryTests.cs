@@ -180,6 +180,9 @@ namespace OpenNURBS.Tests
             Assert.False(OnUtil.ON_BrepCylinder(cyl, false, false).IsSolid());
             Assert.True(OnUtil.ON_BrepCone(new OnCone(new OnPlane(), 2, 1), true).IsSolid());
             Assert.True(OnUtil.ON_BrepSphere(new OnSphere(new On3dPoint(), 1)).IsValidTopology());
+            var nc = OnNurbsCurve.New();
+            Assert.Equal(2, new OnCircle(new OnPlane(), 2).GetNurbForm(ref nc));
+            Assert.True(OnUtil.ON_BrepTrimmedPlane(new OnPlane(), nc).IsValidTopology());
         }
 
         [Fact]

@@ -321,6 +321,7 @@ internal static unsafe partial class BrepOps
         Srf.Init();
         ONClass c = ONClass.Get("ON_Brep");
         c.Size = sizeof(ON_Brep);
+        c.Set<CtorFn>(p => New((ON_Brep*)p));
         c.Set<CopyFn>((d, s) => Copied((ON_Brep*)d));
         c.Set<DumpFn>((p, log) => TextLog.Print(log, $"ON_Brep:\n  surfaces:  {N(p, S)}\n  3d curve:  {N(p, C3)}\n  2d curves: {N(p, C2)}\n  vertices:  {N(p, V)}\n  edges:     {N(p, E)}\n  trims:     {N(p, T)}\n  loops:     {N(p, L)}\n  faces:     {N(p, F)}\n"));
         c.Set<DestroyFn>(p => Destroy((ON_Brep*)p));
@@ -339,6 +340,14 @@ internal static unsafe partial class BrepOps
             ONClass e = ONClass.Get(a == V ? "ON_BrepVertex" : a == E ? "ON_BrepEdge" : a == F ? "ON_BrepFace" : a == T ? "ON_BrepTrim" : "ON_BrepLoop");
             e.Size = Es(a);
             e.Set<ComponentIndexFn>((p, ci) => { ci[0] = type; ci[1] = *(int*)((byte*)p + off); });
+            e.Set<CopyFn>((d, src) => CopiedEl((byte*)d, arr));
+            e.Set<DestroyFn>(p => FreeEl(arr, (byte*)p));
+        }
+        foreach (int a in new[] { FSA, RA })
+        {
+            int arr = a;
+            ONClass e = ONClass.Get(a == FSA ? "ON_BrepFaceSide" : "ON_BrepRegion");
+            e.Size = Es(a);
             e.Set<CopyFn>((d, src) => CopiedEl((byte*)d, arr));
             e.Set<DestroyFn>(p => FreeEl(arr, (byte*)p));
         }

@@ -153,7 +153,7 @@ static unsafe partial class OnNative
     public static void ON_Ellipse_TangentAt(ON_Ellipse* a, double b, ON_3dVector* c) { ON_Ellipse_DerivativeAt(a, 1, b, c); VG.R(c) = VG.R(c).U; }
     public static void ON_Ellipse_CurvatureAt(ON_Ellipse* a, double b, ON_3dVector* c) { ON_3dVector d1, d2; ON_Ellipse_DerivativeAt(a, 1, b, &d1); ON_Ellipse_DerivativeAt(a, 2, b, &d2); VG.V t = VG.R(&d1), s = VG.R(&d2); double tt = t * t; VG.R(c) = tt > 0 ? (s - ((s * t) / tt) * t) / tt : default; }
     public static void ON_Ellipse_ClosestPointTo(ON_Ellipse* a, ON_3dPoint* b, ON_3dPoint* c) { double t = 0; ON_Ellipse_ClosestPointTo(a, b, ref t); ON_Ellipse_PointAt(a, t, c); }
-    public static bool ON_Ellipse_ClosestPointTo(ON_Ellipse* a, ON_3dPoint* b, ref double c) { VG.V p = VG.R(b); Func<double, double> f = t => { ON_3dPoint q; ON_Ellipse_PointAt(a, t, &q); return (VG.R(&q) - p).L; }; double best = 0; for (int i = 1; i < 64; i++) if (f(i * Math.PI / 32) < f(best)) best = i * Math.PI / 32; VG.Min01(u => f(best + (u - 0.5) * Math.PI / 16), out double s); c = best + (s - 0.5) * Math.PI / 16; if (c < 0) c += 2 * Math.PI; return ON_Ellipse_IsValid(a); }
+    public static bool ON_Ellipse_ClosestPointTo(ON_Ellipse* a, ON_3dPoint* b, ref double c) { VG.V p = VG.R(b); Func<double, double> f = t => { ON_3dPoint q; ON_Ellipse_PointAt(a, t, &q); return (VG.R(&q) - p).L; }; double best = 0; for (int i = 1; i < 64; i++) if (f(i * Math.PI / 32) < f(best)) best = i * Math.PI / 32; VG.Min01(u => f(best + (u - 0.5) * Math.PI / 16), out double s); c = best + (s - 0.5) * Math.PI / 16; for (int i = 0; i < 5; i++) { ON_3dPoint q; ON_3dVector d1, d2; ON_Ellipse_PointAt(a, c, &q); ON_Ellipse_DerivativeAt(a, 1, c, &d1); ON_Ellipse_DerivativeAt(a, 2, c, &d2); VG.V w = VG.R(&q) - p; double g = w * VG.R(&d1), h = VG.R(&d1) * VG.R(&d1) + w * VG.R(&d2); if (h > 0) c -= g / h; } c %= 2 * Math.PI; if (c < 0) c += 2 * Math.PI; return ON_Ellipse_IsValid(a); }
     public static void ON_Ellipse_GradientAt(ON_Ellipse* a, ON_2dPoint* b, ON_2dVector* c) { c->x = a->radius[0] != 0 ? 2 * b->x / (a->radius[0] * a->radius[0]) : 0; c->y = a->radius[1] != 0 ? 2 * b->y / (a->radius[1] * a->radius[1]) : 0; }
     public static void ON_Interval_Initialize(ON_Interval* a) { }
     public static void ON_Sphere_Destroy(ON_Sphere* a) { }
@@ -583,7 +583,7 @@ static unsafe partial class OnNative
     public static ON_Brep* ON_BrepTorus(ON_Torus* a, ON_Brep* b) { var s = ON_Torus_RevSurfaceForm_s(a, null); return s == null ? null : (ON_Brep*)BrepOps.FromSurface(b, (ON_Surface*)s); }
     public static ON_Brep* ON_BrepCylinder(ON_Cylinder* a, int b, int c, ON_Brep* d) { var s = ON_Cylinder_RevSurfaceForm(a, null); if (s == null) return null; d = (ON_Brep*)BrepOps.FromSurface(d, (ON_Surface*)s); if (b != 0) VG.Cap(d, &a->circle.plane, a->circle.radius, a->height[0], 0, false); if (c != 0) VG.Cap(d, &a->circle.plane, a->circle.radius, a->height[1], 2, true); return d; }
     public static ON_Brep* ON_BrepCone(ON_Cone* a, int b, ON_Brep* c) { var s = ON_Cone_RevSurfaceForm(a, null); if (s == null) return null; c = (ON_Brep*)BrepOps.FromSurface(c, (ON_Surface*)s); if (b != 0) VG.Cap(c, &a->plane, a->radius, a->height, 2, a->height > 0); return c; }
-    public static ON_Brep* ON_BrepTrimmedPlane(ON_Plane* a, ON_Curve* b, ON_Brep* c) => throw new NotImplementedException();
+    public static ON_Brep* ON_BrepTrimmedPlane(ON_Plane* a, ON_Curve* b, ON_Brep* c) => VG.TrimmedPlane(a, b, c);
     public static double ON_DotProduct(ON_3dVector* a, ON_3dVector* b) => VG.R(a) * VG.R(b);
     public static double ON_DotProduct(ON_2dVector* a, ON_2dVector* b) => a->x * b->x + a->y * b->y;
     public static float ON_DotProduct(ON_3fVector* a, ON_3fVector* b) => a->x * b->x + a->y * b->y + a->z * b->z;
@@ -598,7 +598,7 @@ static unsafe partial class OnNative
     public static int ON_Intersect(ON_Line* a, ON_Sphere* b, ON_3dPoint* c, ON_3dPoint* d) { VG.V o = VG.R(&a->from), u = VG.R(&a->to) - o, w = o - VG.R(&b->plane.origin); double A = u * u, Bq = 2 * (u * w), C = w * w - b->radius * b->radius, D = Bq * Bq - 4 * A * C; if (!(A > 0) || D < 0) { VG.R(c) = VG.R(d) = VG.LineAt(a, A > 0 ? -(u * w) / A : 0); return 0; } double s = Math.Sqrt(D); VG.R(c) = VG.LineAt(a, (-Bq - s) / (2 * A)); VG.R(d) = VG.LineAt(a, (-Bq + s) / (2 * A)); return s > 0 ? 2 : 1; }
     public static bool ON_Intersect(ON_Plane* a, ON_Plane* b, ON_Plane* c, ON_3dPoint* d) { double* m = stackalloc double[9]; ON_PlaneEquation*[] e = { &a->plane_equation, &b->plane_equation, &c->plane_equation }; for (int i = 0; i < 3; i++) { m[3 * i] = e[i]->x; m[3 * i + 1] = e[i]->y; m[3 * i + 2] = e[i]->z; } if (!VG.Inv(m, 3, VG.ZeroTol)) return false; for (int i = 0; i < 3; i++) VG.R(d)[i] = -(m[3 * i] * e[0]->d + m[3 * i + 1] * e[1]->d + m[3 * i + 2] * e[2]->d); return true; }
     public static int ON_EvNormalPartials(ON_3dVector* a, ON_3dVector* b, ON_3dVector* c, ON_3dVector* d, ON_3dVector* e, ON_3dVector* f, ON_3dVector* g) { VG.V n = VG.R(a) ^ VG.R(b), nu = (VG.R(c) ^ VG.R(b)) + (VG.R(a) ^ VG.R(d)), nv = (VG.R(d) ^ VG.R(b)) + (VG.R(a) ^ VG.R(e)); double l = n.L; if (!(l > 0)) { VG.R(f) = VG.R(g) = default; return 0; } VG.V un = n / l; VG.R(f) = (nu - (nu * un) * un) / l; VG.R(g) = (nv - (nv * un) * un) / l; return 1; }
-    public static int ON_Pullback3dVector(ON_3dVector* a, double b, ON_3dVector* c, ON_3dVector* d, ON_3dVector* e, ON_3dVector* f, ON_3dVector* g, ON_2dVector* h) { VG.V du = VG.R(c), dv = VG.R(d), v = VG.R(a); double a11 = du * du, a12 = du * dv, a22 = dv * dv, b1 = v * du, b2 = v * dv, det = a11 * a22 - a12 * a12; if (det == 0) { h->x = h->y = 0; return 0; } h->x = (b1 * a22 - b2 * a12) / det; h->y = (a11 * b2 - a12 * b1) / det; return 1; }
+    public static int ON_Pullback3dVector(ON_3dVector* a, double b, ON_3dVector* c, ON_3dVector* d, ON_3dVector* e, ON_3dVector* f, ON_3dVector* g, ON_2dVector* h) { VG.V du = VG.R(c), dv = VG.R(d), v = VG.R(a); if (b != 0) { ON_3dVector ns, nt; ON_EvNormalPartials(c, d, e, f, g, &ns, &nt); du = du + b * VG.R(&ns); dv = dv + b * VG.R(&nt); } double a11 = du * du, a12 = du * dv, a22 = dv * dv, b1 = v * du, b2 = v * dv, det = a11 * a22 - a12 * a12; if (det == 0) { h->x = h->y = 0; return 0; } h->x = (b1 * a22 - b2 * a12) / det; h->y = (a11 * b2 - a12 * b1) / det; return 1; }
     public static int ON_EvCurvature(ON_3dVector* a, ON_3dVector* b, ON_3dVector* c, ON_3dVector* d) { VG.V d1 = VG.R(a), d2 = VG.R(b); double l = d1.L; if (!(l > 0)) { VG.R(c) = VG.R(d) = default; return 0; } VG.V t = d1 / l; VG.R(c) = t; VG.R(d) = (d2 - (d2 * t) * t) / (l * l); return 1; }
     public static ON_NurbsSurface* ON_NurbsSurfaceQuadrilateral(ON_3dPoint* a, ON_3dPoint* b, ON_3dPoint* c, ON_3dPoint* d, ON_NurbsSurface* e) { if (e == null) e = ON_NurbsSurface_New(); ON_NurbsSurface_New_Create(e, 3, 0, 2, 2, 2, 2); ON_NurbsSurface_SetCV(e, 0, 0, a); ON_NurbsSurface_SetCV(e, 1, 0, b); ON_NurbsSurface_SetCV(e, 1, 1, c); ON_NurbsSurface_SetCV(e, 0, 1, d); for (int i = 0; i < 2; i++) { ON_NurbsSurface_SetKnot(e, i, 0, 0); ON_NurbsSurface_SetKnot(e, i, 1, 1); } return e; }
     public static double ON_WedgeProduct(ON_2dVector* a, ON_2dVector* b) => a->x * b->y - a->y * b->x;
@@ -1098,6 +1098,32 @@ internal static unsafe class VG
         var s = RevForm(null, &pl, top ? LineCurve(rim, c, 0, r) : LineCurve(c, rim, 0, r), bb);
         int fi = BrepOps.NewFace(b, BrepOps.AddGeo(b, BrepOps.S, s))->m_face_index;
         BrepOps.SideLoop(b, fi, top ? new[] { vr, vr, -1, -1 } : new[] { -1, -1, vr, vr }, top ? new[] { ei, -1, -2, -3 } : new[] { -2, -1, ei, -3 }, new[] { false, false, !top, false });
+    }
+    /// <summary>ON_BrepTrimmedPlane: one ON_PlaneSurface face over the boundary's extents, trimmed by the closed boundary (the edge) with a counterclockwise 2d trim.</summary>
+    internal static ON_Brep* TrimmedPlane(ON_Plane* p, ON_Curve* crv, ON_Brep* b)
+    {
+        if (crv == null || !OnNative.ON_Curve_IsClosed(crv)) return null;
+        Srf.Init(); var n = Crv.NewNurbs();
+        if (Crv.NurbForm(crv, n) <= 0) { ONClass.Delete(n); return null; }
+        var t2 = Crv.NewNurbs(); OnNative.ON_NurbsCurve_Create(t2, 2, n->m_is_rat, n->m_order, n->m_cv_count);
+        for (int i = 0; i < Crv.KnotCount(n); i++) Crv.Knot(t2)[i] = Crv.Knot(n)[i];
+        double area = 0, s0 = double.MaxValue, s1 = double.MinValue, u0 = double.MaxValue, u1 = double.MinValue, ps = 0, pu = 0;
+        for (int i = 0; i < n->m_cv_count; i++)
+        {
+            double* h = Crv.CV(n, i), o = Crv.CV(t2, i); double w = n->m_is_rat != 0 ? h[3] : 1; V q = new V(h[0], h[1], h[2]) / w - R(&p->origin);
+            double s = q * R(&p->xaxis), u = q * R(&p->yaxis); o[0] = s * w; o[1] = u * w; if (n->m_is_rat != 0) o[2] = w;
+            s0 = Math.Min(s0, s); s1 = Math.Max(s1, s); u0 = Math.Min(u0, u); u1 = Math.Max(u1, u); if (i > 0) area += ps * u - s * pu; ps = s; pu = u;
+        }
+        ONClass.Delete(n);
+        var pl = (ON_PlaneSurface*)ONClass.Init(NativeHeap.New(sizeof(ON_PlaneSurface)), "ON_PlaneSurface"); pl->m_plane = *p;
+        double* d = (double*)((byte*)pl + 144); d[0] = d[4] = s0; d[1] = d[5] = s1; d[2] = d[6] = u0; d[3] = d[7] = u1;
+        if (b == null) b = BrepOps.New((ON_Brep*)NativeHeap.New(sizeof(ON_Brep))); else BrepOps.Destroy(b);
+        int fi = BrepOps.NewFace(b, BrepOps.AddGeo(b, BrepOps.S, pl))->m_face_index;
+        ON_3dPoint st; OnNative.ON_Curve_PointAtStart(crv, &st); var v = BrepOps.NewVertex(b, st, 0);
+        var e = BrepOps.NewEdge(b, v, v, BrepOps.AddGeo(b, BrepOps.C3, ONClass.Duplicate(crv)), null, 0);
+        bool rev = area < 0; if (rev) Crv.Reverse(t2);
+        BrepOps.NewTrim(b, e, rev, BrepOps.NewLoop(b, ON_BrepLoop.TYPE.outer, BrepOps.Fc(b, fi)), BrepOps.AddGeo(b, BrepOps.C2, t2));
+        return b;
     }
     internal static V UnitV(int n, int i) { V v = default; if (i >= 0 && i < n) v[i] = 1; return v; }
     internal static void* Alloc<T>(T v) where T : unmanaged { T* p = (T*)NativeHeap.New(sizeof(T)); *p = v; return p; }
