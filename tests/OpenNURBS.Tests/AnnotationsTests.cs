@@ -175,7 +175,6 @@ namespace OpenNURBS.Tests
             Assert.Equal(1, copy.LoopCount());
             Assert.NotNull(copy.Loop(0).Curve());
         }
-    
 
         [Fact]
         public void AnnotationsGoThroughA3dmFile()

@@ -41,18 +41,27 @@ namespace OpenNURBS.Tests
             log.PrintLine("inner");
             log.PopIndent();
             log.Print(1.5);
+            new OnLayer().Dump(ref log);
             var lines = w.ToString().Replace("\r", "").Split('\n');
             Assert.Equal("top", lines[0]);
             Assert.True(lines[1].Length > "inner".Length && lines[1].TrimStart() == "inner");
             Assert.StartsWith("1.5", lines[2]);
+            Assert.Contains("class name: ON_Layer", w.ToString());
         }
 
         [Fact]
-        public void NewUuidListIsEmptyAndFreedHandlesDoNotLeakText()
+        public void UuidsCopyInAndOutOfNativeStructs()
         {
-            var list = new OnUuidList(4);
-            Assert.Equal(0, list.Count());
-            Assert.Null(list.Array());
+            var pair = new OnUuidPair();
+            var g = System.Guid.NewGuid();
+            pair[1] = g;
+            Assert.Equal(new[] { System.Guid.Empty, g }, new[] { pair[0], pair[1] });
+            Assert.Throws<System.IndexOutOfRangeException>(() => pair[2]);
+        }
+
+        [Fact]
+        public void FreedHandlesDoNotLeakText()
+        {
             for (int i = 0; i < 3; i++)
             {
                 var old = new OnLayer();
@@ -60,6 +69,31 @@ namespace OpenNURBS.Tests
                 old.Dispose();
             }
             Assert.Equal("", new OnLayer().LayerName());
+        }
+
+        [Fact]
+        public void CheckSumAndUuidListGoThroughAnArchive()
+        {
+            string data = Path.GetTempFileName(), bin = Path.GetTempFileName();
+            File.WriteAllText(data, "some data to check");
+            var sum = new OnCheckSum();
+            var list = new OnUuidList();
+            using (OnFileHandle fp = OnUtil.OpenFile(data, "rb")) Assert.True(sum.SetFileCheckSum(fp));
+            using (OnFileHandle fp = OnUtil.OpenFile(bin, "wb"))
+            {
+                OnBinaryArchive a = new OnBinaryFile(IOn.archive_mode.write, fp);
+                Assert.True(sum.Write(ref a) && list.Write(ref a));
+            }
+            var back = new OnCheckSum();
+            using (OnFileHandle fp = OnUtil.OpenFile(bin, "rb"))
+            {
+                OnBinaryArchive a = new OnBinaryFile(IOn.archive_mode.read, fp);
+                Assert.True(back.Read(ref a) && list.Read(ref a));
+                Assert.False(list.Read(ref a));
+            }
+            Assert.True(back.CheckFile(data));
+            File.AppendAllText(data, "!");
+            Assert.False(back.CheckFile(data, true));
         }
     }
 }

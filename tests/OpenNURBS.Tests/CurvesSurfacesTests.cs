@@ -122,7 +122,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void PlaneSumAndOffsetSurfaces()
+        public void PlaneRevolutionSumOffsetAndProxySurfaces()
         {
             var plane = new OnPlaneSurface(new OnPlane());
             Assert.True(plane.SetExtents(0, new OnInterval(0, 4), true));
@@ -134,6 +134,12 @@ namespace OpenNURBS.Tests
             Near(1.5, 0.5, 2.5, sum.NurbsSurface().PointAt(0.5, 2.5));
             var off = plane.Offset(2, 0.001);
             Near(2, 0.5, 2, off.PointAt(2, 0.5));
+            var cyl = new OnCylinder(new OnCircle(new OnPlane(), 1), 3);
+            var rev = cyl.RevSurfaceForm();
+            Near(3, rev.m_curve.PointAtEnd().z);
+            Near(0, 1, 1.5, rev.PointAt(Math.PI / 2, 1.5));
+            Near(0, 1, 1.5, rev.NurbsSurface().PointAt(Math.PI / 2, 1.5));
+            Near(0, 1, 1.5, OnUtil.ON_BrepCylinder(cyl, false, false).Face(0).PointAt(Math.PI / 2, 1.5));   // a face is a surface proxy
         }
 
         [Fact]
@@ -171,7 +177,7 @@ namespace OpenNURBS.Tests
             Assert.False(good.Split(1, ref l, ref r));
             var dot = new OnLineCurve(new On3dPoint(1, 1, 1), new On3dPoint(1, 1, 1));
             double len = -1;
-            Assert.False(dot.IsValid() && dot.IsLinear());
+            Assert.False(dot.IsValid());
             Assert.True(dot.GetLength(ref len)); Near(0, len);
             Assert.False(dot.IsClosed());
         }

@@ -61,6 +61,8 @@ namespace OpenNURBS.Tests
 
             Assert.True(m.ComputeFaceNormals());
             Assert.Equal(-1, m.m_FN[0].Z, 5);
+            Assert.True(m.ComputeVertexNormals());
+            Assert.Equal(-1 / Math.Sqrt(3), m.m_N[0].X, 5);
             m.Flip();
             Assert.Equal(1, m.m_FN[0].Z, 5);
             Assert.Equal(-1, m.Volume(), 9);

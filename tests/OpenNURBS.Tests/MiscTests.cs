@@ -30,6 +30,12 @@ namespace OpenNURBS.Tests
             Assert.True(cage.SetCV(1, 1, 1, new On3dPoint(4, 4, 4)) && m.SetBezierCage(ref cage));
             Near(4, 4, 4, m.MorphPoint(new On3dPoint(2, 2, 2)));
             Near(4, 4, 4, ((OnSpaceMorph)m).MorphPoint(new On3dPoint(2, 2, 2)));
+            var b = new OnBezierCurve(3, false, 2);
+            b.SetCV(0, new On3dPoint(0, 0, 0)); b.SetCV(1, new On3dPoint(2, 2, 2));
+            Assert.True(b.Morph(m));
+            var cv = new On3dPoint();
+            Assert.True(b.GetCV(1, ref cv));
+            Near(4, 4, 4, cv);
             Assert.False(m.Create(new On3dPoint(0, 0, 0), new On3dPoint(1, 0, 0), new On3dPoint(2, 0, 0), new On3dPoint(0, 0, 1), 2, 2, 2));
         }
 
@@ -104,6 +110,9 @@ namespace OpenNURBS.Tests
             Near(0.25, 0.5, 1, T);
             var sphere = new OnSphere();
             Assert.True(tm.GetMappingSphere(ref sphere) && Math.Abs(sphere.radius - 2) < 1e-9);
+            Assert.True(tm.SetCylinderMapping(new OnCylinder(new OnCircle(new OnPlane(), 2), 3), false));
+            Assert.Equal(1, tm.EvaluateCylinderMapping(new On3dPoint(0, 2, 1.5), new On3dVector(0, 1, 0), T));
+            Near(0.25, 0.5, 1, T);
             Assert.True(tm.SetBoxMapping(new OnPlane(), new OnInterval(-1, 1), new OnInterval(-1, 1), new OnInterval(-1, 1), false));
             Assert.Equal(1, tm.EvaluateBoxMapping(new On3dPoint(1, 0.5, 0), new On3dVector(1, 0, 0), T));
             Assert.False(tm.SetPlaneMapping(new OnPlane(), new OnInterval(1, 1), new OnInterval(0, 1), new OnInterval(0, 1)));
@@ -133,11 +142,18 @@ namespace OpenNURBS.Tests
             for (int i = 0; i < 16; i++) region.m_xform.set_m_xform(i / 4, i % 4, x[i / 4, i % 4]);
             Assert.Equal(1, region.IsVisible(new On3dPoint(5, 5, 5)));
             Assert.Equal(0, region.IsVisible(new On3dPoint(5, 5, 20)));
+            var cp = new OnClippingPlane();
+            Assert.True(cp.m_plane.CreateFromNormal(new On3dPoint(0, 0, 6), new On3dVector(0, 0, -1)));
+            Assert.Equal(6, cp.ClippingPlaneInfo().m_plane_equation.ValueAt(new On3dPoint(5, 5, 0)), 9);
+            region.m_clip_plane_count = 1;
+            Assert.True(region[0].Create(new On3dPoint(0, 0, 5.2), new On3dVector(0, 0, -1)));
+            Assert.Equal(1, region.IsVisible(new On3dPoint(5, 5, 5)));
+            Assert.Equal(0, region.IsVisible(new On3dPoint(5, 5, 5.5)));
             Assert.False(vp.SetFrustum(1, -1, -1, 1, 1, 100));
         }
 
         [Fact]
-        public void MassProperties_OfAMeshGiveAreaAndCentroid()
+        public void MassProperties_OfMeshesCurvesSurfacesAndBreps()
         {
             var m = new OnMesh(1, 4, false, false);
             m.SetVertex(0, 0, 0, 0); m.SetVertex(1, 2, 0, 0); m.SetVertex(2, 2, 1, 0); m.SetVertex(3, 0, 1, 0);
@@ -147,10 +163,20 @@ namespace OpenNURBS.Tests
             Assert.Equal(2, mp.Area(), 9);
             Assert.Equal(0, mp.Volume());
             Near(1, 0.5, 0, mp.Centroid());
+            Assert.True(new OnLineCurve(new On3dPoint(0, 0, 0), new On3dPoint(3, 4, 0)).LengthMassProperties(ref mp));
+            Assert.Equal(5, mp.Length(), 9);
+            Near(1.5, 2, 0, mp.Centroid());
+            var ps = new OnPlaneSurface(new OnPlane());
+            Assert.True(ps.SetExtents(0, new OnInterval(0, 4), true) && ps.SetExtents(1, new OnInterval(0, 2), true));
+            Assert.True(ps.AreaMassProperties(ref mp));
+            Assert.Equal(8, mp.Area(), 6);
+            Near(2, 1, 0, mp.Centroid());
+            Assert.True(OnUtil.ON_BrepSphere(new OnSphere(new On3dPoint(0, 0, 0), 1)).VolumeMassProperties(ref mp));
+            Assert.Equal(4 * Math.PI / 3, mp.Volume(), 4);
         }
 
         [Fact]
-        public void ComponentIndicesGridsAndUtilityMath()
+        public void ComponentIndicesGridsCloudsAndUtilityMath()
         {
             var e = new OnCOMPONENT_INDEX(IOnCOMPONENT_INDEX.TYPE.brep_edge, 2);
             Assert.True(e < new OnCOMPONENT_INDEX(IOnCOMPONENT_INDEX.TYPE.brep_face, 0) && e.IsBrepComponentIndex() && e.IsSet());
@@ -166,6 +192,15 @@ namespace OpenNURBS.Tests
             Assert.True(g.GetPoint(2, 1, ref q));
             Near(7, 8, 9, q);
             Assert.False(g.Create(0, 3));
+            var cloud = OnPointCloud.WrapNativePointer(Block(264), false, false);
+            cloud.AppendPoint(new On3dPoint(0, 0, 0));
+            cloud.AppendPoint(new On3dPoint(5, 0, 1));
+            int k = -1;
+            Assert.True(cloud.GetClosestPoint(new On3dPoint(4, 0, 0), ref k));
+            Assert.Equal(1, k);
+            Assert.False(cloud.GetClosestPoint(new On3dPoint(4, 0, 0), ref k, 0.5));
+            cloud.SetHiddenPointFlag(0, true);
+            Assert.Equal(1, cloud.HiddenPointCount());
         }
         [Fact]
         public void Intersections_OfPlanesAndSpheres()
@@ -177,6 +212,12 @@ namespace OpenNURBS.Tests
             On3dPoint a = new On3dPoint(), b = new On3dPoint();
             Assert.Equal(2, OnUtil.ON_Intersect(new OnLine(new On3dPoint(-5, 0, 0), new On3dPoint(5, 0, 0)), new OnSphere(new On3dPoint(0, 0, 0), 2), ref a, ref b));
             Assert.Equal(4, Math.Abs(a.x - b.x), 9);
+            Assert.True(OnUtil.ON_Intersect(new OnPlane(), new OnPlane(new On3dPoint(1, 0, 0), new On3dVector(1, 0, 0)), new OnPlane(new On3dPoint(0, 2, 0), new On3dVector(0, 1, 0)), ref a));
+            Near(1, 2, 0, a);
+            var circle = new OnCircle();
+            Assert.Equal(2, OnUtil.ON_Intersect(new OnPlane(new On3dPoint(0, 0, 1), new On3dVector(0, 0, 1)), new OnSphere(new On3dPoint(0, 0, 0), 2), ref circle));
+            Assert.Equal(Math.Sqrt(3), circle.radius, 9);
+            Assert.Equal(0, OnUtil.ON_Intersect(new OnLine(new On3dPoint(-5, 3, 0), new On3dPoint(5, 3, 0)), new OnSphere(new On3dPoint(0, 0, 0), 2), ref a, ref b));
         }
         [Fact]
         public void CurveIntersections_GiveEventsWithPointsAndParameters()

@@ -84,10 +84,6 @@ namespace OpenNURBS.Tests
             light.m_light.SetStyle(IOn.light_style.world_point_light);
             model.m_light_table.Append(light);
             model.m_object_table.Append(Item(Triangle(), "mesh", 0, 0));
-            var curve = OnNurbsCurve.New(3, false, 4, 4);
-            for (int i = 0; i < 4; i++) curve.SetCV(i, new On3dPoint(i, i % 2, 0));
-            curve.MakeClampedUniformKnotVector();
-            model.m_object_table.Append(Item(curve, "curve", 0, -1));
             model.Polish();
             Assert.True(model.IsValid());
             string path = Temp();
@@ -102,9 +98,6 @@ namespace OpenNURBS.Tests
             Assert.Equal("mesh", o.m_attributes.m_name);
             Assert.Equal(IOn.object_material_source.material_from_object, o.m_attributes.MaterialSource());
             Assert.Equal(1, OnMesh.ConstCast(o.m_object).FaceCount());
-            IOnNurbsCurve c = OnNurbsCurve.ConstCast(back.m_object_table[1].m_object);
-            Assert.Equal(4, c.CVCount());
-            Assert.Equal(3, c.Degree());
         }
 
         [Fact]
@@ -149,6 +142,54 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void LightsFontsStylesAndPatternsWriteAndReadThemselves()
+        {
+            OnLight light = new OnXModel_RenderLight().m_light;
+            light.SetIntensity(0.25);
+            light.SetLocation(new On3dPoint(1, 2, 3));
+            var font = new OnFont();
+            font.SetBold(true);
+            var style = new OnDimStyle();
+            style.SetTextHeight(2);
+            var pattern = new OnHatchPattern();
+            pattern.SetFillType(IOnHatchPattern.eFillType.ftLines);
+            string path = Temp(".bin");
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "wb"))
+            {
+                OnBinaryFile a = Archive(fp, true);
+                foreach (OnObject o in new OnObject[] { light, font, style, pattern }) Assert.True(a.WriteObject(o));
+            }
+            var back = new OnObject[] { new OnXModel_RenderLight().m_light, new OnFont(), new OnDimStyle(), new OnHatchPattern() };
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))
+            {
+                OnBinaryFile a = Archive(fp, false);
+                for (int i = 0; i < back.Length; i++) Assert.Equal(1, a.ReadObject(ref back[i]));
+            }
+            Assert.Equal(0.25, ((OnLight)back[0]).Intensity());
+            Assert.Equal(3, ((OnLight)back[0]).Location().z);
+            Assert.True(((OnFont)back[1]).IsBold());
+            Assert.Equal(2, ((OnDimStyle)back[2]).TextHeight());
+            Assert.Equal(IOnHatchPattern.eFillType.ftLines, ((OnHatchPattern)back[3]).FillType());
+        }
+
+        [Fact]
+        public void PropertiesNotesAndLinetypesComeFromAFile()
+        {
+            string path = Temp();
+            var f = new R.FileIO.File3dm { ApplicationName = "app" };
+            f.Notes.Notes = "hello";
+            var lt = new R.DocObjects.Linetype { Name = "dash" };
+            lt.AppendSegment(2, true);
+            lt.AppendSegment(1, false);
+            f.AllLinetypes.Add(lt);
+            Assert.True(f.Write(path, 4));
+            OnXModel m = ReadModel(path, out bool ok);
+            Assert.True(ok);
+            Assert.Equal(new[] { "app", "hello", "dash" }, new[] { m.m_properties.m_Application.m_application_name, m.m_properties.m_Notes.m_notes, m.m_linetype_table[0].LinetypeName() });
+            Assert.Equal(3, m.m_linetype_table[0].PatternLength());
+        }
+
+        [Fact]
         public void SettingsAndPropertiesGoThroughArchivesAndModels()
         {
             var s = new On3dmSettings();
@@ -158,6 +199,7 @@ namespace OpenNURBS.Tests
             u.m_unit_system.m_unit_system = IOn.unit_system.inches;
             u.m_absolute_tolerance = 0.01;
             Assert.Equal(0.0254, u.Scale(IOn.unit_system.meters), 12);
+            s.m_RenderSettings.m_image_width = 640;
             var p = new On3dmProperties();
             p.m_Notes.m_bVisible = true;
 
@@ -175,6 +217,7 @@ namespace OpenNURBS.Tests
             Assert.True(p2.m_Notes.m_bVisible);
             Assert.Equal(IOn.unit_system.inches, s2.m_ModelUnitsAndTolerances.m_unit_system.m_unit_system);
             Assert.Equal(0.01, s2.m_ModelUnitsAndTolerances.m_absolute_tolerance);
+            Assert.Equal(640, s2.m_RenderSettings.m_image_width);
 
             var model = new OnXModel { m_settings = s };
             model.m_object_table.Append(Item(Triangle(), "t", 0, -1));

@@ -175,6 +175,11 @@ namespace OpenNURBS.Tests
         {
             var rev = new OnSphere(new On3dPoint(0, 0, 0), 2).RevSurfaceForm();
             Near(0, 0, 2, rev.PointAt(0, Math.PI / 2));
+            var torus = new OnTorus(new OnPlane(), 3, 1);
+            Near(0, 4, 0, torus.RevSurfaceForm().PointAt(Math.PI / 2, 0));
+            var tn = OnNurbsSurface.New();
+            Assert.True(torus.GetNurbForm(ref tn) > 0);
+            Near(2, 0, 0, tn.PointAt(tn.Domain(0)[0], tn.Domain(1)[1] / 2));
             var cyl = new OnCylinder(new OnCircle(new OnPlane(), 1), 2);
             Assert.True(OnUtil.ON_BrepCylinder(cyl, true, true).IsSolid());
             Assert.False(OnUtil.ON_BrepCylinder(cyl, false, false).IsSolid());
@@ -198,6 +203,11 @@ namespace OpenNURBS.Tests
             Near(1, prod[0, 0]); Near(0, prod[0, 1]); Near(1, prod[1, 1]);
             Assert.True(m.Transpose());
             Near(2, m[1, 0]);
+            var u = new OnMatrix(2, 2);
+            u.SetDiagonal(1);
+            u.RowOp(0, 2, 1);
+            Assert.True(u.BackSolve(1e-12, 1, 2, 1, new double[] { 5, 2 }, 1, out double[] x));
+            Assert.Equal(new double[] { 1, 2 }, x);
 
             var sing = new OnMatrix(2, 2);
             sing.SetDiagonal(1);

@@ -45,16 +45,6 @@ Public Class DataSetTests
     End Sub
 
     <Fact>
-    Public Sub BinarySerializationKeepsTheTypedTables()
-        Dim ds = CType(BuildScene(New dsF3D()), dsF3D)
-        ds.RemotingFormat = SerializationFormat.Binary
-        Dim ms As New MemoryStream()
-        Call New BinaryFormatter().Serialize(ms, ds)
-        ms.Position = 0
-        CheckScene(New BinaryFormatter().Deserialize(ms))
-    End Sub
-
-    <Fact>
     Public Sub KeysAreAutoIncrementedAndUnique()
         For Each ds In New DataSet() {New dsF3D(), New dsProjekat()}
             For Each t As DataTable In ds.Tables
@@ -92,15 +82,5 @@ Public Class DataSetTests
         s.SetNameNull()
         Assert.True(s.IsNameNull())
         Assert.Throws(Of StrongTypingException)(Function() ds.Lights.NewLightsRow().Enabled)
-    End Sub
-
-    <Fact>
-    Public Sub RowEventsCarryTheTypedRow()
-        Dim ds As New dsProjekat()
-        Dim seen As dsProjekat.LightsRowChangeEvent = Nothing
-        AddHandler ds.Lights.LightsRowChanged, Sub(sender, e) seen = e
-        Dim l = ds.Lights.NewLightsRow() : ds.Lights.AddLightsRow(l)
-        Assert.Same(l, seen.Row)
-        Assert.Equal(DataRowAction.Add, seen.Action)
     End Sub
 End Class

@@ -375,7 +375,8 @@ internal sealed unsafe class ClassArray
         ObjRef = Sub(sizeof(ON_ObjRef), 168, sizeof(ON_ObjRef_IRefID)),
         Light = Obj(sizeof(ON_Light), "ON_Light"),
         Texture = Obj(sizeof(ON_Texture), "ON_Texture"),
-        Face = Obj(sizeof(ON_BrepFace), "ON_BrepFace");
+        Face = Obj(sizeof(ON_BrepFace), "ON_BrepFace"),
+        PlugIn = new ClassArray(sizeof(ON_PlugInRef), (d, s) => { *(ON_PlugInRef*)d = default; Archive.Copy<ON_PlugInRef>(d, s); }, e => Archive.Destroy<ON_PlugInRef>(e));
 
     byte* At(void* a, int i) => NativeArray.At(a, es, i);
     public void Append(void* a, void* x) { NativeArray.Append(a, es, x); own(At(a, NativeArray.Count(a) - 1), (byte*)x); }

@@ -1,5 +1,6 @@
 // Part of the replacement of the native openNURBS layer: breps.
 using System;
+using Vec = VG.V;
 
 static unsafe partial class OnNative
 {
@@ -252,7 +253,7 @@ static unsafe partial class OnNative
     public static int ON_BrepExtrudeFace(ON_Brep* a, int b, ON_Curve* c, bool d) { ON_BrepFace* f = BrepOps.Fc(a, b); if (f == null) return 0; var t = new System.Collections.Generic.List<int>(); for (int k = 0; k < f->m_li.m_count; k++) t.AddRange(BrepOps.LoopTrims(a, f->m_li.m_a[k])); return BrepOps.Extrude(a, t, d ? new[] { b } : new int[0], new int[0], c) ? 1 : 0; }
     public static int ON_BrepExtrudeLoop(ON_Brep* a, int b, ON_Curve* c, bool d) => BrepOps.Lp(a, b) != null && BrepOps.Extrude(a, BrepOps.LoopTrims(a, b), new int[0], new int[0], c) ? 1 : 0;
     public static int ON_BrepExtrudeEdge(ON_Brep* a, int b, ON_Curve* c) => BrepOps.Ed(a, b) != null && BrepOps.Extrude(a, new System.Collections.Generic.List<int>(), new int[0], new[] { b }, c) ? 1 : 0;
-    public static int ON_BrepExtrudeVertex(ON_Brep* a, int b, ON_Curve* c) { ON_BrepVertex* v = BrepOps.Vx(a, b); if (v == null || c == null) return 0; double* d = stackalloc double[2]; Crv.Domain(c, d); var e = (ON_Curve*)ONClass.Duplicate(c); Vec s = Vec.Of((double*)&v->point) - Crv.At(c, d[0]), D = Crv.At(c, d[1]) - Crv.At(c, d[0]); double* t = stackalloc double[] { s.X, s.Y, s.Z }; ONClass.Translate(e, t); ON_3dPoint q = v->point; q.x += D.X; q.y += D.Y; q.z += D.Z; int w = BrepOps.NewVertex(a, q, 0)->m_vertex_index; BrepOps.NewEdge(a, BrepOps.Vx(a, b), BrepOps.Vx(a, w), BrepOps.AddGeo(a, BrepOps.C3, e), null, 0); return 1; }
+    public static int ON_BrepExtrudeVertex(ON_Brep* a, int b, ON_Curve* c) { ON_BrepVertex* v = BrepOps.Vx(a, b); if (v == null || c == null) return 0; double* d = stackalloc double[2]; Crv.Domain(c, d); var e = (ON_Curve*)ONClass.Duplicate(c); Vec s = VG.R((double*)&v->point) - Crv.At(c, d[0]), D = Crv.At(c, d[1]) - Crv.At(c, d[0]); double* t = stackalloc double[] { s.x, s.y, s.z }; ONClass.Translate(e, t); ON_3dPoint q = v->point; q.x += D.x; q.y += D.y; q.z += D.z; int w = BrepOps.NewVertex(a, q, 0)->m_vertex_index; BrepOps.NewEdge(a, BrepOps.Vx(a, b), BrepOps.Vx(a, w), BrepOps.AddGeo(a, BrepOps.C3, e), null, 0); return 1; }
     public static int ON_BrepConeFace(ON_Brep* a, int b, ON_3dPoint c) { ON_BrepFace* f = BrepOps.Fc(a, b); if (f == null) return 0; var l = new int[f->m_li.m_count]; for (int k = 0; k < l.Length; k++) l[k] = f->m_li.m_a[k]; return BrepOps.Cone(a, l, c) ? 1 : 0; }
     public static bool ON_BrepConeLoop(ON_Brep* a, int b, ON_3dPoint c) => BrepOps.Lp(a, b) != null && BrepOps.Cone(a, new[] { b }, c);
     public static int ON_BrepConeEdge(ON_Brep* a, int b, ON_3dPoint c) { if (BrepOps.Ed(a, b) == null) return 0; int v = BrepOps.NewVertex(a, c, 0)->m_vertex_index; return BrepOps.ConeFace(a, BrepOps.Vx(a, v), BrepOps.Ed(a, b), false) >= 0 ? 1 : 0; }
@@ -384,7 +385,7 @@ internal static unsafe partial class BrepOps
         Empty((double*)((byte*)b + 160));
         return p;
     }
-    internal static void Empty(double* box) { for (int i = 0; i < 6; i++) box[i] = 0; box[0] = 1; box[3] = -1; }
+    internal static void Empty(double* box) => VG.BoxEmpty((ON_BoundingBox*)box);
 
     public static ON_Brep* New(ON_Brep* b) { ONClass.Init(b, "ON_Brep"); Empty((double*)((byte*)b + 160)); return b; }
     public static int AddGeo(ON_Brep* b, int a, void* g) { if (g == null) return -1; int h = Handles.Of(g); NativeArray.Append((byte*)b + a, 4, &h); return N(b, a) - 1; }
@@ -696,14 +697,7 @@ internal static unsafe partial class BrepOps
     {
         bool rc = true;
         foreach (int a in new[] { C2, C3, S }) if (a != C2) for (int i = 0; i < N(b, a); i++) if (Geo(b, a, i) != null) rc &= ONClass.Transform(Geo(b, a, i), x);
-        double* q = stackalloc double[3];
-        for (int i = 0; i < N(b, V); i++)
-        {
-            double* p = (double*)&Vx(b, i)->point;
-            double w = x[12] * p[0] + x[13] * p[1] + x[14] * p[2] + x[15];
-            for (int r = 0; r < 3; r++) q[r] = (x[4 * r] * p[0] + x[4 * r + 1] * p[1] + x[4 * r + 2] * p[2] + x[4 * r + 3]) / (w == 0 ? 1 : w);
-            for (int r = 0; r < 3; r++) p[r] = q[r];
-        }
+        for (int i = 0; i < N(b, V); i++) VG.R(&Vx(b, i)->point) = VG.XP(x, VG.R(&Vx(b, i)->point));
         for (int i = 0; i < N(b, F); i++)
         {
             byte* f = At(b, F, i);
@@ -725,8 +719,7 @@ internal static unsafe partial class BrepOps
             for (int i = 0; i < N(b, F); i++) { void* s = Geo(b, S, Fc(b, i)->m_si); if (Fc(b, i)->m_face_index >= 0 && s != null) ONClass.GetBBox(s, box, box + 3, true); }
             if (N(b, F) == 0)
             {
-                double* q = stackalloc double[6];
-                for (int i = 0; i < N(b, V); i++) { double* p = (double*)&Vx(b, i)->point; for (int k = 0; k < 6; k++) q[k] = p[k % 3]; Grow(box, q); }
+                for (int i = 0; i < N(b, V); i++) VG.Box((ON_BoundingBox*)box, VG.R(&Vx(b, i)->point), true);
                 for (int i = 0; i < N(b, C3); i++) if (Geo(b, C3, i) != null) ONClass.GetBBox(Geo(b, C3, i), box, box + 3, true);
             }
         }
@@ -1077,7 +1070,7 @@ internal static unsafe partial class BrepOps
         return l->m_type != 0;
     }
 
-    static double Dist(double* p, double* q) => Math.Sqrt((p[0] - q[0]) * (p[0] - q[0]) + (p[1] - q[1]) * (p[1] - q[1]) + (p[2] - q[2]) * (p[2] - q[2]));
+    static double Dist(double* p, double* q) => (VG.R(p) - VG.R(q)).L;
     /// <summary>Vertex tolerance: the largest distance from the vertex to the ends of its edges.</summary>
     public static bool SetVertexTolerance(ON_Brep* b, ON_BrepVertex* v, bool lazy)
     {
@@ -1716,14 +1709,14 @@ internal static unsafe partial class BrepOps
             {
                 float* A = MeshOps.V(m, q[0]), B = MeshOps.V(m, q[t + 1]), C = MeshOps.V(m, q[t + 2]);
                 for (int k = 0; k < 3; k++) { e1[k] = B[k] - A[k]; e2[k] = C[k] - A[k]; s[k] = (&p.x)[k] - A[k]; }
-                MeshOps.Cross(e1, e2, n);
+                VG.R(n) = VG.R(e1) ^ VG.R(e2);
                 double nl = Math.Sqrt(n[0] * n[0] + n[1] * n[1] + n[2] * n[2]);
-                MeshOps.Cross(dir, e2, h);
+                VG.R(h) = VG.R(dir) ^ VG.R(e2);
                 double a = e1[0] * h[0] + e1[1] * h[1] + e1[2] * h[2];
                 if (nl > 0 && Math.Abs(s[0] * n[0] + s[1] * n[1] + s[2] * n[2]) / nl <= tol && InTriangle(s, e1, e2)) near = true;
                 if (Math.Abs(a) < 1e-14) continue;
                 double u = (s[0] * h[0] + s[1] * h[1] + s[2] * h[2]) / a;
-                MeshOps.Cross(s, e1, h);
+                VG.R(h) = VG.R(s) ^ VG.R(e1);
                 double v = (dir[0] * h[0] + dir[1] * h[1] + dir[2] * h[2]) / a, w = (e2[0] * h[0] + e2[1] * h[1] + e2[2] * h[2]) / a;
                 if (u >= 0 && v >= 0 && u + v <= 1 && w > 0) hits++;
             }
@@ -1888,7 +1881,7 @@ internal static unsafe partial class BrepOps
         Vec p0 = Crv.At(p, 0);
         for (int i = 0; i < a->m_cv_count; i++)
             for (int j = 0; j < p->m_cv_count; j++)
-                for (int k = 0; k < 3; k++) Srf.CV(s, i, j)[k] = (k < a->m_dim ? Crv.CV(a, i)[k] : 0) + (k < p->m_dim ? Crv.CV(p, j)[k] : 0) - (k == 0 ? p0.X : k == 1 ? p0.Y : p0.Z);
+                for (int k = 0; k < 3; k++) Srf.CV(s, i, j)[k] = (k < a->m_dim ? Crv.CV(a, i)[k] : 0) + (k < p->m_dim ? Crv.CV(p, j)[k] : 0) - (k == 0 ? p0.x : k == 1 ? p0.y : p0.z);
         return s;
     }
     static int FaceOn(ON_Brep* b, ON_NurbsSurface* s, bool bRev, int[] vi, int[] ei, bool[] rev)
@@ -1963,15 +1956,15 @@ internal static unsafe partial class BrepOps
         int Top(int w)
         {
             if (top.TryGetValue(w, out int t)) return t;
-            ON_3dPoint q = Vx(b, w)->point; q.x += D.X; q.y += D.Y; q.z += D.Z;
+            ON_3dPoint q = Vx(b, w)->point; q.x += D.x; q.y += D.y; q.z += D.z;
             return top[w] = NewVertex(b, q, 0)->m_vertex_index;
         }
         int Up(int w)
         {
             if (up.TryGetValue(w, out int u)) return u;
             var c = (ON_Curve*)ONClass.Duplicate(p);
-            Vec s = Vec.Of((double*)&Vx(b, w)->point) - Crv.At(p, 0);
-            double* t = stackalloc double[] { s.X, s.Y, s.Z };
+            Vec s = VG.R((double*)&Vx(b, w)->point) - Crv.At(p, 0);
+            double* t = stackalloc double[] { s.x, s.y, s.z };
             ONClass.Translate(c, t);
             int tv = Top(w);
             return up[w] = NewEdge(b, Vx(b, w), Vx(b, tv), AddGeo(b, C3, c), null, 0)->m_edge_index;
@@ -1996,7 +1989,7 @@ internal static unsafe partial class BrepOps
         foreach (int fi in caps)
         {
             void* s = ONClass.Duplicate(Geo(b, S, Fc(b, fi)->m_si));
-            double* t = stackalloc double[] { D.X, D.Y, D.Z };
+            double* t = stackalloc double[] { D.x, D.y, D.z };
             ONClass.Translate(s, t);
             int nf = NewFace(b, AddGeo(b, S, s))->m_face_index;
             Fc(b, nf)->m_bRev = !Fc(b, fi)->m_bRev;
@@ -2077,7 +2070,7 @@ internal static unsafe partial class BrepOps
             {
                 Vec P(int i) => Srf.CVPoint(n, dir == 0 ? i : r, dir == 0 ? r : i);
                 Vec u = P(j) - P(j - 1), v = P(j + 1) - P(j);
-                if (u.Length > 0 && v.Length > 0 && Math.Acos(Math.Max(-1, Math.Min(1, (u.X * v.X + u.Y * v.Y + u.Z * v.Z) / (u.Length * v.Length)))) > angle) return t;
+                if (u.L > 0 && v.L > 0 && Math.Acos(Math.Max(-1, Math.Min(1, (u.x * v.x + u.y * v.y + u.z * v.z) / (u.L * v.L)))) > angle) return t;
             }
         }
         return double.NaN;
@@ -2283,14 +2276,14 @@ internal static unsafe partial class BrepOps
                 double* td = (double*)((byte*)t + 24);
                 Vec At(double x) { OnNative.ON_Curve_PointAt(c2, td[0] + (td[1] - td[0]) * (t->m_bRev3d ? 1 - x : x), (ON_3dPoint*)p); return Srf.At(s, p[0], p[1]); }
                 int n = 1;
-                while (n < 1024) { bool ok = true; for (int i = 0; i < n && ok; i++) ok = ((At((i + 0.5) / n) - (At((double)i / n) + At((i + 1.0) / n)) * 0.5)).Length <= tol; if (ok) break; n *= 2; }
+                while (n < 1024) { bool ok = true; for (int i = 0; i < n && ok; i++) ok = ((At((i + 0.5) / n) - (At((double)i / n) + At((i + 1.0) / n)) * 0.5)).L <= tol; if (ok) break; n *= 2; }
                 ON_NurbsCurve* c = Crv.NewNurbs(3, false, 2, n + 1);
                 double* d = (double*)((byte*)e + 40);
-                for (int i = 0; i <= n; i++) { Crv.Knot(c)[i] = d[0] + (d[1] - d[0]) * i / n; At((double)i / n).To(Crv.CV(c, i)); }
+                for (int i = 0; i <= n; i++) { Crv.Knot(c)[i] = d[0] + (d[1] - d[0]) * i / n; VG.R(Crv.CV(c, i)) = At((double)i / n); }
                 *((byte*)e + 20) = 0;
                 SetCurve(b, e, C3, AddGeo(b, C3, c), null);
                 e = Ed(b, t->m_ei);
-                if (vertices) { At(0).To((double*)&Vx(b, e->m_vi[0])->point); At(1).To((double*)&Vx(b, e->m_vi[1])->point); }
+                if (vertices) { VG.R((double*)&Vx(b, e->m_vi[0])->point) = At(0); VG.R((double*)&Vx(b, e->m_vi[1])->point) = At(1); }
             }
         Cull(b, C3);
         return true;
@@ -2307,7 +2300,7 @@ internal static unsafe partial class BrepOps
         ON_NurbsCurve* a = NurbsOf(Geo(b, C3, e0->m_c3i), (double*)((byte*)e0 + 24), r0), c = NurbsOf(Geo(b, C3, e1->m_c3i), (double*)((byte*)e1 + 24), r1);
         if (a == null || c == null) return null;
         Vec ta = Crv.At(a, 1, 1), tc = Crv.At(c, 0, 1);
-        double cos = (ta.X * tc.X + ta.Y * tc.Y + ta.Z * tc.Z) / (ta.Length * tc.Length);
+        double cos = (ta.x * tc.x + ta.y * tc.y + ta.z * tc.z) / (ta.L * tc.L);
         if (!(Math.Acos(Math.Max(-1, Math.Min(1, cos))) <= angle)) { ONClass.Delete(a); ONClass.Delete(c); return null; }
         Crv.SetDomain(c, 1, 2);
         int s0 = e0->m_vi[r0 ? 1 : 0], s1 = e1->m_vi[r1 ? 0 : 1], c3 = AddGeo(b, C3, Join(new[] { (ON_Curve*)a, (ON_Curve*)c }));

@@ -1,5 +1,7 @@
 // Part of the replacement of the native openNURBS layer: memory, strings, UUIDs, object and geometry base, text log, checksum, ON_Sum.
 using System;
+using System.Reflection;
+using System.Runtime.InteropServices;
 
 static unsafe partial class OnNative
 {
@@ -49,7 +51,16 @@ static unsafe partial class OnNative
     public static uint ON_Object_DataCRC(ON_Object* a, uint b) => ONClass.DataCRC(a, b);
     public static bool ON_Object_Write(ON_Object* a, ON_BinaryArchive* b) => Archive.WriteObjectData(a, b);
     public static MIROZO.OpenNURBS.OnEnumerations.object_type ON_Object_ObjectType(ON_Object* a) => (MIROZO.OpenNURBS.OnEnumerations.object_type)ONClass.ObjectTypeOf(a);
-    public static Guid ON_Object_ModelObjectId(ON_Object* a) => throw new NotImplementedException();
+    static readonly (string cls, string id)[] modelIds = { ("ON_Bitmap", "m_bitmap_id"), ("ON_DimStyle", "m_dimstyle_id"), ("ON_Font", "m_font_id"), ("ON_Group", "m_uuid"),
+        ("ON_HatchPattern", "m_hatchpattern_id"), ("ON_InstanceDefinition", "m_uuid"), ("ON_Layer", "m_layer_id"), ("ON_Light", "m_light_id"),
+        ("ON_Linetype", "m_linetype_id"), ("ON_Material", "m_material_id"), ("ON_TextureMapping", "m_mapping_id") };
+    /// <summary>The id of a model component (layer, material, ...); nil for other objects.</summary>
+    public static Guid ON_Object_ModelObjectId(ON_Object* a)
+    {
+        foreach (var (c, f) in modelIds)
+            if (ONClass.Cast(a, c) != null) return *(Guid*)((byte*)a + typeof(OnNative).Assembly.GetType(c).GetField(f).GetCustomAttribute<FieldOffsetAttribute>().Value);
+        return Guid.Empty;
+    }
     public static bool ON_Object_SetUserString(ON_Object* a, string b, string c) => UserStrings.Set(a, b, c);
     public static bool ON_Object_GetUserString(ON_Object* a, string b, ref string c) => UserStrings.Get(a, b, ref c);
     public static int ON_Object_GetUserStringKeys(ON_Object* a, ref string[] b) => UserStrings.Keys(a, ref b);
@@ -79,7 +90,17 @@ static unsafe partial class OnNative
     public static void ON_TextLog_Print(ON_TextLog* a, float b) => TextLog.Print(a, (double)b);
     public static void ON_TextLog_Print(ON_TextLog* a, string b) => TextLog.Print(a, b);
     public static void ON_TextLog_Print(ON_TextLog* a, ON_3dPointArray* b, int c) { for (int i = 0; i < NativeArray.Count(b); i++) { TextLog.PrintPoint(a, (double*)NativeArray.At(b, 24, i), 3); TextLog.Print(a, "\n"); } }
-    public static void ON_TextLog_Print(ON_TextLog* a, ON_Matrix* b, void* c, int d) => throw new NotImplementedException();
+    /// <summary>"preamble (r rows c columns)", then each row numbered; c: optional char* preamble ("Matrix").</summary>
+    public static void ON_TextLog_Print(ON_TextLog* a, ON_Matrix* b, void* c, int d)
+    {
+        TextLog.Print(a, $"{(c == null ? "Matrix" : new string((sbyte*)c))} ({b->m_row_count} rows {b->m_col_count} columns)\n");
+        for (int i = 0; i < b->m_row_count; i++)
+        {
+            TextLog.Print(a, $"{i,5}:");
+            for (int j = 0; j < b->m_col_count; j++) TextLog.Print(a, " " + TextLog.G(VG.E(b, i, j)));
+            TextLog.Print(a, "\n");
+        }
+    }
     public static void ON_TextLog_PrintRGB(ON_TextLog* a, ON_Color* b) => TextLog.PrintRGB(a, *(uint*)b);
     public static string ON_TextLog_GetDoubleFormat(ON_TextLog* a) => "%g";
     public static string ON_TextLog_GetFloatFormat(ON_TextLog* a) => "%g";
@@ -104,8 +125,17 @@ static unsafe partial class OnNative
     public static void ON_UuidList_Destroy(ON_UuidList* a) => Uuid.Destroy(a, 16);
     public static void ON_UuidList_Reserve(ON_UuidList* a, int b) => NativeArray.Reserve(a, 16, b);
     public static void ON_UuidList_Compact(ON_UuidList* a) => Uuid.Compact(a);
-    public static bool ON_UuidList_Write(ON_UuidList* a, ON_BinaryArchive* b) => throw new NotImplementedException();
-    public static bool ON_UuidList_Read(ON_UuidList* a, ON_BinaryArchive* b) => throw new NotImplementedException();
+    const uint AnonymousChunk = 0x40008000;
+    /// <summary>An anonymous chunk, version 1.0, holding the ids as an array.</summary>
+    public static bool ON_UuidList_Write(ON_UuidList* a, ON_BinaryArchive* b) => Archive.BeginWriteChunk(b, AnonymousChunk, 1, 0) && Archive.WriteArray(b, a, typeof(ON_UuidList)) & Archive.EndWriteChunk(b);
+    public static bool ON_UuidList_Read(ON_UuidList* a, ON_BinaryArchive* b)
+    {
+        Uuid.Empty(a);
+        byte v = 0;
+        if (!Archive.BeginReadChunk(b, AnonymousChunk)) return false;
+        bool ok = Archive.R(b, &v, 1) && v >> 4 == 1 && Archive.ReadArray(b, a, typeof(ON_UuidList));
+        return Archive.EndReadChunk(b) && ok;
+    }
     public static ON_ArcCurve* ON_ArcCurve_Cast(ON_Object* a) => (ON_ArcCurve*)ONClass.Cast(a, "ON_ArcCurve");
     public static ON_Material* ON_Material_Cast(ON_Object* a) => (ON_Material*)ONClass.Cast(a, "ON_Material");
     public static ON_Curve* ON_Curve_Cast(ON_Object* a) => (ON_Curve*)ONClass.Cast(a, "ON_Curve");
@@ -130,11 +160,11 @@ static unsafe partial class OnNative
     public static ON_Geometry* ON_Object_to_OnGeometry(ON_Object* a) => (ON_Geometry*)ONClass.Cast(a, "ON_Geometry");
     public static ON_Geometry* ON_Object_geometry_cast(ON_Object* a) => (ON_Geometry*)ONClass.Cast(a, "ON_Geometry");
     public static void ON_Geometry_BoundingBox(ON_Geometry* a, ON_BoundingBox* b) => ONClass.BoundingBox(a, (double*)b);
-    public static bool ON_Geometry_GetBoundingBox(ON_Geometry* a, ref MIROZO.OpenNURBS.ValueTypes.BoundingBox b, bool c) => throw new NotImplementedException();
+    public static bool ON_Geometry_GetBoundingBox(ON_Geometry* a, ref MIROZO.OpenNURBS.ValueTypes.BoundingBox b, bool c) { fixed (MIROZO.OpenNURBS.ValueTypes.BoundingBox* p = &b) return ONClass.GetBBox(a, (double*)p, (double*)p + 3, c); }
     public static int ON_Geometry_Dimension(ON_Geometry* a) => ONClass.Dimension(a);
     public static bool ON_Geometry_GetTightBoundingBox(ON_Geometry* a, ON_BoundingBox* b) => ONClass.GetTightBBox(a, (double*)b, (double*)b + 3, false, null);
     public static bool ON_Geometry_GetTightBoundingBox(ON_Geometry* a, ON_BoundingBox* b, int c) => ONClass.GetTightBBox(a, (double*)b, (double*)b + 3, c != 0, null);
-    public static bool ON_Geometry_GetTightBoundingBox(ON_Geometry* a, ref MIROZO.OpenNURBS.ValueTypes.BoundingBox b, bool c, MIROZO.OpenNURBS.ValueTypes.Xform d) => throw new NotImplementedException();
+    public static bool ON_Geometry_GetTightBoundingBox(ON_Geometry* a, ref MIROZO.OpenNURBS.ValueTypes.BoundingBox b, bool c, MIROZO.OpenNURBS.ValueTypes.Xform d) { fixed (MIROZO.OpenNURBS.ValueTypes.BoundingBox* p = &b) return ONClass.GetTightBBox(a, (double*)p, (double*)p + 3, c, d.m_xform); }
     public static bool ON_Geometry_GetTightBoundingBox(ON_Geometry* a, ON_BoundingBox* b, int c, ON_Xform* d) => ONClass.GetTightBBox(a, (double*)b, (double*)b + 3, c != 0, (double*)d);
     public static bool ON_Geometry_IsDeformable(ON_Geometry* a) => ONClass.Test(a, "IsDeformable");
     public static bool ON_Geometry_IsMorphable(ON_Geometry* a) => ONClass.Test(a, "IsMorphable");
@@ -143,7 +173,18 @@ static unsafe partial class OnNative
     public static ON_Brep* ON_Geometry_BrepForm(ON_Geometry* a, ON_Brep* b) => (ON_Brep*)ONClass.BrepForm(a, b);
     public static void ON_Geometry_ComponentIndex(ON_Geometry* a, ON_COMPONENT_INDEX* b) => ONClass.ComponentIndex(a, (int*)b);
     public static bool ON_Geometry_EvaluatePoint(ON_Geometry* a, ON_ObjRef* b, ON_3dPoint* c) => ONClass.EvaluatePoint(a, b, (double*)c);
-    public static int ON_DebugWriteObject(ON_Object* a) => throw new NotImplementedException();
+    static int debugWrites;
+    /// <summary>Dumps the object to the debug output; the number of this debug write, 0 for no object.</summary>
+    public static int ON_DebugWriteObject(ON_Object* a)
+    {
+        if (a == null) return 0;
+        var w = new System.IO.StringWriter();
+        void* log = TextLog.New(w);
+        ONClass.Dump(a, log);
+        TextLog.Delete(log);
+        System.Diagnostics.Debug.WriteLine(w.ToString());
+        return ++debugWrites;
+    }
     public static ON_RadialDimension* ON_RadialDimension_Cast(ON_Object* a) => (ON_RadialDimension*)ONClass.Cast(a, "ON_RadialDimension");
     public static ON_MeshEdgeRef* ON_MeshEdgeRef_Cast(ON_Object* a) => (ON_MeshEdgeRef*)ONClass.Cast(a, "ON_MeshEdgeRef");
     public static ON_Leader* ON_Leader_Cast(ON_Object* a) => (ON_Leader*)ONClass.Cast(a, "ON_Leader");
@@ -161,8 +202,15 @@ static unsafe partial class OnNative
     public static bool ON_CheckSum_CheckFile(ON_CheckSum* a, _iobuf* b, bool c) => CheckSum.CheckFile(a, b, c);
     public static bool ON_CheckSum_CheckFile(ON_CheckSum* a, string b) { void* f = Files.Open(b, "rb"); try { return f != null && CheckSum.CheckFile(a, f, false); } finally { if (f != null) Files.Close(f); } }
     public static bool ON_CheckSum_CheckFile(ON_CheckSum* a, string b, bool c) { void* f = Files.Open(b, "rb"); try { return f != null && CheckSum.CheckFile(a, f, c); } finally { if (f != null) Files.Close(f); } }
-    public static bool ON_CheckSum_Write(ON_CheckSum* a, ON_BinaryArchive* b) => throw new NotImplementedException();
-    public static bool ON_CheckSum_Read(ON_CheckSum* a, ON_BinaryArchive* b) => throw new NotImplementedException();
+    /// <summary>Size (8 bytes), time (8 bytes), the eight CRCs.</summary>
+    public static bool ON_CheckSum_Write(ON_CheckSum* a, ON_BinaryArchive* b) => Archive.W(b, (long)a->m_size) && Archive.W(b, &a->m_time, 40);
+    public static bool ON_CheckSum_Read(ON_CheckSum* a, ON_BinaryArchive* b)
+    {
+        long n = 0;
+        bool ok = Archive.R(b, &n, 8) && Archive.R(b, &a->m_time, 40);
+        if (ok) a->m_size = (int)n; else CheckSum.Zero(a);
+        return ok;
+    }
     public static ON_RadialDimension2* ON_RadialDimension2_Cast(ON_Object* a) => (ON_RadialDimension2*)ONClass.Cast(a, "ON_RadialDimension2");
     public static ON_ClippingPlaneSurface* ON_ClippingPlaneSurface_Cast(ON_Object* a) => (ON_ClippingPlaneSurface*)ONClass.Cast(a, "ON_ClippingPlaneSurface");
     public static ON_Texture* ON_Texture_Cast(ON_Object* a) => (ON_Texture*)ONClass.Cast(a, "ON_Texture");

@@ -1,6 +1,7 @@
 // Part of the replacement of the native openNURBS layer: curves.
 using System;
 using System.Collections.Generic;
+using Vec = VG.V;
 
 static unsafe partial class OnNative
 {
@@ -16,7 +17,7 @@ static unsafe partial class OnNative
     public static int ON_PolyCurve_SegmentIndex(ON_PolyCurve* a, double b) => Crv.SegIndex(a, b, 0);
     public static ON_Curve* ON_PolyCurve_FirstSegmentCurve(ON_PolyCurve* a) => (ON_Curve*)Crv.Seg(a, 0);
     public static ON_Curve* ON_PolyCurve_LastSegmentCurve(ON_PolyCurve* a) => (ON_Curve*)Crv.Seg(a, Crv.Segs(a)->m_count - 1);
-    public static int ON_PolyCurve_HasGap(ON_PolyCurve* a) { for (int i = 1; i < Crv.Segs(a)->m_count; i++) if ((Crv.At(Crv.Seg(a, i - 1), Crv.T1(Crv.Seg(a, i - 1)), 0, -1) - Crv.At(Crv.Seg(a, i), Crv.T0(Crv.Seg(a, i)))).Length > Crv.Zero) return i; return 0; }
+    public static int ON_PolyCurve_HasGap(ON_PolyCurve* a) { for (int i = 1; i < Crv.Segs(a)->m_count; i++) if ((Crv.At(Crv.Seg(a, i - 1), Crv.T1(Crv.Seg(a, i - 1)), 0, -1) - Crv.At(Crv.Seg(a, i), Crv.T0(Crv.Seg(a, i)))).L > Crv.Zero) return i; return 0; }
     public static void ON_PolyCurve_Reserve(ON_PolyCurve* a, int b) { NativeArray.Reserve(Crv.Segs(a), 4, b); NativeArray.Reserve(Crv.SegT(a), 8, b + 1); }
     public static int ON_PolyCurve_Prepend(ON_PolyCurve* a, ON_Curve* b) => Crv.AppendSeg(a, b, true) ? 1 : 0;
     public static int ON_PolyCurve_Append(ON_PolyCurve* a, ON_Curve* b) => Crv.AppendSeg(a, b) ? 1 : 0;
@@ -61,15 +62,15 @@ static unsafe partial class OnNative
     public static bool ON_BezierCurve_Transform(ON_BezierCurve* a, ON_Xform* b) => Crv.TransformCVs(Bez.CV(a), a->m_order, a->m_cv_stride, a->m_dim, a->m_is_rat != 0, b->m_xform);
     public static bool ON_BezierCurve_Morph(ON_BezierCurve* a, ON_SpaceMorph* b) { ON_4dPoint h; for (int i = 0; i < a->m_order; i++) { ON_BezierCurve_GetCV(a, i, &h); OnNative.ON_SpaceMorph_MorphPoint(b, &h, &h); if (!ON_BezierCurve_SetCV(a, i, &h)) return false; } return a->m_order > 0; }
     public static bool ON_BezierCurve_Rotate(ON_BezierCurve* a, double b, ON_3dVector* c, ON_3dPoint* d) => ON_BezierCurve_Rotate(a, Math.Sin(b), Math.Cos(b), c, d);
-    public static bool ON_BezierCurve_Rotate(ON_BezierCurve* a, double b, double c, ON_3dVector* d, ON_3dPoint* e) { ON_Xform x; Crv.RotationXform(x.m_xform, b, c, &d->x, &e->x); return ON_BezierCurve_Transform(a, &x); }
+    public static bool ON_BezierCurve_Rotate(ON_BezierCurve* a, double b, double c, ON_3dVector* d, ON_3dPoint* e) { ON_Xform x; VG.Rot(x.m_xform, b, c, VG.R(d), VG.R(e)); return ON_BezierCurve_Transform(a, &x); }
     public static bool ON_BezierCurve_Translate(ON_BezierCurve* a, ON_3dVector* b) { ON_Xform x; x.m_xform[0] = x.m_xform[5] = x.m_xform[10] = x.m_xform[15] = 1; x.m_xform[3] = b->x; x.m_xform[7] = b->y; x.m_xform[11] = b->z; return ON_BezierCurve_Transform(a, &x); }
     public static bool ON_BezierCurve_Scale(ON_BezierCurve* a, double b) { ON_Xform x; x.m_xform[0] = x.m_xform[5] = x.m_xform[10] = b; x.m_xform[15] = 1; return ON_BezierCurve_Transform(a, &x); }
     public static bool ON_BezierCurve_Reverse(ON_BezierCurve* a) { for (int i = 0, j = a->m_order - 1; i < j; i++, j--) for (int d = 0; d < a->m_cv_stride; d++) { double x = Bez.CV(a, i)[d]; Bez.CV(a, i)[d] = Bez.CV(a, j)[d]; Bez.CV(a, j)[d] = x; } return a->m_order >= 2; }
-    public static bool ON_BezierCurve_EvPoint(ON_BezierCurve* a, double b, ON_3dPoint* c) { double* v = stackalloc double[3]; if (!Bez.Ev(a, b, 0, v)) return false; Vec.Of(v).To(&c->x); return true; }
-    public static bool ON_BezierCurve_Ev1Der(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d) { double* v = stackalloc double[6]; if (!Bez.Ev(a, b, 1, v)) return false; Vec.Of(v).To(&c->x); Vec.Of(v + 3).To(&d->x); return true; }
-    public static bool ON_BezierCurve_Ev2Der(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e) { double* v = stackalloc double[9]; if (!Bez.Ev(a, b, 2, v)) return false; Vec.Of(v).To(&c->x); Vec.Of(v + 3).To(&d->x); Vec.Of(v + 6).To(&e->x); return true; }
-    public static bool ON_BezierCurve_EvTangent(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d) { double* v = stackalloc double[9]; if (!Bez.Ev(a, b, 2, v)) return false; Vec.Of(v).To(&c->x); Crv.Tangent(Vec.Of(v + 3), Vec.Of(v + 6)).To(&d->x); return true; }
-    public static bool ON_BezierCurve_EvCurvature(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e) { double* v = stackalloc double[9]; if (!Bez.Ev(a, b, 2, v)) return false; Vec.Of(v).To(&c->x); Crv.Tangent(Vec.Of(v + 3), Vec.Of(v + 6)).To(&d->x); Crv.Curvature(Vec.Of(v + 3), Vec.Of(v + 6)).To(&e->x); return true; }
+    public static bool ON_BezierCurve_EvPoint(ON_BezierCurve* a, double b, ON_3dPoint* c) { double* v = stackalloc double[3]; if (!Bez.Ev(a, b, 0, v)) return false; VG.R(&c->x) = VG.R(v); return true; }
+    public static bool ON_BezierCurve_Ev1Der(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d) { double* v = stackalloc double[6]; if (!Bez.Ev(a, b, 1, v)) return false; VG.R(&c->x) = VG.R(v); VG.R(&d->x) = VG.R(v + 3); return true; }
+    public static bool ON_BezierCurve_Ev2Der(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e) { double* v = stackalloc double[9]; if (!Bez.Ev(a, b, 2, v)) return false; VG.R(&c->x) = VG.R(v); VG.R(&d->x) = VG.R(v + 3); VG.R(&e->x) = VG.R(v + 6); return true; }
+    public static bool ON_BezierCurve_EvTangent(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d) { double* v = stackalloc double[9]; if (!Bez.Ev(a, b, 2, v)) return false; VG.R(&c->x) = VG.R(v); VG.R(&d->x) = Crv.Tangent(VG.R(v + 3), VG.R(v + 6)); return true; }
+    public static bool ON_BezierCurve_EvCurvature(ON_BezierCurve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e) { double* v = stackalloc double[9]; if (!Bez.Ev(a, b, 2, v)) return false; VG.R(&c->x) = VG.R(v); VG.R(&d->x) = Crv.Tangent(VG.R(v + 3), VG.R(v + 6)); VG.R(&e->x) = Crv.Curvature(VG.R(v + 3), VG.R(v + 6)); return true; }
     public static bool ON_BezierCurve_GetNurbForm(ON_BezierCurve* a, ON_NurbsCurve* b) => a->m_order >= 2 && Bez.ToNurbs(a, b)->m_order == a->m_order;
     public static bool ON_BezierCurve_IsRational(ON_BezierCurve* a) => a->m_is_rat != 0;
     public static int ON_BezierCurve_CVSize(ON_BezierCurve* a) => a->m_dim > 0 ? a->m_dim + a->m_is_rat : 0;
@@ -91,7 +92,7 @@ static unsafe partial class OnNative
     public static bool ON_BezierCurve_ReserveCVCapacity(ON_BezierCurve* a, int b) => b <= a->m_cv_capacity || Crv.Grow(a, 16, ref a->m_cv_capacity, b);
     public static bool ON_BezierCurve_Trim(ON_BezierCurve* a, ON_Interval* b) => b->m_t[0] < b->m_t[1] && Bez.Via(a, n => Crv.TrimNurbs((void*)n, 0, b->m_t[0], b->m_t[1]) && Crv.SetNurbsDomain((void*)n, 0, 0, 1));
     public static bool ON_BezierCurve_Split(ON_BezierCurve* a, double b, ON_BezierCurve* c, ON_BezierCurve* d) { if (!(b > 0 && b < 1) || c == null || d == null) return false; ON_Interval l, r; l.m_t[0] = 0; l.m_t[1] = b; r.m_t[0] = b; r.m_t[1] = 1; Bez.Assign(c, a); Bez.Assign(d, a); return ON_BezierCurve_Trim(c, &l) && ON_BezierCurve_Trim(d, &r); }
-    public static double ON_BezierCurve_ControlPolygonLength(ON_BezierCurve* a) { double L = 0; ON_3dPoint p, q; for (int i = 1; i < a->m_order; i++) { ON_BezierCurve_GetCV(a, i - 1, &p); ON_BezierCurve_GetCV(a, i, &q); L += (Vec.Of(&q.x) - Vec.Of(&p.x)).Length; } return L; }
+    public static double ON_BezierCurve_ControlPolygonLength(ON_BezierCurve* a) { double L = 0; ON_3dPoint p, q; for (int i = 1; i < a->m_order; i++) { ON_BezierCurve_GetCV(a, i - 1, &p); ON_BezierCurve_GetCV(a, i, &q); L += (VG.R(&q.x) - VG.R(&p.x)).L; } return L; }
     public static bool ON_BezierCurve_Reparameterize(ON_BezierCurve* a, double b) { if (!(b > 0) || !ON_BezierCurve_MakeRational(a)) return false; double f = 1; for (int i = 0; i < a->m_order; i++, f *= b) for (int d = 0; d < a->m_cv_stride; d++) Bez.CV(a, i)[d] *= f; return true; }
     public static bool ON_BezierCurve_ScaleConrolPoints(ON_BezierCurve* a, int b, double c) { if (b < 0 || b >= a->m_order || c == 0 || !ON_BezierCurve_MakeRational(a)) return false; double s = c / Bez.CV(a, b)[a->m_dim]; for (int i = 0; i < a->m_order; i++) for (int d = 0; d < a->m_cv_stride; d++) Bez.CV(a, i)[d] *= s; return true; }
     public static bool ON_BezierCurve_ChangeWeights(ON_BezierCurve* a, int b, double c, int d, double e) { if (b == d || c <= 0 || e <= 0 || !ON_BezierCurve_MakeRational(a)) return false; double w0 = Bez.CV(a, b)[a->m_dim], w1 = Bez.CV(a, d)[a->m_dim]; double r = Math.Pow((e / w1) / (c / w0), 1.0 / (d - b)); if (!ON_BezierCurve_Reparameterize(a, r)) return false; return ON_BezierCurve_ScaleConrolPoints(a, b, c); }
@@ -106,7 +107,7 @@ static unsafe partial class OnNative
     public static void ON_BezierCurve_CurvatureAt(ON_BezierCurve* a, double b, ON_3dVector* c) { ON_3dPoint p; ON_3dVector t; ON_BezierCurve_EvCurvature(a, b, &p, &t, c); }
     public static bool ON_BezierCurve_GetClosestPoint(ON_BezierCurve* a, ON_3dPoint* b, ref double c) => ON_BezierCurve_GetClosestPoint(a, b, ref c, 0, null);
     public static bool ON_BezierCurve_GetClosestPoint(ON_BezierCurve* a, ON_3dPoint* b, ref double c, double d) => ON_BezierCurve_GetClosestPoint(a, b, ref c, d, null);
-    public static bool ON_BezierCurve_GetClosestPoint(ON_BezierCurve* a, ON_3dPoint* b, ref double c, double d, ON_Interval* e) { var n = Bez.ToNurbs(a, Crv.NewNurbs()); bool rc = Crv.ClosestPoint(n, Vec.Of(&b->x), out double t, d, e != null ? e->m_t[0] : 0, e != null ? e->m_t[1] : 1); if (rc) c = t; ONClass.Delete(n); return rc; }
+    public static bool ON_BezierCurve_GetClosestPoint(ON_BezierCurve* a, ON_3dPoint* b, ref double c, double d, ON_Interval* e) { var n = Bez.ToNurbs(a, Crv.NewNurbs()); bool rc = Crv.ClosestPoint(n, VG.R(&b->x), out double t, d, e != null ? e->m_t[0] : 0, e != null ? e->m_t[1] : 1); if (rc) c = t; ONClass.Delete(n); return rc; }
     public static bool ON_BezierCurve_GetLocalClosestPoint(ON_BezierCurve* a, ON_3dPoint* b, double c, ref double d) => ON_BezierCurve_GetClosestPoint(a, b, ref d, 0, null);
     public static bool ON_BezierCurve_GetLocalClosestPoint(ON_BezierCurve* a, ON_3dPoint* b, double c, ref double d, ON_Interval* e) => ON_BezierCurve_GetClosestPoint(a, b, ref d, 0, e);
     public static bool ON_BezierCurve_GetLocalCurveIntersection(ON_BezierCurve* a, ON_BezierCurve* b, double c, double d, ref double e, ref double f) => ON_BezierCurve_GetLocalCurveIntersection(a, b, c, d, ref e, ref f, null, null);
@@ -152,7 +153,7 @@ static unsafe partial class OnNative
     public static bool ON_NurbsCurve_MakePeriodicUniformKnotVector(ON_NurbsCurve* a, double b) => Crv.PeriodicUniform(a, b);
     public static bool ON_NurbsCurve_IsClamped(ON_NurbsCurve* a, int b) { double* k = Crv.Knot(a); int o = a->m_order, K = Crv.KnotCount(a); if (o < 2) return false; bool s = k[0] == k[o - 2], e = k[K - 1] == k[K - o + 1]; return b == 0 ? s : b == 1 ? e : s && e; }
     public static double ON_NurbsCurve_SuperfluousKnot(ON_NurbsCurve* a, int b) { double* k = Crv.Knot(a); int o = a->m_order, K = Crv.KnotCount(a); return o <= 2 ? (b == 0 ? k[0] : k[K - 1]) : b == 0 ? (k[0] == k[o - 2] ? k[0] : 2 * k[0] - k[1]) : (k[K - 1] == k[K - o + 1] ? k[K - 1] : 2 * k[K - 1] - k[K - 2]); }
-    public static double ON_NurbsCurve_GrevilleAbcissa(ON_NurbsCurve* a, int b) { double s = 0; int p = a->m_order - 1; for (int i = 0; i < p; i++) s += Crv.Knot(a)[b + i]; return s / p; }
+    public static double ON_NurbsCurve_GrevilleAbcissa(ON_NurbsCurve* a, int b) => Crv.Greville(Crv.Knot(a), a->m_order, b);
     public static bool ON_NurbsCurve_ZeroCVs(ON_NurbsCurve* a) { for (int i = 0; i < a->m_cv_count; i++) for (int d = 0; d < a->m_cv_stride; d++) Crv.CV(a, i)[d] = d == a->m_dim ? 1 : 0; return a->m_cv_count > 0; }
     public static bool ON_NurbsCurve_ClampEnd(ON_NurbsCurve* a, int b) => a->m_order >= 2 && Crv.TrimNurbs(a, 0, Crv.Knot(a)[a->m_order - 2], Crv.Knot(a)[a->m_cv_count - 1]);
     public static bool ON_NurbsCurve_InsertKnot(ON_NurbsCurve* a, double b, int c) => a->m_order >= 2 && b > Crv.Knot(a)[a->m_order - 2] && b < Crv.Knot(a)[a->m_cv_count - 1] && Crv.InsertKnot(a, b, c);
@@ -162,7 +163,7 @@ static unsafe partial class OnNative
     public static bool ON_NurbsCurve_Append(ON_NurbsCurve* a, ON_NurbsCurve* b) => Crv.Append(a, b);
     public static bool ON_NurbsCurve_ReserveCVCapacity(ON_NurbsCurve* a, int b) => b <= a->m_cv_capacity || Crv.Grow(a, 48, ref a->m_cv_capacity, b);
     public static bool ON_NurbsCurve_ReserveKnotCapacity(ON_NurbsCurve* a, int b) => b <= a->m_knot_capacity || Crv.Grow(a, 36, ref a->m_knot_capacity, b);
-    public static double ON_NurbsCurve_ControlPolygonLength(ON_NurbsCurve* a) { double L = 0; double* h = stackalloc double[4]; double* g = stackalloc double[4]; for (int i = 1; i < a->m_cv_count; i++) { Crv.GetCV(a, i - 1, h); Crv.GetCV(a, i, g); L += (Vec.Of(g) * (1 / g[3]) - Vec.Of(h) * (1 / h[3])).Length; } return L; }
+    public static double ON_NurbsCurve_ControlPolygonLength(ON_NurbsCurve* a) { double L = 0; double* h = stackalloc double[4]; double* g = stackalloc double[4]; for (int i = 1; i < a->m_cv_count; i++) { Crv.GetCV(a, i - 1, h); Crv.GetCV(a, i, g); L += (VG.R(g) * (1 / g[3]) - VG.R(h) * (1 / h[3])).L; } return L; }
     public static bool ON_NurbsCurve_ConvertSpanToBezier(ON_NurbsCurve* a, int b, ON_BezierCurve* c) { double[] s = Crv.SpanVector(a); if (b < 0 || b >= s.Length - 1) return false; var t = Crv.NewNurbs(); Crv.Assign(t, a); bool rc = Crv.TrimNurbs(t, 0, s[b], s[b + 1]) && Bez.FromNurbs(c, t); ONClass.Delete(t); return rc; }
     public static bool ON_NurbsCurve_HasBezierSpans(ON_NurbsCurve* a) { double* k = Crv.Knot(a); int o = a->m_order; for (int i = o - 2; i < a->m_cv_count - 1; i++) if (k[i] < k[i + 1] && ON_NurbsCurve_KnotMultiplicity(a, i + 1) < o - 1 && i + 1 < a->m_cv_count - 1) return false; return ON_NurbsCurve_IsClamped(a, 2); }
     public static bool ON_NurbsCurve_MakePiecewiseBezier(ON_NurbsCurve* a, bool b) { if (a->m_order < 2 || !ON_NurbsCurve_ClampEnd(a, 2)) return false; for (int i = a->m_order - 1; i < a->m_cv_count - 1; i++) Crv.InsertKnot(a, Crv.Knot(a)[i], a->m_order - 1); return true; }
@@ -181,13 +182,13 @@ static unsafe partial class OnNative
     public static ON_ArcCurve* ON_ArcCurve_Duplicate(ON_ArcCurve* a) => (ON_ArcCurve*)ONClass.Duplicate(a);
     public static int ON_ArcCurve_Dimension(ON_ArcCurve* a) => ONClass.Dimension(a);
     public static bool ON_Curve_SetDomain(ON_Curve* a, ON_Interval* b) => Crv.SetDomain(a, b->m_t[0], b->m_t[1]);
-    public static bool ON_Curve_IsClosable(ON_Curve* a, double b, double c, double d) { double L = Crv.Length(a, Crv.T0(a), Crv.T1(a)), g = (Crv.At(a, Crv.T0(a)) - Crv.At(a, Crv.T1(a))).Length; return !Crv.IsClosed(a) && g <= b && L >= d * g && L > 0; }
-    public static int ON_Curve_FrameAt(ON_Curve* a, double b, ON_Plane* c) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, 0, r)) return 0; Vec x = Crv.Tangent(r[1], r[2]), k = Crv.Curvature(r[1], r[2]); if (x.Length == 0) return 0; Vec y = k.Length > 0 ? k.Unit : (Math.Abs(x.Z) < 0.9 ? new Vec(0, 0, 1) : new Vec(1, 0, 0)).Cross(x).Unit; Vec z = x.Cross(y); r[0].To(&c->origin.x); x.To(&c->xaxis.x); y.To(&c->yaxis.x); z.To(&c->zaxis.x); c->plane_equation.x = z.X; c->plane_equation.y = z.Y; c->plane_equation.z = z.Z; c->plane_equation.d = -z.Dot(r[0]); return 1; }
-    public static int ON_Curve_EvPoint(ON_Curve* a, double b, ON_3dPoint* c, int d, int* e) { var r = new Vec[1]; if (!Crv.Ev3(a, b, 0, d, r)) return 0; r[0].To(&c->x); return 1; }
-    public static int ON_Curve_Ev1Der(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, int e, int* f) { var r = new Vec[2]; if (!Crv.Ev3(a, b, 1, e, r)) return 0; r[0].To(&c->x); r[1].To(&d->x); return 1; }
-    public static int ON_Curve_Ev2Der(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e, int f, int* g) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, f, r)) return 0; r[0].To(&c->x); r[1].To(&d->x); r[2].To(&e->x); return 1; }
-    public static int ON_Curve_EvTangent(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, int e, int* f) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, e, r)) return 0; r[0].To(&c->x); Crv.Tangent(r[1], r[2]).To(&d->x); return 1; }
-    public static int ON_Curve_EvCurvature(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e, int f, int* g) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, f, r)) return 0; r[0].To(&c->x); Crv.Tangent(r[1], r[2]).To(&d->x); Crv.Curvature(r[1], r[2]).To(&e->x); return 1; }
+    public static bool ON_Curve_IsClosable(ON_Curve* a, double b, double c, double d) { double L = Crv.Length(a, Crv.T0(a), Crv.T1(a)), g = (Crv.At(a, Crv.T0(a)) - Crv.At(a, Crv.T1(a))).L; return !Crv.IsClosed(a) && g <= b && L >= d * g && L > 0; }
+    public static int ON_Curve_FrameAt(ON_Curve* a, double b, ON_Plane* c) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, 0, r)) return 0; Vec x = Crv.Tangent(r[1], r[2]), k = Crv.Curvature(r[1], r[2]); if (x.L == 0) return 0; Vec y = k.L > 0 ? k.U : ((Math.Abs(x.z) < 0.9 ? new Vec(0, 0, 1) : new Vec(1, 0, 0)) ^ x).U; Vec z = (x ^ y); VG.R(&c->origin.x) = r[0]; VG.R(&c->xaxis.x) = x; VG.R(&c->yaxis.x) = y; VG.R(&c->zaxis.x) = z; c->plane_equation.x = z.x; c->plane_equation.y = z.y; c->plane_equation.z = z.z; c->plane_equation.d = -(z * r[0]); return 1; }
+    public static int ON_Curve_EvPoint(ON_Curve* a, double b, ON_3dPoint* c, int d, int* e) { var r = new Vec[1]; if (!Crv.Ev3(a, b, 0, d, r)) return 0; VG.R(&c->x) = r[0]; return 1; }
+    public static int ON_Curve_Ev1Der(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, int e, int* f) { var r = new Vec[2]; if (!Crv.Ev3(a, b, 1, e, r)) return 0; VG.R(&c->x) = r[0]; VG.R(&d->x) = r[1]; return 1; }
+    public static int ON_Curve_Ev2Der(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e, int f, int* g) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, f, r)) return 0; VG.R(&c->x) = r[0]; VG.R(&d->x) = r[1]; VG.R(&e->x) = r[2]; return 1; }
+    public static int ON_Curve_EvTangent(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, int e, int* f) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, e, r)) return 0; VG.R(&c->x) = r[0]; VG.R(&d->x) = Crv.Tangent(r[1], r[2]); return 1; }
+    public static int ON_Curve_EvCurvature(ON_Curve* a, double b, ON_3dPoint* c, ON_3dVector* d, ON_3dVector* e, int f, int* g) { var r = new Vec[3]; if (!Crv.Ev3(a, b, 2, f, r)) return 0; VG.R(&c->x) = r[0]; VG.R(&d->x) = Crv.Tangent(r[1], r[2]); VG.R(&e->x) = Crv.Curvature(r[1], r[2]); return 1; }
     public static int ON_Curve_IntersectCurve(ON_Curve* a, ON_Curve* b, NativeIntersectionEvent* c, double d, double e, ON_Interval* f, ON_Interval* g) => b == null ? 0 : XEvents.CurveCurve(a, b, c, d, e, f, g);
     public static int ON_Curve_IntersectSurface(ON_Curve* a, ON_Surface* b, NativeIntersectionEvent* c, double d, double e, ON_Interval* f, ON_Interval* g, ON_Interval* h) => b == null ? 0 : XEvents.CurveSurface(a, b, c, d, e, f, g, h);
     public static bool ON_Curve_IsShort(ON_Curve* a, double b, ON_Interval* c) { double L = 0; return ON_Curve_GetLength(a, ref L, 1e-8, c) && L <= b; }
@@ -195,7 +196,7 @@ static unsafe partial class OnNative
     public static ON_NurbsCurve* ON_Curve_NurbsCurve(ON_Curve* a, ON_NurbsCurve* b, double c, ON_Interval* d) { var n = b != null ? b : Crv.NewNurbs(); if (ON_Curve_GetNurbForm(a, n, c, d) > 0) return n; if (b == null) ONClass.Delete(n); return null; }
     public static void ON_Curve_DestroyCurveTree(ON_Curve* a) { }
     public static bool ON_Curve_LengthMassProperties(ON_Curve* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Crv.LengthMass(a, b, c, d);
-    public static bool ON_Curve_AreaMassProperties(ON_Curve* a, ON_3dPoint* b, ON_3dVector* c, ON_MassProperties* d, bool e, bool f, bool g, bool h, double i, double j) => Crv.AreaMass(a, b != null ? Vec.Of(&b->x) : new Vec(0, 0, 0), c != null ? Vec.Of(&c->x) : new Vec(0, 0, 0), d, f);
+    public static bool ON_Curve_AreaMassProperties(ON_Curve* a, ON_3dPoint* b, ON_3dVector* c, ON_MassProperties* d, bool e, bool f, bool g, bool h, double i, double j) => Crv.AreaMass(a, b != null ? VG.R(&b->x) : new Vec(0, 0, 0), c != null ? VG.R(&c->x) : new Vec(0, 0, 0), d, f);
     public static ON_Curve* ON_Curve_Duplicate(ON_Curve* a) => (ON_Curve*)ONClass.Duplicate(a);
     public static ON_Curve* ON_Curve_DuplicateCurve(ON_Curve* a) => (ON_Curve*)ONClass.Duplicate(a);
     public static bool ON_Curve_GetDomain(ON_Curve* a, ref double b, ref double c) { double* d = stackalloc double[2]; Crv.Domain(a, d); b = d[0]; c = d[1]; return d[0] < d[1]; }
@@ -206,7 +207,7 @@ static unsafe partial class OnNative
     public static int ON_Curve_Degree(ON_Curve* a) => Crv.Degree(a);
     public static bool ON_Curve_GetParameterTolerance(ON_Curve* a, double b, ref double c, ref double d) { double t0 = Crv.T0(a), t1 = Crv.T1(a); if (!(t0 < t1)) return false; double e = Crv.Zero * Math.Max(1, Math.Max(Math.Abs(t0), Math.Abs(t1))); c = b - e; d = b + e; return true; }
     public static bool ON_Curve_IsLinear(ON_Curve* a) => ON_Curve_IsLinear(a, Crv.Zero);
-    public static bool ON_Curve_IsLinear(ON_Curve* a, double b) { Vec p = Crv.At(a, Crv.T0(a)), q = Crv.At(a, Crv.T1(a)), u = (q - p).Unit; if ((q - p).Length <= b) return false; foreach (double t in Crv.Samples(a, 8)) { Vec w = Crv.At(a, t) - p; if ((w - u * w.Dot(u)).Length > b) return false; } return true; }
+    public static bool ON_Curve_IsLinear(ON_Curve* a, double b) { Vec p = Crv.At(a, Crv.T0(a)), q = Crv.At(a, Crv.T1(a)), u = (q - p).U; if ((q - p).L <= b) return false; foreach (double t in Crv.Samples(a, 8)) { Vec w = Crv.At(a, t) - p; if ((w - u * (w * u)).L > b) return false; } return true; }
     public static int ON_Curve_IsPolyline(ON_Curve* a) => ON_Curve_IsPolyline(a, null, null);
     public static int ON_Curve_IsPolyline(ON_Curve* a, NativeArrayOn3dPoint* b) => ON_Curve_IsPolyline(a, b, null);
     public static int ON_Curve_IsPolyline(ON_Curve* a, NativeArrayOn3dPoint* b, NativeDoubleArray* c) { double[] s = Crv.SpanVector(a); if (Crv.Degree(a) != 1 && !ON_Curve_IsLinear(a)) return 0; if (Crv.Degree(a) != 1) s = new[] { s[0], s[s.Length - 1] }; if (b != null) NativeArray.Empty(b); if (c != null) NativeArray.Empty(c); foreach (double t in s) { Vec p = Crv.At(a, t); double tt = t; if (b != null) NativeArray.Append(b, 24, &p); if (c != null) NativeArray.Append(c, 8, &tt); } return s.Length; }
@@ -222,7 +223,7 @@ static unsafe partial class OnNative
     public static bool ON_Curve_IsPlanar(ON_Curve* a, ON_Plane* b) => ON_Curve_IsPlanar(a, b, Crv.Zero);
     public static bool ON_Curve_IsPlanar(ON_Curve* a, ON_Plane* b, double c) => Crv.IsPlanar(a, b, c);
     public static bool ON_Curve_IsInPlane(ON_Curve* a, ON_Plane* b) => ON_Curve_IsInPlane(a, b, Crv.Zero);
-    public static bool ON_Curve_IsInPlane(ON_Curve* a, ON_Plane* b, double c) { Vec o = Vec.Of(&b->origin.x), z = Vec.Of(&b->zaxis.x); foreach (double t in Crv.Samples(a, 8)) if (Math.Abs((Crv.At(a, t) - o).Dot(z)) > c) return false; return true; }
+    public static bool ON_Curve_IsInPlane(ON_Curve* a, ON_Plane* b, double c) { Vec o = VG.R(&b->origin.x), z = VG.R(&b->zaxis.x); foreach (double t in Crv.Samples(a, 8)) if (Math.Abs(((Crv.At(a, t) - o) * z)) > c) return false; return true; }
     public static bool ON_Curve_IsClosed(ON_Curve* a) => Crv.IsClosed(a);
     public static bool ON_Curve_IsPeriodic(ON_Curve* a) => Crv.IsPeriodic(a);
     public static bool ON_Curve_GetNextDiscontinuity(ON_Curve* a, MIROZO.OpenNURBS.OnEnumerations.continuity b, double c, double d, ref double e) { int f = 0, g = 0; return ON_Curve_GetNextDiscontinuity(a, b, c, d, ref e, ref f, ref g, 0.99984769515639123, 1.0 / 64); }
@@ -237,19 +238,19 @@ static unsafe partial class OnNative
     public static bool ON_Curve_IsContinuous(ON_Curve* a, MIROZO.OpenNURBS.OnEnumerations.continuity b, double c, ref int d, double e, double f, double g) => Crv.Continuous(a, (int)b, c, g, 1.0 / 64);
     public static bool ON_Curve_IsContinuous(ON_Curve* a, MIROZO.OpenNURBS.OnEnumerations.continuity b, double c, ref int d, double e, double f, double g, double h) => Crv.Continuous(a, (int)b, c, g, h);
     public static bool ON_Curve_IsContinuous(ON_Curve* a, MIROZO.OpenNURBS.OnEnumerations.continuity b, double c, ref int d, double e, double f, double g, double h, double i) => Crv.Continuous(a, (int)b, c, g, h);
-    public static void ON_Curve_PointAt(ON_Curve* a, double b, ON_3dPoint* c) => Crv.At(a, b).To(&c->x);
-    public static void ON_Curve_PointAtStart(ON_Curve* a, ON_3dPoint* b) => Crv.At(a, Crv.T0(a)).To(&b->x);
-    public static void ON_Curve_PointAtEnd(ON_Curve* a, ON_3dPoint* b) => Crv.At(a, Crv.T1(a), 0, -1).To(&b->x);
-    public static void ON_Curve_DerivativeAt(ON_Curve* a, double b, ON_3dVector* c) => Crv.At(a, b, 1).To(&c->x);
-    public static void ON_Curve_TangentAt(ON_Curve* a, double b, ON_3dVector* c) { var r = new Vec[3]; (Crv.Ev3(a, b, 2, 0, r) ? Crv.Tangent(r[1], r[2]) : new Vec(0, 0, 0)).To(&c->x); }
-    public static void ON_Curve_CurvatureAt(ON_Curve* a, double b, ON_3dVector* c) { var r = new Vec[3]; (Crv.Ev3(a, b, 2, 0, r) ? Crv.Curvature(r[1], r[2]) : new Vec(0, 0, 0)).To(&c->x); }
+    public static void ON_Curve_PointAt(ON_Curve* a, double b, ON_3dPoint* c) => VG.R(&c->x) = Crv.At(a, b);
+    public static void ON_Curve_PointAtStart(ON_Curve* a, ON_3dPoint* b) => VG.R(&b->x) = Crv.At(a, Crv.T0(a));
+    public static void ON_Curve_PointAtEnd(ON_Curve* a, ON_3dPoint* b) => VG.R(&b->x) = Crv.At(a, Crv.T1(a), 0, -1);
+    public static void ON_Curve_DerivativeAt(ON_Curve* a, double b, ON_3dVector* c) => VG.R(&c->x) = Crv.At(a, b, 1);
+    public static void ON_Curve_TangentAt(ON_Curve* a, double b, ON_3dVector* c) { var r = new Vec[3]; VG.R(&c->x) = (Crv.Ev3(a, b, 2, 0, r) ? Crv.Tangent(r[1], r[2]) : new Vec(0, 0, 0)); }
+    public static void ON_Curve_CurvatureAt(ON_Curve* a, double b, ON_3dVector* c) { var r = new Vec[3]; VG.R(&c->x) = (Crv.Ev3(a, b, 2, 0, r) ? Crv.Curvature(r[1], r[2]) : new Vec(0, 0, 0)); }
     public static bool ON_Curve_Evaluate1stDerivative(ON_Curve* a, double b, out MIROZO.OpenNURBS.ValueTypes.Point3d c, out MIROZO.OpenNURBS.ValueTypes.Vector3d d, MIROZO.OpenNURBS.IOnCurve.EvaluateSide e) { var r = new Vec[2]; bool rc = Crv.Ev3(a, b, 1, Crv.Side(e), r); c = Crv.P(r[0]); d = Crv.V(r[1]); return rc; }
     public static bool ON_Curve_Evaluate2ndDerivative(ON_Curve* a, double b, out MIROZO.OpenNURBS.ValueTypes.Point3d c, out MIROZO.OpenNURBS.ValueTypes.Vector3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, MIROZO.OpenNURBS.IOnCurve.EvaluateSide f) { var r = new Vec[3]; bool rc = Crv.Ev3(a, b, 2, Crv.Side(f), r); c = Crv.P(r[0]); d = Crv.V(r[1]); e = Crv.V(r[2]); return rc; }
     public static bool ON_Curve_Evaluate3rdDerivative(ON_Curve* a, double b, out MIROZO.OpenNURBS.ValueTypes.Point3d c, out MIROZO.OpenNURBS.ValueTypes.Vector3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, MIROZO.OpenNURBS.IOnCurve.EvaluateSide g) { var r = new Vec[4]; bool rc = Crv.Ev3(a, b, 3, Crv.Side(g), r); c = Crv.P(r[0]); d = Crv.V(r[1]); e = Crv.V(r[2]); f = Crv.V(r[3]); return rc; }
     public static bool ON_Curve_Evaluate4thDerivative(ON_Curve* a, double b, out MIROZO.OpenNURBS.ValueTypes.Point3d c, out MIROZO.OpenNURBS.ValueTypes.Vector3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, out MIROZO.OpenNURBS.ValueTypes.Vector3d g, MIROZO.OpenNURBS.IOnCurve.EvaluateSide h) { var r = new Vec[5]; bool rc = Crv.Ev3(a, b, 4, Crv.Side(h), r); c = Crv.P(r[0]); d = Crv.V(r[1]); e = Crv.V(r[2]); f = Crv.V(r[3]); g = Crv.V(r[4]); return rc; }
     public static bool ON_Curve_GetClosestPoint(ON_Curve* a, ON_3dPoint* b, ref double c) => ON_Curve_GetClosestPoint(a, b, ref c, 0, null);
     public static bool ON_Curve_GetClosestPoint(ON_Curve* a, ON_3dPoint* b, ref double c, double d) => ON_Curve_GetClosestPoint(a, b, ref c, d, null);
-    public static bool ON_Curve_GetClosestPoint(ON_Curve* a, ON_3dPoint* b, ref double c, double d, ON_Interval* e) { bool rc = Crv.ClosestPoint(a, Vec.Of(&b->x), out double t, d, e != null ? e->m_t[0] : Crv.T0(a), e != null ? e->m_t[1] : Crv.T1(a)); if (rc) c = t; return rc; }
+    public static bool ON_Curve_GetClosestPoint(ON_Curve* a, ON_3dPoint* b, ref double c, double d, ON_Interval* e) { bool rc = Crv.ClosestPoint(a, VG.R(&b->x), out double t, d, e != null ? e->m_t[0] : Crv.T0(a), e != null ? e->m_t[1] : Crv.T1(a)); if (rc) c = t; return rc; }
     public static bool ON_Curve_GetLocalClosestPoint(ON_Curve* a, ON_3dPoint* b, double c, ref double d) => ON_Curve_GetClosestPoint(a, b, ref d, 0, null);
     public static bool ON_Curve_GetLocalClosestPoint(ON_Curve* a, ON_3dPoint* b, double c, ref double d, ON_Interval* e) => ON_Curve_GetClosestPoint(a, b, ref d, 0, e);
     public static int ON_Curve_IntersectSelf(ON_Curve* a, NativeIntersectionEvent* b) => XEvents.CurveSelf(a, b, 0, null);
@@ -289,7 +290,7 @@ static unsafe partial class OnNative
     public static ON_CurveOnSurface* ON_CurveOnSurface_Duplicate(ON_CurveOnSurface* a) => (ON_CurveOnSurface*)ONClass.Duplicate(a);
     public static void ON_PolylineCurve_EmergencyDestroy(ON_PolylineCurve* a) { a->m_pline = default; a->m_t = default; }
     public static bool ON_PolylineCurve_IsShort(ON_PolylineCurve* a, double b, ON_Interval* c) => ON_Curve_IsShort((ON_Curve*)a, b, c);
-    public static bool ON_PolylineCurve_RemoveShortSegments(ON_PolylineCurve* a, double b, bool c) { bool r = false; for (int i = a->m_pline.m_count - 2; i >= 0 && a->m_pline.m_count > 2; i--) if ((Vec.Of(&a->m_pline.m_a[i + 1].x) - Vec.Of(&a->m_pline.m_a[i].x)).Length <= b) { int k = i + 1 == a->m_pline.m_count - 1 ? i : i + 1; NativeArray.Remove(&a->m_pline, 24, k); NativeArray.Remove(&a->m_t, 8, k); r = true; } return r; }
+    public static bool ON_PolylineCurve_RemoveShortSegments(ON_PolylineCurve* a, double b, bool c) { bool r = false; for (int i = a->m_pline.m_count - 2; i >= 0 && a->m_pline.m_count > 2; i--) if ((VG.R(&a->m_pline.m_a[i + 1].x) - VG.R(&a->m_pline.m_a[i].x)).L <= b) { int k = i + 1 == a->m_pline.m_count - 1 ? i : i + 1; NativeArray.Remove(&a->m_pline, 24, k); NativeArray.Remove(&a->m_t, 8, k); r = true; } return r; }
     public static bool ON_PolylineCurve_Append(ON_PolylineCurve* a, ON_PolylineCurve* b) { if (b->m_pline.m_count < 2) return false; int m = a->m_pline.m_count; double s = m > 0 ? a->m_t.m_a[m - 1] - b->m_t.m_a[0] : 0; for (int i = m > 0 ? 1 : 0; i < b->m_pline.m_count; i++) { double t = b->m_t.m_a[i] + s; NativeArray.Append(&a->m_pline, 24, &b->m_pline.m_a[i]); NativeArray.Append(&a->m_t, 8, &t); } if (a->m_dim == 0) a->m_dim = b->m_dim; return true; }
     public static int ON_PolylineCurve_PointCount(ON_PolylineCurve* a) => a->m_pline.m_count;
     public static ON_PolylineCurve* ON_PolylineCurve_Duplicate(ON_PolylineCurve* a) => (ON_PolylineCurve*)ONClass.Duplicate(a);
@@ -409,6 +410,8 @@ internal static unsafe partial class Crv
         return r;
     }
 
+    /// <summary>Greville abscissa i: the average of knots i .. i+order-2.</summary>
+    public static double Greville(double* k, int order, int i) { double s = 0; for (int j = 0; j < order - 1; j++) s += k[i + j]; return s / (order - 1); }
     public static double Binom(int n, int k) { double r = 1; for (int i = 1; i <= k; i++) r = r * (n - k + i) / i; return r; }
 
     /// <summary>Quotient rule: from homogeneous derivatives h (stride hd, weight at dim) to euclidean v (stride vs).</summary>
@@ -481,7 +484,7 @@ internal static unsafe partial class Crv
     public static Vec At(void* p, double t, int der = 0, int side = 0)
     {
         double* v = stackalloc double[3 * (der + 1)];
-        return Ev(p, t, der, side, v) ? new Vec(v[3 * der], v[3 * der + 1], v[3 * der + 2]) : Vec.Unset;
+        return Ev(p, t, der, side, v) ? new Vec(v[3 * der], v[3 * der + 1], v[3 * der + 2]) : new Vec(VG.Unset, VG.Unset, VG.Unset);
     }
     public static bool Ev3(void* p, double t, int n, int side, Vec[] r)
     {
@@ -490,12 +493,12 @@ internal static unsafe partial class Crv
         for (int i = 0; i <= n; i++) r[i] = new Vec(v[3 * i], v[3 * i + 1], v[3 * i + 2]);
         return true;
     }
-    public static Vec Tangent(Vec d1, Vec d2) => d1.Length > 0 ? d1.Unit : d2.Unit;
+    public static Vec Tangent(Vec d1, Vec d2) => d1.L > 0 ? d1.U : d2.U;
     public static Vec Curvature(Vec d1, Vec d2)
     {
-        double l2 = d1.Dot(d1);
+        double l2 = (d1 * d1);
         if (l2 == 0) return new Vec(0, 0, 0);
-        return (d2 - d1 * (d1.Dot(d2) / l2)) * (1 / l2);
+        return (d2 - d1 * ((d1 * d2) / l2)) * (1 / l2);
     }
 
     /// <summary>Sample parameters: n per span.</summary>
@@ -521,7 +524,7 @@ internal static unsafe partial class Crv
         for (int i = 0; i + 1 < s.Count; i++)
         {
             double a = s[i], b = s[i + 1], h = (b - a) / 2;
-            for (int g = 0; g < 5; g++) L += gw[g] * h * At(p, a + h + h * gx[g], 1).Length;
+            for (int g = 0; g < 5; g++) L += gw[g] * h * At(p, a + h + h * gx[g], 1).L;
         }
         return L;
     }
@@ -534,7 +537,7 @@ internal static unsafe partial class Crv
             double e = Length(p, t0, t) - target;
             if (Math.Abs(e) <= 1e-12 * Math.Max(1, L)) break;
             if (e > 0) b = t; else a = t;
-            double d = At(p, t, 1).Length, tn = d > 0 ? t - e / d : (a + b) / 2;
+            double d = At(p, t, 1).L, tn = d > 0 ? t - e / d : (a + b) / 2;
             t = tn > a && tn < b ? tn : (a + b) / 2;
         }
         return t;
@@ -543,27 +546,27 @@ internal static unsafe partial class Crv
     public static bool ClosestPoint(void* p, Vec P, out double t, double maxd, double t0, double t1)
     {
         List<double> s = Samples(p, 24, t0, t1); t = s[0]; double best = double.MaxValue;
-        foreach (double u in s) { double d = (At(p, u) - P).Length; if (d < best) { best = d; t = u; } }
+        foreach (double u in s) { double d = (At(p, u) - P).L; if (d < best) { best = d; t = u; } }
         var r = new Vec[3];
         for (int it = 0; it < 30 && Ev3(p, t, 2, 0, r); it++)
         {
-            Vec e = r[0] - P; double f = e.Dot(r[1]), df = r[1].Dot(r[1]) + e.Dot(r[2]);
+            Vec e = r[0] - P; double f = (e * r[1]), df = (r[1] * r[1]) + (e * r[2]);
             if (df <= 0) break;
             double tn = Math.Max(t0, Math.Min(t1, t - f / df));
             if (Math.Abs(tn - t) <= 1e-15 * Math.Max(1, Math.Abs(t))) { t = tn; break; }
             t = tn;
         }
-        return maxd <= 0 || (At(p, t) - P).Length <= maxd;
+        return maxd <= 0 || (At(p, t) - P).L <= maxd;
     }
 
     /// <summary>A plane through the points (null when they are all on one line).</summary>
     public static bool FitPlane(List<Vec> pts, out Vec o, out Vec z)
     {
         o = pts[0]; z = new Vec(0, 0, 0); Vec x = new Vec(0, 0, 0); double big = 0;
-        foreach (Vec q in pts) if ((q - o).Length > big) { big = (q - o).Length; x = (q - o).Unit; }
+        foreach (Vec q in pts) if ((q - o).L > big) { big = (q - o).L; x = (q - o).U; }
         if (big == 0) return false;
         big = 0;
-        foreach (Vec q in pts) { Vec c = x.Cross(q - o); if (c.Length > big) { big = c.Length; z = c.Unit; } }
+        foreach (Vec q in pts) { Vec c = (x ^ (q - o)); if (c.L > big) { big = c.L; z = c.U; } }
         return big > Zero;
     }
 
@@ -642,7 +645,7 @@ internal static unsafe partial class Crv
         {
             double* P = cv + i * stride;
             h[0] = P[0]; h[1] = dim > 1 ? P[1] : 0; h[2] = dim > 2 ? P[2] : 0; h[3] = rat ? P[dim] : 1;
-            for (int a = 0; a < 4; a++) r[a] = x[4 * a] * h[0] + x[4 * a + 1] * h[1] + x[4 * a + 2] * h[2] + x[4 * a + 3] * h[3];
+            VG.X4(x, h, r);
             if (!rat) { if (r[3] == 0) return false; for (int a = 0; a < 3; a++) r[a] /= r[3]; }
             for (int a = 0; a < dim && a < 3; a++) P[a] = r[a];
             if (rat) P[dim] = r[3];
@@ -793,23 +796,6 @@ internal static unsafe partial class Crv
     public static void Init() { }
 }
 
-/// <summary>A 3d vector of doubles for the curve and surface math.</summary>
-internal struct Vec
-{
-    public double X, Y, Z;
-    public Vec(double x, double y, double z) { X = x; Y = y; Z = z; }
-    public static readonly Vec Unset = new Vec(-1.23432101234321e+308, -1.23432101234321e+308, -1.23432101234321e+308);
-    public static unsafe Vec Of(double* p) => new Vec(p[0], p[1], p[2]);
-    public unsafe void To(double* p) { p[0] = X; p[1] = Y; p[2] = Z; }
-    public static Vec operator +(Vec a, Vec b) => new Vec(a.X + b.X, a.Y + b.Y, a.Z + b.Z);
-    public static Vec operator -(Vec a, Vec b) => new Vec(a.X - b.X, a.Y - b.Y, a.Z - b.Z);
-    public static Vec operator *(Vec a, double s) => new Vec(a.X * s, a.Y * s, a.Z * s);
-    public double Dot(Vec b) => X * b.X + Y * b.Y + Z * b.Z;
-    public Vec Cross(Vec b) => new Vec(Y * b.Z - Z * b.Y, Z * b.X - X * b.Z, X * b.Y - Y * b.X);
-    public double Length => Math.Sqrt(Dot(this));
-    public Vec Unit => Length > 0 ? this * (1 / Length) : new Vec(0, 0, 0);
-}
-
 /// <summary>Line, arc, polyline, poly curve, proxy and curve-on-surface virtuals.</summary>
 internal static unsafe partial class Crv
 {
@@ -818,12 +804,12 @@ internal static unsafe partial class Crv
 
     public static bool EvLine(void* p, double t, int n, int side, double* v)
     {
-        var c = (ON_LineCurve*)p; Vec a = Vec.Of(&c->m_line.from.x), b = Vec.Of(&c->m_line.to.x);
+        var c = (ON_LineCurve*)p; Vec a = VG.R(&c->m_line.from.x), b = VG.R(&c->m_line.to.x);
         double t0 = c->m_t.m_t[0], t1 = c->m_t.m_t[1];
         if (!(t0 < t1)) return false;
         for (int i = 0; i < 3 * (n + 1); i++) v[i] = 0;
-        (a + (b - a) * ((t - t0) / (t1 - t0))).To(v);
-        if (n > 0) ((b - a) * (1 / (t1 - t0))).To(v + 3);
+        VG.R(v) = (a + (b - a) * ((t - t0) / (t1 - t0)));
+        if (n > 0) VG.R(v + 3) = ((b - a) * (1 / (t1 - t0)));
         return true;
     }
 
@@ -831,10 +817,10 @@ internal static unsafe partial class Crv
     {
         var c = (ON_ArcCurve*)p; ON_Plane* pl = &c->m_arc.circle.plane; double r = c->m_arc.circle.radius;
         Lerp(c->m_arc.m_angle.m_t[0], c->m_arc.m_angle.m_t[1], c->m_t.m_t[0], c->m_t.m_t[1], t, out double a, out double k);
-        Vec o = Vec.Of(&pl->origin.x), x = Vec.Of(&pl->xaxis.x), y = Vec.Of(&pl->yaxis.x);
+        Vec o = VG.R(&pl->origin.x), x = VG.R(&pl->xaxis.x), y = VG.R(&pl->yaxis.x);
         double f = r;
         for (int d = 0; d <= n; d++, f *= k)
-            ((d == 0 ? o : new Vec(0, 0, 0)) + x * (f * Math.Cos(a + d * Math.PI / 2)) + y * (f * Math.Sin(a + d * Math.PI / 2))).To(v + 3 * d);
+            VG.R(v + 3 * d) = ((d == 0 ? o : new Vec(0, 0, 0)) + x * (f * Math.Cos(a + d * Math.PI / 2)) + y * (f * Math.Sin(a + d * Math.PI / 2)));
         return true;
     }
 
@@ -843,10 +829,10 @@ internal static unsafe partial class Crv
         var c = (ON_PolylineCurve*)p; int m = c->m_pline.m_count; double* T = c->m_t.m_a;
         if (m < 2 || c->m_t.m_count != m) return false;
         int i = Span(2, m, T, t, side);
-        Vec a = Vec.Of(&c->m_pline.m_a[i].x), b = Vec.Of(&c->m_pline.m_a[i + 1].x);
+        Vec a = VG.R(&c->m_pline.m_a[i].x), b = VG.R(&c->m_pline.m_a[i + 1].x);
         for (int j = 0; j < 3 * (n + 1); j++) v[j] = 0;
-        (a + (b - a) * ((t - T[i]) / (T[i + 1] - T[i]))).To(v);
-        if (n > 0) ((b - a) * (1 / (T[i + 1] - T[i]))).To(v + 3);
+        VG.R(v) = (a + (b - a) * ((t - T[i]) / (T[i + 1] - T[i])));
+        if (n > 0) VG.R(v + 3) = ((b - a) * (1 / (T[i + 1] - T[i])));
         return true;
     }
 
@@ -911,10 +897,10 @@ internal static unsafe partial class Crv
         if (c2 == null || srf == null || n > 2) return false;
         double* u = stackalloc double[9]; double* S = stackalloc double[18];
         if (!Ev(c2, t, n, side, u) || !Srf.Ev(srf, u[0], u[1], n, 0, S)) return false;
-        Vec Su = Vec.Of(S + 3), Sv = Vec.Of(S + 6);
-        Vec.Of(S).To(v);
-        if (n > 0) (Su * u[3] + Sv * u[4]).To(v + 3);
-        if (n > 1) (Vec.Of(S + 9) * (u[3] * u[3]) + Vec.Of(S + 12) * (2 * u[3] * u[4]) + Vec.Of(S + 15) * (u[4] * u[4]) + Su * u[6] + Sv * u[7]).To(v + 6);
+        Vec Su = VG.R(S + 3), Sv = VG.R(S + 6);
+        VG.R(v) = VG.R(S);
+        if (n > 0) VG.R(v + 3) = (Su * u[3] + Sv * u[4]);
+        if (n > 1) VG.R(v + 6) = (VG.R(S + 9) * (u[3] * u[3]) + VG.R(S + 12) * (2 * u[3] * u[4]) + VG.R(S + 15) * (u[4] * u[4]) + Su * u[6] + Sv * u[7]);
         return true;
     }
 
@@ -929,13 +915,13 @@ internal static unsafe partial class Crv
         double a0 = c->m_arc.m_angle.m_t[0], a1 = c->m_arc.m_angle.m_t[1], t0 = c->m_t.m_t[0], t1 = c->m_t.m_t[1];
         int m = Math.Max(1, (int)Math.Ceiling((a1 - a0) / (Math.PI / 2) - 1e-9)), dim = c->m_dim > 0 ? c->m_dim : 3;
         double da = (a1 - a0) / m, w = Math.Cos(da / 2);
-        Vec o = Vec.Of(&pl->origin.x), x = Vec.Of(&pl->xaxis.x), y = Vec.Of(&pl->yaxis.x);
+        Vec o = VG.R(&pl->origin.x), x = VG.R(&pl->xaxis.x), y = VG.R(&pl->yaxis.x);
         Create(n, dim, true, 3, 2 * m + 1);
         for (int i = 0; i <= 2 * m; i++)
         {
             double a = a0 + da * i / 2, ww = i % 2 == 1 ? w : 1, rr = i % 2 == 1 ? r / w : r;
             Vec q = (o + x * (rr * Math.Cos(a)) + y * (rr * Math.Sin(a))) * ww;
-            for (int d = 0; d < dim; d++) CV(n, i)[d] = d == 0 ? q.X : d == 1 ? q.Y : q.Z;
+            for (int d = 0; d < dim; d++) CV(n, i)[d] = d == 0 ? q.x : d == 1 ? q.y : q.z;
             CV(n, i)[dim] = ww;
         }
         for (int i = 0; i < 2 * m + 2; i++) Knot(n)[i] = t0 + (t1 - t0) * (i / 2) / m;
@@ -944,17 +930,13 @@ internal static unsafe partial class Crv
 
     public static bool XPoint(double* x, double* P)
     {
-        double w = x[12] * P[0] + x[13] * P[1] + x[14] * P[2] + x[15];
-        if (w == 0) return false;
-        double* r = stackalloc double[3];
-        for (int a = 0; a < 3; a++) r[a] = (x[4 * a] * P[0] + x[4 * a + 1] * P[1] + x[4 * a + 2] * P[2] + x[4 * a + 3]) / w;
-        for (int a = 0; a < 3; a++) P[a] = r[a];
-        return true;
+        if (x[12] * P[0] + x[13] * P[1] + x[14] * P[2] + x[15] == 0) return false;
+        VG.R(P) = VG.XP(x, VG.R(P)); return true;
     }
     static bool Box(List<Vec> pts, double* a, double* b)
     {
         for (int i = 0; i < 3; i++) { a[i] = double.MaxValue; b[i] = -double.MaxValue; }
-        foreach (Vec q in pts) { a[0] = Math.Min(a[0], q.X); a[1] = Math.Min(a[1], q.Y); a[2] = Math.Min(a[2], q.Z); b[0] = Math.Max(b[0], q.X); b[1] = Math.Max(b[1], q.Y); b[2] = Math.Max(b[2], q.Z); }
+        foreach (Vec q in pts) { a[0] = Math.Min(a[0], q.x); a[1] = Math.Min(a[1], q.y); a[2] = Math.Min(a[2], q.z); b[0] = Math.Max(b[0], q.x); b[1] = Math.Max(b[1], q.y); b[2] = Math.Max(b[2], q.z); }
         return pts.Count > 0;
     }
     /// <summary>Box from the NURBS form's control points (tight enough for lines/arcs/polylines).</summary>
@@ -980,11 +962,11 @@ internal static unsafe partial class Crv
         l.Set<IntervalFn>((p, dir, t0, t1) =>
         {
             var c = (ON_LineCurve*)p; Vec a = At(p, t0), b = At(p, t1);
-            a.To(&c->m_line.from.x); b.To(&c->m_line.to.x); c->m_t.m_t[0] = t0; c->m_t.m_t[1] = t1; return true;
+            VG.R(&c->m_line.from.x) = a; VG.R(&c->m_line.to.x) = b; c->m_t.m_t[0] = t0; c->m_t.m_t[1] = t1; return true;
         }, "Trim");
         l.Set<TestFn>(p => { var c = (ON_LineCurve*)p; ON_3dPoint f = c->m_line.from; c->m_line.from = c->m_line.to; c->m_line.to = f; double t = c->m_t.m_t[0]; c->m_t.m_t[0] = -c->m_t.m_t[1]; c->m_t.m_t[1] = -t; return true; }, "Reverse");
         l.Set<TransformFn>((p, x) => XPoint(x, &((ON_LineCurve*)p)->m_line.from.x) && XPoint(x, &((ON_LineCurve*)p)->m_line.to.x));
-        l.Set<IsValidFn>((p, log) => ((ON_LineCurve*)p)->m_t.m_t[0] < ((ON_LineCurve*)p)->m_t.m_t[1] && (At(p, T0(p)) - At(p, T1(p))).Length > 0);
+        l.Set<IsValidFn>((p, log) => ((ON_LineCurve*)p)->m_t.m_t[0] < ((ON_LineCurve*)p)->m_t.m_t[1] && (At(p, T0(p)) - At(p, T1(p))).L > 0);
 
         ONClass a = C("ON_ArcCurve");
         Common(a, 192, EvArc, (p, dir, d) => { d[0] = ((ON_ArcCurve*)p)->m_t.m_t[0]; d[1] = ((ON_ArcCurve*)p)->m_t.m_t[1]; }, p => 2);
@@ -1007,11 +989,11 @@ internal static unsafe partial class Crv
         a.Set<TransformFn>((p, x) =>
         {
             var c = (ON_ArcCurve*)p; ON_Plane* pl = &c->m_arc.circle.plane; double r = c->m_arc.circle.radius;
-            Vec o = Vec.Of(&pl->origin.x), X = o + Vec.Of(&pl->xaxis.x) * r, Y = o + Vec.Of(&pl->yaxis.x) * r;
-            if (!XPoint(x, &o.X) || !XPoint(x, &X.X) || !XPoint(x, &Y.X)) return false;
-            Vec xa = (X - o).Unit, ya = (Y - o - xa * (Y - o).Dot(xa)).Unit;
-            o.To(&pl->origin.x); xa.To(&pl->xaxis.x); ya.To(&pl->yaxis.x); xa.Cross(ya).To(&pl->zaxis.x);
-            c->m_arc.circle.radius = (X - o).Length; return true;
+            Vec o = VG.R(&pl->origin.x), X = o + VG.R(&pl->xaxis.x) * r, Y = o + VG.R(&pl->yaxis.x) * r;
+            if (!XPoint(x, &o.x) || !XPoint(x, &X.x) || !XPoint(x, &Y.x)) return false;
+            Vec xa = (X - o).U, ya = (Y - o - xa * ((Y - o) * xa)).U;
+            VG.R(&pl->origin.x) = o; VG.R(&pl->xaxis.x) = xa; VG.R(&pl->yaxis.x) = ya; VG.R(&pl->zaxis.x) = (xa ^ ya);
+            c->m_arc.circle.radius = (X - o).L; return true;
         });
 
         ONClass y = C("ON_PolylineCurve");
@@ -1026,7 +1008,7 @@ internal static unsafe partial class Crv
         y.Set<IntervalFn>((p, dir, t0, t1) =>
         {
             var c = (ON_PolylineCurve*)p; Vec a0 = At(p, t0), a1 = At(p, t1); var P = new List<Vec> { a0 }; var T = new List<double> { t0 };
-            for (int i = 0; i < c->m_t.m_count; i++) if (c->m_t.m_a[i] > t0 && c->m_t.m_a[i] < t1) { P.Add(Vec.Of(&c->m_pline.m_a[i].x)); T.Add(c->m_t.m_a[i]); }
+            for (int i = 0; i < c->m_t.m_count; i++) if (c->m_t.m_a[i] > t0 && c->m_t.m_a[i] < t1) { P.Add(VG.R(&c->m_pline.m_a[i].x)); T.Add(c->m_t.m_a[i]); }
             P.Add(a1); T.Add(t1);
             NativeArray.Empty(&c->m_pline); NativeArray.Empty(&c->m_t);
             for (int i = 0; i < P.Count; i++) { Vec q = P[i]; double t = T[i]; NativeArray.Append(&c->m_pline, 24, &q); NativeArray.Append(&c->m_t, 8, &t); }
@@ -1172,14 +1154,14 @@ internal static unsafe partial class Crv
 internal static unsafe partial class Crv
 {
     public static int Side(MIROZO.OpenNURBS.IOnCurve.EvaluateSide s) => s == MIROZO.OpenNURBS.IOnCurve.EvaluateSide.from_below ? -1 : 1;
-    public static MIROZO.OpenNURBS.ValueTypes.Point3d P(Vec v) => new MIROZO.OpenNURBS.ValueTypes.Point3d { X = v.X, Y = v.Y, Z = v.Z };
-    public static MIROZO.OpenNURBS.ValueTypes.Vector3d V(Vec v) => new MIROZO.OpenNURBS.ValueTypes.Vector3d { X = v.X, Y = v.Y, Z = v.Z };
+    public static MIROZO.OpenNURBS.ValueTypes.Point3d P(Vec v) => new MIROZO.OpenNURBS.ValueTypes.Point3d { X = v.x, Y = v.y, Z = v.z };
+    public static MIROZO.OpenNURBS.ValueTypes.Vector3d V(Vec v) => new MIROZO.OpenNURBS.ValueTypes.Vector3d { X = v.x, Y = v.y, Z = v.z };
     public static bool IsClosed(void* p)
     {
         double t0 = T0(p), t1 = T1(p);
-        return t0 < t1 && (At(p, t0) - At(p, t1, 0, -1)).Length <= Zero && Length(p, t0, t1) > Zero && !IsLinearish(p);
+        return t0 < t1 && (At(p, t0) - At(p, t1, 0, -1)).L <= Zero && Length(p, t0, t1) > Zero && !IsLinearish(p);
     }
-    static bool IsLinearish(void* p) { Vec a = At(p, T0(p)), m = At(p, (T0(p) + T1(p)) / 2), q = At(p, T0(p) + (T1(p) - T0(p)) / 3); return (m - a).Cross(q - a).Length <= Zero; }
+    static bool IsLinearish(void* p) { Vec a = At(p, T0(p)), m = At(p, (T0(p) + T1(p)) / 2), q = At(p, T0(p) + (T1(p) - T0(p)) / 3); return ((m - a) ^ (q - a)).L <= Zero; }
     public static bool IsPeriodic(void* p)
     {
         if (ONClass.Of(p) == C("ON_ArcCurve")) return IsClosed(p);
@@ -1194,38 +1176,38 @@ internal static unsafe partial class Crv
         var pts = new List<Vec>(); foreach (double t in Samples(p, 8)) pts.Add(At(p, t));
         if (!FitPlane(pts, out Vec o, out Vec z))
         {
-            Vec d = (pts[pts.Count - 1] - pts[0]).Unit; if (d.Length == 0) return false;
-            z = (Math.Abs(d.Z) < 0.9 ? new Vec(0, 0, 1) : new Vec(1, 0, 0)).Cross(d).Unit;
+            Vec d = (pts[pts.Count - 1] - pts[0]).U; if (d.L == 0) return false;
+            z = ((Math.Abs(d.z) < 0.9 ? new Vec(0, 0, 1) : new Vec(1, 0, 0)) ^ d).U;
         }
-        foreach (Vec q in pts) if (Math.Abs((q - o).Dot(z)) > tol) return false;
+        foreach (Vec q in pts) if (Math.Abs(((q - o) * z)) > tol) return false;
         if (pl != null) SetPlane(pl, o, z);
         return true;
     }
     public static void SetPlane(ON_Plane* pl, Vec o, Vec z)
     {
-        Vec x = (Math.Abs(z.Z) < 0.9 ? new Vec(0, 0, 1) : new Vec(1, 0, 0)).Cross(z).Unit * -1, y = z.Cross(x);
-        o.To(&pl->origin.x); x.To(&pl->xaxis.x); y.To(&pl->yaxis.x); z.To(&pl->zaxis.x);
-        pl->plane_equation.x = z.X; pl->plane_equation.y = z.Y; pl->plane_equation.z = z.Z; pl->plane_equation.d = -z.Dot(o);
+        Vec x = ((Math.Abs(z.z) < 0.9 ? new Vec(0, 0, 1) : new Vec(1, 0, 0)) ^ z).U * -1, y = (z ^ x);
+        VG.R(&pl->origin.x) = o; VG.R(&pl->xaxis.x) = x; VG.R(&pl->yaxis.x) = y; VG.R(&pl->zaxis.x) = z;
+        pl->plane_equation.x = z.x; pl->plane_equation.y = z.y; pl->plane_equation.z = z.z; pl->plane_equation.d = -(z * o);
     }
     /// <summary>Circle through start, middle and end; every sample within tol of it.</summary>
     public static bool IsArc(void* p, ON_Plane* pl, ON_Arc* arc, double tol)
     {
         double t0 = T0(p), t1 = T1(p);
         Vec a = At(p, t0), b = At(p, (t0 + t1) / 2), e = At(p, t1, 0, -1);
-        if ((e - a).Length <= Zero) b = At(p, t0 + (t1 - t0) / 3);
-        Vec u = b - a, v = (e - a).Length <= Zero ? At(p, t0 + 2 * (t1 - t0) / 3) - a : e - a, n = u.Cross(v);
-        if (n.Length <= Zero) return false;
-        Vec c = a + (n.Cross(u) * v.Dot(v) + v.Cross(n) * u.Dot(u)) * (1 / (2 * n.Dot(n)));
-        double r = (a - c).Length;
-        foreach (double t in Samples(p, 8)) if (Math.Abs((At(p, t) - c).Length - r) > Math.Max(tol, 1e-9 * r)) return false;
+        if ((e - a).L <= Zero) b = At(p, t0 + (t1 - t0) / 3);
+        Vec u = b - a, v = (e - a).L <= Zero ? At(p, t0 + 2 * (t1 - t0) / 3) - a : e - a, n = (u ^ v);
+        if (n.L <= Zero) return false;
+        Vec c = a + ((n ^ u) * (v * v) + (v ^ n) * (u * u)) * (1 / (2 * (n * n)));
+        double r = (a - c).L;
+        foreach (double t in Samples(p, 8)) if (Math.Abs((At(p, t) - c).L - r) > Math.Max(tol, 1e-9 * r)) return false;
         if (pl != null && !IsPlanar(p, pl, Math.Max(tol, 1e-9 * r))) return false;
         if (arc != null)
         {
-            Vec z = n.Unit, x = (a - c).Unit, y = z.Cross(x);
-            ON_Plane* q = &arc->circle.plane; c.To(&q->origin.x); x.To(&q->xaxis.x); y.To(&q->yaxis.x); z.To(&q->zaxis.x);
-            q->plane_equation.x = z.X; q->plane_equation.y = z.Y; q->plane_equation.z = z.Z; q->plane_equation.d = -z.Dot(c);
+            Vec z = n.U, x = (a - c).U, y = (z ^ x);
+            ON_Plane* q = &arc->circle.plane; VG.R(&q->origin.x) = c; VG.R(&q->xaxis.x) = x; VG.R(&q->yaxis.x) = y; VG.R(&q->zaxis.x) = z;
+            q->plane_equation.x = z.x; q->plane_equation.y = z.y; q->plane_equation.z = z.z; q->plane_equation.d = -(z * c);
             arc->circle.radius = r; arc->m_angle.m_t[0] = 0;
-            double ang = Math.Atan2((e - c).Dot(y), (e - c).Dot(x)); if (ang <= Zero) ang += 2 * Math.PI;
+            double ang = Math.Atan2(((e - c) * y), ((e - c) * x)); if (ang <= Zero) ang += 2 * Math.PI;
             arc->m_angle.m_t[1] = ang;
         }
         return true;
@@ -1237,14 +1219,14 @@ internal static unsafe partial class Crv
         if (t <= T0(p) || t >= T1(p) || c <= 0) return true;
         var a = new Vec[3]; var b = new Vec[3];
         if (!Ev3(p, t, 2, -1, a) || !Ev3(p, t, 2, 1, b)) return false;
-        double tol = Zero * Math.Max(1, a[0].Length);
-        if ((a[0] - b[0]).Length > tol) return false;
+        double tol = Zero * Math.Max(1, a[0].L);
+        if ((a[0] - b[0]).L > tol) return false;
         switch (c)
         {
-            case 2: return (a[1] - b[1]).Length <= tol * Math.Max(1, a[1].Length);
-            case 3: return (a[1] - b[1]).Length <= tol * Math.Max(1, a[1].Length) && (a[2] - b[2]).Length <= tol * Math.Max(1, a[2].Length);
-            case 4: return Tangent(a[1], a[2]).Dot(Tangent(b[1], b[2])) >= cosTol;
-            case 5: return Tangent(a[1], a[2]).Dot(Tangent(b[1], b[2])) >= cosTol && (Curvature(a[1], a[2]) - Curvature(b[1], b[2])).Length <= curvTol * Math.Max(1, Curvature(a[1], a[2]).Length);
+            case 2: return (a[1] - b[1]).L <= tol * Math.Max(1, a[1].L);
+            case 3: return (a[1] - b[1]).L <= tol * Math.Max(1, a[1].L) && (a[2] - b[2]).L <= tol * Math.Max(1, a[2].L);
+            case 4: return (Tangent(a[1], a[2]) * Tangent(b[1], b[2])) >= cosTol;
+            case 5: return (Tangent(a[1], a[2]) * Tangent(b[1], b[2])) >= cosTol && (Curvature(a[1], a[2]) - Curvature(b[1], b[2])).L <= curvTol * Math.Max(1, Curvature(a[1], a[2]).L);
         }
         return true;
     }
@@ -1260,14 +1242,6 @@ internal static unsafe partial class Crv
 
 internal static unsafe partial class Crv
 {
-    public static void RotationXform(double* m, double s, double c, double* axis, double* center)
-    {
-        double l = Math.Sqrt(axis[0] * axis[0] + axis[1] * axis[1] + axis[2] * axis[2]), x = axis[0] / l, y = axis[1] / l, z = axis[2] / l, t = 1 - c;
-        double[] r = { t * x * x + c, t * x * y - s * z, t * x * z + s * y, t * x * y + s * z, t * y * y + c, t * y * z - s * x, t * x * z - s * y, t * y * z + s * x, t * z * z + c };
-        for (int i = 0; i < 16; i++) m[i] = 0;
-        for (int i = 0; i < 3; i++) { m[4 * i + 3] = center[i]; for (int j = 0; j < 3; j++) { m[4 * i + j] = r[3 * i + j]; m[4 * i + 3] -= r[3 * i + j] * center[j]; } }
-        m[15] = 1;
-    }
     /// <summary>Length and centroid of the curve (mass type 1).</summary>
     public static bool LengthMass(void* p, ON_MassProperties* m, bool len, bool centroid)
     {
@@ -1275,11 +1249,11 @@ internal static unsafe partial class Crv
         for (int i = 0; i + 1 < s.Count; i++)
         {
             double a = s[i], h = (s[i + 1] - a) / 2;
-            for (int g = 0; g < 5; g++) { double t = a + h + h * gx[g], w = gw[g] * h * At(p, t, 1).Length; L += w; c = c + At(p, t) * w; }
+            for (int g = 0; g < 5; g++) { double t = a + h + h * gx[g], w = gw[g] * h * At(p, t, 1).L; L += w; c = c + At(p, t) * w; }
         }
         if (!(L > 0)) return false;
         m->m_mass_type = 1; m->m_mass = L; m->m_bValidMass = true;
-        if (centroid) { c = c * (1 / L); m->m_x0 = c.X; m->m_y0 = c.Y; m->m_z0 = c.Z; m->m_bValidCentroid = true; }
+        if (centroid) { c = c * (1 / L); m->m_x0 = c.x; m->m_y0 = c.y; m->m_z0 = c.z; m->m_bValidCentroid = true; }
         return true;
     }
 }
@@ -1371,17 +1345,17 @@ internal static unsafe partial class Crv
     public static bool AreaMass(void* p, Vec b, Vec n, ON_MassProperties* m, bool centroid)
     {
         List<double> s = Samples(p, 16); double A = 0; Vec c = new Vec(0, 0, 0); var r = new Vec[2];
-        if (n.Length == 0 && !FitPlane(s.ConvertAll(t => At(p, t)), out _, out n)) return false;
-        n = n.Unit;
+        if (n.L == 0 && !FitPlane(s.ConvertAll(t => At(p, t)), out _, out n)) return false;
+        n = n.U;
         for (int i = 0; i + 1 < s.Count; i++)
         {
             double a = s[i], h = (s[i + 1] - a) / 2;
             for (int g = 0; g < 5; g++)
-                if (Ev3(p, a + h + h * gx[g], 1, 0, r)) { double w = gw[g] * h * 0.5 * (r[0] - b).Cross(r[1]).Dot(n); A += w; c = c + (b + (r[0] - b) * (2.0 / 3)) * w; }
+                if (Ev3(p, a + h + h * gx[g], 1, 0, r)) { double w = gw[g] * h * 0.5 * (((r[0] - b) ^ r[1]) * n); A += w; c = c + (b + (r[0] - b) * (2.0 / 3)) * w; }
         }
         if (A == 0) return false;
         m->m_mass_type = 2; m->m_mass = Math.Abs(A); m->m_bValidMass = true;
-        if (centroid) { c = c * (1 / A); m->m_x0 = c.X; m->m_y0 = c.Y; m->m_z0 = c.Z; m->m_bValidCentroid = true; }
+        if (centroid) { c = c * (1 / A); m->m_x0 = c.x; m->m_y0 = c.y; m->m_z0 = c.z; m->m_bValidCentroid = true; }
         return true;
     }
 }
@@ -1393,7 +1367,7 @@ internal static unsafe partial class Crv
     {
         var c = (ON_LineCurve*)New("ON_LineCurve", 88);
         for (int i = 0; i < dim; i++) { (&c->m_line.from.x)[i] = a[i]; (&c->m_line.to.x)[i] = b[i]; }
-        c->m_t.m_t[1] = (Vec.Of(&c->m_line.to.x) - Vec.Of(&c->m_line.from.x)).Length; c->m_dim = dim;
+        c->m_t.m_t[1] = (VG.R(&c->m_line.to.x) - VG.R(&c->m_line.from.x)).L; c->m_dim = dim;
         return c;
     }
 }
@@ -1425,9 +1399,9 @@ internal static unsafe partial class Crv
     public static bool SetEnd(void* p, int end, Vec q)
     {
         ONClass c = ONClass.Of(p);
-        if (c == C("ON_NurbsCurve")) { var n = (ON_NurbsCurve*)p; if (!OnNative.ON_NurbsCurve_ClampEnd(n, end)) return false; double* h = stackalloc double[4]; GetCV(n, end == 0 ? 0 : n->m_cv_count - 1, h); (q * h[3]).To(h); SetCV(n, end == 0 ? 0 : n->m_cv_count - 1, h); return true; }
-        if (c == C("ON_LineCurve")) { q.To(end == 0 ? &((ON_LineCurve*)p)->m_line.from.x : &((ON_LineCurve*)p)->m_line.to.x); return true; }
-        if (c == C("ON_PolylineCurve")) { var y = (ON_PolylineCurve*)p; if (y->m_pline.m_count < 2) return false; q.To(&y->m_pline.m_a[end == 0 ? 0 : y->m_pline.m_count - 1].x); return true; }
+        if (c == C("ON_NurbsCurve")) { var n = (ON_NurbsCurve*)p; if (!OnNative.ON_NurbsCurve_ClampEnd(n, end)) return false; double* h = stackalloc double[4]; GetCV(n, end == 0 ? 0 : n->m_cv_count - 1, h); VG.R(h) = (q * h[3]); SetCV(n, end == 0 ? 0 : n->m_cv_count - 1, h); return true; }
+        if (c == C("ON_LineCurve")) { VG.R(end == 0 ? &((ON_LineCurve*)p)->m_line.from.x : &((ON_LineCurve*)p)->m_line.to.x) = q; return true; }
+        if (c == C("ON_PolylineCurve")) { var y = (ON_PolylineCurve*)p; if (y->m_pline.m_count < 2) return false; VG.R(&y->m_pline.m_a[end == 0 ? 0 : y->m_pline.m_count - 1].x) = q; return true; }
         if (c == C("ON_PolyCurve")) return Segs(p)->m_count > 0 && SetEnd(Seg(p, end == 0 ? 0 : Segs(p)->m_count - 1), end, q);
         return false;
     }

@@ -168,7 +168,7 @@ internal static unsafe class XEvents
             for (int k = 1; k < 4 && on; k++)
             {
                 double s = e.m_a[0] + k * (f.m_a[1] - e.m_a[0]) / 4;
-                on = Crv.ClosestPoint(B, Crv.At(A, s), out double t, 0, b0, b1) && (Crv.At(A, s) - Crv.At(B, t)).Length <= otol;
+                on = Crv.ClosestPoint(B, Crv.At(A, s), out double t, 0, b0, b1) && (Crv.At(A, s) - Crv.At(B, t)).L <= otol;
             }
             if (!on) continue;
             e.m_type = 2; e.m_A1 = f.m_A1; e.m_B1 = f.m_B1; e.m_a[1] = f.m_a[1]; e.m_b[1] = f.m_b[1];

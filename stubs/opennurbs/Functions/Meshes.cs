@@ -638,7 +638,7 @@ internal static unsafe class MeshX
         {
             float* n = (float*)NativeArray.At(a, 12, i);
             for (int k = 0; k < 3; k++) r[k] = n[k];
-            if (MeshOps.Unitize(r)) for (int k = 0; k < 3; k++) n[k] = (float)r[k];
+            if (VG.Unitize(r, 3)) for (int k = 0; k < 3; k++) n[k] = (float)r[k];
         }
         return true;
     }
@@ -665,19 +665,13 @@ internal static unsafe class MeshX
         if (fn) MeshOps.ComputeFaceNormals(m);
         return true;
     }
-    static void Grow(void* a, int es, int n)
-    {
-        NativeArray.Reserve(a, es, n);
-        for (int k = NativeArray.Count(a) * es; k < n * es; k++) NativeArray.Items(a)[k] = 0;
-        ((int*)a)[2] = n;
-    }
     internal static bool ComputeFaceNormal(ON_Mesh* m, int fi)
     {
         if (!InRange(fi, FCount(m))) return false;
-        if (NativeArray.Count(&m->m_FN) != FCount(m)) Grow(&m->m_FN, 12, FCount(m));
+        MeshOps.Grow(&m->m_FN, 12, FCount(m));
         double* r = stackalloc double[3];
         MeshOps.FaceNormal(m, MeshOps.F(m, fi), r);
-        bool ok = MeshOps.Unitize(r);
+        bool ok = VG.Unitize(r, 3);
         float* n = (float*)NativeArray.At(&m->m_FN, 12, fi);
         for (int k = 0; k < 3; k++) n[k] = (float)r[k];
         return ok;
@@ -912,11 +906,11 @@ internal static unsafe class MeshX
                 idx[0] = f[0]; idx[1] = f[1 + tri]; idx[2] = f[2 + tri];
                 for (int j = 0; j < 3; j++) for (int k = 0; k < 3; k++) q[3 * j + k] = MeshOps.V(m, idx[j])[k] - b[k];
                 double w;
-                if (volume) { MeshOps.Cross(q + 3, q + 6, c); w = (q[0] * c[0] + q[1] * c[1] + q[2] * c[2]) / 6; }
+                if (volume) { VG.R(c) = VG.R(q + 3) ^ VG.R(q + 6); w = (q[0] * c[0] + q[1] * c[1] + q[2] * c[2]) / 6; }
                 else
                 {
                     for (int k = 0; k < 3; k++) { u[k] = q[3 + k] - q[k]; v[k] = q[6 + k] - q[k]; }
-                    MeshOps.Cross(u, v, c);
+                    VG.R(c) = VG.R(u) ^ VG.R(v);
                     w = Math.Sqrt(c[0] * c[0] + c[1] * c[1] + c[2] * c[2]) / 2;
                 }
                 M += w;

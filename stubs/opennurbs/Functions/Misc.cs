@@ -8,7 +8,7 @@ static unsafe partial class OnNative
     public static int ON_TensorProduct_DimensionC(ON_TensorProduct* a) => ONClass.Of(a)?.Find<IntFn>("DimensionC")?.Invoke(a) ?? 0;
     public static ON_SumSurface* ON_SumSurface_New() => Srf.NewSum();
     public static ON_SumSurface* ON_SumSurface_New(ON_SumSurface* a) => (ON_SumSurface*)ONClass.Duplicate(a);
-    public static int ON_SumSurface_Create(ON_SumSurface* a, ON_Curve* b, ON_Curve* c) { if (b == null || c == null) return 0; ONClass.Destroy(a); a->m_curve_h[0] = Handles.Of(b); a->m_curve_h[1] = Handles.Of(c); (Crv.At(c, Crv.T0(c)) * -1).To(&a->m_basepoint.x); return 1; }
+    public static int ON_SumSurface_Create(ON_SumSurface* a, ON_Curve* b, ON_Curve* c) { if (b == null || c == null) return 0; ONClass.Destroy(a); a->m_curve_h[0] = Handles.Of(b); a->m_curve_h[1] = Handles.Of(c); VG.R(&a->m_basepoint.x) = (Crv.At(c, Crv.T0(c)) * -1); return 1; }
     public static int ON_SumSurface_Create(ON_SumSurface* a, ON_Curve* b, ON_3dVector c) { if (b == null || (c.x == 0 && c.y == 0 && c.z == 0)) return 0; double* o = stackalloc double[3]; o[0] = o[1] = o[2] = 0; return ON_SumSurface_Create(a, b, (ON_Curve*)Crv.NewLine(o, &c.x, 3)); }
     public static void ON_SumSurface_Destroy(ON_SumSurface* a) => ONClass.Destroy(a);
     public static void ON_SumSurface_EmergencyDestroy(ON_SumSurface* a) => a->m_curve_h[0] = a->m_curve_h[1] = 0;
@@ -201,14 +201,14 @@ static unsafe partial class OnNative
     public static ON_BrepVertex* ON_BrepVertex_Duplicate(ON_BrepVertex* a) => (ON_BrepVertex*)ONClass.Duplicate(a);
     public static ON_BrepVertex* ON_BrepVertex_Cast(ON_Object* a) => (ON_BrepVertex*)ONClass.Cast(a, "ON_BrepVertex");
     public static bool ON_ObjRef_IRefID_Write(ON_ObjRef_IRefID* a, ON_BinaryArchive* b) => Archive.Write<ON_ObjRef_IRefID>(a, b);
-    public static void ON_ArrayOnPlugInRef_RemoveAt(NativeArrayHeader* a, int b) => Misc.PlugIns.Remove(a, b);
-    public static void ON_ArrayOnPlugInRef_Empty(NativeArrayHeader* a) => Misc.PlugIns.Empty(a);
+    public static void ON_ArrayOnPlugInRef_RemoveAt(NativeArrayHeader* a, int b) => ClassArray.PlugIn.Remove(a, b);
+    public static void ON_ArrayOnPlugInRef_Empty(NativeArrayHeader* a) => ClassArray.PlugIn.Empty(a);
     public static void ON_ArrayOnPlugInRef_Reverse(NativeArrayHeader* a) => NativeArray.Reverse(a, sizeof(ON_PlugInRef));
     public static void ON_ArrayOnPlugInRef_Swap(NativeArrayHeader* a, int b, int c) => NativeArray.Swap(a, sizeof(ON_PlugInRef), b, c);
-    public static void ON_ArrayOnPlugInRef_Zero(NativeArrayHeader* a) => Misc.PlugIns.Zero(a);
-    public static void ON_ArrayOnPlugInRef_SetArrayCapacity(NativeArrayHeader* a, int b) => Misc.PlugIns.SetCapacity(a, b);
-    public static void ON_ArrayOnPlugInRef_Append(NativeArrayHeader* a, ON_PlugInRef* b) => Misc.PlugIns.Append(a, b);
-    public static void ON_ArrayOnPlugInRef_Insert(NativeArrayHeader* a, int b, ON_PlugInRef* c) => Misc.PlugIns.Insert(a, b, c);
+    public static void ON_ArrayOnPlugInRef_Zero(NativeArrayHeader* a) => ClassArray.PlugIn.Zero(a);
+    public static void ON_ArrayOnPlugInRef_SetArrayCapacity(NativeArrayHeader* a, int b) => ClassArray.PlugIn.SetCapacity(a, b);
+    public static void ON_ArrayOnPlugInRef_Append(NativeArrayHeader* a, ON_PlugInRef* b) => ClassArray.PlugIn.Append(a, b);
+    public static void ON_ArrayOnPlugInRef_Insert(NativeArrayHeader* a, int b, ON_PlugInRef* c) => ClassArray.PlugIn.Insert(a, b, c);
     public static bool ON_ObjRefEvaluationParameter_Write(ON_ObjRefEvaluationParameter* a, ON_BinaryArchive* b) => Archive.Write<ON_ObjRefEvaluationParameter>(a, b);
     public static int[] ON_MeshTopologyVertex_m_topei(ON_MeshTopologyVertex* a) => MeshX.IntArray(a, 1, a->m_tope_count);
     public static int[] ON_MeshTopologyVertex_m_vi(ON_MeshTopologyVertex* a) => MeshX.IntArray(a, 3, a->m_v_count);
@@ -257,12 +257,11 @@ internal static unsafe class Misc
         {
             if (D1a.U * D1b.U < cosTol) return false;
             if (c == 4) return true;
-            VG.V K(VG.V d1, VG.V d2) { double l = d1 * d1; return l > 0 ? (d2 - (d1 * d2 / l) * d1) / l : default; }
-            return (K(D1a, D2a) - K(D1b, D2b)).L <= kTol;
+            return (Crv.Curvature(D1a, D2a) - Crv.Curvature(D1b, D2b)).L <= kTol;
         }
         return true;
     }
-    static VG.V Pt(int dim, bool rat, double* p) { double w = rat && p[dim] != 0 ? 1 / p[dim] : 1; return new VG.V(p[0] * w, dim > 1 ? p[1] * w : 0, dim > 2 ? p[2] * w : 0); }
+    static VG.V Pt(int dim, bool rat, double* p) { VG.V v; Cage.Get(p, dim, rat, (double*)&v, 3); return v; }
     internal static int OnLine(int dim, bool rat, int n, int stride, double* p, ON_Line* l, double tol)
     {
         if (n < 1 || dim < 2 || stride < dim + (rat ? 1 : 0) || !(tol >= 0)) return 0;
@@ -299,16 +298,5 @@ internal static unsafe class Misc
         double y = size / 2, x = y * w / h, n = proj == 2 ? dist / 64 : 0.001 * dist, s = proj == 2 ? n / dist : 1;
         return OnNative.ON_Viewport_SetCameraLocation(vp, &loc) && OnNative.ON_Viewport_SetCameraDirection(vp, &d) && OnNative.ON_Viewport_SetCameraUp(vp, &u)
             && OnNative.ON_Viewport_SetFrustum(vp, -s * x, s * x, -s * y, s * y, n, 2 * dist + size) && OnNative.ON_Viewport_SetScreenPort(vp, 0, w, h, 0, 0, 1) && OnNative.ON_Viewport_SetTargetPoint(vp, *target);
-    }
-    /// <summary>ON_ClassArray&lt;ON_PlugInRef&gt;: elements own their strings.</summary>
-    internal static class PlugIns
-    {
-        static byte* At(void* a, int i) => NativeArray.At(a, sizeof(ON_PlugInRef), i);
-        internal static void Append(void* a, ON_PlugInRef* x) { ON_PlugInRef c = default; Archive.Copy<ON_PlugInRef>(&c, x); NativeArray.Append(a, sizeof(ON_PlugInRef), &c); }
-        internal static void Insert(void* a, int i, ON_PlugInRef* x) { if ((uint)i > (uint)NativeArray.Count(a)) return; ON_PlugInRef c = default; Archive.Copy<ON_PlugInRef>(&c, x); NativeArray.Insert(a, sizeof(ON_PlugInRef), i, &c); }
-        internal static void Remove(void* a, int i) { if ((uint)i >= (uint)NativeArray.Count(a)) return; Archive.Destroy<ON_PlugInRef>(At(a, i)); NativeArray.Remove(a, sizeof(ON_PlugInRef), i); }
-        internal static void Empty(void* a) { for (int i = 0; i < NativeArray.Count(a); i++) Archive.Destroy<ON_PlugInRef>(At(a, i)); NativeArray.Empty(a); }
-        internal static void Zero(void* a) { int n = NativeArray.Count(a); Empty(a); NativeArray.Zero(a, sizeof(ON_PlugInRef)); ((int*)a)[2] = n; }
-        internal static void SetCapacity(void* a, int n) { for (int i = NativeArray.Count(a) - 1; i >= Math.Max(n, 0); i--) Archive.Destroy<ON_PlugInRef>(At(a, i)); NativeArray.SetCapacity(a, sizeof(ON_PlugInRef), n); }
     }
 }

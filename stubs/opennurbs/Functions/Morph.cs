@@ -62,7 +62,7 @@ static unsafe partial class OnNative
     public static bool ON_BezierCage_ZeroCVs(ON_BezierCage* a) { foreach (int o in Cage.Offs(a->m_order, a->m_cv_stride)) { double* P = Cage.BCV(a) + o; for (int i = 0; i < a->m_dim; i++) P[i] = 0; if (a->m_is_rat) P[a->m_dim] = 1; } return Cage.BCV(a) != null; }
     public static bool ON_BezierCage_MakeRational(ON_BezierCage* a) { if (!a->m_is_rat) { Cage.Restride(a, 36, a->m_dim, false, true, a->m_order, a->m_cv_stride, &a->m_cv_capacity); a->m_is_rat = true; } return true; }
     public static bool ON_BezierCage_MakeNonRational(ON_BezierCage* a) { if (a->m_is_rat) { Cage.Restride(a, 36, a->m_dim, true, false, a->m_order, a->m_cv_stride, &a->m_cv_capacity); a->m_is_rat = false; } return true; }
-    public static bool ON_BezierCage_ReserveCVCapacity(ON_BezierCage* a, int b) => Cage.Reserve(a, 36, &a->m_cv_capacity, b);
+    public static bool ON_BezierCage_ReserveCVCapacity(ON_BezierCage* a, int b) => b <= a->m_cv_capacity || Crv.Grow(a, 36, ref a->m_cv_capacity, b);
     public static void ON_BezierCage_Domain(ON_BezierCage* a, int b, ON_Interval* c) { c->m_t[0] = 0; c->m_t[1] = 1; }
     public static void ON_BezierCage_PointAt(ON_BezierCage* a, ON_3dPoint* b, ON_3dPoint* c) => ON_BezierCage_PointAt(a, b->x, b->y, b->z, c);
     public static void ON_BezierCage_PointAt(ON_BezierCage* a, double b, double c, double d, ON_3dPoint* e) => Cage.BEval(a, b, c, d, (double*)e);
@@ -232,9 +232,9 @@ static unsafe partial class OnNative
         return true;
     }
     public static bool ON_NurbsCage_doIsSingular(ON_NurbsCage* a, int b) => Cage.Singular(Cage.NCV(a), a->m_cv_count, a->m_cv_stride, a->m_dim, a->m_is_rat, b);
-    public static double ON_NurbsCage_doGrevilleAbcissa(ON_NurbsCage* a, int b, int c) { double* k = Cage.NK(a, b); int d = a->m_order[b] - 1; double s = 0; for (int i = 0; i < d; i++) s += k[c + i]; return s / d; }
-    public static bool ON_NurbsCage_doReserveCVCapacity(ON_NurbsCage* a, int b) => Cage.Reserve(a, 84, &a->m_cv_capacity, b);
-    public static bool ON_NurbsCage_doReserveKnotCapacity(ON_NurbsCage* a, int b, int c) => b >= 0 && b < 3 && Cage.Reserve(a, 56 + 4 * b, &a->m_knot_capacity[b], c);
+    public static double ON_NurbsCage_doGrevilleAbcissa(ON_NurbsCage* a, int b, int c) => Crv.Greville(Cage.NK(a, b), a->m_order[b], c);
+    public static bool ON_NurbsCage_doReserveCVCapacity(ON_NurbsCage* a, int b) => b <= a->m_cv_capacity || Crv.Grow(a, 84, ref a->m_cv_capacity, b);
+    public static bool ON_NurbsCage_doReserveKnotCapacity(ON_NurbsCage* a, int b, int c) => b >= 0 && b < 3 && (c <= a->m_knot_capacity[b] || Crv.Grow(a, 56 + 4 * b, ref a->m_knot_capacity[b], c));
     public static ON_NurbsCage* ON_NurbsCage_doDuplicate(ON_NurbsCage* a) => (ON_NurbsCage*)Cage.Dup(a);
     public static void ON_NurbsCage_Domain(ON_NurbsCage* a, int b, ON_Interval* c) { int o = a->m_order[b]; c->m_t[0] = Cage.NK(a, b)[o - 2]; c->m_t[1] = Cage.NK(a, b)[a->m_cv_count[b] - 1]; }
     public static void ON_NurbsCage_PointAt(ON_NurbsCage* a, ON_3dPoint* b, ON_3dPoint* c) => ON_NurbsCage_PointAt(a, b->x, b->y, b->z, c);
@@ -348,8 +348,8 @@ static unsafe partial class OnNative
     {
         VG.V P = VG.R(b), Q = P, r = P;
         if (a->m_varient == 3) { r = VG.XP(a->m_nurbs_cage0.m_xform, P); ON_3dPoint q; ON_NurbsCage_PointAt(&a->m_nurbs_cage, r.x, r.y, r.z, &q); Q = VG.R(&q); }
-        else if (a->m_varient == 1 && Crv.ClosestPoint(&a->m_nurbs_curve0, new Vec(P.x, P.y, P.z), out double t, 0, Crv.T0(&a->m_nurbs_curve0), Crv.T1(&a->m_nurbs_curve0)))
-        { Vec d = Crv.At(&a->m_nurbs_curve, t) - Crv.At(&a->m_nurbs_curve0, t); Q = P + new VG.V(d.X, d.Y, d.Z); }
+        else if (a->m_varient == 1 && Crv.ClosestPoint(&a->m_nurbs_curve0, P, out double t, 0, Crv.T0(&a->m_nurbs_curve0), Crv.T1(&a->m_nurbs_curve0)))
+        Q = P + Crv.At(&a->m_nurbs_curve, t) - Crv.At(&a->m_nurbs_curve0, t);
         double w = 1; var L = (ON_Localizer*)NativeArray.Items(Cage.Locs(a));
         for (int i = 0; i < NativeArray.Count(Cage.Locs(a)); i++) w *= L[i].m_type == Cage.Control ? ON_Localizer_Value(&L[i], (Cage.Clamp01(r) - r).L) : ON_Localizer_Value(&L[i], *b);
         VG.R(c) = P + w * (Q - P);
@@ -406,13 +406,6 @@ internal static unsafe class Cage
         double* cv = Handles.Ptr<double>(*(int*)((byte*)p + off)); var q = Offs(n, s);
         for (int i = 0; i < o.Count; i++) { double* P = old + o[i], Q = cv + q[i]; double w = r0 ? P[dim] : 1; for (int c = 0; c < dim; c++) Q[c] = r1 ? P[c] : P[c] / w; if (r1) Q[dim] = 1; }
         if (old != null) NativeHeap.Delete(old);
-    }
-    internal static bool Reserve(void* p, int off, int* cap, int n)
-    {
-        if (n <= *cap) return true;
-        double* b = Crv.NewD(n), old = Handles.Ptr<double>(*(int*)((byte*)p + off));
-        if (old != null) NativeHeap.Copy(b, old, 8 * *cap);
-        Crv.SetBuf(p, off, b); *cap = n; return true;
     }
     internal static bool XformCVs(double* cv, int* n, int* s, int dim, bool rat, double* x)
     {

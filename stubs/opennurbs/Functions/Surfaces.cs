@@ -1,5 +1,6 @@
 // Part of the replacement of the native openNURBS layer: surfaces.
 using System;
+using Vec = VG.V;
 
 static unsafe partial class OnNative
 {
@@ -11,11 +12,11 @@ static unsafe partial class OnNative
     public static void ON_NurbsSurface_New_Initialize(ON_NurbsSurface* a) { Srf.Init(); ONClass.Init(a, "ON_NurbsSurface"); for (int i = 16; i < 72; i++) ((byte*)a)[i] = 0; }
     public static int ON_NurbsSurface_New_Create(ON_NurbsSurface* a, int b, int c, int d, int e, int f, int g) => Srf.Create(a, b, c != 0, d, e, f, g) ? 1 : 0;
     public static int ON_NurbsSurface_CreateConeSurface(ON_NurbsSurface* a, ON_3dPoint b, ON_Curve* c, ON_Interval* d) { var n = Crv.NewNurbs(); int rc = 0; if (OnNative.ON_Curve_GetNurbForm(c, n, 0, d) > 0 && Srf.Create(a, 3, n->m_is_rat != 0, n->m_order, 2, n->m_cv_count, 2)) { for (int i = 0; i < Crv.KnotCount(n); i++) Srf.Knot(a, 0)[i] = Crv.Knot(n)[i]; Srf.Knot(a, 1)[0] = 0; Srf.Knot(a, 1)[1] = 1; double* h = stackalloc double[4]; for (int i = 0; i < n->m_cv_count; i++) { Crv.GetCV(n, i, h); for (int j = 0; j < 2; j++) { double* P = Srf.CV(a, i, j); for (int k = 0; k < 3; k++) P[k] = j == 0 ? h[k] : (&b.x)[k] * h[3]; if (a->m_is_rat != 0) P[3] = h[3]; } } rc = 1; } ONClass.Delete(n); return rc; }
-    public static bool ON_NurbsSurface_CollapseSide(ON_NurbsSurface* a, int b, ON_3dPoint* c) { int n0 = a->m_cv_count[0], n1 = a->m_cv_count[1]; if (b < 0 || b > 3) return false; for (int k = 0; k < (b % 2 == 0 ? n0 : n1); k++) { double* P = b == 0 ? Srf.CV(a, k, 0) : b == 1 ? Srf.CV(a, n0 - 1, k) : b == 2 ? Srf.CV(a, k, n1 - 1) : Srf.CV(a, 0, k); double w = a->m_is_rat != 0 ? P[a->m_dim] : 1; Vec q = c != null ? Vec.Of(&c->x) : b == 0 ? Srf.At(a, Srf.T(a, 0, 0), Srf.T(a, 1, 0)) : b == 1 ? Srf.At(a, Srf.T(a, 0, 1), Srf.T(a, 1, 0)) : b == 2 ? Srf.At(a, Srf.T(a, 0, 0), Srf.T(a, 1, 1)) : Srf.At(a, Srf.T(a, 0, 0), Srf.T(a, 1, 0)); for (int d = 0; d < a->m_dim && d < 3; d++) P[d] = (d == 0 ? q.X : d == 1 ? q.Y : q.Z) * w; } return true; }
+    public static bool ON_NurbsSurface_CollapseSide(ON_NurbsSurface* a, int b, ON_3dPoint* c) { int n0 = a->m_cv_count[0], n1 = a->m_cv_count[1]; if (b < 0 || b > 3) return false; for (int k = 0; k < (b % 2 == 0 ? n0 : n1); k++) { double* P = b == 0 ? Srf.CV(a, k, 0) : b == 1 ? Srf.CV(a, n0 - 1, k) : b == 2 ? Srf.CV(a, k, n1 - 1) : Srf.CV(a, 0, k); double w = a->m_is_rat != 0 ? P[a->m_dim] : 1; Vec q = c != null ? VG.R(&c->x) : b == 0 ? Srf.At(a, Srf.T(a, 0, 0), Srf.T(a, 1, 0)) : b == 1 ? Srf.At(a, Srf.T(a, 0, 1), Srf.T(a, 1, 0)) : b == 2 ? Srf.At(a, Srf.T(a, 0, 0), Srf.T(a, 1, 1)) : Srf.At(a, Srf.T(a, 0, 0), Srf.T(a, 1, 0)); for (int d = 0; d < a->m_dim && d < 3; d++) P[d] = (d == 0 ? q.x : d == 1 ? q.y : q.z) * w; } return true; }
     public static bool ON_NurbsSurface_CollapseSide(ON_NurbsSurface* a, int b, ON_3dPoint c) => ON_NurbsSurface_CollapseSide(a, b, &c);
     public static void ON_NurbsSurface_Destroy(ON_NurbsSurface* a) => Srf.Destroy(a);
     public static void ON_NurbsSurface_EmergencyDestroy(ON_NurbsSurface* a) { *(int*)((byte*)a + 48) = *(int*)((byte*)a + 52) = *(int*)((byte*)a + 68) = 0; Srf.Destroy(a); }
-    public static double ON_NurbsSurface_ControlPolygonLength(ON_NurbsSurface* a, int b) { double L = 0; int m = a->m_cv_count[1 - b]; for (int r = 0; r < m; r++) for (int i = 1; i < a->m_cv_count[b]; i++) L += (Srf.CVPoint(a, b == 0 ? i : r, b == 0 ? r : i) - Srf.CVPoint(a, b == 0 ? i - 1 : r, b == 0 ? r : i - 1)).Length; return m > 0 ? L / m : 0; }
+    public static double ON_NurbsSurface_ControlPolygonLength(ON_NurbsSurface* a, int b) { double L = 0; int m = a->m_cv_count[1 - b]; for (int r = 0; r < m; r++) for (int i = 1; i < a->m_cv_count[b]; i++) L += (Srf.CVPoint(a, b == 0 ? i : r, b == 0 ? r : i) - Srf.CVPoint(a, b == 0 ? i - 1 : r, b == 0 ? r : i - 1)).L; return m > 0 ? L / m : 0; }
     public static bool ON_NurbsSurface_IsRational(ON_NurbsSurface* a) => a->m_is_rat != 0;
     public static int ON_NurbsSurface_CVSize(ON_NurbsSurface* a) => a->m_dim > 0 ? a->m_dim + a->m_is_rat : 0;
     public static int ON_NurbsSurface_Order(ON_NurbsSurface* a, int b) => b == 0 || b == 1 ? a->m_order[b] : 0;
@@ -30,7 +31,7 @@ static unsafe partial class OnNative
     public static int ON_NurbsSurface_SetCVRow(ON_NurbsSurface* a, int b, ON_3dPoint* c) { for (int i = 0; i < a->m_cv_count[0]; i++) ON_NurbsSurface_SetCV(a, i, b, c); return 1; }
     public static int ON_NurbsSurface_SetCVColumn(ON_NurbsSurface* a, int b, ON_3dPoint* c) { for (int j = 0; j < a->m_cv_count[1]; j++) ON_NurbsSurface_SetCV(a, b, j, c); return 1; }
     public static int ON_NurbsSurface_GetCV(ON_NurbsSurface* a, int b, int c, ON_4dPoint* d) { if (!Srf.In(a, b, c)) return 0; double* P = Srf.CV(a, b, c); d->x = P[0]; d->y = a->m_dim > 1 ? P[1] : 0; d->z = a->m_dim > 2 ? P[2] : 0; d->w = a->m_is_rat != 0 ? P[a->m_dim] : 1; return 1; }
-    public static int ON_NurbsSurface_GetCV(ON_NurbsSurface* a, int b, int c, ON_3dPoint* d) { if (!Srf.In(a, b, c)) return 0; Srf.CVPoint(a, b, c).To(&d->x); return 1; }
+    public static int ON_NurbsSurface_GetCV(ON_NurbsSurface* a, int b, int c, ON_3dPoint* d) { if (!Srf.In(a, b, c)) return 0; VG.R(&d->x) = Srf.CVPoint(a, b, c); return 1; }
     public static int ON_NurbsSurface_SetKnot(ON_NurbsSurface* a, int b, int c, double d) { if (c < 0 || c >= ON_NurbsSurface_KnotCount(a, b)) return 0; Srf.Knot(a, b)[c] = d; return 1; }
     public static double ON_NurbsSurface_Knot(ON_NurbsSurface* a, int b, int c) => c >= 0 && c < ON_NurbsSurface_KnotCount(a, b) ? Srf.Knot(a, b)[c] : 0;
     public static int ON_NurbsSurface_KnotMultiplicity(ON_NurbsSurface* a, int b, int c) { int m = 0; double* k = Srf.Knot(a, b); for (int i = c; i < Srf.KnotCount(a, b) && k[i] == k[c]; i++) m++; return m; }
@@ -38,7 +39,7 @@ static unsafe partial class OnNative
     public static int ON_NurbsSurface_MakePeriodicUniformKnotVector(ON_NurbsSurface* a, int b, double c) { if (!(c > 0) || b < 0 || b > 1 || a->m_order[b] < 2) return 0; for (int i = 0; i < Srf.KnotCount(a, b); i++) Srf.Knot(a, b)[i] = c * (i - a->m_order[b] + 2); return 1; }
     public static bool ON_NurbsSurface_IsClamped(ON_NurbsSurface* a, int b, int c) { double* k = Srf.Knot(a, b); int o = a->m_order[b], K = Srf.KnotCount(a, b); bool s = k[0] == k[o - 2], e = k[K - 1] == k[K - o + 1]; return c == 0 ? s : c == 1 ? e : s && e; }
     public static double ON_NurbsSurface_SuperfluousKnot(ON_NurbsSurface* a, int b, int c) { double* k = Srf.Knot(a, b); int K = Srf.KnotCount(a, b); return c == 0 ? (ON_NurbsSurface_IsClamped(a, b, 0) ? k[0] : 2 * k[0] - k[1]) : (ON_NurbsSurface_IsClamped(a, b, 1) ? k[K - 1] : 2 * k[K - 1] - k[K - 2]); }
-    public static double ON_NurbsSurface_GrevilleAbcissa(ON_NurbsSurface* a, int b, int c) { double s = 0; int p = a->m_order[b] - 1; for (int i = 0; i < p; i++) s += Srf.Knot(a, b)[c + i]; return s / p; }
+    public static double ON_NurbsSurface_GrevilleAbcissa(ON_NurbsSurface* a, int b, int c) => Crv.Greville(Srf.Knot(a, b), a->m_order[b], c);
     public static int ON_NurbsSurface_ZeroCVs(ON_NurbsSurface* a) { for (int i = 0; i < a->m_cv_count[0]; i++) for (int j = 0; j < a->m_cv_count[1]; j++) for (int k = 0; k < a->m_dim + a->m_is_rat; k++) Srf.CV(a, i, j)[k] = k == a->m_dim ? 1 : 0; return 1; }
     public static int ON_NurbsSurface_ClampEnd(ON_NurbsSurface* a, int b, int c) => Srf.ViaRows(a, b, n => Crv.TrimNurbs(n, 0, Crv.Knot(n)[n->m_order - 2], Crv.Knot(n)[n->m_cv_count - 1])) ? 1 : 0;
     public static int ON_NurbsSurface_InsertKnot(ON_NurbsSurface* a, int b, double c, int d) => Srf.ViaRows(a, b, n => Crv.InsertKnot(n, c, d)) ? 1 : 0;
@@ -74,25 +75,25 @@ static unsafe partial class OnNative
     public static bool ON_Surface_IsTorus(ON_Surface* a, ON_Torus* b, double c) => Shapes.IsTorus(a, b, c);
     public static bool ON_Surface_IsAtSingularity(ON_Surface* a, double b, double c, bool d) { for (int s = 0; s < 4; s++) if (Srf.IsSingular(a, s)) { double t = s == 0 || s == 2 ? c : b; int dir = s == 0 || s == 2 ? 1 : 0; if (!d || t == Srf.T(a, dir, s == 1 || s == 2 ? 1 : 0)) return true; } return false; }
     public static int ON_Surface_IsAtSeam(ON_Surface* a, double b, double c) { int r = 0; if (Srf.IsClosed(a, 0) && (b == Srf.T(a, 0, 0) || b == Srf.T(a, 0, 1))) r |= 1; if (Srf.IsClosed(a, 1) && (c == Srf.T(a, 1, 0) || c == Srf.T(a, 1, 1))) r |= 2; return r; }
-    public static int ON_Surface_FrameAt(ON_Surface* a, double b, double c, ON_Plane* d) { double* v = stackalloc double[9]; if (!Srf.Ev(a, b, c, 1, 0, v)) return 0; Vec x = Vec.Of(v + 3).Unit, z = x.Cross(Vec.Of(v + 6)).Unit, y = z.Cross(x); if (z.Length == 0) return 0; Vec.Of(v).To(&d->origin.x); x.To(&d->xaxis.x); y.To(&d->yaxis.x); z.To(&d->zaxis.x); d->plane_equation.x = z.X; d->plane_equation.y = z.Y; d->plane_equation.z = z.Z; d->plane_equation.d = -z.Dot(Vec.Of(v)); return 1; }
-    public static int ON_Surface_EvPoint(ON_Surface* a, double b, double c, ON_3dPoint* d, int e, int f) { double* v = stackalloc double[3]; if (!Srf.Ev(a, b, c, 0, e, v)) return 0; Vec.Of(v).To(&d->x); return 1; }
-    public static int ON_Surface_Ev1Der(ON_Surface* a, double b, double c, ON_3dPoint* d, ON_3dVector* e, ON_3dVector* f, int g, int h) { double* v = stackalloc double[9]; if (!Srf.Ev(a, b, c, 1, g, v)) return 0; Vec.Of(v).To(&d->x); Vec.Of(v + 3).To(&e->x); Vec.Of(v + 6).To(&f->x); return 1; }
-    public static int ON_Surface_Ev2Der(ON_Surface* a, double b, double c, ON_3dPoint* d, ON_3dVector* e, ON_3dVector* f, ON_3dVector* g, ON_3dVector* h, ON_3dVector* i, int j, int k) { double* v = stackalloc double[18]; if (!Srf.Ev(a, b, c, 2, j, v)) return 0; Vec.Of(v).To(&d->x); Vec.Of(v + 3).To(&e->x); Vec.Of(v + 6).To(&f->x); Vec.Of(v + 9).To(&g->x); Vec.Of(v + 12).To(&h->x); Vec.Of(v + 15).To(&i->x); return 1; }
-    public static int ON_Surface_EvNormal(ON_Surface* a, double b, double c, ON_3dVector* d, int e, int f) { Vec n = Srf.Normal(a, b, c, e); if (n.Length == 0) return 0; n.To(&d->x); return 1; }
+    public static int ON_Surface_FrameAt(ON_Surface* a, double b, double c, ON_Plane* d) { double* v = stackalloc double[9]; if (!Srf.Ev(a, b, c, 1, 0, v)) return 0; Vec x = VG.R(v + 3).U, z = (x ^ VG.R(v + 6)).U, y = (z ^ x); if (z.L == 0) return 0; VG.R(&d->origin.x) = VG.R(v); VG.R(&d->xaxis.x) = x; VG.R(&d->yaxis.x) = y; VG.R(&d->zaxis.x) = z; d->plane_equation.x = z.x; d->plane_equation.y = z.y; d->plane_equation.z = z.z; d->plane_equation.d = -(z * VG.R(v)); return 1; }
+    public static int ON_Surface_EvPoint(ON_Surface* a, double b, double c, ON_3dPoint* d, int e, int f) { double* v = stackalloc double[3]; if (!Srf.Ev(a, b, c, 0, e, v)) return 0; VG.R(&d->x) = VG.R(v); return 1; }
+    public static int ON_Surface_Ev1Der(ON_Surface* a, double b, double c, ON_3dPoint* d, ON_3dVector* e, ON_3dVector* f, int g, int h) { double* v = stackalloc double[9]; if (!Srf.Ev(a, b, c, 1, g, v)) return 0; VG.R(&d->x) = VG.R(v); VG.R(&e->x) = VG.R(v + 3); VG.R(&f->x) = VG.R(v + 6); return 1; }
+    public static int ON_Surface_Ev2Der(ON_Surface* a, double b, double c, ON_3dPoint* d, ON_3dVector* e, ON_3dVector* f, ON_3dVector* g, ON_3dVector* h, ON_3dVector* i, int j, int k) { double* v = stackalloc double[18]; if (!Srf.Ev(a, b, c, 2, j, v)) return 0; VG.R(&d->x) = VG.R(v); VG.R(&e->x) = VG.R(v + 3); VG.R(&f->x) = VG.R(v + 6); VG.R(&g->x) = VG.R(v + 9); VG.R(&h->x) = VG.R(v + 12); VG.R(&i->x) = VG.R(v + 15); return 1; }
+    public static int ON_Surface_EvNormal(ON_Surface* a, double b, double c, ON_3dVector* d, int e, int f) { Vec n = Srf.Normal(a, b, c, e); if (n.L == 0) return 0; VG.R(&d->x) = n; return 1; }
     public static int ON_Surface_EvNormal(ON_Surface* a, double b, double c, ON_3dPoint* d, ON_3dVector* e, int f, int g) { if (ON_Surface_EvPoint(a, b, c, d, f, g) == 0) return 0; return ON_Surface_EvNormal(a, b, c, e, f, g); }
     public static int ON_Surface_EvNormal(ON_Surface* a, double b, double c, ON_3dPoint* d, ON_3dVector* e, ON_3dVector* f, ON_3dVector* g, int h, int i) { ON_3dVector n; if (ON_Surface_Ev1Der(a, b, c, d, e, f, h, i) == 0 || ON_Surface_EvNormal(a, b, c, &n, h, i) == 0) return 0; *g = n; return 1; }
     public static ON_NurbsSurface* ON_Surface_NurbsSurface(ON_Surface* a, ON_NurbsSurface* b, double c, ON_Interval* d, ON_Interval* e) { var n = b != null ? b : Srf.NewNurbs(); if (Srf.NurbForm(a, n) > 0 && (d == null || Srf.ViaRows(n, 0, q => Crv.Trim(q, d->m_t[0], d->m_t[1]))) && (e == null || Srf.ViaRows(n, 1, q => Crv.Trim(q, e->m_t[0], e->m_t[1])))) return n; if (b == null) ONClass.Delete(n); return null; }
     public static void ON_Surface_DestroySurfaceTree(ON_Surface* a) { }
     public static bool ON_Surface_AreaMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Shapes.AreaMass(a, b, d);
-    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint* g, double h, double i) => Shapes.VolumeMass(a, b, g != null ? Vec.Of(&g->x) : new Vec(0, 0, 0));
-    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => Shapes.VolumeMass(a, b, Vec.Of(&g.x));
+    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint* g, double h, double i) => Shapes.VolumeMass(a, b, g != null ? VG.R(&g->x) : new Vec(0, 0, 0));
+    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => Shapes.VolumeMass(a, b, VG.R(&g.x));
     public static ON_Surface* ON_Surface_Duplicate(ON_Surface* a) => (ON_Surface*)ONClass.Duplicate(a);
     public static ON_Surface* ON_Surface_DuplicateSurface(ON_Surface* a) => (ON_Surface*)ONClass.Duplicate(a);
     public static ON_Mesh* ON_Surface_CreateMesh(ON_Surface* a, ON_MeshParameters* b) => ON_MeshSurface(a, 4, null);
     public static ON_Mesh* ON_Surface_CreateMesh(ON_Surface* a, ON_MeshParameters* b, ON_Mesh* c) => ON_MeshSurface(a, 4, c);
     public static bool ON_Surface_GetDomain(ON_Surface* a, int b, ref double c, ref double d) { if (b < 0 || b > 1) return false; c = Srf.T(a, b, 0); d = Srf.T(a, b, 1); return c < d; }
     public static void ON_Surface_Domain(ON_Surface* a, int b, ON_Interval* c) => Srf.Domain(a, b, c->m_t);
-    public static bool ON_Surface_GetSurfaceSize(ON_Surface* a, ref double b, ref double c) { double[] u = Srf.Grid(a, 0), v = Srf.Grid(a, 1); b = c = 0; for (int j = 0; j < v.Length; j++) { double L = 0; for (int i = 1; i < u.Length; i++) L += (Srf.At(a, u[i], v[j]) - Srf.At(a, u[i - 1], v[j])).Length; b = Math.Max(b, L); } for (int i = 0; i < u.Length; i++) { double L = 0; for (int j = 1; j < v.Length; j++) L += (Srf.At(a, u[i], v[j]) - Srf.At(a, u[i], v[j - 1])).Length; c = Math.Max(c, L); } return true; }
+    public static bool ON_Surface_GetSurfaceSize(ON_Surface* a, ref double b, ref double c) { double[] u = Srf.Grid(a, 0), v = Srf.Grid(a, 1); b = c = 0; for (int j = 0; j < v.Length; j++) { double L = 0; for (int i = 1; i < u.Length; i++) L += (Srf.At(a, u[i], v[j]) - Srf.At(a, u[i - 1], v[j])).L; b = Math.Max(b, L); } for (int i = 0; i < u.Length; i++) { double L = 0; for (int j = 1; j < v.Length; j++) L += (Srf.At(a, u[i], v[j]) - Srf.At(a, u[i], v[j - 1])).L; c = Math.Max(c, L); } return true; }
     public static int ON_Surface_SpanCount(ON_Surface* a, int b) => Srf.Spans(a, b, null);
     public static bool ON_Surface_GetSpanVector(ON_Surface* a, int b, out double[] c) { c = Srf.SpanVector(a, b); return c.Length > 1; }
     public static bool ON_Surface_GetSpanVectorIndex(ON_Surface* a, int b, double c, int d, ref int e, ON_Interval* f) { double[] s = Srf.SpanVector(a, b); if (s.Length < 2 || c < s[0] || c > s[s.Length - 1]) return false; fixed (double* k = s) e = Crv.Span(2, s.Length, k, c, d); if (f != null) { f->m_t[0] = s[e]; f->m_t[1] = s[e + 1]; } return true; }
@@ -100,10 +101,10 @@ static unsafe partial class OnNative
     public static bool ON_Surface_GetParameterTolerance(ON_Surface* a, int b, double c, ref double d, ref double e) { double t0 = Srf.T(a, b, 0), t1 = Srf.T(a, b, 1); if (!(t0 < t1)) return false; double x = Crv.Zero * Math.Max(1, Math.Max(Math.Abs(t0), Math.Abs(t1))); d = c - x; e = c + x; return true; }
     public static MIROZO.OpenNURBS.IOnSurface.ISO ON_Surface_IsIsoparametric(ON_Surface* a, ON_BoundingBox* b) => Shapes.Iso(a, b->m_min.x, b->m_max.x, b->m_min.y, b->m_max.y);
     public static MIROZO.OpenNURBS.IOnSurface.ISO ON_Surface_IsIsoparametric(ON_Surface* a, ON_Curve* b) => ON_Surface_IsIsoparametric(a, b, null);
-    public static MIROZO.OpenNURBS.IOnSurface.ISO ON_Surface_IsIsoparametric(ON_Surface* a, ON_Curve* b, ON_Interval* c) { double x0 = double.MaxValue, x1 = -double.MaxValue, y0 = double.MaxValue, y1 = -double.MaxValue; foreach (double t in Crv.Samples(b, 8, c != null ? c->m_t[0] : Crv.T0(b), c != null ? c->m_t[1] : Crv.T1(b))) { Vec p = Crv.At(b, t); x0 = Math.Min(x0, p.X); x1 = Math.Max(x1, p.X); y0 = Math.Min(y0, p.Y); y1 = Math.Max(y1, p.Y); } return Shapes.Iso(a, x0, x1, y0, y1); }
+    public static MIROZO.OpenNURBS.IOnSurface.ISO ON_Surface_IsIsoparametric(ON_Surface* a, ON_Curve* b, ON_Interval* c) { double x0 = double.MaxValue, x1 = -double.MaxValue, y0 = double.MaxValue, y1 = -double.MaxValue; foreach (double t in Crv.Samples(b, 8, c != null ? c->m_t[0] : Crv.T0(b), c != null ? c->m_t[1] : Crv.T1(b))) { Vec p = Crv.At(b, t); x0 = Math.Min(x0, p.x); x1 = Math.Max(x1, p.x); y0 = Math.Min(y0, p.y); y1 = Math.Max(y1, p.y); } return Shapes.Iso(a, x0, x1, y0, y1); }
     public static bool ON_Surface_IsPlanar(ON_Surface* a) => ON_Surface_IsPlanar(a, null, Crv.Zero);
     public static bool ON_Surface_IsPlanar(ON_Surface* a, ON_Plane* b) => ON_Surface_IsPlanar(a, b, Crv.Zero);
-    public static bool ON_Surface_IsPlanar(ON_Surface* a, ON_Plane* b, double c) { var pts = new System.Collections.Generic.List<Vec>(); foreach (double u in Srf.Grid(a, 0)) foreach (double v in Srf.Grid(a, 1)) pts.Add(Srf.At(a, u, v)); if (!Crv.FitPlane(pts, out Vec o, out Vec z)) return false; foreach (Vec q in pts) if (Math.Abs((q - o).Dot(z)) > c) return false; if (b != null) Crv.SetPlane(b, o, z); return true; }
+    public static bool ON_Surface_IsPlanar(ON_Surface* a, ON_Plane* b, double c) { var pts = new System.Collections.Generic.List<Vec>(); foreach (double u in Srf.Grid(a, 0)) foreach (double v in Srf.Grid(a, 1)) pts.Add(Srf.At(a, u, v)); if (!Crv.FitPlane(pts, out Vec o, out Vec z)) return false; foreach (Vec q in pts) if (Math.Abs(((q - o) * z)) > c) return false; if (b != null) Crv.SetPlane(b, o, z); return true; }
     public static bool ON_Surface_IsClosed(ON_Surface* a, int b) => Srf.IsClosed(a, b);
     public static bool ON_Surface_IsPeriodic(ON_Surface* a, int b) => Srf.IsPeriodic(a, b);
     public static bool ON_Surface_IsSingular(ON_Surface* a, int b) => Srf.IsSingular(a, b);
@@ -119,11 +120,11 @@ static unsafe partial class OnNative
     public static bool ON_Surface_IsContinuous(ON_Surface* a, MIROZO.OpenNURBS.OnEnumerations.continuity b, double c, double d, ref int e, double f, double g, double h) => Shapes.Continuous(a, (int)b, c, d, h);
     public static bool ON_Surface_IsContinuous(ON_Surface* a, MIROZO.OpenNURBS.OnEnumerations.continuity b, double c, double d, ref int e, double f, double g, double h, double i) => Shapes.Continuous(a, (int)b, c, d, h);
     public static bool ON_Surface_IsContinuous(ON_Surface* a, MIROZO.OpenNURBS.OnEnumerations.continuity b, double c, double d, ref int e, double f, double g, double h, double i, double j) => Shapes.Continuous(a, (int)b, c, d, h);
-    public static void ON_Surface_PointAt(ON_Surface* a, double b, double c, ON_3dPoint* d) => Srf.At(a, b, c).To(&d->x);
-    public static void ON_Surface_NormalAt(ON_Surface* a, double b, double c, ON_3dVector* d) => Srf.Normal(a, b, c).To(&d->x);
-    public static bool ON_Surface_Evaluate1stDerivative(ON_Surface* a, double b, double c, out MIROZO.OpenNURBS.ValueTypes.Point3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, MIROZO.OpenNURBS.IOnSurface.EvaluateQuadrant g) { var r = Srf.Ev(a, b, c, 1, (int)g); d = Crv.P(r[0]); e = Crv.V(r[1]); f = Crv.V(r[2]); return r.Length > 0 && !double.IsNaN(r[0].X); }
-    public static bool ON_Surface_Evaluate2ndDerivative(ON_Surface* a, double b, double c, out MIROZO.OpenNURBS.ValueTypes.Point3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, out MIROZO.OpenNURBS.ValueTypes.Vector3d g, out MIROZO.OpenNURBS.ValueTypes.Vector3d h, out MIROZO.OpenNURBS.ValueTypes.Vector3d i, MIROZO.OpenNURBS.IOnSurface.EvaluateQuadrant j) { var r = Srf.Ev(a, b, c, 2, (int)j); d = Crv.P(r[0]); e = Crv.V(r[1]); f = Crv.V(r[2]); g = Crv.V(r[3]); h = Crv.V(r[4]); i = Crv.V(r[5]); return !double.IsNaN(r[0].X); }
-    public static bool ON_Surface_Evaluate3rdDerivative(ON_Surface* a, double b, double c, out MIROZO.OpenNURBS.ValueTypes.Point3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, out MIROZO.OpenNURBS.ValueTypes.Vector3d g, out MIROZO.OpenNURBS.ValueTypes.Vector3d h, out MIROZO.OpenNURBS.ValueTypes.Vector3d i, out MIROZO.OpenNURBS.ValueTypes.Vector3d j, out MIROZO.OpenNURBS.ValueTypes.Vector3d k, out MIROZO.OpenNURBS.ValueTypes.Vector3d l, out MIROZO.OpenNURBS.ValueTypes.Vector3d m, MIROZO.OpenNURBS.IOnSurface.EvaluateQuadrant n) { var r = Srf.Ev(a, b, c, 3, (int)n); d = Crv.P(r[0]); e = Crv.V(r[1]); f = Crv.V(r[2]); g = Crv.V(r[3]); h = Crv.V(r[4]); i = Crv.V(r[5]); j = Crv.V(r[6]); k = Crv.V(r[7]); l = Crv.V(r[8]); m = Crv.V(r[9]); return !double.IsNaN(r[0].X); }
+    public static void ON_Surface_PointAt(ON_Surface* a, double b, double c, ON_3dPoint* d) => VG.R(&d->x) = Srf.At(a, b, c);
+    public static void ON_Surface_NormalAt(ON_Surface* a, double b, double c, ON_3dVector* d) => VG.R(&d->x) = Srf.Normal(a, b, c);
+    public static bool ON_Surface_Evaluate1stDerivative(ON_Surface* a, double b, double c, out MIROZO.OpenNURBS.ValueTypes.Point3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, MIROZO.OpenNURBS.IOnSurface.EvaluateQuadrant g) { var r = Srf.Ev(a, b, c, 1, (int)g); d = Crv.P(r[0]); e = Crv.V(r[1]); f = Crv.V(r[2]); return r.Length > 0 && !double.IsNaN(r[0].x); }
+    public static bool ON_Surface_Evaluate2ndDerivative(ON_Surface* a, double b, double c, out MIROZO.OpenNURBS.ValueTypes.Point3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, out MIROZO.OpenNURBS.ValueTypes.Vector3d g, out MIROZO.OpenNURBS.ValueTypes.Vector3d h, out MIROZO.OpenNURBS.ValueTypes.Vector3d i, MIROZO.OpenNURBS.IOnSurface.EvaluateQuadrant j) { var r = Srf.Ev(a, b, c, 2, (int)j); d = Crv.P(r[0]); e = Crv.V(r[1]); f = Crv.V(r[2]); g = Crv.V(r[3]); h = Crv.V(r[4]); i = Crv.V(r[5]); return !double.IsNaN(r[0].x); }
+    public static bool ON_Surface_Evaluate3rdDerivative(ON_Surface* a, double b, double c, out MIROZO.OpenNURBS.ValueTypes.Point3d d, out MIROZO.OpenNURBS.ValueTypes.Vector3d e, out MIROZO.OpenNURBS.ValueTypes.Vector3d f, out MIROZO.OpenNURBS.ValueTypes.Vector3d g, out MIROZO.OpenNURBS.ValueTypes.Vector3d h, out MIROZO.OpenNURBS.ValueTypes.Vector3d i, out MIROZO.OpenNURBS.ValueTypes.Vector3d j, out MIROZO.OpenNURBS.ValueTypes.Vector3d k, out MIROZO.OpenNURBS.ValueTypes.Vector3d l, out MIROZO.OpenNURBS.ValueTypes.Vector3d m, MIROZO.OpenNURBS.IOnSurface.EvaluateQuadrant n) { var r = Srf.Ev(a, b, c, 3, (int)n); d = Crv.P(r[0]); e = Crv.V(r[1]); f = Crv.V(r[2]); g = Crv.V(r[3]); h = Crv.V(r[4]); i = Crv.V(r[5]); j = Crv.V(r[6]); k = Crv.V(r[7]); l = Crv.V(r[8]); m = Crv.V(r[9]); return !double.IsNaN(r[0].x); }
     public static ON_Curve* ON_Surface_IsoCurve(ON_Surface* a, int b, double c) => Srf.IsoCurve(a, b, c);
     public static ON_Curve* ON_Surface_Pushup(ON_Surface* a, ON_Curve* b, double c) => ON_Surface_Pushup(a, b, c, null);
     public static ON_Curve* ON_Surface_Pushup(ON_Surface* a, ON_Curve* b, double c, ON_Interval* d) => Shapes.Pushup(a, b, d);
@@ -135,10 +136,10 @@ static unsafe partial class OnNative
     public static bool ON_Surface_GetClosestPoint(ON_Surface* a, ON_3dPoint* b, ref double c, ref double d) => ON_Surface_GetClosestPoint(a, b, ref c, ref d, 0, null, null);
     public static bool ON_Surface_GetClosestPoint(ON_Surface* a, ON_3dPoint* b, ref double c, ref double d, double e) => ON_Surface_GetClosestPoint(a, b, ref c, ref d, e, null, null);
     public static bool ON_Surface_GetClosestPoint(ON_Surface* a, ON_3dPoint* b, ref double c, ref double d, double e, ON_Interval* f) => ON_Surface_GetClosestPoint(a, b, ref c, ref d, e, f, null);
-    public static bool ON_Surface_GetClosestPoint(ON_Surface* a, ON_3dPoint* b, ref double c, ref double d, double e, ON_Interval* f, ON_Interval* g) => Srf.ClosestPoint(a, Vec.Of(&b->x), ref c, ref d, e, f, g);
-    public static bool ON_Surface_GetLocalClosestPoint(ON_Surface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f) => Srf.ClosestPoint(a, Vec.Of(&b->x), ref e, ref f, 0, null, null);
-    public static bool ON_Surface_GetLocalClosestPoint(ON_Surface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g) => Srf.ClosestPoint(a, Vec.Of(&b->x), ref e, ref f, 0, g, null);
-    public static bool ON_Surface_GetLocalClosestPoint(ON_Surface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g, ON_Interval* h) => Srf.ClosestPoint(a, Vec.Of(&b->x), ref e, ref f, 0, g, h);
+    public static bool ON_Surface_GetClosestPoint(ON_Surface* a, ON_3dPoint* b, ref double c, ref double d, double e, ON_Interval* f, ON_Interval* g) => Srf.ClosestPoint(a, VG.R(&b->x), ref c, ref d, e, f, g);
+    public static bool ON_Surface_GetLocalClosestPoint(ON_Surface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f) => Srf.ClosestPoint(a, VG.R(&b->x), ref e, ref f, 0, null, null);
+    public static bool ON_Surface_GetLocalClosestPoint(ON_Surface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g) => Srf.ClosestPoint(a, VG.R(&b->x), ref e, ref f, 0, g, null);
+    public static bool ON_Surface_GetLocalClosestPoint(ON_Surface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g, ON_Interval* h) => Srf.ClosestPoint(a, VG.R(&b->x), ref e, ref f, 0, g, h);
     public static ON_Surface* ON_Surface_Offset(ON_Surface* a, double b, double c) { double d = 0; return ON_Surface_Offset(a, b, c, ref d); }
     public static ON_Surface* ON_Surface_Offset(ON_Surface* a, double b, double c, ref double d) { var o = Offset.New(ONClass.Duplicate(a), true); var f = (ON_OffsetSurfaceFunction*)Offset.Func(o); ON_OffsetSurfaceFunction_SetOffsetPoint(f, (Srf.T(a, 0, 0) + Srf.T(a, 0, 1)) / 2, (Srf.T(a, 1, 0) + Srf.T(a, 1, 1)) / 2, b, 0); d = 0; return (ON_Surface*)o; }
     public static int ON_Surface_GetNurbForm(ON_Surface* a, ON_NurbsSurface* b) => Srf.NurbForm(a, b);
@@ -169,9 +170,9 @@ static unsafe partial class OnNative
     public static void ON_OffsetSurfaceFunction_Destroy(ON_OffsetSurfaceFunction* a) => Offset.Destroy(a);
     public static void ON_OffsetSurfaceFunction_OffsetSurfaceParameter(ON_OffsetSurfaceFunction* a, int b, ON_2dPoint* c) { bool ok = b >= 0 && b < Offset.Count(a); c->x = ok ? *(double*)Offset.Value(a, b) : Globals.ON_UNSET_VALUE; c->y = ok ? Offset.Value(a, b)->m_t : Globals.ON_UNSET_VALUE; }
     public static bool ON_OffsetSurfaceFunction_EvaluateDistance(ON_OffsetSurfaceFunction* a, double b, double c, int d, out double[] e) { e = new double[(d + 1) * (d + 2) / 2]; if (Offset.Base(a) == null) return false; e[0] = Offset.DistanceAt(a, b, c); if (d > 0) { double h = 1e-6; e[1] = (Offset.DistanceAt(a, b + h, c) - Offset.DistanceAt(a, b - h, c)) / (2 * h); e[2] = (Offset.DistanceAt(a, b, c + h) - Offset.DistanceAt(a, b, c - h)) / (2 * h); } return true; }
-    public static void ON_OffsetSurfaceFunction_PointAt(ON_OffsetSurfaceFunction* a, double b, double c, ON_3dPoint* d) => (Offset.Base(a) != null ? Offset.PointAt(a, b, c) : Vec.Unset).To(&d->x);
+    public static void ON_OffsetSurfaceFunction_PointAt(ON_OffsetSurfaceFunction* a, double b, double c, ON_3dPoint* d) => VG.R(&d->x) = (Offset.Base(a) != null ? Offset.PointAt(a, b, c) : new Vec(VG.Unset, VG.Unset, VG.Unset));
     public static ON_Mesh* ON_MeshSurface(ON_Surface* a, int b, ON_Mesh* c) => Shapes.Mesh(a, Math.Max(1, b), c);
-    public static ON_Mesh* ON_ControlPolygonMesh(ON_NurbsSurface* a, bool b, ON_Mesh* c) { int n0 = a->m_cv_count[0], n1 = a->m_cv_count[1]; if (n0 < 2 || n1 < 2) return null; var m = c != null ? c : MeshOps.New((ON_Mesh*)NativeHeap.New(760), (n0 - 1) * (n1 - 1), n0 * n1, false, false); for (int i = 0; i < n0; i++) for (int j = 0; j < n1; j++) { Vec p = Srf.CVPoint(a, i, j); MeshOps.SetVertex(m, i * n1 + j, p.X, p.Y, p.Z); } int f = 0; for (int i = 0; i + 1 < n0; i++) for (int j = 0; j + 1 < n1; j++) MeshOps.SetQuad(m, f++, i * n1 + j, (i + 1) * n1 + j, (i + 1) * n1 + j + 1, i * n1 + j + 1); if (b) MeshOps.ComputeVertexNormals(m); return m; }
+    public static ON_Mesh* ON_ControlPolygonMesh(ON_NurbsSurface* a, bool b, ON_Mesh* c) { int n0 = a->m_cv_count[0], n1 = a->m_cv_count[1]; if (n0 < 2 || n1 < 2) return null; var m = c != null ? c : MeshOps.New((ON_Mesh*)NativeHeap.New(760), (n0 - 1) * (n1 - 1), n0 * n1, false, false); for (int i = 0; i < n0; i++) for (int j = 0; j < n1; j++) { Vec p = Srf.CVPoint(a, i, j); MeshOps.SetVertex(m, i * n1 + j, p.x, p.y, p.z); } int f = 0; for (int i = 0; i + 1 < n0; i++) for (int j = 0; j + 1 < n1; j++) MeshOps.SetQuad(m, f++, i * n1 + j, (i + 1) * n1 + j, (i + 1) * n1 + j + 1, i * n1 + j + 1); if (b) MeshOps.ComputeVertexNormals(m); return m; }
     public static void ON_NurbsSurface_op_Assign(ON_NurbsSurface* a, ON_NurbsSurface* b) => Srf.Assign(a, b);
     public static void ON_ClippingPlaneSurface_Default(ON_ClippingPlaneSurface* a) { Srf.Init(); ONClass.Init(a, "ON_ClippingPlaneSurface"); Srf.DefaultPlane((ON_PlaneSurface*)a); }
     public static ON_ClippingPlaneSurface* ON_ClippingPlaneSurface_Duplicate(ON_ClippingPlaneSurface* a) => (ON_ClippingPlaneSurface*)ONClass.Duplicate(a);
@@ -190,7 +191,7 @@ static unsafe partial class OnNative
     public static bool ON_BezierSurface_Transform(ON_BezierSurface* a, ON_Xform* b) => Crv.TransformCVs(BezS.CV(a, 0, 0), a->m_order[0] * a->m_order[1], a->m_dim + a->m_is_rat, a->m_dim, a->m_is_rat != 0, b->m_xform);
     public static bool ON_BezierSurface_Morph(ON_BezierSurface* a, ON_SpaceMorph* b) { ON_4dPoint h; for (int i = 0; i < a->m_order[0]; i++) for (int j = 0; j < a->m_order[1]; j++) { ON_BezierSurface_GetCV(a, i, j, &h); OnNative.ON_SpaceMorph_MorphPoint(b, &h, &h); if (!ON_BezierSurface_SetCV(a, i, j, &h)) return false; } return a->m_order[0] > 0; }
     public static bool ON_BezierSurface_Rotate(ON_BezierSurface* a, double b, ON_3dVector* c, ON_3dPoint* d) => ON_BezierSurface_Rotate(a, Math.Sin(b), Math.Cos(b), c, d);
-    public static bool ON_BezierSurface_Rotate(ON_BezierSurface* a, double b, double c, ON_3dVector* d, ON_3dPoint* e) { ON_Xform x; Crv.RotationXform(x.m_xform, b, c, &d->x, &e->x); return ON_BezierSurface_Transform(a, &x); }
+    public static bool ON_BezierSurface_Rotate(ON_BezierSurface* a, double b, double c, ON_3dVector* d, ON_3dPoint* e) { ON_Xform x; VG.Rot(x.m_xform, b, c, VG.R(d), VG.R(e)); return ON_BezierSurface_Transform(a, &x); }
     public static bool ON_BezierSurface_Translate(ON_BezierSurface* a, ON_3dVector* b) { ON_Xform x; x.m_xform[0] = x.m_xform[5] = x.m_xform[10] = x.m_xform[15] = 1; x.m_xform[3] = b->x; x.m_xform[7] = b->y; x.m_xform[11] = b->z; return ON_BezierSurface_Transform(a, &x); }
     public static bool ON_BezierSurface_Scale(ON_BezierSurface* a, double b) { ON_Xform x; x.m_xform[0] = x.m_xform[5] = x.m_xform[10] = b; x.m_xform[15] = 1; return ON_BezierSurface_Transform(a, &x); }
     public static bool ON_BezierSurface_Reverse(ON_BezierSurface* a, int b) => (b == 0 || b == 1) && BezS.Via(a, n => Srf.ViaRows((ON_NurbsSurface*)n, b, q => Crv.ReverseNurbs(q) && Crv.SetNurbsDomain(q, 0, 0, 1)));
@@ -217,11 +218,11 @@ static unsafe partial class OnNative
     public static bool ON_BezierSurface_ReserveCVCapacity(ON_BezierSurface* a, int b) => b <= a->m_cv_capacity || Crv.Grow(a, 24, ref a->m_cv_capacity, b);
     public static void ON_BezierSurface_BoundingBox(ON_BezierSurface* a, ON_BoundingBox* b) { b->m_min.x = 1; b->m_max.x = -1; ON_BezierSurface_GetBoundingBox(a, b, 0); }
     public static void ON_BezierSurface_Domain(ON_BezierSurface* a, int b, ON_Interval* c) { c->m_t[0] = 0; c->m_t[1] = 1; }
-    public static void ON_BezierSurface_PointAt(ON_BezierSurface* a, double b, double c, ON_3dPoint* d) { var n = BezS.ToNurbs(a, Srf.NewNurbs()); Srf.At(n, b, c).To(&d->x); ONClass.Delete(n); }
+    public static void ON_BezierSurface_PointAt(ON_BezierSurface* a, double b, double c, ON_3dPoint* d) { var n = BezS.ToNurbs(a, Srf.NewNurbs()); VG.R(&d->x) = Srf.At(n, b, c); ONClass.Delete(n); }
     public static bool ON_BezierSurface_GetClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, ref double c, ref double d) => ON_BezierSurface_GetClosestPoint(a, b, ref c, ref d, 0, null, null);
     public static bool ON_BezierSurface_GetClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, ref double c, ref double d, double e) => ON_BezierSurface_GetClosestPoint(a, b, ref c, ref d, e, null, null);
     public static bool ON_BezierSurface_GetClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, ref double c, ref double d, double e, ON_Interval* f) => ON_BezierSurface_GetClosestPoint(a, b, ref c, ref d, e, f, null);
-    public static bool ON_BezierSurface_GetClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, ref double c, ref double d, double e, ON_Interval* f, ON_Interval* g) { var n = BezS.ToNurbs(a, Srf.NewNurbs()); bool rc = Srf.ClosestPoint(n, Vec.Of(&b->x), ref c, ref d, e, f, g); ONClass.Delete(n); return rc; }
+    public static bool ON_BezierSurface_GetClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, ref double c, ref double d, double e, ON_Interval* f, ON_Interval* g) { var n = BezS.ToNurbs(a, Srf.NewNurbs()); bool rc = Srf.ClosestPoint(n, VG.R(&b->x), ref c, ref d, e, f, g); ONClass.Delete(n); return rc; }
     public static bool ON_BezierSurface_GetLocalClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f) => ON_BezierSurface_GetClosestPoint(a, b, ref e, ref f, 0, null, null);
     public static bool ON_BezierSurface_GetLocalClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g) => ON_BezierSurface_GetClosestPoint(a, b, ref e, ref f, 0, g, null);
     public static bool ON_BezierSurface_GetLocalClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g, ON_Interval* h) => ON_BezierSurface_GetClosestPoint(a, b, ref e, ref f, 0, g, h);
@@ -305,12 +306,12 @@ internal static unsafe partial class Srf
     public static Vec At(void* p, double s, double t, int m = 0)
     {
         double* v = stackalloc double[18];
-        return Ev(p, s, t, m > 2 ? 2 : m > 0 ? 1 : 0, 0, v) ? Vec.Of(v + 3 * m) : Vec.Unset;
+        return Ev(p, s, t, m > 2 ? 2 : m > 0 ? 1 : 0, 0, v) ? VG.R(v + 3 * m) : new Vec(VG.Unset, VG.Unset, VG.Unset);
     }
     public static Vec Normal(void* p, double s, double t, int quad = 0)
     {
         double* v = stackalloc double[9];
-        return Ev(p, s, t, 1, quad, v) ? Vec.Of(v + 3).Cross(Vec.Of(v + 6)).Unit : Vec.Unset;
+        return Ev(p, s, t, 1, quad, v) ? (VG.R(v + 3) ^ VG.R(v + 6)).U : new Vec(VG.Unset, VG.Unset, VG.Unset);
     }
     public static int Spans(void* p, int dir, double* s)
     {
@@ -356,8 +357,8 @@ internal static unsafe partial class Srf
         ON_Plane* pl = &((ON_PlaneSurface*)p)->m_plane; double* d0 = PD(p, 0), d1 = PD(p, 1), e0 = PE(p, 0), e1 = PE(p, 1);
         double k0 = (e0[1] - e0[0]) / (d0[1] - d0[0]), k1 = (e1[1] - e1[0]) / (d1[1] - d1[0]);
         for (int i = 0; i < 3 * (n + 1) * (n + 2) / 2; i++) v[i] = 0;
-        (Vec.Of(&pl->origin.x) + Vec.Of(&pl->xaxis.x) * (e0[0] + (s - d0[0]) * k0) + Vec.Of(&pl->yaxis.x) * (e1[0] + (t - d1[0]) * k1)).To(v);
-        if (n > 0) { (Vec.Of(&pl->xaxis.x) * k0).To(v + 3); (Vec.Of(&pl->yaxis.x) * k1).To(v + 6); }
+        VG.R(v) = (VG.R(&pl->origin.x) + VG.R(&pl->xaxis.x) * (e0[0] + (s - d0[0]) * k0) + VG.R(&pl->yaxis.x) * (e1[0] + (t - d1[0]) * k1));
+        if (n > 0) { VG.R(v + 3) = (VG.R(&pl->xaxis.x) * k0); VG.R(v + 6) = (VG.R(&pl->yaxis.x) * k1); }
         return true;
     }
 
@@ -367,8 +368,8 @@ internal static unsafe partial class Srf
         var q = (ON_SumSurface*)p; double* a = stackalloc double[3 * (n + 1)]; double* b = stackalloc double[3 * (n + 1)];
         if (!Crv.Ev(Handles.Ptr(q->m_curve_h[0]), s, n, quad == 1 || quad == 2 ? -1 : 0, a) || !Crv.Ev(Handles.Ptr(q->m_curve_h[1]), t, n, quad >= 2 ? -1 : 0, b)) return false;
         for (int i = 0; i < 3 * (n + 1) * (n + 2) / 2; i++) v[i] = 0;
-        (Vec.Of(a) + Vec.Of(b) + Vec.Of(&q->m_basepoint.x)).To(v);
-        for (int d = 1, m = 1; d <= n; m += d + 1, d++) { Vec.Of(a + 3 * d).To(v + 3 * m); Vec.Of(b + 3 * d).To(v + 3 * (m + d)); }
+        VG.R(v) = (VG.R(a) + VG.R(b) + VG.R(&q->m_basepoint.x));
+        for (int d = 1, m = 1; d <= n; m += d + 1, d++) { VG.R(v + 3 * m) = VG.R(a + 3 * d); VG.R(v + 3 * (m + d)) = VG.R(b + 3 * d); }
         return true;
     }
 
@@ -378,16 +379,16 @@ internal static unsafe partial class Srf
         var q = (ON_RevSurface*)p; if (q->m_bTransposed != 0) { double x = s; s = t; t = x; }
         double* c = stackalloc double[3 * (n + 1)];
         if (!Crv.Ev(Handles.Ptr(q->m_curve_h), t, n, 0, c)) return false;
-        Vec A = Vec.Of(&q->m_axis.from.x), Z = (Vec.Of(&q->m_axis.to.x) - A).Unit;
+        Vec A = VG.R(&q->m_axis.from.x), Z = (VG.R(&q->m_axis.to.x) - A).U;
         double k = (q->m_angle.m_t[1] - q->m_angle.m_t[0]) / (q->m_t.m_t[1] - q->m_t.m_t[0]), a = q->m_angle.m_t[0] + (s - q->m_t.m_t[0]) * k;
         for (int d = 0, m = 0; d <= n; d++)
             for (int l = 0; l <= d; l++, m++)
             {
                 int i = d - l, ii = q->m_bTransposed != 0 ? l : i, jj = q->m_bTransposed != 0 ? i : l;
-                Vec w = Vec.Of(c + 3 * jj) - (jj == 0 ? A : new Vec(0, 0, 0)), wz = Z * w.Dot(Z), wp = w - wz;
-                Vec r = wp * Math.Cos(a + ii * Math.PI / 2) + Z.Cross(wp) * Math.Sin(a + ii * Math.PI / 2);
+                Vec w = VG.R(c + 3 * jj) - (jj == 0 ? A : new Vec(0, 0, 0)), wz = Z * (w * Z), wp = w - wz;
+                Vec r = wp * Math.Cos(a + ii * Math.PI / 2) + (Z ^ wp) * Math.Sin(a + ii * Math.PI / 2);
                 r = ii == 0 ? r + wz + (jj == 0 ? A : new Vec(0, 0, 0)) : r * Math.Pow(k, ii);
-                r.To(v + 3 * m);
+                VG.R(v + 3 * m) = r;
             }
         return true;
     }
@@ -449,17 +450,17 @@ internal static unsafe partial class Srf
         {
             var s = (ON_NurbsSurface*)q; Create(s, 3, false, 2, 2, 2, 2);
             for (int d = 0; d < 2; d++) { Knot(s, d)[0] = PD(p, d)[0]; Knot(s, d)[1] = PD(p, d)[1]; }
-            for (int i = 0; i < 2; i++) for (int j = 0; j < 2; j++) At(p, PD(p, 0)[i], PD(p, 1)[j]).To(CV(s, i, j));
+            for (int i = 0; i < 2; i++) for (int j = 0; j < 2; j++) VG.R(CV(s, i, j)) = At(p, PD(p, 0)[i], PD(p, 1)[j]);
             return 1;
         });
         pl.Set<TransformFn>((p, x) =>
         {
-            ON_Plane* q = &((ON_PlaneSurface*)p)->m_plane; Vec o = Vec.Of(&q->origin.x), X = o + Vec.Of(&q->xaxis.x), Y = o + Vec.Of(&q->yaxis.x);
-            if (!Crv.XPoint(x, &o.X) || !Crv.XPoint(x, &X.X) || !Crv.XPoint(x, &Y.X)) return false;
-            Vec xa = (X - o).Unit, ya = (Y - o - xa * (Y - o).Dot(xa)).Unit, za = xa.Cross(ya);
-            for (int i = 0; i < 2; i++) { PE(p, 0)[i] *= (X - o).Length; PE(p, 1)[i] *= (Y - o).Length; }
-            o.To(&q->origin.x); xa.To(&q->xaxis.x); ya.To(&q->yaxis.x); za.To(&q->zaxis.x);
-            q->plane_equation.x = za.X; q->plane_equation.y = za.Y; q->plane_equation.z = za.Z; q->plane_equation.d = -za.Dot(o);
+            ON_Plane* q = &((ON_PlaneSurface*)p)->m_plane; Vec o = VG.R(&q->origin.x), X = o + VG.R(&q->xaxis.x), Y = o + VG.R(&q->yaxis.x);
+            if (!Crv.XPoint(x, &o.x) || !Crv.XPoint(x, &X.x) || !Crv.XPoint(x, &Y.x)) return false;
+            Vec xa = (X - o).U, ya = (Y - o - xa * ((Y - o) * xa)).U, za = (xa ^ ya);
+            for (int i = 0; i < 2; i++) { PE(p, 0)[i] *= (X - o).L; PE(p, 1)[i] *= (Y - o).L; }
+            VG.R(&q->origin.x) = o; VG.R(&q->xaxis.x) = xa; VG.R(&q->yaxis.x) = ya; VG.R(&q->zaxis.x) = za;
+            q->plane_equation.x = za.x; q->plane_equation.y = za.y; q->plane_equation.z = za.z; q->plane_equation.d = -(za * o);
             return true;
         });
         pl.Set<BBoxFn>(NurbsBox);
@@ -481,17 +482,17 @@ internal static unsafe partial class Srf
             {
                 for (int i = 0; i < Crv.KnotCount(a); i++) Knot(s, 0)[i] = Crv.Knot(a)[i];
                 for (int i = 0; i < Crv.KnotCount(b); i++) Knot(s, 1)[i] = Crv.Knot(b)[i];
-                Vec bp = Vec.Of(&((ON_SumSurface*)p)->m_basepoint.x);
+                Vec bp = VG.R(&((ON_SumSurface*)p)->m_basepoint.x);
                 for (int i = 0; i < a->m_cv_count; i++) for (int j = 0; j < b->m_cv_count; j++)
-                        (bp + new Vec(Crv.CV(a, i)[0], a->m_dim > 1 ? Crv.CV(a, i)[1] : 0, a->m_dim > 2 ? Crv.CV(a, i)[2] : 0) + new Vec(Crv.CV(b, j)[0], b->m_dim > 1 ? Crv.CV(b, j)[1] : 0, b->m_dim > 2 ? Crv.CV(b, j)[2] : 0)).To(CV(s, i, j));
+                        VG.R(CV(s, i, j)) = (bp + new Vec(Crv.CV(a, i)[0], a->m_dim > 1 ? Crv.CV(a, i)[1] : 0, a->m_dim > 2 ? Crv.CV(a, i)[2] : 0) + new Vec(Crv.CV(b, j)[0], b->m_dim > 1 ? Crv.CV(b, j)[1] : 0, b->m_dim > 2 ? Crv.CV(b, j)[2] : 0));
                 rc = 1;
             }
             ONClass.Delete(a); ONClass.Delete(b); return rc;
         });
         sm.Set<TransformFn>((p, x) =>
         {
-            var q = (ON_SumSurface*)p; Vec o = Vec.Of(&q->m_basepoint.x);
-            double* b = stackalloc double[3]; o.To(b);
+            var q = (ON_SumSurface*)p; Vec o = VG.R(&q->m_basepoint.x);
+            double* b = stackalloc double[3]; VG.R(b) = o;
             double* lin = stackalloc double[16]; for (int i = 0; i < 16; i++) lin[i] = x[i]; lin[3] = lin[7] = lin[11] = 0;
             for (int i = 0; i < 3; i++) (&q->m_basepoint.x)[i] = x[4 * i] * b[0] + x[4 * i + 1] * b[1] + x[4 * i + 2] * b[2] + x[4 * i + 3];
             return ONClass.Transform(Handles.Ptr(q->m_curve_h[0]), lin) && ONClass.Transform(Handles.Ptr(q->m_curve_h[1]), lin);
@@ -513,14 +514,14 @@ internal static unsafe partial class Srf
             {
                 for (int i = 0; i < Crv.KnotCount(an); i++) Knot(s, 0)[i] = Crv.Knot(an)[i];
                 for (int i = 0; i < Crv.KnotCount(c); i++) Knot(s, 1)[i] = Crv.Knot(c)[i];
-                Vec A = Vec.Of(&r->m_axis.from.x), Z = (Vec.Of(&r->m_axis.to.x) - A).Unit; double* h = stackalloc double[4];
+                Vec A = VG.R(&r->m_axis.from.x), Z = (VG.R(&r->m_axis.to.x) - A).U; double* h = stackalloc double[4];
                 for (int i = 0; i < an->m_cv_count; i++)
                     for (int j = 0; j < c->m_cv_count; j++)
                     {
                         Crv.GetCV(c, j, h); double w = h[3], wa = Crv.CV(an, i)[2];
-                        Vec P = Vec.Of(h) * (1 / w) - A, pz = Z * P.Dot(Z), pp = P - pz;
-                        Vec Q = A + pz + pp * (Crv.CV(an, i)[0] / wa) + Z.Cross(pp) * (Crv.CV(an, i)[1] / wa);
-                        (Q * (w * wa)).To(CV(s, i, j)); CV(s, i, j)[3] = w * wa;
+                        Vec P = VG.R(h) * (1 / w) - A, pz = Z * (P * Z), pp = P - pz;
+                        Vec Q = A + pz + pp * (Crv.CV(an, i)[0] / wa) + (Z ^ pp) * (Crv.CV(an, i)[1] / wa);
+                        VG.R(CV(s, i, j)) = (Q * (w * wa)); CV(s, i, j)[3] = w * wa;
                     }
                 if (r->m_bTransposed != 0) Transpose(s);
                 rc = 1;
@@ -561,7 +562,7 @@ internal static unsafe partial class Srf
     {
         int m = (n + 1) * (n + 2) / 2; var r = new Vec[m]; double* v = stackalloc double[3 * m];
         bool ok = Ev(p, s, t, n, quad, v);
-        for (int i = 0; i < m; i++) r[i] = ok ? Vec.Of(v + 3 * i) : new Vec(double.NaN, double.NaN, double.NaN);
+        for (int i = 0; i < m; i++) r[i] = ok ? VG.R(v + 3 * i) : new Vec(double.NaN, double.NaN, double.NaN);
         return r;
     }
     /// <summary>Runs a curve operation on the rows of direction dir (each CV column as one big non-rational point) and stores the result back.</summary>
@@ -619,7 +620,7 @@ internal static unsafe partial class Srf
     {
         if (dir < 0 || dir > 1) return false;
         double a = T(p, dir, 0), b = T(p, dir, 1);
-        foreach (double t in Grid(p, 1 - dir)) if ((dir == 0 ? At(p, a, t) - At(p, b, t) : At(p, t, a) - At(p, t, b)).Length > Crv.Zero) return false;
+        foreach (double t in Grid(p, 1 - dir)) if ((dir == 0 ? At(p, a, t) - At(p, b, t) : At(p, t, a) - At(p, t, b)).L > Crv.Zero) return false;
         return true;
     }
     public static bool IsPeriodic(void* p, int dir)
@@ -633,7 +634,7 @@ internal static unsafe partial class Srf
         if (side < 0 || side > 3) return false;
         int dir = side % 2 == 0 ? 0 : 1; double c = T(p, 1 - dir, side == 1 || side == 2 ? 1 : 0);
         Vec a = dir == 0 ? At(p, T(p, 0, 0), c) : At(p, c, T(p, 1, 0));
-        foreach (double t in Grid(p, dir)) if ((dir == 0 ? At(p, t, c) : At(p, c, t)).Length >= 0 && ((dir == 0 ? At(p, t, c) : At(p, c, t)) - a).Length > Crv.Zero) return false;
+        foreach (double t in Grid(p, dir)) if ((dir == 0 ? At(p, t, c) : At(p, c, t)).L >= 0 && ((dir == 0 ? At(p, t, c) : At(p, c, t)) - a).L > Crv.Zero) return false;
         return true;
     }
     public static int Degree(void* p, int dir)
@@ -651,16 +652,16 @@ internal static unsafe partial class Srf
     {
         double u0 = ui != null ? ui->m_t[0] : T(p, 0, 0), u1 = ui != null ? ui->m_t[1] : T(p, 0, 1), v0 = vi != null ? vi->m_t[0] : T(p, 1, 0), v1 = vi != null ? vi->m_t[1] : T(p, 1, 1);
         double bu = u0, bv = v0, best = double.MaxValue;
-        for (int i = 0; i <= 16; i++) for (int j = 0; j <= 16; j++) { double a = u0 + (u1 - u0) * i / 16, b = v0 + (v1 - v0) * j / 16, d = (At(p, a, b) - P).Length; if (d < best) { best = d; bu = a; bv = b; } }
+        for (int i = 0; i <= 16; i++) for (int j = 0; j <= 16; j++) { double a = u0 + (u1 - u0) * i / 16, b = v0 + (v1 - v0) * j / 16, d = (At(p, a, b) - P).L; if (d < best) { best = d; bu = a; bv = b; } }
         for (int it = 0; it < 30; it++)
         {
-            Vec[] r = Ev(p, bu, bv, 2, 0); if (double.IsNaN(r[0].X)) return false;
-            Vec E = r[0] - P; double gu = r[1].Dot(E), gv = r[2].Dot(E), a = r[1].Dot(r[1]) + r[3].Dot(E), b = r[1].Dot(r[2]) + r[4].Dot(E), c = r[2].Dot(r[2]) + r[5].Dot(E), det = a * c - b * b;
+            Vec[] r = Ev(p, bu, bv, 2, 0); if (double.IsNaN(r[0].x)) return false;
+            Vec E = r[0] - P; double gu = (r[1] * E), gv = (r[2] * E), a = (r[1] * r[1]) + (r[3] * E), b = (r[1] * r[2]) + (r[4] * E), c = (r[2] * r[2]) + (r[5] * E), det = a * c - b * b;
             if (det <= 0) break;
             double nu = Math.Max(u0, Math.Min(u1, bu - (c * gu - b * gv) / det)), nv = Math.Max(v0, Math.Min(v1, bv - (a * gv - b * gu) / det));
             bool done = Math.Abs(nu - bu) + Math.Abs(nv - bv) <= 1e-15; bu = nu; bv = nv; if (done) break;
         }
-        if (maxd > 0 && (At(p, bu, bv) - P).Length > maxd) return false;
+        if (maxd > 0 && (At(p, bu, bv) - P).L > maxd) return false;
         u = bu; v = bv; return true;
     }
     public static bool NurbParam(void* p, double s, double t, ref double a, ref double b, bool toNurbs)
@@ -800,12 +801,12 @@ internal static unsafe class Offset
         void* f = Func(p);
         if (Base(f) == null) return false;
         int m = (n + 1) * (n + 2) / 2; for (int i = 0; i < 3 * m; i++) v[i] = 0;
-        PointAt(f, s, t).To(v);
+        VG.R(v) = PointAt(f, s, t);
         if (n > 0)
         {
             double hs = 1e-6 * (Srf.T(p, 0, 1) - Srf.T(p, 0, 0)), ht = 1e-6 * (Srf.T(p, 1, 1) - Srf.T(p, 1, 0));
-            ((PointAt(f, s + hs, t) - PointAt(f, s - hs, t)) * (0.5 / hs)).To(v + 3);
-            ((PointAt(f, s, t + ht) - PointAt(f, s, t - ht)) * (0.5 / ht)).To(v + 6);
+            VG.R(v + 3) = ((PointAt(f, s + hs, t) - PointAt(f, s - hs, t)) * (0.5 / hs));
+            VG.R(v + 6) = ((PointAt(f, s, t + ht) - PointAt(f, s, t - ht)) * (0.5 / ht));
         }
         return true;
     }
@@ -826,7 +827,7 @@ internal static unsafe class Offset
                 for (int j = 0; j < s->m_cv_count[1]; j++)
                 {
                     double u = OnNative.ON_NurbsSurface_GrevilleAbcissa(s, 0, i), w = OnNative.ON_NurbsSurface_GrevilleAbcissa(s, 1, j);
-                    (Srf.CVPoint(s, i, j) + Srf.Normal(Srf.Real(p), u, w) * DistanceAt(Func(p), u, w)).To(Srf.CV(s, i, j));
+                    VG.R(Srf.CV(s, i, j)) = (Srf.CVPoint(s, i, j) + Srf.Normal(Srf.Real(p), u, w) * DistanceAt(Func(p), u, w));
                 }
             return 2;
         });
@@ -854,13 +855,12 @@ internal static unsafe class Shapes
         foreach (double u in Srf.Grid(p, 0)) foreach (double v in Srf.Grid(p, 1)) r.Add(Srf.At(p, u, v));
         return r;
     }
-    static void WorldPlane(ON_Plane* q, Vec o, Vec z) => Crv.SetPlane(q, o, z);
     public static bool IsSphere(void* p, ON_Sphere* s, double tol)
     {
         var pts = Points(p); var A = new double[4, 5];
         foreach (Vec q in pts)
         {
-            double[] r = { 2 * q.X, 2 * q.Y, 2 * q.Z, 1, q.Dot(q) };
+            double[] r = { 2 * q.x, 2 * q.y, 2 * q.z, 1, (q * q) };
             for (int i = 0; i < 4; i++) for (int j = 0; j < 5; j++) A[i, j] += r[i] * r[j];
         }
         for (int c = 0; c < 4; c++)
@@ -868,11 +868,11 @@ internal static unsafe class Shapes
             if (Math.Abs(A[c, c]) < 1e-300) return false;
             for (int r = 0; r < 4; r++) if (r != c) { double f = A[r, c] / A[c, c]; for (int k = 0; k < 5; k++) A[r, k] -= f * A[c, k]; }
         }
-        Vec o = new Vec(A[0, 4] / A[0, 0], A[1, 4] / A[1, 1], A[2, 4] / A[2, 2]); double rad2 = A[3, 4] / A[3, 3] + o.Dot(o);
+        Vec o = new Vec(A[0, 4] / A[0, 0], A[1, 4] / A[1, 1], A[2, 4] / A[2, 2]); double rad2 = A[3, 4] / A[3, 3] + (o * o);
         if (!(rad2 > 0)) return false;
         double rad = Math.Sqrt(rad2);
-        foreach (Vec q in pts) if (Math.Abs((q - o).Length - rad) > Math.Max(tol, 1e-9 * rad)) return false;
-        if (s != null) { WorldPlane(&s->plane, o, new Vec(0, 0, 1)); s->radius = rad; }
+        foreach (Vec q in pts) if (Math.Abs((q - o).L - rad) > Math.Max(tol, 1e-9 * rad)) return false;
+        if (s != null) { Crv.SetPlane(&s->plane, o, new Vec(0, 0, 1)); s->radius = rad; }
         return true;
     }
     /// <summary>Axial coordinate and distance from the axis of the revolved curve's samples.</summary>
@@ -880,15 +880,15 @@ internal static unsafe class Shapes
     {
         h = new System.Collections.Generic.List<double>(); r = new System.Collections.Generic.List<double>(); A = Z = default; c = null;
         if (ONClass.Of(p) != ONClass.Get("ON_RevSurface")) return false;
-        var q = (ON_RevSurface*)p; c = Handles.Ptr(q->m_curve_h); A = Vec.Of(&q->m_axis.from.x); Z = (Vec.Of(&q->m_axis.to.x) - A).Unit;
-        foreach (double t in Crv.Samples(c, 8)) { Vec w = Crv.At(c, t) - A; h.Add(w.Dot(Z)); r.Add((w - Z * w.Dot(Z)).Length); }
-        return c != null && Z.Length > 0;
+        var q = (ON_RevSurface*)p; c = Handles.Ptr(q->m_curve_h); A = VG.R(&q->m_axis.from.x); Z = (VG.R(&q->m_axis.to.x) - A).U;
+        foreach (double t in Crv.Samples(c, 8)) { Vec w = Crv.At(c, t) - A; h.Add((w * Z)); r.Add((w - Z * (w * Z)).L); }
+        return c != null && Z.L > 0;
     }
     public static bool IsCylinder(void* p, ON_Cylinder* cy, double tol)
     {
         if (!Profile(p, out Vec A, out Vec Z, out var h, out var r, out void* c)) return false;
         foreach (double x in r) if (Math.Abs(x - r[0]) > tol) return false;
-        if (cy != null) { WorldPlane(&cy->circle.plane, A, Z); cy->circle.radius = r[0]; cy->height[0] = h[0]; cy->height[1] = h[h.Count - 1]; }
+        if (cy != null) { Crv.SetPlane(&cy->circle.plane, A, Z); cy->circle.radius = r[0]; cy->height[0] = h[0]; cy->height[1] = h[h.Count - 1]; }
         return r[0] > tol && Math.Abs(h[h.Count - 1] - h[0]) > tol;
     }
     public static bool IsCone(void* p, ON_Cone* co, double tol)
@@ -898,7 +898,7 @@ internal static unsafe class Shapes
         if (Math.Abs(dr) <= tol || Math.Abs(dh) <= tol) return false;
         for (int i = 0; i <= n; i++) if (Math.Abs(r[0] + (h[i] - h[0]) * dr / dh - r[i]) > tol) return false;
         double ha = h[0] - r[0] * dh / dr; int b = r[n] > r[0] ? n : 0;
-        if (co != null) { WorldPlane(&co->plane, A + Z * ha, Z); co->height = h[b] - ha; co->radius = r[b]; }
+        if (co != null) { Crv.SetPlane(&co->plane, A + Z * ha, Z); co->height = h[b] - ha; co->radius = r[b]; }
         return true;
     }
     public static bool IsTorus(void* p, ON_Torus* to, double tol)
@@ -906,9 +906,9 @@ internal static unsafe class Shapes
         if (!Profile(p, out Vec A, out Vec Z, out var h, out var r, out void* c)) return false;
         ON_Arc arc;
         if (!Crv.IsArc(c, null, &arc, tol)) return false;
-        Vec ctr = Vec.Of(&arc.circle.plane.origin.x) - A, ax = ctr - Z * ctr.Dot(Z);
-        if (ax.Length <= tol) return false;
-        if (to != null) { WorldPlane(&to->plane, A + Z * ctr.Dot(Z), Z); to->major_radius = ax.Length; to->minor_radius = arc.circle.radius; }
+        Vec ctr = VG.R(&arc.circle.plane.origin.x) - A, ax = ctr - Z * (ctr * Z);
+        if (ax.L <= tol) return false;
+        if (to != null) { Crv.SetPlane(&to->plane, A + Z * (ctr * Z), Z); to->major_radius = ax.L; to->minor_radius = arc.circle.radius; }
         return true;
     }
 
@@ -924,8 +924,8 @@ internal static unsafe class Shapes
                 for (int a = 0; a < 5; a++) for (int b = 0; b < 5; b++)
                     {
                         Vec[] r = Srf.Ev(p, u[i] + hu + hu * gx[a], v[j] + hv + hv * gx[b], 1, 0);
-                        if (double.IsNaN(r[0].X)) return false;
-                        f(r[0], r[1].Cross(r[2]), gw[a] * gw[b] * hu * hv);
+                        if (double.IsNaN(r[0].x)) return false;
+                        f(r[0], (r[1] ^ r[2]), gw[a] * gw[b] * hu * hv);
                     }
             }
         return true;
@@ -933,15 +933,15 @@ internal static unsafe class Shapes
     public static bool AreaMass(void* p, ON_MassProperties* m, bool centroid)
     {
         double A = 0; Vec c = new Vec(0, 0, 0);
-        if (!Integrate(p, (P, N, w) => { double d = N.Length * w; A += d; c = c + P * d; }) || !(A > 0)) return false;
+        if (!Integrate(p, (P, N, w) => { double d = N.L * w; A += d; c = c + P * d; }) || !(A > 0)) return false;
         m->m_mass_type = 2; m->m_mass = A; m->m_bValidMass = true;
-        if (centroid) { c = c * (1 / A); m->m_x0 = c.X; m->m_y0 = c.Y; m->m_z0 = c.Z; m->m_bValidCentroid = true; }
+        if (centroid) { c = c * (1 / A); m->m_x0 = c.x; m->m_y0 = c.y; m->m_z0 = c.z; m->m_bValidCentroid = true; }
         return true;
     }
     public static bool VolumeMass(void* p, ON_MassProperties* m, Vec b)
     {
         double V = 0;
-        if (!Integrate(p, (P, N, w) => V += (P - b).Dot(N) * w / 3)) return false;
+        if (!Integrate(p, (P, N, w) => V += ((P - b) * N) * w / 3)) return false;
         m->m_mass_type = 3; m->m_mass = V; m->m_bValidMass = true;
         return true;
     }
@@ -962,7 +962,7 @@ internal static unsafe class Shapes
             for (int j = 0; j < n1; j++)
             {
                 int k = i * n1 + j; Vec P = Srf.At(p, u[i], v[j]), N = Srf.Normal(p, u[i], v[j]);
-                MeshOps.SetVertex(m, k, P.X, P.Y, P.Z); MeshOps.SetVertexNormal(m, k, N.X, N.Y, N.Z);
+                MeshOps.SetVertex(m, k, P.x, P.y, P.z); MeshOps.SetVertexNormal(m, k, N.x, N.y, N.z);
                 MeshOps.SetTextureCoord(m, k, (u[i] - u[0]) / (u[n0 - 1] - u[0]), (v[j] - v[0]) / (v[n1 - 1] - v[0]));
             }
         int f = 0;
@@ -984,11 +984,11 @@ internal static unsafe class Shapes
         if (c > 5) c -= 5;
         if (c <= 0) return true;
         Vec[] a = Srf.Ev(p, s, t, 2, 0), b = Srf.Ev(p, s, t, 2, 2);
-        if (double.IsNaN(a[0].X) || double.IsNaN(b[0].X)) return false;
-        double tol = Crv.Zero * Math.Max(1, a[0].Length);
-        if ((a[0] - b[0]).Length > tol) return false;
-        if (c == 4 || c == 5) return a[1].Cross(a[2]).Unit.Dot(b[1].Cross(b[2]).Unit) >= cosTol;
-        for (int i = 1; i < (c == 2 ? 3 : 6); i++) if ((a[i] - b[i]).Length > tol * Math.Max(1, a[i].Length)) return false;
+        if (double.IsNaN(a[0].x) || double.IsNaN(b[0].x)) return false;
+        double tol = Crv.Zero * Math.Max(1, a[0].L);
+        if ((a[0] - b[0]).L > tol) return false;
+        if (c == 4 || c == 5) return ((a[1] ^ a[2]).U * ((b[1] ^ b[2]).U)) >= cosTol;
+        for (int i = 1; i < (c == 2 ? 3 : 6); i++) if ((a[i] - b[i]).L > tol * Math.Max(1, a[i].L)) return false;
         return true;
     }
 

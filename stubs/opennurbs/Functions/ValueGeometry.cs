@@ -839,6 +839,7 @@ internal static unsafe class VG
         public static V operator -(V a, V b) => new V(a.x - b.x, a.y - b.y, a.z - b.z);
         public static V operator -(V a) => new V(-a.x, -a.y, -a.z);
         public static V operator *(double s, V a) => new V(s * a.x, s * a.y, s * a.z);
+        public static V operator *(V a, double s) => s * a;
         public static V operator /(V a, double s) => new V(a.x / s, a.y / s, a.z / s);
         public static double operator *(V a, V b) => a.x * b.x + a.y * b.y + a.z * b.z;
         public static V operator ^(V a, V b) => new V(a.y * b.z - a.z * b.y, a.z * b.x - a.x * b.z, a.x * b.y - a.y * b.x);

@@ -46,9 +46,10 @@ internal static unsafe class MeshOps
         return true;
     }
     /// <summary>Makes a per-vertex array as long as m_V (new entries zero).</summary>
-    internal static void PerVertex(ON_Mesh* m, void* a, int es)
+    internal static void PerVertex(ON_Mesh* m, void* a, int es) => Grow(a, es, VCount(m));
+    /// <summary>Sets the array's count to n, new entries zero.</summary>
+    internal static void Grow(void* a, int es, int n)
     {
-        int n = VCount(m);
         if (NativeArray.Count(a) == n) return;
         NativeArray.Reserve(a, es, n);
         for (int k = NativeArray.Count(a) * es; k < n * es; k++) NativeArray.Items(a)[k] = 0;
@@ -106,8 +107,6 @@ internal static unsafe class MeshOps
     }
 
     internal static void Sub(float* a, float* b, double* r) { for (int k = 0; k < 3; k++) r[k] = a[k] - b[k]; }
-    internal static void Cross(double* a, double* b, double* r) { r[0] = a[1] * b[2] - a[2] * b[1]; r[1] = a[2] * b[0] - a[0] * b[2]; r[2] = a[0] * b[1] - a[1] * b[0]; }
-    internal static bool Unitize(double* v) { double l = Math.Sqrt(v[0] * v[0] + v[1] * v[1] + v[2] * v[2]); if (l <= 0) return false; for (int k = 0; k < 3; k++) v[k] /= l; return true; }
 
     /// <summary>Face normal: cross product of the diagonals (of the triangle's edges for a triangle), not unitized.</summary>
     internal static void FaceNormal(ON_Mesh* m, int* f, double* r)
@@ -116,7 +115,7 @@ internal static unsafe class MeshOps
         Sub(V(m, f[2]), V(m, f[0]), a);
         Sub(V(m, f[3]), V(m, f[1]), b);
         if (f[2] == f[3]) Sub(V(m, f[1]), V(m, f[0]), b);
-        if (f[2] == f[3]) Cross(b, a, r); else Cross(a, b, r);
+        VG.R(r) = f[2] == f[3] ? VG.R(b) ^ VG.R(a) : VG.R(a) ^ VG.R(b);
     }
 
     public static bool ComputeFaceNormals(ON_Mesh* m)
@@ -128,7 +127,7 @@ internal static unsafe class MeshOps
         for (int i = 0; i < nf; i++)
         {
             FaceNormal(m, F(m, i), r);
-            Unitize(r);
+            VG.Unitize(r, 3);
             float* o = (float*)NativeArray.At(&m->m_FN, 12, i);
             for (int k = 0; k < 3; k++) o[k] = (float)r[k];
         }
@@ -146,7 +145,7 @@ internal static unsafe class MeshOps
         {
             int* f = F(m, i);
             FaceNormal(m, f, r);
-            if (!Unitize(r)) continue;
+            if (!VG.Unitize(r, 3)) continue;
             for (int c = 0; c < (f[2] == f[3] ? 3 : 4); c++) for (int k = 0; k < 3; k++) s[3 * f[c] + k] += r[k];
         }
         ((int*)&m->m_N)[2] = 0;
@@ -154,7 +153,7 @@ internal static unsafe class MeshOps
         for (int i = 0; i < n; i++)
         {
             for (int k = 0; k < 3; k++) r[k] = s[3 * i + k];
-            Unitize(r);
+            VG.Unitize(r, 3);
             float* o = (float*)NativeArray.At(&m->m_N, 12, i);
             for (int k = 0; k < 3; k++) o[k] = (float)r[k];
         }
@@ -184,7 +183,7 @@ internal static unsafe class MeshOps
             int* f = F(m, i);
             if (gone[i] || f[2] != f[3]) continue;
             FaceNormal(m, f, n0);
-            if (!Unitize(n0)) continue;
+            if (!VG.Unitize(n0, 3)) continue;
             for (int k = 0; k < 3; k++)
             {
                 int a = f[k], b = f[(k + 1) % 3], c = f[(k + 2) % 3];
@@ -193,7 +192,7 @@ internal static unsafe class MeshOps
                 int d = g[0] != a && g[0] != b ? g[0] : g[1] != a && g[1] != b ? g[1] : g[2];
                 if (d == c) continue;
                 FaceNormal(m, g, n1);
-                if (!Unitize(n1) || n0[0] * n1[0] + n0[1] * n1[1] + n0[2] * n1[2] < cos_tol) continue;
+                if (!VG.Unitize(n1, 3) || n0[0] * n1[0] + n0[1] * n1[1] + n0[2] * n1[2] < cos_tol) continue;
                 Sub(V(m, a), V(m, b), e); double d0 = Math.Sqrt(e[0] * e[0] + e[1] * e[1] + e[2] * e[2]);
                 Sub(V(m, c), V(m, d), e); double d1 = Math.Sqrt(e[0] * e[0] + e[1] * e[1] + e[2] * e[2]);
                 if (Math.Min(d0, d1) < min_diagonal_length_ratio * Math.Max(d0, d1)) continue;
@@ -246,10 +245,8 @@ internal static unsafe class MeshOps
     {
         for (int i = 0; i < VCount(m); i++)
         {
-            float* v = V(m, i);
-            double px = v[0], py = v[1], pz = v[2], w = x[12] * px + x[13] * py + x[14] * pz + x[15];
-            if (w == 0) w = 1;
-            for (int k = 0; k < 3; k++) v[k] = (float)((x[4 * k] * px + x[4 * k + 1] * py + x[4 * k + 2] * pz + x[4 * k + 3]) / w);
+            float* v = V(m, i); VG.V p = VG.XP(x, new VG.V(v[0], v[1], v[2]));
+            for (int k = 0; k < 3; k++) v[k] = (float)p[k];
         }
         double* c = stackalloc double[9];
         for (int i = 0; i < 3; i++) for (int k = 0; k < 3; k++) // cofactor matrix = det * inverse transpose
@@ -261,7 +258,7 @@ internal static unsafe class MeshOps
             {
                 float* n = (float*)NativeArray.At((void*)a, 12, i);
                 for (int k = 0; k < 3; k++) r[k] = Math.Sign(det) * (c[3 * k] * n[0] + c[3 * k + 1] * n[1] + c[3 * k + 2] * n[2]);
-                Unitize(r);
+                VG.Unitize(r, 3);
                 for (int k = 0; k < 3; k++) n[k] = (float)r[k];
             }
         return true;

@@ -250,7 +250,7 @@ internal static unsafe class Model3dm
     static void Log(void* log, string s) { if (log != null) TextLog.Print(log, s + "\n"); }
 
     static Color ToColor(void* c) { byte* b = (byte*)c; return Color.FromArgb(b[0], b[1], b[2]); }
-    static void FromColor(void* c, Color k) => *(uint*)c = (uint)(k.R | k.G << 8 | k.B << 16);
+    static void FromColor(void* c, Color k) => OnNative.ON_Color_New((ON_Color*)c, k.R, k.G, k.B);
 
     // ---- writing: the model's tables become a File3dm ----
     public static bool Write(void* model, void* archive, int version, void* log)

@@ -11,14 +11,8 @@ internal static unsafe class Refs
 {
     static int Cmp(void* a, void* b, int n) { for (int k = 0; k < n; k++) if (((byte*)a)[k] != ((byte*)b)[k]) return ((byte*)a)[k] < ((byte*)b)[k] ? -1 : 1; return 0; }
     static Guid G(void* p, int off = 0) => *(Guid*)((byte*)p + off);
-    static void Identity(double* m) { for (int k = 0; k < 16; k++) m[k] = k % 5 == 0 ? 1 : 0; }
     /// <summary>m = x * m (row-major 4x4).</summary>
-    public static void Apply(double* x, double* m)
-    {
-        double* r = stackalloc double[16];
-        for (int i = 0; i < 4; i++) for (int j = 0; j < 4; j++) { double s = 0; for (int k = 0; k < 4; k++) s += x[4 * i + k] * m[4 * k + j]; r[4 * i + j] = s; }
-        for (int k = 0; k < 16; k++) m[k] = r[k];
-    }
+    public static void Apply(double* x, double* m) => VG.Mul(x, m, m);
     static byte* Find(void* list, int es, int off, Guid id)
     {
         for (int i = 0; i < NativeArray.Count(list); i++) if (G(NativeArray.At(list, es, i), off) == id) return NativeArray.At(list, es, i);
@@ -44,7 +38,7 @@ internal static unsafe class Refs
     {
         for (int k = 0; k < 24; k++) ((byte*)c)[k] = 0;
         c->m_mapping_index = -1;
-        Identity((double*)&c->m_object_xform);
+        VG.Id((double*)&c->m_object_xform);
         return c;
     }
     public static int Compare(ON_MappingChannel* a, ON_MappingChannel* b)
@@ -117,7 +111,7 @@ internal static unsafe class Refs
     }
 
     // ON_MappingTag (152): +0 mapping id, +16 type, +20 crc, +24 mesh xform
-    public static ON_MappingTag* DefaultTag(ON_MappingTag* t) { for (int k = 0; k < 24; k++) ((byte*)t)[k] = 0; Identity((double*)&t->m_mesh_xform); return t; }
+    public static ON_MappingTag* DefaultTag(ON_MappingTag* t) { for (int k = 0; k < 24; k++) ((byte*)t)[k] = 0; VG.Id((double*)&t->m_mesh_xform); return t; }
     public static void SetTag(ON_MappingTag* t, ON_TextureMapping* m)
     {
         DefaultTag(t);
@@ -188,7 +182,7 @@ internal static unsafe class Refs
     {
         for (int k = 0; k < 184; k++) ((byte*)p)[k] = 0;
         ONClass.Init(p, ONClass.Register(cls, "ON_UserData").Name);
-        Identity((double*)((byte*)p + 48));
+        VG.Id((double*)((byte*)p + 48));
         return (ON_UserData*)p;
     }
     public static ON_UserData* NewNativeUserData(CNativeUserData* p, Type t, Guid plugin)
