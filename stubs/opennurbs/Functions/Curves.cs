@@ -82,7 +82,7 @@ static unsafe partial class OnNative
     public static bool ON_BezierCurve_SetWeight(ON_BezierCurve* a, int b, double c) => Bez.Via(a, n => OnNative.ON_NurbsCurve_SetWeight((ON_NurbsCurve*)n, b, c) != 0);
     public static bool ON_BezierCurve_SetCV(ON_BezierCurve* a, int b, ON_4dPoint* c) => b >= 0 && b < a->m_order && Bez.Set(a, b, &c->x, 1);
     public static bool ON_BezierCurve_SetCV(ON_BezierCurve* a, int b, ON_3dPoint* c) => b >= 0 && b < a->m_order && Bez.Set(a, b, &c->x, 0);
-    public static bool ON_BezierCurve_GetCV(ON_BezierCurve* a, int b, ON_4dPoint* c) { if (b < 0 || b >= a->m_order) return false; double* P = Bez.CV(a, b); c->x = P[0]; c->y = a->m_dim > 1 ? P[1] : 0; c->z = a->m_dim > 2 ? P[2] : 0; c->w = a->m_is_rat != 0 ? P[a->m_dim] : 1; return true; }
+    public static bool ON_BezierCurve_GetCV(ON_BezierCurve* a, int b, ON_4dPoint* c) => b >= 0 && b < a->m_order && Crv.GetCV(Bez.CV(a, b), a->m_dim, a->m_is_rat != 0, &c->x, 4);
     public static bool ON_BezierCurve_GetCV(ON_BezierCurve* a, int b, ON_3dPoint* c) { ON_4dPoint h; if (!ON_BezierCurve_GetCV(a, b, &h) || h.w == 0) return false; c->x = h.x / h.w; c->y = h.y / h.w; c->z = h.z / h.w; return true; }
     public static bool ON_BezierCurve_ZeroCVs(ON_BezierCurve* a) { for (int i = 0; i < a->m_order; i++) for (int d = 0; d < a->m_cv_stride; d++) Bez.CV(a, i)[d] = d == a->m_dim ? 1 : 0; return a->m_order > 0; }
     public static bool ON_BezierCurve_MakeRational(ON_BezierCurve* a) => Bez.Via(a, n => Crv.MakeRational((ON_NurbsCurve*)n, true));
@@ -139,8 +139,8 @@ static unsafe partial class OnNative
     public static MIROZO.OpenNURBS.OnEnumerations.point_style ON_NurbsCurve_CVStyle(ON_NurbsCurve* a) => a->m_is_rat != 0 ? MIROZO.OpenNURBS.OnEnumerations.point_style.homogeneous_rational : MIROZO.OpenNURBS.OnEnumerations.point_style.not_rational;
     public static double ON_NurbsCurve_Weight(ON_NurbsCurve* a, int b) => a->m_is_rat != 0 && b >= 0 && b < a->m_cv_count ? Crv.CV(a, b)[a->m_dim] : 1;
     public static int ON_NurbsCurve_SetWeight(ON_NurbsCurve* a, int b, double c) { if (b < 0 || b >= a->m_cv_count) return 0; if (a->m_is_rat == 0) { if (c == 1) return 1; Crv.MakeRational(a, true); } double* P = Crv.CV(a, b); double w = P[a->m_dim]; for (int d = 0; d < a->m_dim; d++) P[d] *= c / w; P[a->m_dim] = c; return 1; }
-    public static int ON_NurbsCurve_SetCV(ON_NurbsCurve* a, int b, ON_4dPoint* c) { if (b < 0 || b >= a->m_cv_count) return 0; double* h = stackalloc double[4]; h[0] = c->x; h[1] = c->y; h[2] = c->z; h[3] = c->w; if (a->m_is_rat == 0) { if (c->w == 0) return 0; for (int d = 0; d < 3; d++) h[d] /= c->w; } Crv.SetCV(a, b, h); return 1; }
-    public static int ON_NurbsCurve_SetCV(ON_NurbsCurve* a, int b, ON_3dPoint* c) { if (b < 0 || b >= a->m_cv_count) return 0; double* h = stackalloc double[4]; h[0] = c->x; h[1] = c->y; h[2] = c->z; h[3] = 1; Crv.SetCV(a, b, h); return 1; }
+    public static int ON_NurbsCurve_SetCV(ON_NurbsCurve* a, int b, ON_4dPoint* c) => b >= 0 && b < a->m_cv_count && Crv.SetCV(&c->x, 4, Crv.CV(a, b), a->m_dim, a->m_is_rat != 0) ? 1 : 0;
+    public static int ON_NurbsCurve_SetCV(ON_NurbsCurve* a, int b, ON_3dPoint* c) => b >= 0 && b < a->m_cv_count && Crv.SetCV(&c->x, 3, Crv.CV(a, b), a->m_dim, a->m_is_rat != 0) ? 1 : 0;
     public static int ON_NurbsCurve_GetCV(ON_NurbsCurve* a, int b, ON_4dPoint* c) { if (b < 0 || b >= a->m_cv_count) return 0; Crv.GetCV(a, b, &c->x); return 1; }
     public static int ON_NurbsCurve_GetCV(ON_NurbsCurve* a, int b, ON_3dPoint* c) { if (b < 0 || b >= a->m_cv_count) return 0; double* h = stackalloc double[4]; Crv.GetCV(a, b, h); if (h[3] == 0) return 0; c->x = h[0] / h[3]; c->y = h[1] / h[3]; c->z = h[2] / h[3]; return 1; }
     public static bool ON_NurbsCurve_GetCV(ON_NurbsCurve* a, int b, MIROZO.OpenNURBS.OnEnumerations.point_style c, ref double[] d) { if (b < 0 || b >= a->m_cv_count) return false; double* P = Crv.CV(a, b); bool eu = c == MIROZO.OpenNURBS.OnEnumerations.point_style.euclidean_rational && a->m_is_rat != 0; int n = c == MIROZO.OpenNURBS.OnEnumerations.point_style.not_rational ? a->m_dim : a->m_cv_stride; d = new double[n]; for (int i = 0; i < n; i++) d[i] = eu && i < a->m_dim ? P[i] / P[a->m_dim] : P[i]; return true; }
@@ -625,10 +625,24 @@ internal static unsafe partial class Crv
         return true;
     }
 
-    public static void GetCV(ON_NurbsCurve* c, int i, double* h)
+    public static void GetCV(ON_NurbsCurve* c, int i, double* h) => GetCV(CV(c, i), c->m_dim, c->m_is_rat != 0, h, 4);
+    /// <summary>Homogeneous CV P (dim, rat) from/to a 3d point (n 3) or 4d homogeneous point (n 4).</summary>
+    public static bool SetCV(double* v, int n, double* P, int dim, bool rat)
     {
-        double* P = CV(c, i); h[0] = h[1] = h[2] = 0; h[3] = c->m_is_rat != 0 ? P[c->m_dim] : 1;
-        for (int d = 0; d < c->m_dim && d < 3; d++) h[d] = P[d];
+        if (P == null) return false;
+        double w = n == 4 ? v[3] : 1;
+        if (!rat && w == 0) return false;
+        for (int c = 0; c < dim; c++) P[c] = c < 3 ? (rat ? v[c] : v[c] / w) : 0;
+        if (rat) P[dim] = w;
+        return true;
+    }
+    public static bool GetCV(double* P, int dim, bool rat, double* v, int n)
+    {
+        if (P == null) return false;
+        double w = rat ? P[dim] : 1;
+        for (int c = 0; c < 3; c++) v[c] = c < dim ? (n == 3 && w != 0 ? P[c] / w : P[c]) : 0;
+        if (n == 4) v[3] = w;
+        return true;
     }
     public static void SetCV(ON_NurbsCurve* c, int i, double* h)
     {

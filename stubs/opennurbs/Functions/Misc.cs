@@ -261,7 +261,7 @@ internal static unsafe class Misc
         }
         return true;
     }
-    static VG.V Pt(int dim, bool rat, double* p) { VG.V v; Cage.Get(p, dim, rat, (double*)&v, 3); return v; }
+    static VG.V Pt(int dim, bool rat, double* p) { VG.V v; Crv.GetCV(p, dim, rat, (double*)&v, 3); return v; }
     internal static int OnLine(int dim, bool rat, int n, int stride, double* p, ON_Line* l, double tol)
     {
         if (n < 1 || dim < 2 || stride < dim + (rat ? 1 : 0) || !(tol >= 0)) return 0;

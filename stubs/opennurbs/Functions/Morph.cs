@@ -55,10 +55,10 @@ static unsafe partial class OnNative
     public static MIROZO.OpenNURBS.OnEnumerations.point_style ON_BezierCage_CVStyle(ON_BezierCage* a) => Cage.Style(a->m_dim, a->m_is_rat);
     public static double ON_BezierCage_Weight(ON_BezierCage* a, int b, int c, int d) => a->m_is_rat ? Cage.BPt(a, b, c, d)[a->m_dim] : 1;
     public static bool ON_BezierCage_SetWeight(ON_BezierCage* a, int b, int c, int d, double e) { if (!a->m_is_rat && e == 1) return true; ON_BezierCage_MakeRational(a); Cage.BPt(a, b, c, d)[a->m_dim] = e; return true; }
-    public static bool ON_BezierCage_SetCV(ON_BezierCage* a, int b, int c, int d, ON_4dPoint* e) => Cage.Set((double*)e, 4, Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat);
-    public static bool ON_BezierCage_SetCV(ON_BezierCage* a, int b, int c, int d, ON_3dPoint* e) => Cage.Set((double*)e, 3, Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat);
-    public static bool ON_BezierCage_GetCV(ON_BezierCage* a, int b, int c, int d, ON_4dPoint* e) => Cage.Get(Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 4);
-    public static bool ON_BezierCage_GetCV(ON_BezierCage* a, int b, int c, int d, ON_3dPoint* e) => Cage.Get(Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 3);
+    public static bool ON_BezierCage_SetCV(ON_BezierCage* a, int b, int c, int d, ON_4dPoint* e) => Crv.SetCV((double*)e, 4, Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat);
+    public static bool ON_BezierCage_SetCV(ON_BezierCage* a, int b, int c, int d, ON_3dPoint* e) => Crv.SetCV((double*)e, 3, Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat);
+    public static bool ON_BezierCage_GetCV(ON_BezierCage* a, int b, int c, int d, ON_4dPoint* e) => Crv.GetCV(Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 4);
+    public static bool ON_BezierCage_GetCV(ON_BezierCage* a, int b, int c, int d, ON_3dPoint* e) => Crv.GetCV(Cage.BPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 3);
     public static bool ON_BezierCage_ZeroCVs(ON_BezierCage* a) { foreach (int o in Cage.Offs(a->m_order, a->m_cv_stride)) { double* P = Cage.BCV(a) + o; for (int i = 0; i < a->m_dim; i++) P[i] = 0; if (a->m_is_rat) P[a->m_dim] = 1; } return Cage.BCV(a) != null; }
     public static bool ON_BezierCage_MakeRational(ON_BezierCage* a) { if (!a->m_is_rat) { Cage.Restride(a, 36, a->m_dim, false, true, a->m_order, a->m_cv_stride, &a->m_cv_capacity); a->m_is_rat = true; } return true; }
     public static bool ON_BezierCage_MakeNonRational(ON_BezierCage* a) { if (a->m_is_rat) { Cage.Restride(a, 36, a->m_dim, true, false, a->m_order, a->m_cv_stride, &a->m_cv_capacity); a->m_is_rat = false; } return true; }
@@ -151,7 +151,7 @@ static unsafe partial class OnNative
         if (!Cage.CornerFrame(a, x)) return false;
         foreach (var (i, j, k, o) in Cage.Ijk(a->m_cv_count, a->m_cv_stride))
         {
-            ON_3dPoint p; Cage.Get(Cage.NCV(a) + o, a->m_dim, a->m_is_rat, (double*)&p, 3);
+            ON_3dPoint p; Crv.GetCV(Cage.NCV(a) + o, a->m_dim, a->m_is_rat, (double*)&p, 3);
             VG.V g = new VG.V(Cage.Greville(a, 0, i), Cage.Greville(a, 1, j), Cage.Greville(a, 2, k)), q = VG.XP(x, g);
             if ((q - VG.R(&p)).L > Math.Max(b, VG.ZeroTol)) return false;
         }
@@ -201,10 +201,10 @@ static unsafe partial class OnNative
     public static MIROZO.OpenNURBS.OnEnumerations.point_style ON_NurbsCage_doCVStyle(ON_NurbsCage* a) => Cage.Style(a->m_dim, a->m_is_rat);
     public static double ON_NurbsCage_doWeight(ON_NurbsCage* a, int b, int c, int d) => a->m_is_rat ? Cage.NPt(a, b, c, d)[a->m_dim] : 1;
     public static bool ON_NurbsCage_doSetWeight(ON_NurbsCage* a, int b, int c, int d, double e) { if (!a->m_is_rat && e == 1) return true; ON_NurbsCage_doMakeRational(a); Cage.NPt(a, b, c, d)[a->m_dim] = e; return true; }
-    public static bool ON_NurbsCage_doSetCV(ON_NurbsCage* a, int b, int c, int d, ON_4dPoint* e) => Cage.Set((double*)e, 4, Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat);
-    public static bool ON_NurbsCage_doSetCV(ON_NurbsCage* a, int b, int c, int d, ON_3dPoint* e) => Cage.Set((double*)e, 3, Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat);
-    public static bool ON_NurbsCage_doGetCV(ON_NurbsCage* a, int b, int c, int d, ON_4dPoint* e) => Cage.Get(Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 4);
-    public static bool ON_NurbsCage_doGetCV(ON_NurbsCage* a, int b, int c, int d, ON_3dPoint* e) => Cage.Get(Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 3);
+    public static bool ON_NurbsCage_doSetCV(ON_NurbsCage* a, int b, int c, int d, ON_4dPoint* e) => Crv.SetCV((double*)e, 4, Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat);
+    public static bool ON_NurbsCage_doSetCV(ON_NurbsCage* a, int b, int c, int d, ON_3dPoint* e) => Crv.SetCV((double*)e, 3, Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat);
+    public static bool ON_NurbsCage_doGetCV(ON_NurbsCage* a, int b, int c, int d, ON_4dPoint* e) => Crv.GetCV(Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 4);
+    public static bool ON_NurbsCage_doGetCV(ON_NurbsCage* a, int b, int c, int d, ON_3dPoint* e) => Crv.GetCV(Cage.NPt(a, b, c, d), a->m_dim, a->m_is_rat, (double*)e, 3);
     public static bool ON_NurbsCage_doSetKnot(ON_NurbsCage* a, int b, int c, double d) { if (c < 0 || c >= ON_NurbsCage_doKnotCount(a, b)) return false; Cage.NK(a, b)[c] = d; return true; }
     public static double ON_NurbsCage_doKnot(ON_NurbsCage* a, int b, int c) => c >= 0 && c < ON_NurbsCage_doKnotCount(a, b) ? Cage.NK(a, b)[c] : 0;
     public static bool ON_NurbsCage_doZeroCVs(ON_NurbsCage* a) { foreach (int o in Cage.Offs(a->m_cv_count, a->m_cv_stride)) { double* P = Cage.NCV(a) + o; for (int i = 0; i < a->m_dim; i++) P[i] = 0; if (a->m_is_rat) P[a->m_dim] = 1; } return Cage.NCV(a) != null; }
@@ -214,7 +214,7 @@ static unsafe partial class OnNative
     {
         if (b < 0 || b > 2 || Cage.NCV(a) == null) return false;
         foreach (var (i, j, k, o) in Cage.Ijk(a->m_cv_count, a->m_cv_stride))
-            if ((b == 0 ? i : b == 1 ? j : k) == 0) { ON_3dPoint p, q; Cage.Get(Cage.NCV(a) + o, a->m_dim, a->m_is_rat, (double*)&p, 3); Cage.Get(Cage.NCV(a) + o + (a->m_cv_count[b] - 1) * a->m_cv_stride[b], a->m_dim, a->m_is_rat, (double*)&q, 3); if ((VG.R(&p) - VG.R(&q)).L > VG.ZeroTol) return false; }
+            if ((b == 0 ? i : b == 1 ? j : k) == 0) { ON_3dPoint p, q; Crv.GetCV(Cage.NCV(a) + o, a->m_dim, a->m_is_rat, (double*)&p, 3); Crv.GetCV(Cage.NCV(a) + o + (a->m_cv_count[b] - 1) * a->m_cv_stride[b], a->m_dim, a->m_is_rat, (double*)&q, 3); if ((VG.R(&p) - VG.R(&q)).L > VG.ZeroTol) return false; }
         return true;
     }
     public static bool ON_NurbsCage_doIsPeriodic(ON_NurbsCage* a, int b)
@@ -418,27 +418,10 @@ internal static unsafe class Cage
         if (cv == null || side < 0 || side > 5) return false;
         int d = side / 2, at = side % 2 == 0 ? 0 : n[d] - 1; ON_3dPoint p0 = default, p; bool first = true;
         foreach (var (i, j, k, o) in Ijk(n, s))
-            if ((d == 0 ? i : d == 1 ? j : k) == at) { Get(cv + o, dim, rat, (double*)&p, 3); if (first) { p0 = p; first = false; } else if ((VG.R(&p) - VG.R(&p0)).L > VG.ZeroTol) return false; }
+            if ((d == 0 ? i : d == 1 ? j : k) == at) { Crv.GetCV(cv + o, dim, rat, (double*)&p, 3); if (first) { p0 = p; first = false; } else if ((VG.R(&p) - VG.R(&p0)).L > VG.ZeroTol) return false; }
         return true;
     }
     internal static MIROZO.OpenNURBS.OnEnumerations.point_style Style(int dim, bool rat) => dim < 1 ? 0 : rat ? MIROZO.OpenNURBS.OnEnumerations.point_style.homogeneous_rational : MIROZO.OpenNURBS.OnEnumerations.point_style.not_rational;
-    internal static bool Set(double* v, int n, double* P, int dim, bool rat)
-    {
-        if (P == null) return false;
-        double w = n == 4 ? v[3] : 1;
-        if (!rat && w == 0) return false;
-        for (int c = 0; c < dim; c++) P[c] = c < 3 ? (rat ? v[c] : v[c] / w) : 0;
-        if (rat) P[dim] = w;
-        return true;
-    }
-    internal static bool Get(double* P, int dim, bool rat, double* v, int n)
-    {
-        if (P == null) return false;
-        double w = rat ? P[dim] : 1;
-        for (int c = 0; c < 3; c++) v[c] = c < dim ? (n == 3 && w != 0 ? P[c] / w : P[c]) : 0;
-        if (n == 4) v[3] = w;
-        return true;
-    }
     internal static void Eval(int dim, bool rat, int* o, int* n, int* s, double** k, double* cv, double r, double ss, double t, double* P)
     {
         P[0] = P[1] = P[2] = 0;
@@ -476,8 +459,8 @@ internal static unsafe class Cage
     {
         if (NCV(a) == null) return false;
         ON_3dPoint* p = stackalloc ON_3dPoint[4]; int* n = a->m_cv_count;
-        Get(NPt(a, 0, 0, 0), a->m_dim, a->m_is_rat, (double*)p, 3); Get(NPt(a, n[0] - 1, 0, 0), a->m_dim, a->m_is_rat, (double*)(p + 1), 3);
-        Get(NPt(a, 0, n[1] - 1, 0), a->m_dim, a->m_is_rat, (double*)(p + 2), 3); Get(NPt(a, 0, 0, n[2] - 1), a->m_dim, a->m_is_rat, (double*)(p + 3), 3);
+        Crv.GetCV(NPt(a, 0, 0, 0), a->m_dim, a->m_is_rat, (double*)p, 3); Crv.GetCV(NPt(a, n[0] - 1, 0, 0), a->m_dim, a->m_is_rat, (double*)(p + 1), 3);
+        Crv.GetCV(NPt(a, 0, n[1] - 1, 0), a->m_dim, a->m_is_rat, (double*)(p + 2), 3); Crv.GetCV(NPt(a, 0, 0, n[2] - 1), a->m_dim, a->m_is_rat, (double*)(p + 3), 3);
         VG.Frame(x, VG.R(p), VG.R(p + 1) - VG.R(p), VG.R(p + 2) - VG.R(p), VG.R(p + 3) - VG.R(p));
         return true;
     }
