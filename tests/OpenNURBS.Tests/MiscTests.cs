@@ -113,6 +113,7 @@ namespace OpenNURBS.Tests
             Assert.True(tm.SetCylinderMapping(new OnCylinder(new OnCircle(new OnPlane(), 2), 3), false));
             Assert.Equal(1, tm.EvaluateCylinderMapping(new On3dPoint(0, 2, 1.5), new On3dVector(0, 1, 0), T));
             Near(0.25, 0.5, 1, T);
+            Assert.True(tm.SetCylinderMapping(new OnCylinder(new OnCircle(new OnPlane(), 2), 3), true) && tm.EvaluateCylinderMapping(new On3dPoint(1, 0, 3), new On3dVector(0, 0, 1), T) == 3);
             Assert.True(tm.SetBoxMapping(new OnPlane(), new OnInterval(-1, 1), new OnInterval(-1, 1), new OnInterval(-1, 1), false));
             Assert.Equal(1, tm.EvaluateBoxMapping(new On3dPoint(1, 0.5, 0), new On3dVector(1, 0, 0), T));
             Assert.False(tm.SetPlaneMapping(new OnPlane(), new OnInterval(1, 1), new OnInterval(0, 1), new OnInterval(0, 1)));
@@ -173,6 +174,16 @@ namespace OpenNURBS.Tests
             Near(2, 1, 0, mp.Centroid());
             Assert.True(OnUtil.ON_BrepSphere(new OnSphere(new On3dPoint(0, 0, 0), 1)).VolumeMassProperties(ref mp));
             Assert.Equal(4 * Math.PI / 3, mp.Volume(), 4);
+            var cb = OnUtil.ON_BrepCylinder(new OnCylinder(new OnCircle(new OnPlane(), 1), 2), true, true);
+            Assert.True(cb.AreaMassProperties(ref mp));
+            Assert.Equal(6 * Math.PI, mp.Area(), 6 * Math.PI * 1e-3);
+            Assert.True(cb.VolumeMassProperties(ref mp));
+            Assert.Equal(2 * Math.PI, mp.Volume(), 2 * Math.PI * 1e-3);
+            Near(0, 0, 1, mp.Centroid());
+            var nc = OnNurbsCurve.New();
+            new OnCircle(new OnPlane(), 2).GetNurbForm(ref nc);
+            Assert.True(OnUtil.ON_BrepTrimmedPlane(new OnPlane(), nc).AreaMassProperties(ref mp));   // the circle trims the square plane
+            Assert.Equal(4 * Math.PI, mp.Area(), 4 * Math.PI * 1e-3);
         }
 
         [Fact]

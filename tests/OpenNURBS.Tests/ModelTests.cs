@@ -228,6 +228,7 @@ namespace OpenNURBS.Tests
             Assert.True(ok);
             Assert.Equal(IOn.unit_system.inches, back.m_settings.m_ModelUnitsAndTolerances.m_unit_system.m_unit_system);
             Assert.Equal(0.01, back.m_settings.m_ModelUnitsAndTolerances.m_absolute_tolerance);
+            Assert.Equal(640, back.m_settings.m_RenderSettings.m_image_width);
         }
 
         [Fact]

@@ -321,10 +321,8 @@ internal static unsafe class Ann
     {
         ON_Plane* p = Pl(a);
         if (!VG.PValid(p)) return false;
-        VG.V o = VG.R(&p->origin), x = VG.R(&p->xaxis), y = VG.R(&p->yaxis), z = VG.R(&p->zaxis);
-        if (!inverse) { VG.Frame(m, o, x, y, z); return true; }
-        VG.Id(m);
-        for (int i = 0; i < 3; i++) { VG.V r = i == 0 ? x : i == 1 ? y : z; m[4 * i] = r.x; m[4 * i + 1] = r.y; m[4 * i + 2] = r.z; m[4 * i + 3] = -(r * o); }
+        if (inverse) OnNative.ON_Xform_WorldToCamera((ON_Xform*)m, &p->origin, &p->xaxis, &p->yaxis, &p->zaxis);
+        else VG.Frame(m, VG.R(&p->origin), VG.R(&p->xaxis), VG.R(&p->yaxis), VG.R(&p->zaxis));
         return true;
     }
 

@@ -1,5 +1,7 @@
 // Part of the replacement of the native openNURBS layer: breps.
 using System;
+using System.Collections.Generic;
+using System.Linq;
 using Vec = VG.V;
 
 static unsafe partial class OnNative
@@ -1008,10 +1010,10 @@ internal static unsafe partial class BrepOps
         return true;
     }
 
-    /// <summary>Twice the signed area of the polygon through the loop's trim ends and midpoints (positive: counterclockwise).</summary>
-    public static double Area(ON_Brep* b, ON_BrepLoop* l)
+    /// <summary>The loop's 2d polygon: m points a trim (u, v pairs).</summary>
+    public static List<double> Poly(ON_Brep* b, ON_BrepLoop* l, int m)
     {
-        var pts = new System.Collections.Generic.List<double>();
+        var pts = new List<double>();
         double* q = stackalloc double[3];
         for (int k = 0; k < l->m_ti.m_count; k++)
         {
@@ -1020,8 +1022,14 @@ internal static unsafe partial class BrepOps
             if (c == null) continue;
             double* d = (double*)((byte*)t + 24);
             bool rev = *((byte*)t + 20) != 0;
-            for (int j = 0; j < 4; j++) { OnNative.ON_Curve_PointAt(c, d[0] + (d[1] - d[0]) * (rev ? 4 - j : j) / 4, (ON_3dPoint*)q); pts.Add(q[0]); pts.Add(q[1]); }
+            for (int j = 0; j < m; j++) { OnNative.ON_Curve_PointAt(c, d[0] + (d[1] - d[0]) * (rev ? m - j : j) / m, (ON_3dPoint*)q); pts.Add(q[0]); pts.Add(q[1]); }
         }
+        return pts;
+    }
+    /// <summary>Twice the signed area of the polygon through the loop's trim ends and midpoints (positive: counterclockwise).</summary>
+    public static double Area(ON_Brep* b, ON_BrepLoop* l)
+    {
+        var pts = Poly(b, l, 4);
         double a = 0;
         for (int i = 0, n = pts.Count / 2; i < n; i++) a += pts[2 * i] * pts[(2 * i + 3) % (2 * n)] - pts[(2 * i + 2) % (2 * n)] * pts[2 * i + 1];
         return a;
@@ -1661,22 +1669,59 @@ internal static unsafe partial class BrepOps
 
 internal static unsafe partial class BrepOps
 {
-    /// <summary>All faces as one mesh: one quad a planar face, an n x n grid a curved one (trims are not cut out).</summary>
+    /// <summary>
+    /// All faces as one mesh of triangles: a face's trimmed region (even-odd over its loops' 2d polygons, n points a trim) cut into strips
+    /// at every polygon vertex and row of an n x n grid, the strips into its columns, each piece a fan.
+    /// </summary>
     public static ON_Mesh* Tessellate(ON_Brep* b, int[] faces = null, int n = 32)
     {
         ON_Mesh* all = MeshOps.New((ON_Mesh*)NativeHeap.New(sizeof(ON_Mesh)), 0, 0, false, false);
+        double* p = stackalloc double[3];
         for (int i = 0; i < N(b, F); i++)
         {
             if (faces != null && Array.IndexOf(faces, i) < 0) continue;
             ON_BrepFace* f = Fc(b, i);
-            if (f->SurfaceOf() == null || f->m_face_index < 0) continue;
-            ON_Mesh* m = FaceMesh(b, f, null, OnNative.ON_Surface_IsPlanar(f->SurfaceOf()) ? 1 : n);
-            int nv = MeshOps.VCount(all), nf = MeshOps.FCount(all);
-            for (int k = 0; k < MeshOps.VCount(m); k++) { float* v = MeshOps.V(m, k); MeshOps.SetVertex(all, nv + k, v[0], v[1], v[2]); }
-            for (int k = 0; k < MeshOps.FCount(m); k++) { int* q = MeshOps.F(m, k); MeshOps.SetQuad(all, nf + k, nv + q[0], nv + q[1], nv + q[2], nv + q[3]); }
-            ONClass.Delete(m);
+            ON_Surface* s = f->SurfaceOf();
+            if (s == null || f->m_face_index < 0) continue;
+            double* d = (double*)((byte*)f + 120);
+            var loops = new List<List<double>>();
+            for (int k = 0; k < f->m_li.m_count; k++) if (f->Loop(k)->m_type < ON_BrepLoop.TYPE.crvonsrf) loops.Add(Poly(b, f->Loop(k), n));
+            if (loops.Count == 0) loops.Add(new List<double> { d[0], d[2], d[1], d[2], d[1], d[3], d[0], d[3] });
+            var lv = loops.SelectMany(l => l.Where((_, k) => k % 2 == 1)).Concat(Enumerable.Range(0, n + 1).Select(j => d[2] + (d[3] - d[2]) * j / n)).Distinct().OrderBy(v => v).ToList();
+            for (int j = 0; j + 1 < lv.Count; j++)
+            {
+                double va = lv[j], vb = lv[j + 1];
+                var x = new List<double[]>();
+                foreach (var l in loops)
+                    for (int k = 0, c = l.Count; k < c; k += 2)
+                    {
+                        double pu = l[k], pv = l[k + 1], qu = l[(k + 2) % c], qv = l[(k + 3) % c];
+                        if (Math.Min(pv, qv) <= va && Math.Max(pv, qv) >= vb) x.Add(new[] { pu + (qu - pu) * (va - pv) / (qv - pv), pu + (qu - pu) * (vb - pv) / (qv - pv) });
+                    }
+                x.Sort((e, h) => (e[0] + e[1]).CompareTo(h[0] + h[1]));
+                for (int k = 0; k + 1 < x.Count; k += 2)
+                    for (int c = 0; c < n; c++)
+                    {
+                        var q = Cut(Cut(new List<double> { x[k][0], va, x[k + 1][0], va, x[k + 1][1], vb, x[k][1], vb }, d[0] + (d[1] - d[0]) * c / n, -1), d[0] + (d[1] - d[0]) * (c + 1) / n, 1);
+                        int nv = MeshOps.VCount(all);
+                        for (int t = 0; t < q.Count; t += 2) { OnNative.ON_Surface_PointAt(s, q[t], q[t + 1], (ON_3dPoint*)p); MeshOps.SetVertex(all, nv + t / 2, p[0], p[1], p[2]); }
+                        for (int t = 2; t < q.Count / 2; t++) MeshOps.SetTriangle(all, MeshOps.FCount(all), nv, nv + (f->m_bRev ? t : t - 1), nv + (f->m_bRev ? t - 1 : t));
+                    }
+            }
         }
         return all;
+    }
+    /// <summary>The polygon's part where sg * (u - c) is not positive.</summary>
+    static List<double> Cut(List<double> P, double c, double sg)
+    {
+        var r = new List<double>();
+        for (int i = 0, n = P.Count; i < n; i += 2)
+        {
+            double au = P[i], av = P[i + 1], bu = P[(i + 2) % n], bv = P[(i + 3) % n];
+            if (sg * (au - c) <= 0) { r.Add(au); r.Add(av); }
+            if (sg * (au - c) <= 0 != sg * (bu - c) <= 0) { r.Add(c); r.Add(av + (bv - av) * (c - au) / (bu - au)); }
+        }
+        return r;
     }
     /// <summary>Mass properties of the tessellation on 32 and 64 grids, extrapolated (the chord error falls with the square of the grid step).</summary>
     public static bool Mass(ON_Brep* b, int[] faces, ON_MassProperties* mp, ON_3dPoint* bp, bool volume, bool c, bool d, bool e, bool f)

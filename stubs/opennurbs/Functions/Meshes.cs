@@ -424,8 +424,7 @@ internal static unsafe class MeshX
     static ON_3dPoint Pt(float* p) => new ON_3dPoint { x = p[0], y = p[1], z = p[2] };
     static ON_Curve* Line(ON_3dPoint p, ON_3dPoint q, int dim)
     {
-        var c = (ON_LineCurve*)Crv.New("ON_LineCurve", sizeof(ON_LineCurve));
-        c->m_line.from = p; c->m_line.to = q; c->m_t.m_t[1] = 1; c->m_dim = dim;
+        var c = (ON_LineCurve*)VG.LineCurve(VG.R(&p), VG.R(&q), 0, 1); c->m_dim = dim;
         return (ON_Curve*)c;
     }
     /// <summary>

@@ -543,9 +543,9 @@ static unsafe partial class OnNative
     public static void ON_Layer_PlotColor(ON_Layer* a, ON_Color* b) => *b = a->m_plot_color;
     public static void ON_Texture_Default(ON_Texture* a) { ONClass.Destroy(a); for (int k = 12; k < sizeof(ON_Texture); k++) ((byte*)a)[k] = 0; Components.NewTexture(a); }
     public static int ON_Texture_Compare(ON_Texture* a, ON_Texture* b) => Components.Compare(a, b);
-    public static bool ON_Texture_ReverseTextureCoordinate(ON_Texture* a, int b) => Components.Uvw(a, b, b, -1, 1);
-    public static bool ON_Texture_SwapTextureCoordinate(ON_Texture* a, int b, int c) => Components.Swap(a, b, c);
-    public static bool ON_Texture_TileTextureCoordinate(ON_Texture* a, int b, double c, double d) => Components.Uvw(a, b, b, c, d);
+    public static bool ON_Texture_ReverseTextureCoordinate(ON_Texture* a, int b) => Components.Uvw((double*)&a->m_uvw, b, b, -1, 1);
+    public static bool ON_Texture_SwapTextureCoordinate(ON_Texture* a, int b, int c) => Components.Swap((double*)&a->m_uvw, b, c);
+    public static bool ON_Texture_TileTextureCoordinate(ON_Texture* a, int b, double c, double d) => Components.Uvw((double*)&a->m_uvw, b, b, c, d);
     public static MIROZO.OpenNURBS.IOnTexture.TYPE ON_Texture_TypeFromInt(int a) => (MIROZO.OpenNURBS.IOnTexture.TYPE)a;
     public static MIROZO.OpenNURBS.IOnTexture.MODE ON_Texture_ModeFromInt(int a) => (MIROZO.OpenNURBS.IOnTexture.MODE)a;
     public static MIROZO.OpenNURBS.IOnTexture.FILTER ON_Texture_FilterFromInt(int a) => (MIROZO.OpenNURBS.IOnTexture.FILTER)a;

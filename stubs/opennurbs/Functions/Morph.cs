@@ -263,14 +263,9 @@ static unsafe partial class OnNative
     }
     public static bool ON_TextureMapping_GetMappingSphere(ON_TextureMapping* a, ON_Sphere* b) { ON_Interval x, y, z; if (a->m_type != 4 || !Tex.Get(a, &b->plane, &x, &y, &z)) return false; b->radius = (x.m_t[1] - x.m_t[0]) / 2; return true; }
     public static bool ON_TextureMapping_GetMappingBox(ON_TextureMapping* a, ON_Plane* b, ON_Interval* c, ON_Interval* d, ON_Interval* e) => a->m_type == 5 && Tex.Get(a, b, c, d, e);
-    public static bool ON_TextureMapping_ReverseTextureCoordinate(ON_TextureMapping* a, int b) => b >= 0 && b < 3 && Tex.Uvw(a, b, b, -1, 1);
-    public static bool ON_TextureMapping_SwapTextureCoordinate(ON_TextureMapping* a, int b, int c)
-    {
-        if (b < 0 || b > 2 || c < 0 || c > 2) return false;
-        for (int k = 0; k < 4; k++) { double t = a->m_uvw.m_xform[4 * b + k]; a->m_uvw.m_xform[4 * b + k] = a->m_uvw.m_xform[4 * c + k]; a->m_uvw.m_xform[4 * c + k] = t; }
-        return true;
-    }
-    public static bool ON_TextureMapping_TileTextureCoordinate(ON_TextureMapping* a, int b, double c, double d) => b >= 0 && b < 3 && c != 0 && Tex.Uvw(a, b, b, c, d);
+    public static bool ON_TextureMapping_ReverseTextureCoordinate(ON_TextureMapping* a, int b) => Components.Uvw(a->m_uvw.m_xform, b, b, -1, 1);
+    public static bool ON_TextureMapping_SwapTextureCoordinate(ON_TextureMapping* a, int b, int c) => Components.Swap(a->m_uvw.m_xform, b, c);
+    public static bool ON_TextureMapping_TileTextureCoordinate(ON_TextureMapping* a, int b, double c, double d) => c != 0 && Components.Uvw(a->m_uvw.m_xform, b, b, c, d);
     public static int ON_TextureMapping_EvaluatePlaneMapping(ON_TextureMapping* a, ON_3dPoint* b, ON_3dVector* c, ON_3dPoint* d) => Tex.Out(a, VG.XP(a->m_Pxyz.m_xform, VG.R(b)), d);
     public static int ON_TextureMapping_EvaluateSphereMapping(ON_TextureMapping* a, ON_3dPoint* b, ON_3dVector* c, ON_3dPoint* d)
     {
@@ -279,8 +274,13 @@ static unsafe partial class OnNative
     }
     public static int ON_TextureMapping_EvaluateCylinderMapping(ON_TextureMapping* a, ON_3dPoint* b, ON_3dVector* c, ON_3dPoint* d)
     {
-        VG.V r = VG.XP(a->m_Pxyz.m_xform, VG.R(b)); double x = 2 * r.x - 1, y = 2 * r.y - 1;
-        return Tex.Out(a, new VG.V(Tex.Angle(new VG.V(x, y, 0)), r.z, Math.Sqrt(x * x + y * y)), d);
+        VG.V r = VG.XP(a->m_Pxyz.m_xform, VG.R(b)), n = c == null ? default : VG.XV(a->m_Nxyz.m_xform, VG.R(c)); double x = 2 * r.x - 1, y = 2 * r.y - 1;
+        if (n.L == 0) n = new VG.V(x, y, 2 * r.z - 1);
+        int side = a->m_bCapped && Math.Abs(n.z) > Math.Sqrt(n.x * n.x + n.y * n.y) ? (n.z < 0 ? 2 : 3) : 1;
+        VG.V q = side == 1 ? new VG.V(Tex.Angle(new VG.V(x, y, 0)), r.z, Math.Sqrt(x * x + y * y)) : new VG.V(side == 2 ? 1 - r.x : r.x, r.y, r.z);
+        if (a->m_bCapped && a->m_texture_space == 1) q.x = side == 1 ? q.x * 2 / 3 : (side + 2 + q.x) / 6;
+        Tex.Out(a, q, d);
+        return side;
     }
     public static int ON_TextureMapping_EvaluateBoxMapping(ON_TextureMapping* a, ON_3dPoint* b, ON_3dVector* c, ON_3dPoint* d)
     {
@@ -513,12 +513,6 @@ internal static unsafe class Tex
         double c = a->m_type == 3 || a->m_type == 4 ? 0.5 : 0, cz = a->m_type == 4 ? 0.5 : 0;
         VG.PFrame(p, VG.XP(m, new VG.V(c, c, cz)), X, Y);
         x->m_t[0] = -c * X.L; x->m_t[1] = (1 - c) * X.L; y->m_t[0] = -c * Y.L; y->m_t[1] = (1 - c) * Y.L; z->m_t[0] = -cz * Z.L; z->m_t[1] = (1 - cz) * Z.L;
-        return true;
-    }
-    internal static bool Uvw(ON_TextureMapping* a, int r, int c, double s, double o)
-    {
-        double* t = stackalloc double[16]; VG.Id(t); t[4 * r + c] = s; t[4 * r + 3] = o;
-        VG.Mul(t, a->m_uvw.m_xform, a->m_uvw.m_xform);
         return true;
     }
     internal static int Out(ON_TextureMapping* a, VG.V r, ON_3dPoint* d) { VG.R(d) = VG.XP(a->m_uvw.m_xform, r); return 1; }

@@ -49,17 +49,15 @@ internal static unsafe class Components
         return -1;
     }
     /// <summary>m_uvw = S * m_uvw, S the identity with S[i][j] = s and S[i][3] = t (reverse: -1, 1; tile: count, offset).</summary>
-    public static bool Uvw(ON_Texture* tx, int i, int j, double s, double t)
+    public static bool Uvw(double* m, int i, int j, double s, double t)
     {
         if (i < 0 || i > 2) return false;
-        double* m = (double*)&tx->m_uvw;
         for (int k = 0; k < 4; k++) m[4 * i + k] = s * m[4 * j + k] + t * m[12 + k];
         return true;
     }
-    public static bool Swap(ON_Texture* tx, int i, int j)
+    public static bool Swap(double* m, int i, int j)
     {
         if (i < 0 || i > 2 || j < 0 || j > 2) return false;
-        double* m = (double*)&tx->m_uvw;
         for (int k = 0; k < 4; k++) { double x = m[4 * i + k]; m[4 * i + k] = m[4 * j + k]; m[4 * j + k] = x; }
         return true;
     }

@@ -12,7 +12,7 @@ internal static unsafe class MeshOps
         c.Set<DestroyFn>(p => { Arrays((ON_Mesh*)p, (a, es) => NativeArray.Destroy(a)); MeshX.Destroyed((ON_Mesh*)p); });
         c.Set<IsValidFn>((p, log) => IsValid((ON_Mesh*)p));
         c.Set<TransformFn>((p, x) => Transform((ON_Mesh*)p, x));
-        c.Set<BBoxFn>((p, min, max) => BBox((ON_Mesh*)p, min, max));
+        c.Set<BBoxFn>((p, min, max) => PointList.Box(&((ON_Mesh*)p)->m_V, 3, true, min, max, false, null));
     }
 
     internal delegate void ArrayFn(void* a, int es);
@@ -243,11 +243,7 @@ internal static unsafe class MeshOps
     /// <summary>Points by the 4x4 row-major xform, normals by its inverse transpose (then unitized).</summary>
     static bool Transform(ON_Mesh* m, double* x)
     {
-        for (int i = 0; i < VCount(m); i++)
-        {
-            float* v = V(m, i); VG.V p = VG.XP(x, new VG.V(v[0], v[1], v[2]));
-            for (int k = 0; k < 3; k++) v[k] = (float)p[k];
-        }
+        PointList.Transform(&m->m_V, (ON_Xform*)x, 3, true, false);
         double* c = stackalloc double[9];
         for (int i = 0; i < 3; i++) for (int k = 0; k < 3; k++) // cofactor matrix = det * inverse transpose
             c[3 * i + k] = x[4 * ((i + 1) % 3) + (k + 1) % 3] * x[4 * ((i + 2) % 3) + (k + 2) % 3] - x[4 * ((i + 1) % 3) + (k + 2) % 3] * x[4 * ((i + 2) % 3) + (k + 1) % 3];
@@ -261,14 +257,6 @@ internal static unsafe class MeshOps
                 VG.Unitize(r, 3);
                 for (int k = 0; k < 3; k++) n[k] = (float)r[k];
             }
-        return true;
-    }
-
-    static bool BBox(ON_Mesh* m, double* min, double* max)
-    {
-        if (VCount(m) == 0) return false;
-        for (int k = 0; k < 3; k++) { min[k] = double.MaxValue; max[k] = double.MinValue; }
-        for (int i = 0; i < VCount(m); i++) for (int k = 0; k < 3; k++) { min[k] = Math.Min(min[k], V(m, i)[k]); max[k] = Math.Max(max[k], V(m, i)[k]); }
         return true;
     }
 }

@@ -333,6 +333,17 @@ internal static unsafe class Model3dm
             f.Settings.ModelUnitSystem = (Rhino.UnitSystem)u->m_unit_system.m_unit_system;
             f.Settings.ModelAbsoluteTolerance = u->m_absolute_tolerance; f.Settings.ModelAngleToleranceRadians = u->m_angle_tolerance;
             f.Settings.ModelRelativeTolerance = u->m_relative_tolerance; f.Settings.ModelUrl = WString.Get(&st->m_model_URL);
+            u = &st->m_PageUnitsAndTolerances; ON_3dmRenderSettings* q = &st->m_RenderSettings; var rs = f.Settings.RenderSettings;
+            f.Settings.PageUnitSystem = (Rhino.UnitSystem)u->m_unit_system.m_unit_system; f.Settings.PageAbsoluteTolerance = u->m_absolute_tolerance;
+            f.Settings.PageAngleToleranceRadians = u->m_angle_tolerance; f.Settings.PageRelativeTolerance = u->m_relative_tolerance;
+            f.Settings.ModelBasepoint = new Rhino.Geometry.Point3d(st->m_model_basepoint.x, st->m_model_basepoint.y, st->m_model_basepoint.z);
+            rs.ImageSize = new Size(q->m_image_width, q->m_image_height); rs.ImageDpi = q->m_image_dpi; rs.ImageUnitSystem = (Rhino.UnitSystem)q->m_image_us;
+            rs.AmbientLight = ToColor(&q->m_ambient_light); rs.BackgroundStyle = (Rhino.Display.BackgroundStyle)q->m_background_style;
+            rs.BackgroundColorTop = ToColor(&q->m_background_color); rs.BackgroundColorBottom = ToColor(&q->m_background_bottom_color);
+            rs.UseHiddenLights = q->m_bUseHiddenLights != 0; rs.DepthCue = q->m_bDepthCue != 0; rs.FlatShade = q->m_bFlatShade != 0;
+            rs.RenderBackfaces = q->m_bRenderBackfaces != 0; rs.RenderPoints = q->m_bRenderPoints != 0; rs.RenderCurves = q->m_bRenderCurves != 0;
+            rs.RenderIsoparams = q->m_bRenderIsoparams != 0; rs.RenderMeshEdges = q->m_bRenderMeshEdges != 0; rs.RenderAnnotations = q->m_bRenderAnnotation != 0;
+            rs.AntialiasLevel = (Rhino.AntialiasLevel)q->m_antialias_style; rs.ShadowmapLevel = q->m_shadowmap_style;
         }
         byte[] bytes = f.ToByteArray(new File3dmWriteOptions { Version = version });
         if (bytes == null || bytes.Length == 0) { Log(log, $"ONX_Model::Write - version {version} can not be written."); return false; }
@@ -500,6 +511,17 @@ internal static unsafe class Model3dm
         u->m_unit_system.m_unit_system = (int)f.Settings.ModelUnitSystem;
         u->m_absolute_tolerance = f.Settings.ModelAbsoluteTolerance; u->m_angle_tolerance = f.Settings.ModelAngleToleranceRadians;
         u->m_relative_tolerance = f.Settings.ModelRelativeTolerance; WString.Set(&Settings(model)->m_model_URL, f.Settings.ModelUrl);
+        u = &Settings(model)->m_PageUnitsAndTolerances; ON_3dmRenderSettings* q = &Settings(model)->m_RenderSettings; var rs = f.Settings.RenderSettings;
+        u->m_unit_system.m_unit_system = (int)f.Settings.PageUnitSystem; u->m_absolute_tolerance = f.Settings.PageAbsoluteTolerance;
+        u->m_angle_tolerance = f.Settings.PageAngleToleranceRadians; u->m_relative_tolerance = f.Settings.PageRelativeTolerance;
+        var bp = f.Settings.ModelBasepoint; Settings(model)->m_model_basepoint.x = bp.X; Settings(model)->m_model_basepoint.y = bp.Y; Settings(model)->m_model_basepoint.z = bp.Z;
+        q->m_image_width = rs.ImageSize.Width; q->m_image_height = rs.ImageSize.Height; q->m_image_dpi = rs.ImageDpi; q->m_image_us = (int)rs.ImageUnitSystem;
+        FromColor(&q->m_ambient_light, rs.AmbientLight); q->m_background_style = (int)rs.BackgroundStyle;
+        FromColor(&q->m_background_color, rs.BackgroundColorTop); FromColor(&q->m_background_bottom_color, rs.BackgroundColorBottom);
+        q->m_bUseHiddenLights = rs.UseHiddenLights ? 1 : 0; q->m_bDepthCue = rs.DepthCue ? 1 : 0; q->m_bFlatShade = rs.FlatShade ? 1 : 0;
+        q->m_bRenderBackfaces = rs.RenderBackfaces ? 1 : 0; q->m_bRenderPoints = rs.RenderPoints ? 1 : 0; q->m_bRenderCurves = rs.RenderCurves ? 1 : 0;
+        q->m_bRenderIsoparams = rs.RenderIsoparams ? 1 : 0; q->m_bRenderMeshEdges = rs.RenderMeshEdges ? 1 : 0; q->m_bRenderAnnotation = rs.RenderAnnotations ? 1 : 0;
+        q->m_antialias_style = (int)rs.AntialiasLevel; q->m_shadowmap_style = rs.ShadowmapLevel;
         ON_3dmProperties* pr = Properties(model);
         ON_3dmNotes* n = &pr->m_Notes;
         WString.Set(&n->m_notes, f.Notes.Notes);
