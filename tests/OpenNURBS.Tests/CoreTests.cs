@@ -46,7 +46,7 @@ namespace OpenNURBS.Tests
             Assert.Equal("top", lines[0]);
             Assert.True(lines[1].Length > "inner".Length && lines[1].TrimStart() == "inner");
             Assert.StartsWith("1.5", lines[2]);
-            Assert.Contains("class name: ON_Layer", w.ToString());
+            Assert.Contains("ON_Layer", w.ToString());
         }
 
         [Fact]

@@ -91,6 +91,8 @@ namespace OpenNURBS.Tests
             Near(3, 4, 1, poly.PointAt(6));
             Assert.Equal(1, poly.SegmentIndex(6));
             Assert.True(poly.GetLength(ref len)); Near(7, len);
+            var w = new StringWriter(); var log = new OnTextLog(w); poly.Dump(ref log);
+            Assert.Contains("Segment 2: domain = [5, 7]", w.ToString()); Assert.Contains("end = (3, 4, 2)", w.ToString());
             OnCurve left = null, right = null;
             Assert.True(poly.Split(2.5, ref left, ref right));
             Near(1.5, 2, 0, left.PointAtEnd());

@@ -142,6 +142,28 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void LayersAndMaterialsDumpTheirFields()
+        {
+            var layer = new OnLayer();
+            layer.SetLayerName("pipes");
+            layer.SetLayerIndex(2);
+            layer.SetColor(new OnColor(10, 20, 30));
+            var material = new OnMaterial { m_material_name = "steel", m_diffuse = new OnColor(200, 100, 50) };
+            var text = new StringWriter();
+            var log = new OnTextLog(text);
+            layer.Dump(ref log);
+            material.Dump(ref log);
+            string[] lines = text.ToString().Replace("\r", "").Split('\n');
+            Assert.Equal("ON_Layer", lines[0]);
+            Assert.StartsWith("index = 2,", lines[1].TrimStart());
+            Assert.NotEqual(lines[1], lines[1].TrimStart());
+            Assert.Contains("name = \"pipes\"", lines[1]);
+            Assert.Contains("color rgb = 10 20 30", text.ToString());
+            Assert.Contains("name = \"steel\"", text.ToString());
+            Assert.Contains("diffuse rgb = 200 100 50", text.ToString());
+        }
+
+        [Fact]
         public void LightsFontsStylesAndPatternsWriteAndReadThemselves()
         {
             OnLight light = new OnXModel_RenderLight().m_light;
@@ -229,6 +251,20 @@ namespace OpenNURBS.Tests
             Assert.Equal(IOn.unit_system.inches, back.m_settings.m_ModelUnitsAndTolerances.m_unit_system.m_unit_system);
             Assert.Equal(0.01, back.m_settings.m_ModelUnitsAndTolerances.m_absolute_tolerance);
             Assert.Equal(640, back.m_settings.m_RenderSettings.m_image_width);
+
+            var f = new R.FileIO.File3dm();
+            var view = new R.DocObjects.ViewInfo { Name = "front" };
+            view.Viewport.SetCameraLocation(new R.Geometry.Point3d(1, 2, 3));
+            f.NamedViews.Add(view);
+            f.NamedConstructionPlanes.Add(new R.DocObjects.ConstructionPlane { Name = "wall", Plane = new R.Geometry.Plane(new R.Geometry.Point3d(4, 5, 6), R.Geometry.Vector3d.YAxis) });
+            Assert.True(f.Write(file, 4));
+            back = ReadModel(file, out ok);
+            Assert.Equal(new[] { "front", "wall" }, new[] { back.m_settings.m_named_views[0].m_name, back.m_settings.m_named_cplanes[0].m_name });
+            Assert.True(WriteModel(back, file, 4));
+            f = R.FileIO.File3dm.Read(file);
+            Assert.Equal(new[] { "front", "wall" }, new[] { f.NamedViews[0].Name, f.NamedConstructionPlanes[0].Name });
+            Assert.Equal(new R.Geometry.Point3d(1, 2, 3), f.NamedViews[0].Viewport.CameraLocation);
+            Assert.Equal(new R.Geometry.Point3d(4, 5, 6), f.NamedConstructionPlanes[0].Plane.Origin);
         }
 
         [Fact]

@@ -53,11 +53,12 @@ internal sealed unsafe class TextLog
     public static void Print(void* log, double d) => Print(log, G(d));
     public static void Print(void* log, int i) => Print(log, i.ToString(CultureInfo.InvariantCulture));
     /// <summary>A point or vector of dim coordinates: (x, y, z).</summary>
-    public static void PrintPoint(void* log, double* v, int dim)
+    public static void PrintPoint(void* log, double* v, int dim) => Print(log, Point(v, dim));
+    public static string Point(double* v, int dim)
     {
         var s = new string[dim];
         for (int i = 0; i < dim; i++) s[i] = v[i] == Globals.ON_UNSET_VALUE ? "ON_UNSET_VALUE" : G(v[i]);
-        Print(log, "(" + string.Join(", ", s) + ")");
+        return "(" + string.Join(", ", s) + ")";
     }
     /// <summary>A 4x4 row-major transformation, one row a line.</summary>
     public static void PrintXform(void* log, double* m)
@@ -65,7 +66,16 @@ internal sealed unsafe class TextLog
         for (int i = 0; i < 4; i++) Print(log, $"{G(m[4 * i])} {G(m[4 * i + 1])} {G(m[4 * i + 2])} {G(m[4 * i + 3])}\n");
     }
     /// <summary>ON_Color (0xAABBGGRR): "r g b".</summary>
-    public static void PrintRGB(void* log, uint c) => Print(log, $"{c & 0xFF} {(c >> 8) & 0xFF} {(c >> 16) & 0xFF}");
+    public static void PrintRGB(void* log, uint c) => Print(log, RGB(c));
+    public static string RGB(uint c) => $"{c & 0xFF} {(c >> 8) & 0xFF} {(c >> 16) & 0xFF}";
+    /// <summary>An object's Dump: the header line, then one line per field, indented under it.</summary>
+    public static void Block(void* log, string head, params string[] lines)
+    {
+        Print(log, head + "\n");
+        PushIndent(log);
+        foreach (string l in lines) Print(log, l + "\n");
+        PopIndent(log);
+    }
 }
 
 /// <summary>A FILE* (_iobuf*) is the handle of an open Stream, cast to a pointer.</summary>

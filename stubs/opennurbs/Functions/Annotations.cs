@@ -503,13 +503,13 @@ internal static unsafe class Ann
     }
 
     // ---- the 3dm form (Rhino3dm's annotation objects), for ONX_Model read and write ----
-    static RG.Point3d P3(VG.V v) => new RG.Point3d(v.x, v.y, v.z);
+    internal static RG.Point3d P3(VG.V v) => new RG.Point3d(v.x, v.y, v.z);
     static RG.Point2d P2(ON_2dPoint p) => new RG.Point2d(p.x, p.y);
-    static VG.V V3(RG.Point3d p) => new VG.V(p.X, p.Y, p.Z);
+    internal static VG.V V3(RG.Point3d p) => new VG.V(p.X, p.Y, p.Z);
     static ON_2dPoint Q(RG.Point2d p) => Pt(p.X, p.Y);
     static RG.Point3d D3(void* a, int i) => P3(At3(a, Dim(a, i)));
-    static RG.Plane ToRhino(ON_Plane* p) => new RG.Plane(P3(VG.R(&p->origin)), new RG.Vector3d(p->xaxis.x, p->xaxis.y, p->xaxis.z), new RG.Vector3d(p->yaxis.x, p->yaxis.y, p->yaxis.z));
-    static void FromRhino(ON_Plane* p, RG.Plane r) => VG.PFrame(p, V3(r.Origin), V3((RG.Point3d)r.XAxis), V3((RG.Point3d)r.YAxis));
+    internal static RG.Plane ToRhino(ON_Plane* p) => new RG.Plane(P3(VG.R(&p->origin)), new RG.Vector3d(p->xaxis.x, p->xaxis.y, p->xaxis.z), new RG.Vector3d(p->yaxis.x, p->yaxis.y, p->yaxis.z));
+    internal static void FromRhino(ON_Plane* p, RG.Plane r) => VG.PFrame(p, V3(r.Origin), V3((RG.Point3d)r.XAxis), V3((RG.Point3d)r.YAxis));
 
     /// <summary>The 3dm form of a point, text dot, hatch or second-generation annotation; null for other objects.</summary>
     internal static RG.GeometryBase ToRhino(void* g)

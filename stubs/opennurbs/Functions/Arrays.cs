@@ -113,8 +113,7 @@ static unsafe partial class OnNative
     }
     public static void ON_3dPointArray_BoundingBox(ON_3dPointArray* a, ON_BoundingBox* b)
     {
-        *b = default;
-        b->m_min.x = 1; b->m_max.x = -1;
+        VG.BoxEmpty(b);
         ON_3dPointArray_GetBoundingBox(a, b, 0);
     }
     public static bool ON_3dPointArray_GetBBox(ON_3dPointArray* a, double[] b, double[] c) => PointList.Box(a, 3, b, c, false);

@@ -593,7 +593,7 @@ internal static unsafe partial class BrepOps
         foreach (int a in new[] { C2, C3, S })
         {
             NativeArray.Unshare((byte*)b + a, 4);
-            for (int i = 0; i < N(b, a); i++) *(int*)At(b, a, i) = Handles.Of(ONClass.Duplicate(Geo(b, a, i)));
+            for (int i = 0; i < N(b, a); i++) *(int*)At(b, a, i) = Crv.Dup(*(int*)At(b, a, i));
         }
         foreach (int a in Arrays)
         {
@@ -604,7 +604,7 @@ internal static unsafe partial class BrepOps
                 NativeArray.Unshare(p + Ia(a), a == T ? 32 : 4);
                 if (Bo(a) > 0) *(int*)(p + Bo(a)) = Handles.Of(b);
                 if (a != V) *(int*)(p + 16) = Handles.Of(Geo(b, a == E ? C3 : a == T ? C2 : S, *(int*)(p + (a == F ? 44 : 68))));
-                if (a == F) for (int k = 0; k < 3; k++) ((int*)(p + 152))[k] = Handles.Of(ONClass.Duplicate(Handles.Ptr(((int*)(p + 152))[k])));
+                if (a == F) for (int k = 0; k < 3; k++) ((int*)(p + 152))[k] = Crv.Dup(((int*)(p + 152))[k]);
             }
         }
         *(int*)((byte*)b + 152) = 0;
@@ -613,7 +613,7 @@ internal static unsafe partial class BrepOps
     static void CopiedEl(byte* p, int a)
     {
         if (Ia(a) >= 0) NativeArray.Unshare(p + Ia(a), a == T ? 32 : 4);
-        if (a == F) for (int k = 0; k < 3; k++) ((int*)(p + 152))[k] = Handles.Of(ONClass.Duplicate(Handles.Ptr(((int*)(p + 152))[k])));
+        if (a == F) for (int k = 0; k < 3; k++) ((int*)(p + 152))[k] = Crv.Dup(((int*)(p + 152))[k]);
     }
     /// <summary>operator= of a component: its fields and own copies of its arrays (and a face's meshes).</summary>
     public static void CopyEl(void* d, void* s, int a)

@@ -280,7 +280,7 @@ static unsafe partial class OnNative
     public static void ON_PolynomialCurve_ObjNS_PolynomialCurve_Destructor(ON_PolynomialCurve* a) => Poly.Destroy(a);
     public static int ON_PolynomialCurve_ObjNS_PolynomialCurve_Create2(ON_PolynomialCurve* a, int b, int c, int d) => Poly.Create(a, b, c != 0, d) ? 1 : 0;
     public static void ON_PolynomialCurve_ObjNS_PolynomialCurve_Destroy(ON_PolynomialCurve* a) => Poly.Destroy(a);
-    public static void CurveArrayLayout_set_Curves2d(CurveArrayLayout* a, CurveArrayLayout* b) { NativeArray.Copy(a, b, 4); for (int i = 0; i < a->m_count; i++) a->m_a[i] = Handles.Of(ONClass.Duplicate(Handles.Ptr(a->m_a[i]))); }
+    public static void CurveArrayLayout_set_Curves2d(CurveArrayLayout* a, CurveArrayLayout* b) => Crv.CopyOwned(a, b);
     public static ON_Curve* ON_CurveArray_Get(ON_CurveArray* a, int b) => (ON_Curve*)Handles.Ptr(*(int*)NativeArray.At(a, 4, b));
     public static ON_Curve* ON_CurveArray_First(ON_CurveArray* a) => a->m_count > 0 ? ON_CurveArray_Get(a, 0) : null;
     public static ON_Curve* ON_CurveArray_Last(ON_CurveArray* a) => a->m_count > 0 ? ON_CurveArray_Get(a, a->m_count - 1) : null;
@@ -326,6 +326,10 @@ internal static unsafe partial class Crv
     // ---- NURBS curve storage: +36 knot buffer, +48 CV buffer (handles)
     public static double* Knot(ON_NurbsCurve* c) => Handles.Ptr<double>(*(int*)((byte*)c + 36));
     public static double* CV(ON_NurbsCurve* c, int i = 0) => Handles.Ptr<double>(*(int*)((byte*)c + 48)) + i * c->m_cv_stride;
+    /// <summary>Handle of an own copy of the object behind handle h (0 stays 0).</summary>
+    public static int Dup(int h) => Handles.Of(ONClass.Duplicate(Handles.Ptr(h)));
+    /// <summary>operator= of an array of owned object handles.</summary>
+    public static void CopyOwned(void* a, void* b) { NativeArray.Copy(a, b, 4); int* h = (int*)NativeArray.Items(a); for (int i = 0; i < NativeArray.Count(a); i++) h[i] = Dup(h[i]); }
     public static double* NewD(int n) => (double*)NativeHeap.New(Math.Max(n, 1) * 8);
     public static void SetBuf(void* p, int off, double* b) { int* h = (int*)((byte*)p + off); if (*h != 0) NativeHeap.Delete(Handles.Ptr(*h)); *h = b == null ? 0 : Handles.Of(b); }
     public static void DupBuf(void* p, int off)
@@ -804,8 +808,17 @@ internal static unsafe partial class Crv
             for (int i = 0; i + c->m_order - 1 < KnotCount(c); i++) if (k[i] == k[i + c->m_order - 1]) return false;
             return k[c->m_order - 2] < k[c->m_order - 1] && k[c->m_cv_count - 2] < k[c->m_cv_count - 1];
         });
+        n.Set<DumpFn>((p, log) =>
+        {
+            var c = (ON_NurbsCurve*)p; var l = new string[1 + c->m_cv_count];
+            l[0] = $"order = {c->m_order} cv_count = {c->m_cv_count} knots = {KnotText(Knot(c), KnotCount(c))}";
+            for (int i = 0; i < c->m_cv_count; i++) l[1 + i] = $"CV[{i}] = {TextLog.Point(CV(c, i), c->m_dim + c->m_is_rat)}";
+            TextLog.Block(log, $"ON_NurbsCurve dim = {c->m_dim} is_rat = {c->m_is_rat}", l);
+        });
         OtherCurves();
     }
+    public static string KnotText(double* k, int n) => k != null && n > 0 ? TextLog.Point(k, n) : "()";
+    public static string Dom(double t0, double t1) => $"[{TextLog.G(t0)}, {TextLog.G(t1)}]";
     static partial void OtherCurves();
     public static void Init() { }
 }
@@ -1077,6 +1090,25 @@ internal static unsafe partial class Crv
             return true;
         }, "Reverse");
         pc.Set<TransformFn>((p, x) => { for (int i = 0; i < Segs(p)->m_count; i++) if (!ONClass.Transform(Seg(p, i), x)) return false; return true; });
+        pc.Set<DumpFn>((p, log) =>
+        {
+            TextLog.Print(log, $"ON_PolyCurve segment count = {Segs(p)->m_count}\n");
+            TextLog.PushIndent(log);
+            for (int i = 0; i < Segs(p)->m_count; i++)
+            {
+                TextLog.Print(log, $"Segment {i + 1}: domain = {Dom(SegT(p)->m_a[i], SegT(p)->m_a[i + 1])}\n");
+                TextLog.PushIndent(log); ONClass.Dump(Seg(p, i), log); TextLog.PopIndent(log);
+            }
+            TextLog.PopIndent(log);
+        });
+        l.Set<DumpFn>((p, log) => { var c = (ON_LineCurve*)p; TextLog.Block(log, $"ON_LineCurve: domain = {Dom(c->m_t.m_t[0], c->m_t.m_t[1])}", $"start = {TextLog.Point(&c->m_line.from.x, 3)}", $"end = {TextLog.Point(&c->m_line.to.x, 3)}"); });
+        a.Set<DumpFn>((p, log) => OnNative.ON_Arc_Dump(&((ON_ArcCurve*)p)->m_arc, (ON_TextLog*)log));
+        y.Set<DumpFn>((p, log) =>
+        {
+            var c = (ON_PolylineCurve*)p; var pt = new string[c->m_pline.m_count];
+            for (int i = 0; i < pt.Length; i++) pt[i] = $"point[{i}] = {TextLog.Point(&c->m_pline.m_a[i].x, 3)}" + (i < c->m_t.m_count ? $", t = {TextLog.G(c->m_t.m_a[i])}" : "");
+            TextLog.Block(log, $"ON_PolylineCurve: {pt.Length} points", pt);
+        });
 
         ONClass px = C("ON_CurveProxy");
         Common(px, 64, EvProxy, (p, dir, d) => { d[0] = ((double*)((byte*)p + 40))[0]; d[1] = ((double*)((byte*)p + 40))[1]; }, p => Degree(Real(p)));
@@ -1109,7 +1141,7 @@ internal static unsafe partial class Crv
 
         ONClass cs = C("ON_CurveOnSurface");
         Common(cs, 28, EvOnSurface, (p, dir, d) => Domain(Handles.Ptr(*(int*)((byte*)p + 16)), d), p => Degree(Handles.Ptr(*(int*)((byte*)p + 16))));
-        cs.Set<CopyFn>((d, s) => { for (int i = 16; i < 28; i += 4) { int* h = (int*)((byte*)d + i); if (*h != 0) *h = Handles.Of(ONClass.Duplicate(Handles.Ptr(*h))); } });
+        cs.Set<CopyFn>((d, s) => { for (int i = 16; i < 28; i += 4) { int* h = (int*)((byte*)d + i); if (*h != 0) *h = Dup(*h); } });
         cs.Set<DestroyFn>(p => { for (int i = 16; i < 28; i += 4) { int* h = (int*)((byte*)p + i); ONClass.Delete(Handles.Ptr(*h)); *h = 0; } });
     }
 }
@@ -1209,19 +1241,15 @@ internal static unsafe partial class Crv
         double t0 = T0(p), t1 = T1(p);
         Vec a = At(p, t0), b = At(p, (t0 + t1) / 2), e = At(p, t1, 0, -1);
         if ((e - a).L <= Zero) b = At(p, t0 + (t1 - t0) / 3);
-        Vec u = b - a, v = (e - a).L <= Zero ? At(p, t0 + 2 * (t1 - t0) / 3) - a : e - a, n = (u ^ v);
-        if (n.L <= Zero) return false;
-        Vec c = a + ((n ^ u) * (v * v) + (v ^ n) * (u * u)) * (1 / (2 * (n * n)));
-        double r = (a - c).L;
+        Vec q = (e - a).L <= Zero ? At(p, t0 + 2 * (t1 - t0) / 3) : e; ON_Circle ci;
+        if (((b - a) ^ (q - a)).L <= Zero || !VG.Circle3(&ci, a, b, q)) return false;
+        Vec c = VG.R(&ci.plane.origin); double r = ci.radius;
         foreach (double t in Samples(p, 8)) if (Math.Abs((At(p, t) - c).L - r) > Math.Max(tol, 1e-9 * r)) return false;
         if (pl != null && !IsPlanar(p, pl, Math.Max(tol, 1e-9 * r))) return false;
         if (arc != null)
         {
-            Vec z = n.U, x = (a - c).U, y = (z ^ x);
-            ON_Plane* q = &arc->circle.plane; VG.R(&q->origin.x) = c; VG.R(&q->xaxis.x) = x; VG.R(&q->yaxis.x) = y; VG.R(&q->zaxis.x) = z;
-            q->plane_equation.x = z.x; q->plane_equation.y = z.y; q->plane_equation.z = z.z; q->plane_equation.d = -(z * c);
-            arc->circle.radius = r; arc->m_angle.m_t[0] = 0;
-            double ang = Math.Atan2(((e - c) * y), ((e - c) * x)); if (ang <= Zero) ang += 2 * Math.PI;
+            arc->circle = ci; arc->m_angle.m_t[0] = 0;
+            double ang = Math.Atan2((e - c) * VG.R(&ci.plane.yaxis), (e - c) * VG.R(&ci.plane.xaxis)); if (ang <= Zero) ang += 2 * Math.PI;
             arc->m_angle.m_t[1] = ang;
         }
         return true;

@@ -91,7 +91,7 @@ static unsafe partial class OnNative
     public static int ON_Mesh_CullUnusedVertices(ON_Mesh* a) => MeshX.CullUnusedVertices(a);
     public static bool ON_Mesh_Compact(ON_Mesh* a) => MeshX.Compact(a);
     public static bool ON_Mesh_NormalizeTextureCoordinates(ON_Mesh* a) => MeshX.NormalizeTCs(a);
-    public static bool ON_Mesh_TransposeTextureCoordinates(ON_Mesh* a) => MeshOps.HasTextureCoordinates(a) && MeshX.SwapXY(&a->m_T, 8, 4);
+    public static bool ON_Mesh_TransposeTextureCoordinates(ON_Mesh* a) => MeshOps.HasTextureCoordinates(a) && PointList.Swap(&a->m_T, 2, true, 0, 1);
     public static bool ON_Mesh_TransposeSurfaceParameters(ON_Mesh* a) => MeshX.TransposeSrf(a);
     public static bool ON_Mesh_ReverseSurfaceParameters(ON_Mesh* a, int b) => MeshX.ReverseSrf(a, b);
     public static bool ON_Mesh_SetTextureCoordinates(ON_Mesh* a, ON_TextureMapping* b, ON_Xform* c, bool d) => MeshX.SetTCs(a, b, c, d);
@@ -575,20 +575,10 @@ internal static unsafe class MeshX
         }
         return true;
     }
-    /// <summary>Swaps the first two components (float or double) of every element.</summary>
-    internal static bool SwapXY(void* a, int es, int cb)
-    {
-        for (int i = 0; i < NativeArray.Count(a); i++)
-        {
-            byte* p = NativeArray.At(a, es, i);
-            for (int k = 0; k < cb; k++) { byte x = p[k]; p[k] = p[cb + k]; p[cb + k] = x; }
-        }
-        return true;
-    }
     internal static bool TransposeSrf(ON_Mesh* m)
     {
         if (!PerV(m, &m->m_S)) return false;
-        SwapXY(&m->m_S, 16, 8);
+        PointList.Swap(&m->m_S, 2, false, 0, 1);
         ON_Interval* d = m->m_srf_domain;
         ON_Interval x = d[0]; d[0] = d[1]; d[1] = x;
         double s = m->m_srf_scale[0]; m->m_srf_scale[0] = m->m_srf_scale[1]; m->m_srf_scale[1] = s;

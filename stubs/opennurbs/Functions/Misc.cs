@@ -225,6 +225,17 @@ internal static unsafe class Misc
         ONClass pc = ONClass.Get("ON_PointCloud"), pg = ONClass.Get("ON_PointGrid"), tm = ONClass.Get("ON_TextureMapping"), vp = ONClass.Get("ON_Viewport");
         pc.Set<TransformFn>((p, x) => { var c = (ON_PointCloud*)p; VG.BoxEmpty(&c->m_bbox); if ((c->m_flags & 2) != 0) VG.PXform(&c->m_plane, x); return PointList.Transform(&c->m_P, (ON_Xform*)x, 3, false, false) && PointList.Transform(&c->m_N, (ON_Xform*)x, 3, false, true); });
         pc.Set<BBoxFn>((p, mn, mx) => PointList.Box(&((ON_PointCloud*)p)->m_P, 3, false, mn, mx, false, null));
+        pc.Set<DumpFn>((p, log) =>
+        {
+            var c = (ON_PointCloud*)p; var l = new string[1 + NativeArray.Count(&c->m_P)];
+            l[0] = $"{NativeArray.Count(&c->m_N)} normals, {NativeArray.Count(&c->m_C)} colors, {c->m_hidden_count} hidden";
+            for (int i = 1; i < l.Length; i++) l[i] = $"point[{i - 1}] = {TextLog.Point((double*)NativeArray.At(&c->m_P, 24, i - 1), 3)}";
+            TextLog.Block(log, $"ON_PointCloud: {l.Length - 1} points", l);
+        });
+        ONClass.Get("ON_Point").Set<DumpFn>((p, log) => TextLog.Block(log, "ON_Point", $"point = {TextLog.Point(&((ON_Point*)p)->point.x, 3)}"));
+        tm.Set<DumpFn>((p, log) => { var t = (ON_TextureMapping*)p; TextLog.Block(log, "ON_TextureMapping",
+            $"index = {t->m_mapping_index}, id = {*(Guid*)&t->m_mapping_id}, name = \"{WString.Get(&t->m_mapping_name)}\"",
+            $"type = {t->m_type}, projection = {t->m_projection}, texture space = {t->m_texture_space}, {(t->m_bCapped ? "capped" : "uncapped")}"); });
         pg.Set<TransformFn>((p, x) => PointList.Transform(&((ON_PointGrid*)p)->m_point, (ON_Xform*)x, 3, false, false));
         pg.Set<BBoxFn>((p, mn, mx) => PointList.Box(&((ON_PointGrid*)p)->m_point, 3, false, mn, mx, false, null));
         tm.Set<TransformFn>((p, x) =>

@@ -67,7 +67,7 @@ static unsafe partial class OnNative
     public static void ON_PolynomialSurface_ObjNS_PolynomialSurface_Destructor(ON_PolynomialSurface* a) => PolyS.Destroy(a);
     public static int ON_PolynomialSurface_ObjNS_PolynomialSurface_Create(ON_PolynomialSurface* a, int b, int c, int d, int e) => PolyS.Create(a, b, c != 0, d, e) ? 1 : 0;
     public static void ON_PolynomialSurface_ObjNS_PolynomialSurface_Destroy(ON_PolynomialSurface* a) => PolyS.Destroy(a);
-    public static void NativeSurfaceArray_set_Surfaces(NativeSurfaceArray* a, NativeSurfaceArray* b) { NativeArray.Copy(a, b, 4); for (int i = 0; i < a->m_count; i++) a->m_a[i] = Handles.Of(ONClass.Duplicate(Handles.Ptr(a->m_a[i]))); }
+    public static void NativeSurfaceArray_set_Surfaces(NativeSurfaceArray* a, NativeSurfaceArray* b) => Crv.CopyOwned(a, b);
     public static bool ON_Surface_SetDomain(ON_Surface* a, int b, ON_Interval c) => Srf.SetDomain(a, b, c.m_t[0], c.m_t[1]);
     public static bool ON_Surface_IsSphere(ON_Surface* a, ON_Sphere* b, double c) => Shapes.IsSphere(a, b, c);
     public static bool ON_Surface_IsCylinder(ON_Surface* a, ON_Cylinder* b, double c) => Shapes.IsCylinder(a, b, c);
@@ -466,13 +466,27 @@ internal static unsafe partial class Srf
         pl.Set<BBoxFn>(NurbsBox);
         pl.Set<CtorFn>(p => DefaultPlane((ON_PlaneSurface*)p));
         ONClass.Get("ON_ClippingPlaneSurface").Size = 384;
+        n.Set<DumpFn>((p, log) =>
+        {
+            var s = (ON_NurbsSurface*)p; int n0 = s->m_cv_count[0], n1 = s->m_cv_count[1]; var l = new string[3 + n0 * n1];
+            l[0] = $"order = ({s->m_order[0]}, {s->m_order[1]}) cv_count = ({n0}, {n1})";
+            for (int d = 0; d < 2; d++) l[1 + d] = $"knots[{d}] = {Crv.KnotText(Knot(s, d), KnotCount(s, d))}";
+            for (int i = 0; i < n0; i++) for (int j = 0; j < n1; j++) l[3 + i * n1 + j] = $"CV[{i}][{j}] = {TextLog.Point(CV(s, i, j), s->m_dim + s->m_is_rat)}";
+            TextLog.Block(log, $"ON_NurbsSurface dim = {s->m_dim} is_rat = {s->m_is_rat}", l);
+        });
+        pl.Set<DumpFn>((p, log) =>
+        {
+            ON_Plane* q = &((ON_PlaneSurface*)p)->m_plane;
+            TextLog.Block(log, "ON_PlaneSurface", $"origin = {TextLog.Point(&q->origin.x, 3)}, x axis = {TextLog.Point(&q->xaxis.x, 3)}, y axis = {TextLog.Point(&q->yaxis.x, 3)}",
+                $"domain = {Crv.Dom(PD(p, 0)[0], PD(p, 0)[1])} x {Crv.Dom(PD(p, 1)[0], PD(p, 1)[1])}, extents = {Crv.Dom(PE(p, 0)[0], PE(p, 0)[1])} x {Crv.Dom(PE(p, 1)[0], PE(p, 1)[1])}");
+        });
 
         ONClass sm = ONClass.Get("ON_SumSurface");
         sm.Size = 96;
         sm.Set<SurfaceEvFn>(EvSum);
         sm.Set<DomainFn>((p, dir, d) => Crv.Domain(Handles.Ptr(((ON_SumSurface*)p)->m_curve_h[dir]), d));
         sm.Set<SpanFn>((p, dir, r) => Crv.Spans(Handles.Ptr(((ON_SumSurface*)p)->m_curve_h[dir]), r));
-        sm.Set<CopyFn>((d, s) => { for (int i = 0; i < 2; i++) ((ON_SumSurface*)d)->m_curve_h[i] = Handles.Of(ONClass.Duplicate(Handles.Ptr(((ON_SumSurface*)d)->m_curve_h[i]))); });
+        sm.Set<CopyFn>((d, s) => { for (int i = 0; i < 2; i++) ((ON_SumSurface*)d)->m_curve_h[i] = Crv.Dup(((ON_SumSurface*)d)->m_curve_h[i]); });
         sm.Set<DestroyFn>(p => { for (int i = 0; i < 2; i++) { void* c = Handles.Ptr(((ON_SumSurface*)p)->m_curve_h[i]); if (c != null) ONClass.Delete(c); ((ON_SumSurface*)p)->m_curve_h[i] = 0; } });
         sm.Set<NurbFormFn>((p, q) =>
         {
@@ -503,7 +517,7 @@ internal static unsafe partial class Srf
         rv.Size = 160;
         rv.Set<SurfaceEvFn>(EvRev);
         rv.Set<DomainFn>((p, dir, d) => { var q = (ON_RevSurface*)p; if ((dir == 0) == (q->m_bTransposed == 0)) { d[0] = q->m_t.m_t[0]; d[1] = q->m_t.m_t[1]; } else Crv.Domain(Handles.Ptr(q->m_curve_h), d); });
-        rv.Set<CopyFn>((d, s) => ((ON_RevSurface*)d)->m_curve_h = Handles.Of(ONClass.Duplicate(Handles.Ptr(((ON_RevSurface*)d)->m_curve_h))));
+        rv.Set<CopyFn>((d, s) => ((ON_RevSurface*)d)->m_curve_h = Crv.Dup(((ON_RevSurface*)d)->m_curve_h));
         rv.Set<DestroyFn>(p => { void* c = Handles.Ptr(((ON_RevSurface*)p)->m_curve_h); if (c != null) ONClass.Delete(c); ((ON_RevSurface*)p)->m_curve_h = 0; });
         rv.Set<NurbFormFn>((p, q) =>
         {

@@ -21,6 +21,61 @@ internal static unsafe class Components
         Hook("ON_3dmObjectAttributes", UnshareAttributes, DestroyAttributes);
         Hook("ON_Light", p => WString.Unshare(&((ON_Light*)p)->m_light_name), p => WString.Destroy(&((ON_Light*)p)->m_light_name));
         foreach (string c in new[] { "ON_Linetype", "ON_Group", "ON_Font", "ON_DimStyle", "ON_HatchPattern", "ON_InstanceDefinition" }) Archive.Hook(c);
+        Dumps();
+    }
+
+    static Guid Id(void* g) => *(Guid*)g;
+    static string RGB(void* c) => TextLog.RGB(*(uint*)c);
+    static string Head(int index, void* id, ON_wString* name) => $"index = {index}, id = {Id(id)}, name = \"{WString.Get(name)}\"";
+    static void Dumps()
+    {
+        ONClass.Get("ON_Layer").Set<DumpFn>((p, log) => { var l = (ON_Layer*)p; TextLog.Block(log, "ON_Layer", Head(l->m_layer_index, &l->m_layer_id, &l->m_name),
+            $"{(l->m_bVisible ? "visible" : "hidden")}, {(l->m_bLocked ? "locked" : "unlocked")}, color rgb = {RGB(&l->m_color)}",
+            $"plot color rgb = {RGB(&l->m_plot_color)}, plot weight = {TextLog.G(l->m_plot_weight_mm)} mm",
+            $"material index = {l->m_material_index}, linetype index = {l->m_linetype_index}, parent id = {Id(&l->m_parent_layer_id)}"); });
+        ONClass.Get("ON_Material").Set<DumpFn>((p, log) =>
+        {
+            var m = (ON_Material*)p; var t = new string[4 + NativeArray.Count(&m->m_textures)];
+            t[0] = Head(m->m_material_index, &m->m_material_id, &m->m_material_name);
+            t[1] = $"diffuse rgb = {RGB(&m->m_diffuse)}, ambient rgb = {RGB(&m->m_ambient)}, emission rgb = {RGB(&m->m_emission)}";
+            t[2] = $"specular rgb = {RGB(&m->m_specular)}, reflection rgb = {RGB(&m->m_reflection)}, transparent rgb = {RGB(&m->m_transparent)}";
+            t[3] = $"shine = {TextLog.G(m->m_shine)}, transparency = {TextLog.G(m->m_transparency)}, reflectivity = {TextLog.G(m->m_reflectivity)}, index of refraction = {TextLog.G(m->m_index_of_refraction)}";
+            for (int i = 4; i < t.Length; i++) t[i] = $"texture[{i - 4}] = \"{WString.Get(&((ON_Texture*)NativeArray.At(&m->m_textures, sizeof(ON_Texture), i - 4))->m_filename)}\"";
+            TextLog.Block(log, "ON_Material", t);
+        });
+        ONClass.Get("ON_Texture").Set<DumpFn>((p, log) => { var t = (ON_Texture*)p; TextLog.Block(log, "ON_Texture", $"id = {Id(&t->m_texture_id)}, file name = \"{WString.Get(&t->m_filename)}\"",
+            $"{(t->m_bOn ? "on" : "off")}, type = {t->m_type}, mode = {t->m_mode}, mapping channel = {t->m_mapping_channel_id}"); });
+        ONClass.Get("ON_Linetype").Set<DumpFn>((p, log) => { var l = (ON_Linetype*)p; TextLog.Block(log, "ON_Linetype", Head(l->m_linetype_index, &l->m_linetype_id, &l->m_linetype_name),
+            $"{NativeArray.Count(&l->m_segments)} segments, pattern length = {TextLog.G(PatternLength(l))}"); });
+        ONClass.Get("ON_Group").Set<DumpFn>((p, log) => { var g = (ON_Group*)p; TextLog.Block(log, "ON_Group", Head(g->m_index, &g->m_uuid, &g->m_name)); });
+        ONClass.Get("ON_Font").Set<DumpFn>((p, log) => { var f = (ON_Font*)p; TextLog.Block(log, "ON_Font", Head(f->m_font_index, &f->m_font_id, &f->m_font_name),
+            $"weight = {f->m_font_weight}, {(f->m_font_italic ? "italic" : "upright")}, linefeed ratio = {TextLog.G(f->m_linefeed_ratio)}"); });
+        ONClass.Get("ON_DimStyle").Set<DumpFn>((p, log) => { var d = (ON_DimStyle*)p; TextLog.Block(log, "ON_DimStyle", Head(d->m_dimstyle_index, &d->m_dimstyle_id, &d->m_dimstyle_name),
+            $"text height = {TextLog.G(d->m_textheight)}, text gap = {TextLog.G(d->m_textgap)}, font index = {d->m_fontindex}, arrow size = {TextLog.G(d->m_arrowsize)}",
+            $"extension = {TextLog.G(d->m_extextension)}, offset = {TextLog.G(d->m_extoffset)}, length factor = {TextLog.G(d->m_lengthfactor)}"); });
+        ONClass.Get("ON_Light").Set<DumpFn>((p, log) => { var l = (ON_Light*)p; TextLog.Block(log, "ON_Light", Head(l->m_light_index, &l->m_light_id, &l->m_light_name),
+            $"{(l->m_bOn != 0 ? "on" : "off")}, style = {l->m_style}, intensity = {TextLog.G(l->m_intensity)}, diffuse rgb = {RGB(&l->m_diffuse)}",
+            $"location = {TextLog.Point(&l->m_location.x, 3)}, direction = {TextLog.Point(&l->m_direction.x, 3)}"); });
+        ONClass.Get("ON_HatchPattern").Set<DumpFn>((p, log) =>
+        {
+            var h = (ON_HatchPattern*)p;
+            TextLog.Block(log, "ON_HatchPattern", Head(h->m_hatchpattern_index, &h->m_hatchpattern_id, &h->m_hatchpattern_name),
+                $"fill type = {(ON_HatchPattern.eFillType)h->m_type}, description = \"{WString.Get(&h->m_description)}\"");
+            TextLog.PushIndent(log);
+            for (int i = 0; i < NativeArray.Count(&h->m_lines); i++) OnNative.ON_HatchLine_Dump(HatchLine(h, i), (ON_TextLog*)log);
+            TextLog.PopIndent(log);
+        });
+        ONClass.Get("ON_Bitmap").Set<DumpFn>((p, log) => { var b = (ON_Bitmap*)p; TextLog.Block(log, ONClass.Of(p).Name, Head(b->m_bitmap_index, &b->m_bitmap_id, &b->m_bitmap_name),
+            $"file name = \"{WString.Get(&b->m_bitmap_filename)}\", {(global::Refs.Width(p))} x {(global::Refs.Height(p))}, {(global::Refs.BitsPerPixel(p))} bits per pixel"); });
+        ONClass.Get("ON_3dmObjectAttributes").Set<DumpFn>((p, log) =>
+        {
+            var a = (byte*)p; var g = new int[NativeArray.Count(Groups(p))];
+            for (int i = 0; i < g.Length; i++) g[i] = ((int*)NativeArray.Items(Groups(p)))[i];
+            TextLog.Block(log, "ON_3dmObjectAttributes", $"object uuid = {Id(a + 12)}, name = \"{GetName(p)}\", url = \"{WString.Get(Url(p))}\"",
+                $"layer index = {*Int(p, 36)}, linetype index = {*Int(p, 40)}, material index = {*Int(p, 44)} (source {a[137]})",
+                $"color rgb = {RGB(a + 84)} (source {a[134]}), plot color rgb = {RGB(a + 88)}, plot weight = {TextLog.G(*(double*)(a + 96))} mm",
+                $"{(a[132] != 0 ? "visible" : "hidden")}, mode = {a[133]}, wire density = {*Int(p, 108)}, groups = ({string.Join(", ", g)})");
+        });
     }
 
     public static int Compare(ON_Material* a, ON_Material* b)

@@ -13,6 +13,13 @@ internal static unsafe class MeshOps
         c.Set<IsValidFn>((p, log) => IsValid((ON_Mesh*)p));
         c.Set<TransformFn>((p, x) => Transform((ON_Mesh*)p, x));
         c.Set<BBoxFn>((p, min, max) => PointList.Box(&((ON_Mesh*)p)->m_V, 3, true, min, max, false, null));
+        c.Set<DumpFn>((p, log) =>
+        {
+            var m = (ON_Mesh*)p; int q = 0;
+            for (int i = 0; i < FCount(m); i++) if (F(m, i)[2] != F(m, i)[3]) q++;
+            TextLog.Block(log, $"ON_Mesh: vertex count = {VCount(m)} facet count = {FCount(m)}", $"{FCount(m) - q} triangles, {q} quads, {m->m_hidden_count} hidden vertices",
+                $"{NativeArray.Count(&m->m_N)} vertex normals, {NativeArray.Count(&m->m_FN)} face normals, {NativeArray.Count(&m->m_T)} texture coordinates, {NativeArray.Count(&m->m_C)} colors");
+        });
     }
 
     internal delegate void ArrayFn(void* a, int es);

@@ -344,6 +344,18 @@ internal static unsafe class Model3dm
             rs.RenderBackfaces = q->m_bRenderBackfaces != 0; rs.RenderPoints = q->m_bRenderPoints != 0; rs.RenderCurves = q->m_bRenderCurves != 0;
             rs.RenderIsoparams = q->m_bRenderIsoparams != 0; rs.RenderMeshEdges = q->m_bRenderMeshEdges != 0; rs.RenderAnnotations = q->m_bRenderAnnotation != 0;
             rs.AntialiasLevel = (Rhino.AntialiasLevel)q->m_antialias_style; rs.ShadowmapLevel = q->m_shadowmap_style;
+            for (ON_3dmConstructionPlane* c = st->m_named_cplanes.m_a; c < st->m_named_cplanes.m_a + st->m_named_cplanes.m_count; c++)
+                f.NamedConstructionPlanes.Add(new R.ConstructionPlane { Name = WString.Get(&c->m_name), Plane = Ann.ToRhino(&c->m_plane), GridSpacing = c->m_grid_spacing,
+                    SnapSpacing = c->m_snap_spacing, GridLineCount = c->m_grid_line_count, ThickLineFrequency = c->m_grid_thick_frequency, DepthBuffered = c->m_bDepthBuffer });
+            ToRhino(&st->m_views, f.Views); ToRhino(&st->m_named_views, f.NamedViews);
+            ON_EarthAnchorPoint* e = &st->m_earth_anchor_point;
+            f.EarthAnchorPoint = new R.EarthAnchorPoint
+            {
+                EarthBasepointLatitude = e->m_earth_basepoint_latitude, EarthBasepointLongitude = e->m_earth_basepoint_longitude, EarthBasepointElevation = e->m_earth_basepoint_elevation,
+                EarthBasepointElevationZero = (R.BasepointZero)e->m_earth_basepoint_elevation_zero, ModelBasePoint = Ann.P3(VG.R(&e->m_model_basepoint)),
+                ModelNorth = (Rhino.Geometry.Vector3d)Ann.P3(VG.R(&e->m_model_north)), ModelEast = (Rhino.Geometry.Vector3d)Ann.P3(VG.R(&e->m_model_east)),
+                Name = WString.Get(&e->m_name), Description = WString.Get(&e->m_description),
+            };
         }
         byte[] bytes = f.ToByteArray(new File3dmWriteOptions { Version = version });
         if (bytes == null || bytes.Length == 0) { Log(log, $"ONX_Model::Write - version {version} can not be written."); return false; }
@@ -432,6 +444,34 @@ internal static unsafe class Model3dm
     {
         w = rat ? cv[dim] : 1;
         return new Rhino.Geometry.Point3d(cv[0] / w, dim > 1 ? cv[1] / w : 0, dim > 2 ? cv[2] / w : 0);
+    }
+    // views: name, projection (1 parallel, 2 perspective), camera and frustum
+    static void ToRhino(Native3dmViewArray* a, System.Collections.Generic.IList<R.ViewInfo> l)
+    {
+        for (ON_3dmView* w = a->m_a; w < a->m_a + a->m_count; w++)
+        {
+            var v = new R.ViewInfo { Name = WString.Get(&w->m_name) }; var vp = v.Viewport; ON_Viewport* p = &w->m_vp;
+            vp.IsPerspectiveProjection = p->m_projection == 2;
+            if (p->m_bValidCamera)
+            {
+                vp.SetCameraLocation(Ann.P3(VG.R(&p->m_CamLoc))); vp.SetCameraDirection((Rhino.Geometry.Vector3d)Ann.P3(VG.R(&p->m_CamDir)));
+                vp.SetCameraUp((Rhino.Geometry.Vector3d)Ann.P3(VG.R(&p->m_CamUp)));
+            }
+            if (p->m_bValidFrustum) vp.SetFrustum(p->m_frus_left, p->m_frus_right, p->m_frus_bottom, p->m_frus_top, p->m_frus_near, p->m_frus_far);
+            l.Add(v);
+        }
+    }
+    static void FromRhino(Native3dmViewArray* a, System.Collections.Generic.IList<R.ViewInfo> l)
+    {
+        foreach (R.ViewInfo v in l)
+        {
+            var w = (ON_3dmView*)NativeArray.AppendNew(a, sizeof(ON_3dmView)); var vp = v.Viewport; ON_Viewport* p = &w->m_vp;
+            OnNative.ON_3dmView_Default(w); WString.Set(&w->m_name, v.Name);
+            p->m_projection = vp.IsPerspectiveProjection ? 2 : 1;
+            VG.R(&p->m_CamLoc) = Ann.V3(vp.CameraLocation); VG.R(&p->m_CamDir) = Ann.V3((Rhino.Geometry.Point3d)vp.CameraDirection);
+            VG.R(&p->m_CamUp) = Ann.V3((Rhino.Geometry.Point3d)vp.CameraUp); View.Frame(p);
+            if (vp.IsValidFrustum) OnNative.ON_Viewport_SetFrustum(p, vp.FrustumLeft, vp.FrustumRight, vp.FrustumBottom, vp.FrustumTop, vp.FrustumNear, vp.FrustumFar);
+        }
     }
     static void Homogeneous(double* cv, int dim, bool rat, Rhino.Geometry.ControlPoint p)
     {
@@ -522,6 +562,20 @@ internal static unsafe class Model3dm
         q->m_bRenderBackfaces = rs.RenderBackfaces ? 1 : 0; q->m_bRenderPoints = rs.RenderPoints ? 1 : 0; q->m_bRenderCurves = rs.RenderCurves ? 1 : 0;
         q->m_bRenderIsoparams = rs.RenderIsoparams ? 1 : 0; q->m_bRenderMeshEdges = rs.RenderMeshEdges ? 1 : 0; q->m_bRenderAnnotation = rs.RenderAnnotations ? 1 : 0;
         q->m_antialias_style = (int)rs.AntialiasLevel; q->m_shadowmap_style = rs.ShadowmapLevel;
+        ON_3dmSettings* st = Settings(model);
+        foreach (R.ConstructionPlane rc in f.NamedConstructionPlanes)
+        {
+            var c = (ON_3dmConstructionPlane*)NativeArray.AppendNew(&st->m_named_cplanes, sizeof(ON_3dmConstructionPlane));
+            OnNative.ON_3dmConstructionPlane_Default(c); WString.Set(&c->m_name, rc.Name); Ann.FromRhino(&c->m_plane, rc.Plane);
+            c->m_grid_spacing = rc.GridSpacing; c->m_snap_spacing = rc.SnapSpacing; c->m_grid_line_count = rc.GridLineCount;
+            c->m_grid_thick_frequency = rc.ThickLineFrequency; c->m_bDepthBuffer = rc.DepthBuffered;
+        }
+        FromRhino(&st->m_views, f.Views); FromRhino(&st->m_named_views, f.NamedViews);
+        R.EarthAnchorPoint ea = f.EarthAnchorPoint; ON_EarthAnchorPoint* ep = &st->m_earth_anchor_point;
+        ep->m_earth_basepoint_latitude = ea.EarthBasepointLatitude; ep->m_earth_basepoint_longitude = ea.EarthBasepointLongitude;
+        ep->m_earth_basepoint_elevation = ea.EarthBasepointElevation; ep->m_earth_basepoint_elevation_zero = (int)ea.EarthBasepointElevationZero;
+        VG.R(&ep->m_model_basepoint) = Ann.V3(ea.ModelBasePoint); VG.R(&ep->m_model_north) = Ann.V3((Rhino.Geometry.Point3d)ea.ModelNorth);
+        VG.R(&ep->m_model_east) = Ann.V3((Rhino.Geometry.Point3d)ea.ModelEast); WString.Set(&ep->m_name, ea.Name); WString.Set(&ep->m_description, ea.Description);
         ON_3dmProperties* pr = Properties(model);
         ON_3dmNotes* n = &pr->m_Notes;
         WString.Set(&n->m_notes, f.Notes.Notes);
