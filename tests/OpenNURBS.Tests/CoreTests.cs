@@ -50,6 +50,16 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void ClassHooksExistBeforeTheAreaThatRegistersThemRuns()
+        {
+            // nothing on this path runs the area that hooks ON_Viewport's Transform
+            OnViewport vp = new On3dmView().m_vp;
+            Assert.True(vp.SetCameraLocation(new On3dPoint(1, 2, 3)) && vp.Translate(new On3dVector(1, 0, 0)));
+            Assert.True(vp.GetCameraFrame(out On3dPoint c, out _, out _, out _));
+            Assert.Equal(2, c.x, 9);
+        }
+
+        [Fact]
         public void UuidsCopyInAndOutOfNativeStructs()
         {
             var pair = new OnUuidPair();

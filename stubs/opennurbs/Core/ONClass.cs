@@ -84,8 +84,15 @@ internal sealed unsafe class ONClass
     /// <summary>Adds a class outside the table (e.g. a user data subclass) or returns the one of that name.</summary>
     public static ONClass Register(string name, string baseName) => Get(name) ?? new ONClass(name, Get(baseName), 0);
     /// <summary>Class of an object by its tag; null for null or an untagged block.</summary>
-    public static ONClass Of(void* p) => p == null ? null : Handles.Obj(*(int*)p) as ONClass;
-    public static ONClass FromId(void* id) => id == null ? null : Handles.Obj(*(int*)id) as ONClass;
+    public static ONClass Of(void* p) => FromId(p);
+    public static ONClass FromId(void* id) { Areas.Init(); return id == null ? null : Handles.Obj(*(int*)id) as ONClass; }
+
+    /// <summary>Every area's registration of its classes' virtuals, run once (the table above ready) before the first dispatch.</summary>
+    static class Areas
+    {
+        static Areas() { Crv.Init(); Srf.Init(); BrepOps.Init(); Offset.Init(); MeshOps.Init(); Components.Init(); Ann.Init(); Misc.Init(); Cage.Init(); }
+        public static void Init() { }
+    }
     /// <summary>The constructor's part: stamps the tag of class <paramref name="name"/> at +0 and returns p.</summary>
     public static void* Init(void* p, string name) { if (p != null) *(int*)p = Get(name).Tag; return p; }
 

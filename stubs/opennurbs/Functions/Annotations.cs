@@ -230,6 +230,7 @@ internal static unsafe class Ann
     static readonly Dictionary<string, IntPtr> lits = new Dictionary<string, IntPtr>();
     static ON_3dmAnnotationSettings* settings;
 
+    public static void Init() { }
     static Ann()
     {
         foreach (string c in new[] { "ON_Annotation", "ON_Annotation2" })

@@ -257,6 +257,7 @@ internal static unsafe class Misc
         return true;
     }
     internal static void* Dup(void* p) => reg ? ONClass.Duplicate(p) : null;
+    internal static bool Init() => reg;
     internal static T E<T>(int a) where T : struct, Enum => Enum.IsDefined(typeof(T), a) ? (T)(object)a : default;
     internal static int Cmp(ON_COMPONENT_INDEX* a, ON_COMPONENT_INDEX* b) => a->m_type != b->m_type ? ((uint)a->m_type).CompareTo((uint)b->m_type) : a->m_index.CompareTo(b->m_index);
     internal static bool Continuous(int c, VG.V Pa, VG.V D1a, VG.V D2a, VG.V Pb, VG.V D1b, VG.V D2b, double ptol, double d1tol, double d2tol, double cosTol, double kTol)

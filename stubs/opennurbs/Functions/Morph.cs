@@ -374,6 +374,7 @@ internal static unsafe class Cage
         return true;
     }
     internal static void* Dup(void* p) => reg ? ONClass.Duplicate(p) : null;
+    internal static bool Init() => reg;
     internal static int Size(int dim, bool rat) => dim + (rat ? 1 : 0);
     internal static ref int Tag(void* p) => ref *(int*)p;
     internal static double* BCV(ON_BezierCage* c) => Handles.Ptr<double>(*(int*)((byte*)c + 36));

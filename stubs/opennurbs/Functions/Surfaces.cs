@@ -825,6 +825,7 @@ internal static unsafe class Offset
         return true;
     }
 
+    public static void Init() { }
     static Offset()
     {
         Srf.Init();

@@ -5,6 +5,7 @@ using System.Collections.Generic;
 /// <summary>ON_Mesh arrays: m_V (ON_3fPoint, 12 bytes), m_F (ON_MeshFace: 4 ints, a triangle repeats vi[2]), m_N/m_FN (ON_3fVector), m_T (ON_2fPoint).</summary>
 internal static unsafe class MeshOps
 {
+    public static void Init() { }
     static MeshOps()
     {
         ONClass c = ONClass.Get("ON_Mesh");
