@@ -346,5 +346,19 @@ namespace OpenNURBS.Tests
             Assert.Equal(0, model.m_object_table[0].m_attributes.m_layer_index);
             Assert.Equal(-1, model.m_object_table[0].m_attributes.m_material_index);
         }
+
+        [Fact]
+        public void CopiedBitmapsOwnTheirPixels()
+        {
+            // no public bitmap constructor: the preview image of On3dmProperties is a constructed ON_WindowsBitmap
+            var props = new On3dmProperties();
+            OnWindowsBitmap img = props.m_PreviewImage, dup;
+            Assert.True(img.Create(4, 2, 24));
+            var copy = new On3dmProperties(props);
+            Assert.True((dup = img.Duplicate()).Create(8, 8, 8) && copy.m_PreviewImage.Create(2, 2, 1));
+            Assert.Equal(new[] { 4, 2, 24 }, new[] { img.Width(), img.Height(), img.BitsPerPixel() });
+            props.Dispose();
+            Assert.Equal(new[] { 8, 2 }, new[] { dup.Width(), copy.m_PreviewImage.Width() });
+        }
     }
 }

@@ -102,13 +102,13 @@ static unsafe partial class OnNative
     public static ON_HatchPattern* ON_HatchPattern_Duplicate(ON_HatchPattern* a) => (ON_HatchPattern*)ONClass.Duplicate(a);
     public static void ON_HatchPattern_GetName(ON_HatchPattern* a, ref string b) => b = WString.Get(&a->m_hatchpattern_name);
     public static void ON_HatchPattern_GetDescription(ON_HatchPattern* a, ref string b) => b = WString.Get(&a->m_description);
-    public static ON_3dmProperties* ON_3dmProperties_New_ctor(void* a) => (ON_3dmProperties*)a;
-    public static ON_3dmProperties* ON_3dmProperties_New_ctor(void* a, ON_3dmProperties* b) => Archive.New<ON_3dmProperties>(a, b);
-    public static void ON_3dmProperties_Dtor_Delete(ON_3dmProperties* a) => Archive.Destroy<ON_3dmProperties>(a);
+    public static ON_3dmProperties* ON_3dmProperties_New_ctor(void* a) { ONClass.Init(&((ON_3dmProperties*)a)->m_PreviewImage, "ON_WindowsBitmap"); return (ON_3dmProperties*)a; }
+    public static ON_3dmProperties* ON_3dmProperties_New_ctor(void* a, ON_3dmProperties* b) { Refs.CopyBits(&Archive.New<ON_3dmProperties>(a, b)->m_PreviewImage, &b->m_PreviewImage); return (ON_3dmProperties*)a; }
+    public static void ON_3dmProperties_Dtor_Delete(ON_3dmProperties* a) { Archive.Destroy<ON_3dmProperties>(a); Refs.Destroy(&a->m_PreviewImage); }
     public static void ON_3dmNotes_op_Assign(ON_3dmNotes* a, ON_3dmNotes* b) => Archive.Copy<ON_3dmNotes>(a, b);
-    public static void ON_WindowsBitmap_op_Assign(ON_WindowsBitmap* a, ON_WindowsBitmap* b) { if (a == b) return; Refs.Destroy(a); Model3dm.Assign(a, b, sizeof(ON_WindowsBitmap)); *(int*)((byte*)a + 40) = 0; if (Refs.Width(b) > 0) { Refs.Create(a, Refs.Width(b), ((int*)Handles.Ptr(*(int*)((byte*)b + 40)))[2], Refs.BitsPerPixel(b)); NativeHeap.Copy(Handles.Ptr(*(int*)((byte*)a + 40)), Handles.Ptr(*(int*)((byte*)b + 40)), NativeHeap.SizeOf(Handles.Ptr(*(int*)((byte*)b + 40)))); } }
+    public static void ON_WindowsBitmap_op_Assign(ON_WindowsBitmap* a, ON_WindowsBitmap* b) { if (a == b) return; Refs.Destroy(a); Model3dm.Assign(a, b, sizeof(ON_WindowsBitmap)); }
     public static void ON_3dmApplication_op_Assign(ON_3dmApplication* a, ON_3dmApplication* b) => Archive.Copy<ON_3dmApplication>(a, b);
-    public static void ON_3dmProperties_Default(ON_3dmProperties* a) => Settings3dm.Default<ON_3dmProperties>(a);
+    public static void ON_3dmProperties_Default(ON_3dmProperties* a) { Settings3dm.Default<ON_3dmProperties>(a); ON_3dmProperties_New_ctor(a); }
     public static int ON_3dmProperties_Read(ON_3dmProperties* a, ON_BinaryArchive* b) => Archive.Read<ON_3dmProperties>(a, b) ? 1 : 0;
     public static int ON_3dmProperties_Write(ON_3dmProperties* a, ON_BinaryArchive* b) => Archive.Write<ON_3dmProperties>(a, b) ? 1 : 0;
     public static void ON_3dmProperties_Dump(ON_3dmProperties* a, ON_TextLog* b) => Settings3dm.Dump(a, b);

@@ -21,6 +21,11 @@ internal static unsafe class Components
         Hook("ON_3dmObjectAttributes", UnshareAttributes, DestroyAttributes);
         Hook("ON_Light", p => WString.Unshare(&((ON_Light*)p)->m_light_name), p => WString.Destroy(&((ON_Light*)p)->m_light_name));
         foreach (string c in new[] { "ON_Linetype", "ON_Group", "ON_Font", "ON_DimStyle", "ON_HatchPattern", "ON_InstanceDefinition" }) Archive.Hook(c);
+        foreach (var (c, n) in new[] { ("ON_Bitmap", sizeof(ON_Bitmap)), ("ON_WindowsBitmap", sizeof(ON_WindowsBitmap)), ("ON_WindowsBitmapEx", sizeof(ON_WindowsBitmapEx)), ("ON_EmbeddedBitmap", sizeof(ON_EmbeddedBitmap)) }) ONClass.Get(c).Size = n;
+        Archive.Hook("ON_Bitmap");
+        ONClass bm = ONClass.Get("ON_Bitmap"); CopyFn names = bm.Find<CopyFn>(); DestroyFn free = bm.Find<DestroyFn>();
+        bm.Set<CopyFn>((d, s) => { names(d, s); global::Refs.CopyBits(d, s); });
+        bm.Set<DestroyFn>(p => { free(p); OnNative.ON_Bitmap_Destroy((ON_Bitmap*)p); });
         Dumps();
     }
 

@@ -146,6 +146,12 @@ internal static unsafe class Refs
         *(int*)((byte*)b + 40) = Handles.Of(h);
         return true;
     }
+    /// <summary>d gets its own copy of the pixel block (or owned embedded buffer, +40) of s.</summary>
+    public static void CopyBits(void* d, void* s)
+    {
+        void* h = ONClass.Cast(s, "ON_WindowsBitmap") != null || ONClass.Cast(s, "ON_EmbeddedBitmap") != null && ((ON_EmbeddedBitmap*)s)->m_free_buffer != 0 ? Handles.Ptr(*(int*)((byte*)s + 40)) : null;
+        if (h != null) { void* c = NativeHeap.New(NativeHeap.SizeOf(h)); NativeHeap.Copy(c, h, NativeHeap.SizeOf(h)); *(int*)((byte*)d + 40) = Handles.Of(c); }
+    }
     public static void Destroy(void* b) { void* h = Header(b); if (h != null) NativeHeap.Delete(h); *(int*)((byte*)b + 40) = 0; }
     public static bool Write(void* b, void* a)
     {
@@ -231,3 +237,9 @@ internal static unsafe class Refs
 
 internal unsafe partial struct ON_RenderingAttributes { [System.Runtime.InteropServices.FieldOffset(0)] public MaterialRefNative m_materials; }
 internal unsafe partial struct ON_ObjectRenderingAttributes { [System.Runtime.InteropServices.FieldOffset(0)] public MaterialRefNative m_materials; }
+/// <summary>ON_Bitmap's strings and the pixel block's handle (+40), for the layout of the structs that embed an ON_WindowsBitmap.</summary>
+internal unsafe partial struct ON_WindowsBitmap
+{
+    [System.Runtime.InteropServices.FieldOffset(32)] public ON_wString m_bitmap_name; [System.Runtime.InteropServices.FieldOffset(36)] public ON_wString m_bitmap_filename;
+    [System.Runtime.InteropServices.FieldOffset(40)] public int m_bits_h;
+}
