@@ -16,6 +16,7 @@ namespace MIROZO.OpenNURBS
 
     protected OnBitmap(ValueType s) : base(s) { }
 
+    public unsafe OnBitmap() : this(Module1.ON_Bitmap_New((ON_Bitmap*)Module1.@new((uint)sizeof(ON_Bitmap))), true, null) { }
     internal unsafe OnBitmap(ON_Bitmap* ptr, object owner) : base((ON_Object*)ptr, owner)
     {
       ConstNativePointer = ptr;

@@ -12,6 +12,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_EmbeddedBitmap* m_ptr;
     internal unsafe ON_EmbeddedBitmap* ConstNativePointer;
+    public unsafe OnEmbeddedBitmap() : this(Module1.ON_EmbeddedBitmap_New((ON_EmbeddedBitmap*)Module1.@new((uint)sizeof(ON_EmbeddedBitmap))), true, null) { }
     internal unsafe OnEmbeddedBitmap(ON_EmbeddedBitmap* ptr, object owner)
     : base((ON_Bitmap*)ptr, owner)
     {

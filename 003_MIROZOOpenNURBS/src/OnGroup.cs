@@ -14,6 +14,7 @@ namespace MIROZO.OpenNURBS
     internal ON_Group* m_ptr;
     internal ON_Group* m_cptr;
 
+    public unsafe OnGroup() : this(Module1.ON_Group_New((ON_Group*)Module1.@new((uint)sizeof(ON_Group))), true, null) { }
     internal unsafe OnGroup(ON_Group* ptr, object owner) : base((ON_Object*)ptr, owner)
     {
       m_cptr = ptr;

@@ -26,6 +26,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_HistoryRecord * m_cptr;
 
+    public unsafe OnHistoryRecord() : this(Module1.ON_HistoryRecord_New((ON_HistoryRecord*)Module1.@new((uint)sizeof(ON_HistoryRecord))), true, null) { }
+
     internal unsafe OnHistoryRecord(ON_HistoryRecord* ptr, object owner) : base((ON_Object*)ptr, owner)
     {
       m_cptr = ptr;

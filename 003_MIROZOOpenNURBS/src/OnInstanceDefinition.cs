@@ -15,6 +15,8 @@ namespace MIROZO.OpenNURBS
     internal ON_InstanceDefinition* m_ptr;
     internal ON_InstanceDefinition* m_cptr;
 
+    public OnInstanceDefinition() : this(Module1.ON_InstanceDefinition_New((ON_InstanceDefinition*)Module1.@new((uint)sizeof(ON_InstanceDefinition))), true, null) { }
+
     internal OnInstanceDefinition(ON_InstanceDefinition* ptr, object owner) : base((ON_Geometry*)ptr, owner)
     {
       m_cptr = ptr;

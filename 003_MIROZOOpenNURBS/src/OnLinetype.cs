@@ -15,6 +15,7 @@ namespace MIROZO.OpenNURBS
     internal ON_Linetype* m_ptr;
     internal ON_Linetype* m_cptr;
 
+    public unsafe OnLinetype() : this(Module1.ON_Linetype_New((ON_Linetype*)Module1.@new((uint)sizeof(ON_Linetype))), true, null) { }
     internal unsafe OnLinetype(ON_Linetype* ptr, object owner) : base((ON_Object*)ptr, owner)
     {
       m_cptr = ptr;

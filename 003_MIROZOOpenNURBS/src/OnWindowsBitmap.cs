@@ -15,6 +15,7 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_WindowsBitmap* ConstNativePointer;
 
     protected OnWindowsBitmap(ValueType s) : base(s) { }
+    public unsafe OnWindowsBitmap() : this(Module1.ON_WindowsBitmap_New((ON_WindowsBitmap*)Module1.@new((uint)sizeof(ON_WindowsBitmap))), true, null) { }
     internal unsafe OnWindowsBitmap(ON_WindowsBitmap* ptr, object owner)
     : base((ON_Bitmap*)ptr, owner)
     {

@@ -175,13 +175,28 @@ namespace OpenNURBS.Tests
             style.SetTextHeight(2);
             var pattern = new OnHatchPattern();
             pattern.SetFillType(IOnHatchPattern.eFillType.ftLines);
+            OnLinetype linetype = new OnLinetype();
+            OnGroup group = new OnGroup();
+            OnHistoryRecord record = new OnHistoryRecord();
+            OnInstanceDefinition idef = new OnInstanceDefinition();
+            Assert.Equal(new[] { -1, 0, -1, 0, 0 }, new[] { linetype.LinetypeIndex(), linetype.SegmentCount(), group.GroupIndex(), (int)record.m_record_type, (int)idef.m_us.m_unit_system });
+            Assert.False(linetype.IsValid() || group.IsValid() || idef.IsValid() || idef.m_bbox.IsValid());
+            Assert.True(record.IsValid() && linetype.SetLinetypeIndex(3) && record.SetUserString("k", "v") && idef.SetUserString("k", "v"));
+            linetype.AppendSegment(new OnLinetypeSegment { m_length = 2 });
+            linetype.AppendSegment(new OnLinetypeSegment { m_length = 1, m_seg_type = IOnLinetypeSegment.eSegType.stSpace });
+            group.SetGroupIndex(4);
+            Assert.True(linetype.IsValid());
+            var text = new StringWriter();
+            var log = new OnTextLog(text);
+            foreach (OnObject o in new OnObject[] { linetype, group, record, idef }) o.Dump(ref log);
+            foreach (string s in new[] { "2 segments, pattern length = 3", "index = 4,", "ON_HistoryRecord", "update type = 0, unit system = 0" }) Assert.Contains(s, text.ToString());
             string path = Temp(".bin");
             using (OnFileHandle fp = OnUtil.OpenFile(path, "wb"))
             {
                 OnBinaryFile a = Archive(fp, true);
-                foreach (OnObject o in new OnObject[] { light, font, style, pattern }) Assert.True(a.WriteObject(o));
+                foreach (OnObject o in new OnObject[] { light, font, style, pattern, linetype, group, record, idef }) Assert.True(a.WriteObject(o));
             }
-            var back = new OnObject[] { new OnXModel_RenderLight().m_light, new OnFont(), new OnDimStyle(), new OnHatchPattern() };
+            var back = new OnObject[] { new OnXModel_RenderLight().m_light, new OnFont(), new OnDimStyle(), new OnHatchPattern(), new OnLinetype(), new OnGroup(), new OnHistoryRecord(), new OnInstanceDefinition() };
             using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))
             {
                 OnBinaryFile a = Archive(fp, false);
@@ -192,6 +207,10 @@ namespace OpenNURBS.Tests
             Assert.True(((OnFont)back[1]).IsBold());
             Assert.Equal(2, ((OnDimStyle)back[2]).TextHeight());
             Assert.Equal(IOnHatchPattern.eFillType.ftLines, ((OnHatchPattern)back[3]).FillType());
+            var lt = (OnLinetype)back[4];
+            Assert.Equal(new[] { 3, 4 }, new[] { lt.LinetypeIndex(), ((OnGroup)back[5]).GroupIndex() });
+            Assert.True(lt.IsValid() && lt.PatternLength() == 3 && lt.Segment(1).m_seg_type == IOnLinetypeSegment.eSegType.stSpace);
+            Assert.False(((OnInstanceDefinition)back[7]).m_bbox.IsValid());
         }
 
         [Fact]
@@ -350,7 +369,6 @@ namespace OpenNURBS.Tests
         [Fact]
         public void CopiedBitmapsOwnTheirPixels()
         {
-            // no public bitmap constructor: the preview image of On3dmProperties is a constructed ON_WindowsBitmap
             var props = new On3dmProperties();
             OnWindowsBitmap img = props.m_PreviewImage, dup;
             Assert.True(img.Create(4, 2, 24));

@@ -172,6 +172,13 @@ static unsafe partial class OnNative
     public static bool ON_EarthAnchorPoint_Write(ON_EarthAnchorPoint* a, ON_BinaryArchive* b) => Archive.Write<ON_EarthAnchorPoint>(a, b);
     public static bool ON_EarthAnchorPoint_GetModelCompass(ON_EarthAnchorPoint* a, ON_Plane* b) => Refs.Compass(a, (double*)b);
     public static bool ON_EarthAnchorPoint_GetModelToEarthXform(ON_EarthAnchorPoint* a, ON_UnitSystem* b, ON_Xform* c) => Refs.ModelToEarth(a, b, (double*)c);
+    public static ON_Linetype* ON_Linetype_New(ON_Linetype* a) { ((ON_Linetype*)ONClass.Init(a, "ON_Linetype"))->m_linetype_index = -1; return a; }
+    public static ON_Group* ON_Group_New(ON_Group* a) { ((ON_Group*)ONClass.Init(a, "ON_Group"))->m_index = -1; return a; }
+    public static ON_Bitmap* ON_Bitmap_New(ON_Bitmap* a) { ((ON_Bitmap*)ONClass.Init(a, "ON_Bitmap"))->m_bitmap_index = -1; return a; }
+    public static ON_WindowsBitmap* ON_WindowsBitmap_New(ON_WindowsBitmap* a) { ((ON_Bitmap*)ONClass.Init(a, "ON_WindowsBitmap"))->m_bitmap_index = -1; return a; }
+    public static ON_EmbeddedBitmap* ON_EmbeddedBitmap_New(ON_EmbeddedBitmap* a) { ((ON_Bitmap*)ONClass.Init(a, "ON_EmbeddedBitmap"))->m_bitmap_index = -1; return a; }
+    public static ON_HistoryRecord* ON_HistoryRecord_New(ON_HistoryRecord* a) { ((byte*)ONClass.Init(a, "ON_HistoryRecord"))[116] = 1; return a; }
+    public static ON_InstanceDefinition* ON_InstanceDefinition_New(ON_InstanceDefinition* a) { ONClass.Init(a, "ON_InstanceDefinition"); VG.BoxEmpty(&a->m_bbox); ON_UnitSystem_New(&a->m_us)->m_unit_system = 0; return a; }
     public static void ON_Linetype_Default(ON_Linetype* a) { ONClass.Destroy(a); for (int k = 12; k < sizeof(ON_Linetype); k++) ((byte*)a)[k] = 0; a->m_linetype_index = -1; }
     public static char* ON_Linetype_LinetypeName(ON_Linetype* a) => WString.Array(&a->m_linetype_name);
     public static bool ON_Linetype_SetLinetypeIndex(ON_Linetype* a, int b) { a->m_linetype_index = b; return true; }

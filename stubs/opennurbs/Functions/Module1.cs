@@ -1565,6 +1565,13 @@ static unsafe class Module1
     public static ON_CurveOnSurface* hqi(ON_Object* a) => OnNative.ON_CurveOnSurface_Cast(a);
     public static int ON_CurveOnSurface_Dimension(ON_CurveOnSurface* a) => OnNative.ON_CurveOnSurface_Dimension(a);
     public static ON_Layer* ON_Layer_New(ON_Layer* a) => OnNative.ON_Layer_New(a);
+    public static ON_Linetype* ON_Linetype_New(ON_Linetype* a) => OnNative.ON_Linetype_New(a);
+    public static ON_Group* ON_Group_New(ON_Group* a) => OnNative.ON_Group_New(a);
+    public static ON_Bitmap* ON_Bitmap_New(ON_Bitmap* a) => OnNative.ON_Bitmap_New(a);
+    public static ON_WindowsBitmap* ON_WindowsBitmap_New(ON_WindowsBitmap* a) => OnNative.ON_WindowsBitmap_New(a);
+    public static ON_EmbeddedBitmap* ON_EmbeddedBitmap_New(ON_EmbeddedBitmap* a) => OnNative.ON_EmbeddedBitmap_New(a);
+    public static ON_HistoryRecord* ON_HistoryRecord_New(ON_HistoryRecord* a) => OnNative.ON_HistoryRecord_New(a);
+    public static ON_InstanceDefinition* ON_InstanceDefinition_New(ON_InstanceDefinition* a) => OnNative.ON_InstanceDefinition_New(a);
     public static void dmd(MaterialRefNative* a, MaterialRefNative* b) => OnNative.MaterialRefNative_set_m_rendering_attributes(a, b);
     public static void fnz(ON_Layer* a) => OnNative.ON_Layer_Default(a);
     public static ON_wString* fob(ON_Layer* a) => OnNative.ON_Layer_LayerName(a);

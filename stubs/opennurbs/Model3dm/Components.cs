@@ -53,6 +53,14 @@ internal static unsafe class Components
         ONClass.Get("ON_Linetype").Set<DumpFn>((p, log) => { var l = (ON_Linetype*)p; TextLog.Block(log, "ON_Linetype", Head(l->m_linetype_index, &l->m_linetype_id, &l->m_linetype_name),
             $"{NativeArray.Count(&l->m_segments)} segments, pattern length = {TextLog.G(PatternLength(l))}"); });
         ONClass.Get("ON_Group").Set<DumpFn>((p, log) => { var g = (ON_Group*)p; TextLog.Block(log, "ON_Group", Head(g->m_index, &g->m_uuid, &g->m_name)); });
+        ONClass.Get("ON_HistoryRecord").Set<DumpFn>((p, log) => { var r = (ON_HistoryRecord*)p; TextLog.Block(log, "ON_HistoryRecord", $"record id = {Id(&r->m_record_id)}, command id = {Id(&r->m_command_id)}, version = {r->m_version}, record type = {r->m_record_type}",
+            $"{NativeArray.Count((byte*)p + 52)} antecedents, {NativeArray.Count((byte*)p + 76)} descendants, {NativeArray.Count((byte*)p + 100)} values"); });
+        ONClass.Get("ON_InstanceDefinition").Set<DumpFn>((p, log) => { var d = (ON_InstanceDefinition*)p; TextLog.Block(log, "ON_InstanceDefinition", $"id = {Id(&d->m_uuid)}, name = \"{WString.Get(&d->m_name)}\", description = \"{WString.Get(&d->m_description)}\"",
+            $"update type = {d->m_idef_update_type}, unit system = {d->m_us.m_unit_system}, {NativeArray.Count(&d->m_object_uuid)} objects"); });
+        ONClass.Get("ON_Linetype").Set<IsValidFn>((p, log) => ValidSegments((ON_Linetype*)p));
+        ONClass.Get("ON_Group").Set<IsValidFn>((p, log) => !WString.IsEmpty(&((ON_Group*)p)->m_name) && ((ON_Group*)p)->m_index >= 0);
+        ONClass.Get("ON_InstanceDefinition").Set<IsValidFn>((p, log) => { var d = (ON_InstanceDefinition*)p;
+            return Id(&d->m_uuid) != Guid.Empty && OnNative.ON_BoundingBox_IsValid(&d->m_bbox) && (d->m_idef_update_type < 2 || !WString.IsEmpty(&d->m_source_archive)); });
         ONClass.Get("ON_Font").Set<DumpFn>((p, log) => { var f = (ON_Font*)p; TextLog.Block(log, "ON_Font", Head(f->m_font_index, &f->m_font_id, &f->m_font_name),
             $"weight = {f->m_font_weight}, {(f->m_font_italic ? "italic" : "upright")}, linefeed ratio = {TextLog.G(f->m_linefeed_ratio)}"); });
         ONClass.Get("ON_DimStyle").Set<DumpFn>((p, log) => { var d = (ON_DimStyle*)p; TextLog.Block(log, "ON_DimStyle", Head(d->m_dimstyle_index, &d->m_dimstyle_id, &d->m_dimstyle_name),
@@ -214,6 +222,17 @@ internal static unsafe class Components
         double d = 0;
         for (int i = 0; i < NativeArray.Count(&l->m_segments); i++) d += ((ON_LinetypeSegment*)NativeArray.At(&l->m_segments, sizeof(ON_LinetypeSegment), i))->m_length;
         return d;
+    }
+    /// <summary>ON_Linetype::IsValid: one solid segment of positive length, or several of non-negative length.</summary>
+    static bool ValidSegments(ON_Linetype* l)
+    {
+        int n = NativeArray.Count(&l->m_segments);
+        for (int i = 0; i < n; i++)
+        {
+            var s = (ON_LinetypeSegment*)NativeArray.At(&l->m_segments, sizeof(ON_LinetypeSegment), i);
+            if (s->m_length < 0 || (uint)s->m_seg_type > 1 || n == 1 && (s->m_length <= 0 || s->m_seg_type != 0)) return false;
+        }
+        return n > 0;
     }
     public static bool SetSegment(ON_Linetype* l, int i, double length, int type)
     {
