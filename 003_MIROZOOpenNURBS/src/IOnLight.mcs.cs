@@ -159,14 +159,10 @@ return new OnColor((ON_Color *)(((byte *)mptr)+52),false, this);}}
 }
 #endregion
 #region AmbientComponent
-/// <summary>
-/// The native color is read as a packed int and passed to Color.FromArgb, so its byte order sets
-/// which channel lands where.
-/// </summary>
 public unsafe System.Drawing.Color AmbientComponent {
 get {ON_Light* ptr = m_cptr;{
 int rc = (int)Module1.icq((ON_Color *)(((byte *)ptr)+44 ));
-return System.Drawing.Color.FromArgb(rc);
+return System.Drawing.ColorTranslator.FromWin32(rc);
 }}
 }
 #endregion
@@ -174,7 +170,7 @@ return System.Drawing.Color.FromArgb(rc);
 public unsafe System.Drawing.Color DiffuseComponent {
 get {ON_Light* ptr = m_cptr;{
 int rc = (int)Module1.icq((ON_Color *)(((byte *)ptr)+48 ));
-return System.Drawing.Color.FromArgb(rc);
+return System.Drawing.ColorTranslator.FromWin32(rc);
 }}
 }
 #endregion
@@ -182,7 +178,7 @@ return System.Drawing.Color.FromArgb(rc);
 public unsafe System.Drawing.Color SpecularComponent {
 get {ON_Light* ptr = m_cptr;{
 int rc = (int)Module1.icq((ON_Color *)(((byte *)ptr)+52 ));
-return System.Drawing.Color.FromArgb(rc);
+return System.Drawing.ColorTranslator.FromWin32(rc);
 }}
 }
 #endregion

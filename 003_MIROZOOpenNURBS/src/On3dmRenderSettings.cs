@@ -637,9 +637,8 @@ namespace MIROZO.OpenNURBS
     {
       get
       {
-        // The 4-byte colour at offset 104 is converted to an int and passed to FromArgb. The
-        // result is a copy, so changing it does not change the record.
-        return System.Drawing.Color.FromArgb((int) Module1.icq((ON_Color*) ((byte*) this.m_cptr + 104)));
+        // The result is a copy, so changing it does not change the record.
+        return System.Drawing.ColorTranslator.FromWin32((int) Module1.icq((ON_Color*) ((byte*) this.m_cptr + 104)));
       }
     }
     public unsafe bool m_bUsesAmbientAttr

@@ -25,9 +25,9 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    // Colour channel bytes are widened to int for the native constructor. Alpha is
-                    // passed through as it is.
-                    PTR = Module1.fho(mem, (int)color.R, (int)color.G, (int)color.B, (int)color.A);
+                    // Colour channel bytes are widened to int for the native constructor; native
+                    // alpha 0 is opaque.
+                    PTR = Module1.fho(mem, (int)color.R, (int)color.G, (int)color.B, 255 - color.A);
                 }
                 constructed = true;
             }
@@ -285,8 +285,7 @@ namespace MIROZO.OpenNURBS
         
         /// <summary>
         /// Reads alpha, red, green and blue separately, so the conversion does not depend on the
-        /// native packing order. For example, channels of 255, 10, 20 and 30 give
-        /// Color.FromArgb(255, 10, 20, 30).
+        /// native packing order. Native alpha 0 (opaque) gives A = 255.
         /// </summary>
         public static unsafe implicit operator System.Drawing.Color (OnColor arg)
         {
@@ -295,7 +294,7 @@ namespace MIROZO.OpenNURBS
             int num5 = Module1.ics(pThis);
             int num4 = Module1.ict(pThis);
             int num3 = Module1.icu(pThis);
-            System.Drawing.Color eT2 = System.Drawing.Color.FromArgb(num6, num5, num4, num3);
+            System.Drawing.Color eT2 = System.Drawing.Color.FromArgb(255 - num6, num5, num4, num3);
             return eT2;
         }
 
@@ -459,10 +458,8 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public virtual unsafe bool Equals(System.Drawing.Color c)
         {
-            // Compares the packed native value directly with Color.ToArgb. The two match only when
-            // the native packing uses the same byte order as ARGB.
             int num = (int)Module1.icq(this.m_cptr);
-            return (num == c.ToArgb() ? ((byte)1) : ((byte)0)) != 0;
+            return (num == ColorTranslator.ToWin32(c) ? ((byte)1) : ((byte)0)) != 0;
             
         }
 
@@ -480,9 +477,7 @@ namespace MIROZO.OpenNURBS
 
         public override unsafe string ToString()
         {
-            // Builds the display string from the packed native value as if it were ARGB, so the
-            // channels it shows follow the native byte order.
-            System.Drawing.Color c = System.Drawing.Color.FromArgb((int) Module1.icq(this.m_cptr));
+            System.Drawing.Color c = ColorTranslator.FromWin32((int) Module1.icq(this.m_cptr));
             return c.ToString();
         }
 

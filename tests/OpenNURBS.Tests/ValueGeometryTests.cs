@@ -215,5 +215,17 @@ namespace OpenNURBS.Tests
             Assert.False(sing.Invert(1e-12));
             Assert.False(new OnMatrix(2, 3).Multiply(new OnMatrix(2, 3), new OnMatrix(2, 3)));
         }
+
+        [Fact]
+        public void Colors_ConvertToSystemDrawingColorsAndBack()
+        {
+            var red = new OnColor(255, 0, 0);
+            System.Drawing.Color k = System.Drawing.Color.Red, c = red;
+            Assert.True(red.Equals(k) && red.CompareTo(k) == 0 && c.ToArgb() == k.ToArgb() && red.ToString() == k.ToString());
+            OnLight light = new OnXModel_RenderLight().m_light;
+            light.SetAmbient(red); light.SetDiffuse(red); light.SetSpecular(red);
+            Assert.Equal(new[] { k.ToArgb(), k.ToArgb(), k.ToArgb() }, new[] { light.AmbientComponent.ToArgb(), light.DiffuseComponent.ToArgb(), light.SpecularComponent.ToArgb() });
+            Assert.Equal(System.Drawing.Color.FromArgb(160, 160, 160).ToArgb(), new On3dmRenderSettings().m_background_bottom_color.ToArgb());
+        }
     }
 }
