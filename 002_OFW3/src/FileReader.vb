@@ -201,8 +201,9 @@ Module FileReader
                     ' an event would clear what this load is filling.
                     Application.DoEvents()
                     ' PeekChar looks at where the previous pass stopped reading, not at FilePos.
-                    ' This check is what keeps FilePos inside the file before the Seek.
-                    If FilePos >= fichier.Length Then Exit Do
+                    ' This check is what keeps a whole 6-byte chunk header between FilePos and the
+                    ' end of the file before the Seek.
+                    If FilePos + 6 > fichier.Length Then Exit Do
                     fichier.Seek(FilePos, SeekOrigin.Begin)
 
 
@@ -906,9 +907,10 @@ Module FileReader
                     Form1.TVw.Nodes(0).Nodes(1).Nodes(NdNb - 1).Nodes(Node3).Nodes.Add(numb3.ToString & " ; " & numb4.ToString & " ; " & numb1.ToString & " [" & ing.ToString & "]")
                 Next
 
-                ' loctet - 6 is the face chunk's header, so this bound is the end of the face
-                ' chunk. The subchunks after the face list are read up to there.
-                While fichier.Position < loctet - 6 + chucklg
+                ' loctet - 6 is the face chunk's header, so loctet - 6 + chucklg is the end of the
+                ' face chunk. The subchunks after the face list are read while a whole 6-byte
+                ' header is left before there.
+                While fichier.Position + 6 <= loctet - 6 + chucklg
                     bloFace = lecteur.ReadInt16
                     DatalgBloc = lecteur.ReadInt32
 

@@ -180,6 +180,11 @@ Public Class Form1
         Path3dm = path
         TsLPath.Text = path
         Lsb_3dmlayer.Items.Clear()
+        Lsb_3dm.Items.Clear()
+        Lsb_3dmind.Items.Clear()
+        For Each t As TextBox In New TextBox() {TextBox43, TextBox44, TextBox45, TextBox46, TextBox47}
+            t.Clear()
+        Next
         Read3DMfile(path)
     End Sub
 
