@@ -33,6 +33,8 @@ namespace MIROZO.OpenNURBS
 
     protected ArrayOnClippingPlane(System.ValueType s) { unsafe { m_ptr=null; m_cptr=null; } }
 
+		public unsafe ArrayOnClippingPlane() : this((ClippingPlaneData*)Module1.@new(16u), true, null) { }
+
 		/// <summary>
 		/// Const wrapper. Only m_cptr is set, so mutators throw, and the wrapper never deletes the
 		/// native array.

@@ -32,6 +32,8 @@ namespace MIROZO.OpenNURBS
 			ConstPointer = null;
 		}
 
+		public ArrayOnInterval() : this((NativeInterval*)Module1.@new(16u), true, null) { }
+
 		/// <summary>
 		/// Read-only wrapper: m_ptr stays null and deletion is never requested.
 		/// </summary>

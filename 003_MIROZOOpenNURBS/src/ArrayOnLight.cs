@@ -24,6 +24,8 @@ namespace MIROZO.OpenNURBS
    }
   }
 
+  public unsafe ArrayOnLight() : this((NativeHandle*)Module1.@new(16u), true, null) { }
+
   /// <summary>
   /// Wraps the array read-only: m_ptr stays null, so every mutator throws, and m_bDoDelete is
   /// false. Holding owner keeps the object that owns the native memory from being collected while

@@ -29,6 +29,8 @@ namespace MIROZO.OpenNURBS
 			m_cptr = null;
 		}
 
+		public unsafe ArrayOnLine() : this((NativeLineArray*)Module1.@new(16u), true, null) { }
+
 
 		/// <summary>
 		/// Constructs class wrapper. 

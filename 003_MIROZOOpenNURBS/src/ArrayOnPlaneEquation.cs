@@ -27,6 +27,8 @@ namespace MIROZO.OpenNURBS
 			ConstPointer = null;
 		}
 
+		public unsafe ArrayOnPlaneEquation() : this((NativePlaneEquationArray*)Module1.@new(16u), true, null) { }
+
 		internal unsafe ArrayOnPlaneEquation(NativePlaneEquationArray* ptr, object owner)
 		{
 			ConstPointer = ptr;

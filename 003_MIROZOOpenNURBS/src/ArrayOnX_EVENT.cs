@@ -22,6 +22,8 @@ namespace MIROZO.OpenNURBS
       m_cptr = null;
     }
 
+    public unsafe ArrayOnX_EVENT() : this((NativeIntersectionEvent*)Module1.@new(16u), true, null) { }
+
     /// <summary>
     /// Read-only view: only m_cptr is set, so every member that reads m_ptr throws ConstException,
     /// while the explicit interface members still read through m_cptr.

@@ -16,6 +16,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_2dVectorArray* m_cptr;
 
+    public unsafe On2dVectorArray() : this((ON_2dVectorArray*)Module1.@new(16u), true, null) { }
+
     internal unsafe On2dVectorArray(ON_2dVectorArray* ptr, object owner) : base((NativeVector2dArray*)ptr, owner)
     {
       m_cptr = ptr;

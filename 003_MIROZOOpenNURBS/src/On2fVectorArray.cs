@@ -16,6 +16,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_2fVectorArray* m_cptr;
 
+    public unsafe On2fVectorArray() : this((ON_2fVectorArray*)Module1.@new(16u), true, null) { }
+
     internal unsafe On2fVectorArray(ON_2fVectorArray* ptr, object owner) : base((NativeVector2fArray*)ptr, owner)
     {
       m_cptr = ptr;

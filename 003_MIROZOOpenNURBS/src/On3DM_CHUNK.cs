@@ -20,6 +20,8 @@ namespace MIROZO.OpenNURBS
             m_cptr = null;
         }
 
+        public unsafe On3DM_CHUNK() : this( (ON_3DM_CHUNK*)UnsafeNativeMethods.operator_new( (uint)sizeof(ON_3DM_CHUNK) ) , true , null ) { }
+
         /// <summary>
         /// A read-only view of memory owned elsewhere. It never frees the memory, and it keeps the
         /// owner reachable.

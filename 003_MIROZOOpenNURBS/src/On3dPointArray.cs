@@ -21,6 +21,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_3dPointArray* m_cptr;
 
+    public unsafe On3dPointArray() : this((ON_3dPointArray*)Module1.@new(16u), true, null) { }
+
     internal unsafe On3dPointArray(ON_3dPointArray* ptr, object owner) : base((NativeArrayOn3dPoint*)ptr, owner)
     {
       m_cptr = ptr;

@@ -16,6 +16,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_3dVectorArray* m_cptr;
 
+    public unsafe On3dVectorArray() : this((ON_3dVectorArray*)Module1.@new(16u), true, null) { }
+
     internal unsafe On3dVectorArray(ON_3dVectorArray* ptr, object owner) : base((NativeVector3dArray*)ptr, owner)
     {
       m_cptr = ptr;

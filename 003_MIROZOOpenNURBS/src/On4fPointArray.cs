@@ -16,6 +16,8 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_4fPointArray* m_cptr;
 
+    public unsafe On4fPointArray() : this((ON_4fPointArray*)Module1.@new(16u), true, null) { }
+
     internal unsafe On4fPointArray(ON_4fPointArray* ptr, object owner) : base((NativePoint4fArray*)ptr, owner)
     {
       m_cptr = ptr;

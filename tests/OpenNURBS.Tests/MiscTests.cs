@@ -234,9 +234,10 @@ namespace OpenNURBS.Tests
         public void CurveIntersections_GiveEventsWithPointsAndParameters()
         {
             var a = new OnLineCurve(new On3dPoint(0, 0, 0), new On3dPoint(4, 0, 0));
-            var x = ArrayOnX_EVENT.WrapNativePointer(Block(16), false, false);
+            var x = new ArrayOnX_EVENT();
             Assert.Equal(1, a.IntersectCurve(new OnLineCurve(new On3dPoint(1, -1, 0), new On3dPoint(1, 1, 0)), ref x));
             Assert.Equal(IOnX_EVENT.TYPE.ccx_point, x[0].m_type);
+            Near(1, 0, 0, x[0].get_m_pointA(0));
             Assert.Equal(1, x[0].get_m_a(0), 9);
             Assert.Equal(1, x[0].get_m_b(0), 9);
             Assert.Equal(0, a.IntersectCurve(new OnLineCurve(new On3dPoint(0, 1, 0), new On3dPoint(4, 1, 0)), ref x));

@@ -296,7 +296,11 @@ namespace OpenNURBS.Tests
                 OnBinaryFile a = Archive(fp, true);
                 Assert.True(a.WritePoint(new On3dPoint(1, 2, 3)) && a.WriteInterval(new OnInterval(4, 5)));
                 Assert.True(a.BeginWrite3dmChunk(longChunk, 1, 0) && a.WriteColor(new OnColor(10, 20, 30)) && a.EndWrite3dmChunk());
-                Assert.True(a.BeginWrite3dmChunk(shortChunk, 42) && a.EndWrite3dmChunk());
+                Assert.True(a.BeginWrite3dmChunk(shortChunk, 42));
+                var chunk = new On3DM_CHUNK();
+                Assert.Equal(1, a.GetCurrentChunk(ref chunk));
+                Assert.Equal(new[] { shortChunk, 42u }, new[] { chunk.m_typecode, (uint)chunk.m_value });
+                Assert.True(a.EndWrite3dmChunk());
                 Assert.False(a.EndWrite3dmChunk());
             }
             using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))

@@ -171,6 +171,37 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void BoundingBox_GivesItsEightCorners()
+        {
+            var corners = new On3dPointArray();
+            Assert.True(new OnBoundingBox(new On3dPoint(0, 0, 0), new On3dPoint(1, 2, 3)).GetCorners(ref corners));
+            Assert.Equal(8, corners.Count());
+            for (int i = 0; i < 8; i++) Near(i & 1, 2 * ((i >> 1) & 1), 3 * (i >> 2), new On3dPoint(corners[i].X, corners[i].Y, corners[i].Z));
+        }
+
+        [Fact]
+        public void ConvexHull_OfABoxsCornersIsItsFaces()
+        {
+            var corners = new On3dPointArray();
+            new OnBoundingBox(new On3dPoint(0, 0, 0), new On3dPoint(1, 2, 3)).GetCorners(ref corners);
+            var hull = new ArrayOnPlaneEquation();
+            Assert.Equal(6, OnUtil.ON_Get3dConvexHull(corners, ref hull));
+            Assert.Equal(6, hull.Count());
+            for (int h = 0; h < 6; h++)
+            {
+                var e = hull[h];
+                int onPlane = 0;
+                for (int i = 0; i < 8; i++)
+                {
+                    double v = e.N.X * corners[i].X + e.N.Y * corners[i].Y + e.N.Z * corners[i].Z + e.D;
+                    Assert.True(v <= Tol);
+                    if (v >= -Tol) onPlane++;
+                }
+                Assert.Equal(4, onPlane);
+            }
+        }
+
+        [Fact]
         public void Job4_RevolutionFormsAndBreps()
         {
             var rev = new OnSphere(new On3dPoint(0, 0, 0), 2).RevSurfaceForm();
