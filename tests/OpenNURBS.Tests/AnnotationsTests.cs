@@ -43,6 +43,25 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void NewDimensionsHaveTheirPointCount()
+        {
+            var d = new OnLinearDimension2();
+            d.SetPoint(2, new On2dPoint(7, 0));
+            Near(7, d.NumericValue());
+            Assert.True(d.IsValid());
+            Assert.Equal(new[] { 4, 4, 2 }, new[] { new OnRadialDimension2().PointCount(), new OnAngularDimension2().PointCount(), new OnOrdinateDimension2().PointCount() });
+        }
+
+        [Fact]
+        public void ScalingADimensionScalesItsPoints()
+        {
+            var d = Linear();
+            Assert.True(d.Scale(2));
+            Near(6, d.NumericValue());
+            Near(10, d.Dim3dPoint(3).z);
+        }
+
+        [Fact]
         public void RadialAngularAndOrdinateDimensionsFromPoints()
         {
             var r = new OnRadialDimension2();
@@ -152,6 +171,16 @@ namespace OpenNURBS.Tests
             Assert.Equal(2, q.DashCount());
             Near(0.75, q.GetPatternLength());
             Assert.Null(p.HatchLine(1));
+        }
+
+        [Fact]
+        public void LinePatternNeedsALine()
+        {
+            var p = new OnHatchPattern();
+            p.SetFillType(IOnHatchPattern.eFillType.ftLines);
+            Assert.False(p.IsValid());
+            p.AddHatchLine(new OnHatchLine());
+            Assert.True(p.IsValid());
         }
 
         [Fact]

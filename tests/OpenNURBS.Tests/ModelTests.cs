@@ -142,6 +142,15 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void ALayerNeedsAName()
+        {
+            var layer = new OnLayer();
+            Assert.False(layer.IsValid());
+            layer.SetLayerName("pipes");
+            Assert.True(layer.IsValid());
+        }
+
+        [Fact]
         public void LayersAndMaterialsDumpTheirFields()
         {
             var layer = new OnLayer();

@@ -238,7 +238,7 @@ internal static unsafe class Ann
             ONClass k = ONClass.Get(c);
             k.Set<CopyFn>((d, s) => { NativeArray.Unshare(Ar(d), 16); WString.Unshare(Text(d)); if (!V2(d)) WString.Unshare(Text(d) + 1); });
             k.Set<DestroyFn>(p => { NativeArray.Destroy(Ar(p)); WString.Destroy(Text(p)); if (!V2(p)) WString.Destroy(Text(p) + 1); });
-            k.Set<TransformFn>((p, x) => VG.PXform(Pl(p), x));
+            k.Set<TransformFn>(Xform);
             k.Set<BBoxFn>((p, a, b) => Box(p, a, b));
             k.Set<IsValidFn>(Valid);
             k.Set<DumpFn>(Dump);
@@ -306,6 +306,7 @@ internal static unsafe class Ann
         *(int*)((byte*)a + 12) = type; *(int*)((byte*)a + 16) = 0;
         VG.PFrame(Pl(a), new VG.V(0, 0, 0), new VG.V(1, 0, 0), new VG.V(0, 1, 0));
         NativeArray.Empty(Ar(a)); WString.Set(Text(a), ""); *UserPos(a) = false;
+        OnNative.ON_Annotation2_SetPointCount((ON_Annotation2*)a, type == 1 || type == 2 ? 5 : type >= 3 && type <= 5 ? 4 : type == 8 ? 2 : 0);
         if (!V2(a)) { WString.Set(Text(a) + 1, ""); return; }
         var b = (ON_Annotation2*)a; b->m_index = 0; b->m_textheight = 1; b->m_justification = 0;
         var o = (ON_OrdinateDimension2*)ONClass.Cast(a, "ON_OrdinateDimension2");
@@ -401,6 +402,14 @@ internal static unsafe class Ann
     {
         TextLog.Print(log, $"{ONClass.Of(a).Name}: type {Ty(a)}, text \"{WString.Get(Text(a))}\"\n");
         for (int i = 0; i < N(a); i++) TextLog.Print(log, $"point[{i}] = ({TextLog.G(P(a)[i].x)}, {TextLog.G(P(a)[i].y)})\n");
+    }
+    /// <summary>Transform: the plane, and each 2d point taken to 3d, transformed and put back on the new plane.</summary>
+    static bool Xform(void* a, double* x)
+    {
+        ON_Plane old = *Pl(a); ON_3dPoint q;
+        if (!VG.PXform(Pl(a), x)) return false;
+        for (int i = 0; i < N(a); i++) { VG.R(&q) = VG.XP(x, VG.PAt(&old, P(a)[i].x, P(a)[i].y)); OnNative.ON_Annotation_SetPoint((ON_Annotation*)a, i, q); }
+        return true;
     }
     static bool Box(void* a, double* min, double* max)
     {

@@ -59,6 +59,10 @@ internal static unsafe class Components
             $"update type = {d->m_idef_update_type}, unit system = {d->m_us.m_unit_system}, {NativeArray.Count(&d->m_object_uuid)} objects"); });
         ONClass.Get("ON_Linetype").Set<IsValidFn>((p, log) => ValidSegments((ON_Linetype*)p));
         ONClass.Get("ON_Group").Set<IsValidFn>((p, log) => !WString.IsEmpty(&((ON_Group*)p)->m_name) && ((ON_Group*)p)->m_index >= 0);
+        ONClass.Get("ON_Layer").Set<IsValidFn>((p, log) => !WString.IsEmpty(&((ON_Layer*)p)->m_name));
+        ONClass.Get("ON_HatchPattern").Set<IsValidFn>((p, log) => { var h = (ON_HatchPattern*)p; bool ok = (uint)h->m_type <= 2 && (h->m_type != 1 || NativeArray.Count(&h->m_lines) > 0);
+            for (int i = 0; ok && h->m_type == 1 && i < NativeArray.Count(&h->m_lines); i++) ok = OnNative.ON_HatchLine_IsValid(HatchLine(h, i), (ON_TextLog*)log) != 0;
+            return ok; });
         ONClass.Get("ON_InstanceDefinition").Set<IsValidFn>((p, log) => { var d = (ON_InstanceDefinition*)p;
             return Id(&d->m_uuid) != Guid.Empty && OnNative.ON_BoundingBox_IsValid(&d->m_bbox) && (d->m_idef_update_type < 2 || !WString.IsEmpty(&d->m_source_archive)); });
         ONClass.Get("ON_Font").Set<DumpFn>((p, log) => { var f = (ON_Font*)p; TextLog.Block(log, "ON_Font", Head(f->m_font_index, &f->m_font_id, &f->m_font_name),
