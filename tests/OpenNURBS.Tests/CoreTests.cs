@@ -32,6 +32,13 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void ClassIdCreatesANewObjectOfItsClass()
+        {
+            foreach (OnObject o in new OnObject[] { new OnMesh(0, 0, false, false), new OnLayer(), new OnMaterial(), new OnGroup() })
+                Assert.Equal(o.ClassId().ClassName(), o.ClassId().Create().ClassId().ClassName());
+        }
+
+        [Fact]
         public void TextLogWritesIndentedLinesToAWriter()
         {
             var w = new StringWriter();

@@ -145,6 +145,16 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void RevolutionAndSumSurfacesAreValidOnlyWithTheirCurves()
+        {
+            Assert.False(OnRevSurface.New().IsValid());
+            Assert.False(OnSumSurface.New().IsValid());
+            var sum = OnSumSurface.New();
+            Assert.True(sum.Create(Cubic(), new On3dVector(0, 0, 5)) && sum.IsValid());
+            Assert.True(new OnCylinder(new OnCircle(new OnPlane(), 1), 3).RevSurfaceForm().IsValid());
+        }
+
+        [Fact]
         public void CurveAndSurfaceRoundTripThrough3dm()
         {
             string path = Path.Combine(Path.GetTempPath(), "w11_curves.3dm");

@@ -167,6 +167,9 @@ namespace OpenNURBS.Tests
             Assert.True(new OnLineCurve(new On3dPoint(0, 0, 0), new On3dPoint(3, 4, 0)).LengthMassProperties(ref mp));
             Assert.Equal(5, mp.Length(), 9);
             Near(1.5, 2, 0, mp.Centroid());
+            Assert.Equal(10, mp.WorldCoordFirstMoments().y, 6);
+            Assert.Equal(15, mp.m_world_xx, 6);
+            Assert.Equal(3.75, mp.m_ccs_xx, 6);
             var ps = new OnPlaneSurface(new OnPlane());
             Assert.True(ps.SetExtents(0, new OnInterval(0, 4), true) && ps.SetExtents(1, new OnInterval(0, 2), true));
             Assert.True(ps.AreaMassProperties(ref mp));
@@ -195,6 +198,7 @@ namespace OpenNURBS.Tests
             Assert.Equal(10, OnUtil.ON_BinomialCoefficient(2, 3));
             Assert.Equal(0.5, OnUtil.ON_EvaluateBernsteinBasis(2, 1, 0.5), 12);
             Assert.Equal(3, OnUtil.ON_Round(2.5));
+            Assert.Equal(-3, OnUtil.ON_Round(-2.5));
             Assert.Equal(OnEnumerations.unit_system.no_unit_system, OnUtil.UnitSystem(12345));
             Assert.Equal(0.001, OnX_EVENT.IntersectionTolerance(0));
             var g = OnPointGrid.WrapNativePointer(Block(40), false, false);

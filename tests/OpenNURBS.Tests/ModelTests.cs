@@ -336,14 +336,14 @@ namespace OpenNURBS.Tests
         [Fact]
         public void WritesTheVersionAsked()
         {
-            foreach (int version in new[] { 3, 4, 5 })
+            foreach (var (version, read) in new[] { (3, 3), (4, 4), (5, 50), (8, 80) })
             {
                 var model = new OnXModel();
                 model.m_object_table.Append(Item(Triangle(), "t", 0, -1));
                 model.Polish();
                 string path = Temp();
                 Assert.True(WriteModel(model, path, version));
-                Assert.Equal(version, ReadModel(path, out bool ok).m_3dm_file_version);
+                Assert.Equal(read, ReadModel(path, out bool ok).m_3dm_file_version);
                 Assert.True(ok);
             }
         }

@@ -195,7 +195,7 @@ static unsafe partial class OnNative
     public static bool ON_Curve_RemoveShortSegments(ON_Curve* a, double b, bool c) => ONClass.Cast(a, "ON_PolylineCurve") != null ? ON_PolylineCurve_RemoveShortSegments((ON_PolylineCurve*)a, b, c) : ONClass.Cast(a, "ON_PolyCurve") != null && ON_PolyCurve_RemoveShortSegments((ON_PolyCurve*)a, b, c);
     public static ON_NurbsCurve* ON_Curve_NurbsCurve(ON_Curve* a, ON_NurbsCurve* b, double c, ON_Interval* d) { var n = b != null ? b : Crv.NewNurbs(); if (ON_Curve_GetNurbForm(a, n, c, d) > 0) return n; if (b == null) ONClass.Delete(n); return null; }
     public static void ON_Curve_DestroyCurveTree(ON_Curve* a) { }
-    public static bool ON_Curve_LengthMassProperties(ON_Curve* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Crv.LengthMass(a, b, c, d);
+    public static bool ON_Curve_LengthMassProperties(ON_Curve* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Crv.LengthMass(a, b, c, d, e, f);
     public static bool ON_Curve_AreaMassProperties(ON_Curve* a, ON_3dPoint* b, ON_3dVector* c, ON_MassProperties* d, bool e, bool f, bool g, bool h, double i, double j) => Crv.AreaMass(a, b != null ? VG.R(&b->x) : new Vec(0, 0, 0), c != null ? VG.R(&c->x) : new Vec(0, 0, 0), d, f);
     public static ON_Curve* ON_Curve_Duplicate(ON_Curve* a) => (ON_Curve*)ONClass.Duplicate(a);
     public static ON_Curve* ON_Curve_DuplicateCurve(ON_Curve* a) => (ON_Curve*)ONClass.Duplicate(a);
@@ -1284,18 +1284,23 @@ internal static unsafe partial class Crv
 
 internal static unsafe partial class Crv
 {
-    /// <summary>Length and centroid of the curve (mass type 1).</summary>
-    public static bool LengthMass(void* p, ON_MassProperties* m, bool len, bool centroid)
+    /// <summary>Length, centroid and first, second and product moments of the curve (mass type 1).</summary>
+    public static bool LengthMass(void* p, ON_MassProperties* m, bool len, bool first, bool second, bool product)
     {
-        List<double> s = Samples(p, 16); double L = 0; Vec c = new Vec(0, 0, 0);
+        List<double> s = Samples(p, 16); double L = 0; double* F = stackalloc double[3], S = stackalloc double[9], b = stackalloc double[3];
         for (int i = 0; i + 1 < s.Count; i++)
         {
             double a = s[i], h = (s[i + 1] - a) / 2;
-            for (int g = 0; g < 5; g++) { double t = a + h + h * gx[g], w = gw[g] * h * At(p, t, 1).L; L += w; c = c + At(p, t) * w; }
+            for (int g = 0; g < 5; g++)
+            {
+                double t = a + h + h * gx[g], w = gw[g] * h * At(p, t, 1).L; Vec x = At(p, t); L += w;
+                for (int j = 0; j < 3; j++) { F[j] += w * x[j]; for (int k = 0; k < 3; k++) S[3 * j + k] += w * x[j] * x[k]; }
+            }
         }
         if (!(L > 0)) return false;
-        m->m_mass_type = 1; m->m_mass = L; m->m_bValidMass = true;
-        if (centroid) { c = c * (1 / L); m->m_x0 = c.x; m->m_y0 = c.y; m->m_z0 = c.z; m->m_bValidCentroid = true; }
+        var r = new ON_MassProperties { m_mass_type = 1 };
+        Mass.Moments(&r, L, F, S, b);
+        Mass.Store(m, r, len, first, second, product);
         return true;
     }
 }

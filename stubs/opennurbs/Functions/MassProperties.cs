@@ -78,6 +78,30 @@ static unsafe partial class OnNative
 internal static unsafe class Mass
 {
     internal static readonly VG.V Unset = new VG.V(VG.Unset, VG.Unset, VG.Unset);
+    /// <summary>
+    /// Fills r from the mass M with its first moments F and second moments S (3x3) about the base point b: mass, centroid,
+    /// world first, second and product moments, and the centroid-centred ("ccs") second and product moments.
+    /// </summary>
+    internal static void Moments(ON_MassProperties* r, double M, double* F, double* S, double* b)
+    {
+        double* Fw = stackalloc double[3], Sw = stackalloc double[9], x0 = stackalloc double[3];
+        for (int i = 0; i < 3; i++) { Fw[i] = F[i] + b[i] * M; x0[i] = M != 0 ? Fw[i] / M : 0; }
+        for (int i = 0; i < 3; i++) for (int k = 0; k < 3; k++) Sw[3 * i + k] = S[3 * i + k] + b[i] * F[k] + b[k] * F[i] + b[i] * b[k] * M;
+        r->m_mass = M;
+        r->m_world_x = Fw[0]; r->m_world_y = Fw[1]; r->m_world_z = Fw[2]; r->m_x0 = x0[0]; r->m_y0 = x0[1]; r->m_z0 = x0[2];
+        r->m_world_xx = Sw[0]; r->m_world_yy = Sw[4]; r->m_world_zz = Sw[8]; r->m_world_xy = Sw[1]; r->m_world_yz = Sw[5]; r->m_world_zx = Sw[6];
+        r->m_ccs_xx = Sw[0] - M * x0[0] * x0[0]; r->m_ccs_yy = Sw[4] - M * x0[1] * x0[1]; r->m_ccs_zz = Sw[8] - M * x0[2] * x0[2];
+        r->m_ccs_xy = Sw[1] - M * x0[0] * x0[1]; r->m_ccs_yz = Sw[5] - M * x0[1] * x0[2]; r->m_ccs_zx = Sw[6] - M * x0[2] * x0[0];
+    }
+    /// <summary>Stores r in mp with the validity flags of what was asked for.</summary>
+    internal static void Store(ON_MassProperties* mp, ON_MassProperties r, bool mass, bool first, bool second, bool product)
+    {
+        r.m_bValidMass = mass || first || second || product;
+        r.m_bValidCentroid = r.m_bValidFirstMoments = first;
+        r.m_bValidSecondMoments = second;
+        r.m_bValidProductMoments = product;
+        *mp = r;
+    }
     internal static VG.V Moi(double xx, double yy, double zz) => new VG.V(yy + zz, zz + xx, xx + yy);
     internal static VG.V Gyration(ON_MassProperties* a, VG.V I) => a->m_bValidSecondMoments && a->m_bValidMass && a->m_mass > 0 ? new VG.V(Math.Sqrt(I.x / a->m_mass), Math.Sqrt(I.y / a->m_mass), Math.Sqrt(I.z / a->m_mass)) : Unset;
     internal static ON_Matrix* Inertia(ON_Matrix* m, double xx, double yy, double zz, double xy, double yz, double zx)

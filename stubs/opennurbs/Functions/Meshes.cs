@@ -909,25 +909,14 @@ internal static unsafe class MeshX
                         S[3 * i + k] += w / (volume ? 20 : 12) * (q[i] * q[k] + q[3 + i] * q[3 + k] + q[6 + i] * q[6 + k] + s[i] * s[k]);
             }
         }
-        double* Fw = stackalloc double[3], Sw = stackalloc double[9], x0 = stackalloc double[3];
-        for (int i = 0; i < 3; i++) { Fw[i] = F[i] + b[i] * M; x0[i] = M != 0 ? Fw[i] / M : 0; }
-        for (int i = 0; i < 3; i++) for (int k = 0; k < 3; k++) Sw[3 * i + k] = S[3 * i + k] + b[i] * F[k] + b[k] * F[i] + b[i] * b[k] * M;
-        r.m_mass = M; r.m_mass_err = err;
-        r.m_world_x = Fw[0]; r.m_world_y = Fw[1]; r.m_world_z = Fw[2]; r.m_x0 = x0[0]; r.m_y0 = x0[1]; r.m_z0 = x0[2];
-        r.m_world_xx = Sw[0]; r.m_world_yy = Sw[4]; r.m_world_zz = Sw[8]; r.m_world_xy = Sw[1]; r.m_world_yz = Sw[5]; r.m_world_zx = Sw[6];
-        r.m_ccs_xx = Sw[0] - M * x0[0] * x0[0]; r.m_ccs_yy = Sw[4] - M * x0[1] * x0[1]; r.m_ccs_zz = Sw[8] - M * x0[2] * x0[2];
-        r.m_ccs_xy = Sw[1] - M * x0[0] * x0[1]; r.m_ccs_yz = Sw[5] - M * x0[1] * x0[2]; r.m_ccs_zx = Sw[6] - M * x0[2] * x0[0];
+        global::Mass.Moments(&r, M, F, S, b);
+        r.m_mass_err = err;
         return r;
     }
     internal static bool MassProperties(ON_Mesh* m, ON_MassProperties* mp, ON_3dPoint* basePoint, bool volume, bool mass, bool first, bool second, bool product)
     {
         if (FCount(m) == 0 || mp == null) return false;
-        ON_MassProperties r = Mass(m, basePoint, volume);
-        r.m_bValidMass = mass || first || second || product;
-        r.m_bValidCentroid = r.m_bValidFirstMoments = first;
-        r.m_bValidSecondMoments = second;
-        r.m_bValidProductMoments = product;
-        *mp = r;
+        global::Mass.Store(mp, Mass(m, basePoint, volume), mass, first, second, product);
         return true;
     }
     internal static double Centroid(ON_MassProperties r, ON_3dPoint* p) { p->x = r.m_x0; p->y = r.m_y0; p->z = r.m_z0; return r.m_mass; }

@@ -130,7 +130,7 @@ static unsafe partial class OnNative
     public static int ON_Min(int a, int b) => Math.Min(a, b);
     public static float ON_Min(float a, float b) => Math.Min(a, b);
     public static double ON_Min(double a, double b) => Math.Min(a, b);
-    public static int ON_Round(double a) => !VG.Ok(a) || Math.Abs(a) >= int.MaxValue ? 0 : (int)Math.Floor(a + 0.5);
+    public static int ON_Round(double a) => !VG.Ok(a) || Math.Abs(a) >= int.MaxValue ? 0 : (int)Math.Round(a, MidpointRounding.AwayFromZero);
     public static bool ON_ViewportFromRhinoView(MIROZO.OpenNURBS.OnEnumerations.view_projection a, ON_3dPoint* b, double c, double d, double e, double f, double g, int h, int i, ON_Viewport* j) => Misc.RhinoView((int)a, b, c, d, e, f, g, h, i, j);
     public static ON_BrepTrim* ON_BrepTrim_Construct(ON_BrepTrim* a) { ONClass.Init(a, "ON_BrepTrim"); a->m_trim_index = a->m_c2i = a->m_ei = a->m_li = a->m_vi[0] = a->m_vi[1] = -1; return a; }
     public static void ON_BrepTrim_Assign(ON_BrepTrim* a, ON_BrepTrim* b) => BrepOps.CopyEl(a, b, BrepOps.T);

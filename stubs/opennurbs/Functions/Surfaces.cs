@@ -512,6 +512,7 @@ internal static unsafe partial class Srf
             return ONClass.Transform(Handles.Ptr(q->m_curve_h[0]), lin) && ONClass.Transform(Handles.Ptr(q->m_curve_h[1]), lin);
         });
         sm.Set<BBoxFn>(NurbsBox);
+        sm.Set<IsValidFn>((p, log) => { for (int i = 0; i < 2; i++) { void* c = Handles.Ptr(((ON_SumSurface*)p)->m_curve_h[i]); if (c == null || !ONClass.IsValid(c, log)) return false; } return true; });
 
         ONClass rv = ONClass.Get("ON_RevSurface");
         rv.Size = 160;
@@ -543,6 +544,8 @@ internal static unsafe partial class Srf
             ONClass.Delete(c); ONClass.Delete(an); NativeHeap.Delete(arc); return rc;
         });
         rv.Set<BBoxFn>(NurbsBox);
+        rv.Set<IsValidFn>((p, log) => { var q = (ON_RevSurface*)p; void* c = Handles.Ptr(q->m_curve_h);
+            return c != null && ONClass.IsValid(c, log) && OnNative.ON_Line_IsValid(&q->m_axis) && OnNative.ON_Interval_IsIncreasing(&q->m_angle) && q->m_angle.m_t[1] - q->m_angle.m_t[0] <= 2 * Math.PI + VG.ZeroTol; });
         rv.Set<CtorFn>(p => ((ON_RevSurface*)p)->m_angle.m_t[1] = ((ON_RevSurface*)p)->m_t.m_t[1] = 2 * Math.PI);
 
         ONClass px = ONClass.Get("ON_SurfaceProxy");

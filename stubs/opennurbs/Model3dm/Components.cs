@@ -22,6 +22,7 @@ internal static unsafe class Components
         Hook("ON_Light", p => WString.Unshare(&((ON_Light*)p)->m_light_name), p => WString.Destroy(&((ON_Light*)p)->m_light_name));
         foreach (string c in new[] { "ON_Linetype", "ON_Group", "ON_Font", "ON_DimStyle", "ON_HatchPattern", "ON_InstanceDefinition" }) Archive.Hook(c);
         foreach (var (c, n) in new[] { ("ON_Bitmap", sizeof(ON_Bitmap)), ("ON_WindowsBitmap", sizeof(ON_WindowsBitmap)), ("ON_WindowsBitmapEx", sizeof(ON_WindowsBitmapEx)), ("ON_EmbeddedBitmap", sizeof(ON_EmbeddedBitmap)) }) ONClass.Get(c).Size = n;
+        foreach (var (c, n, f) in new (string, int, CtorFn)[] { ("ON_Layer", sizeof(ON_Layer), p => NewLayer((ON_Layer*)p)), ("ON_Material", sizeof(ON_Material), p => NewMaterial((ON_Material*)p)), ("ON_Group", sizeof(ON_Group), p => OnNative.ON_Group_New((ON_Group*)p)) }) { ONClass.Get(c).Size = n; ONClass.Get(c).Set(f); }
         Archive.Hook("ON_Bitmap");
         ONClass bm = ONClass.Get("ON_Bitmap"); CopyFn names = bm.Find<CopyFn>(); DestroyFn free = bm.Find<DestroyFn>();
         bm.Set<CopyFn>((d, s) => { names(d, s); global::Refs.CopyBits(d, s); });

@@ -9,6 +9,8 @@ internal static unsafe class MeshOps
     static MeshOps()
     {
         ONClass c = ONClass.Get("ON_Mesh");
+        c.Size = sizeof(ON_Mesh);
+        c.Set<CtorFn>(p => New((ON_Mesh*)p, 0, 0, false, false));
         c.Set<CopyFn>((d, s) => { Arrays((ON_Mesh*)d, (a, es) => NativeArray.Unshare(a, es)); MeshX.Copied((ON_Mesh*)d); });
         c.Set<DestroyFn>(p => { Arrays((ON_Mesh*)p, (a, es) => NativeArray.Destroy(a)); MeshX.Destroyed((ON_Mesh*)p); });
         c.Set<IsValidFn>((p, log) => IsValid((ON_Mesh*)p));

@@ -544,8 +544,7 @@ internal static unsafe class Model3dm
         }
         if (f == null) { Log(log, "ONX_Model::Read - the archive is not a readable 3dm file."); return false; }
         Destroy(model);
-        int v = f.ArchiveVersion;
-        *Int(model, 0) = *Int(archive, 8) = v >= 50 ? v / 10 : v;
+        *Int(model, 0) = *Int(archive, 8) = f.ArchiveVersion;
         *(long*)((byte*)model + 8) = len;
         ON_3dmUnitsAndTolerances* u = &Settings(model)->m_ModelUnitsAndTolerances;
         u->m_unit_system.m_unit_system = (int)f.Settings.ModelUnitSystem;
