@@ -813,6 +813,8 @@ namespace MIROZO.OpenNURBS {
         internal unsafe ON_BezierCageMorph* m_ptr;
         internal unsafe ON_BezierCageMorph* m_cptr;
 
+        public unsafe OnBezierCageMorph() : this(Module1.ON_BezierCageMorph_New((ON_BezierCageMorph*)Module1.@new((uint)sizeof(ON_BezierCageMorph))), true, null) { }
+
         internal unsafe OnBezierCageMorph(ON_BezierCageMorph* ptr, object owner) : base((ON_SpaceMorph*)ptr, owner)
         {
           m_cptr = ptr;

@@ -44,6 +44,8 @@ namespace MIROZO.OpenNURBS
     internal unsafe ON_AnnotationTextDot* m_ptr = null; // non-const pointer to this instance of ON_AnnotationTextDot
     internal unsafe ON_AnnotationTextDot* m_cptr = null; // const pointer to this instance of ON_AnnotationTextDot
 
+    public unsafe OnAnnotationTextDot() : this(Module1.ON_AnnotationTextDot_New((ON_AnnotationTextDot*)Module1.@new((uint)sizeof(ON_AnnotationTextDot))), true, null) { }
+
     internal unsafe OnAnnotationTextDot(ON_AnnotationTextDot* ptr, object owner) : base((ON_Point*)ptr, owner)
     {
       m_cptr = ptr;

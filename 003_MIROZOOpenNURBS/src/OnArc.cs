@@ -18,6 +18,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     internal unsafe ON_Arc* m_cptr;
 
+    public unsafe OnArc() : this(Module1.ON_Arc_New((ON_Arc*)Module1.@new((uint)sizeof(ON_Arc))), true, null) { }
     internal unsafe OnArc(ON_Arc* ptr, object owner) : base((ON_Circle*)ptr, owner)
     {
       m_cptr = ptr;

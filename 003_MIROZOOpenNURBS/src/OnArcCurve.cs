@@ -36,6 +36,7 @@ public partial class OnArcCurve : OnCurve, IOnArcCurve
   internal unsafe ON_ArcCurve* m_ptr;
   internal unsafe ON_ArcCurve* ConstPtr;
 
+  public unsafe OnArcCurve() : this(Module1.ON_ArcCurve_New((ON_ArcCurve*)Module1.@new((uint)sizeof(ON_ArcCurve))), true, null) { }
   internal unsafe OnArcCurve(ON_ArcCurve* ptr, object owner) : base((ON_Curve*)ptr, owner)
   {
     ConstPtr = ptr;

@@ -27,6 +27,8 @@ namespace MIROZO.OpenNURBS
 
 		#region constructors
 
+		public unsafe OnMorphControl() : this(Module1.ON_MorphControl_New((ON_MorphControl*)Module1.@new((uint)sizeof(ON_MorphControl))), true, null) { }
+
 		#region ON_MorphControl(ON_MorphControl)
 
 		/// <summary>

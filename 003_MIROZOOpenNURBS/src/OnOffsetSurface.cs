@@ -11,6 +11,7 @@ namespace MIROZO.OpenNURBS
 	{
 		internal unsafe ON_OffsetSurface* m_ptr;
 		internal unsafe ON_OffsetSurface* m_cptr;
+		public unsafe OnOffsetSurface() : this(Module1.ON_OffsetSurface_New((ON_OffsetSurface*)Module1.@new(112u)), true, null) { }
 		/// <summary>
 		/// If the field assignments fail, the base is disposed so a half-built wrapper does not
 		/// keep native memory.

@@ -21,6 +21,7 @@ namespace MIROZO.OpenNURBS
   internal unsafe ON_PointCloud* PointCloudConstPtr;
 
   #region constructors
+  public unsafe OnPointCloud() : this(Module1.ON_PointCloud_New((ON_PointCloud*)Module1.@new((uint)sizeof(ON_PointCloud))), true, null) { }
   /// <summary>
   /// Builds a read-only wrapper; m_ptr stays null, so any attempt to change the cloud throws.
   /// </summary>

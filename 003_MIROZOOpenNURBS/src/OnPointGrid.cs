@@ -18,6 +18,8 @@ namespace MIROZO.OpenNURBS
 
         // Creation/destruction section
 
+        public unsafe OnPointGrid() : this(Module1.ON_PointGrid_New((ON_PointGrid*)Module1.@new((uint)sizeof(ON_PointGrid))), true, null) { }
+
         internal unsafe OnPointGrid(ON_PointGrid* ptr, object owner) : base((ON_Geometry*)ptr, owner)
         {
             // If setting the fields throws, the base is disposed so no broken wrapper survives.

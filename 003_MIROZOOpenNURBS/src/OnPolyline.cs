@@ -9,6 +9,7 @@ namespace MIROZO.OpenNURBS {
 	internal unsafe ON_Polyline *m_ptr;
 	internal unsafe ON_Polyline *m_cptr;
 	#endregion
+	public unsafe OnPolyline () : this ((ON_Polyline *) Module1.@new(16u), true, null) { }
 	/// <summary>
 	/// The const path: m_ptr stays null so mutators throw. If the body fails partway, the base is
 	/// disposed so that a half-built wrapper does not stay alive.

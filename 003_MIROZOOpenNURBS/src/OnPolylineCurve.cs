@@ -38,6 +38,7 @@ public partial class OnPolylineCurve : OnCurve, IOnPolylineCurve
   internal unsafe ON_PolylineCurve* m_ptr;
   internal unsafe ON_PolylineCurve* ConstPtr;
 
+  public unsafe OnPolylineCurve() : this(Module1.ON_PolylineCurve_New((ON_PolylineCurve*)Module1.@new((uint)sizeof(ON_PolylineCurve))), true, null) { }
   internal unsafe OnPolylineCurve(ON_PolylineCurve* ptr, object owner) : base((ON_Curve*)ptr, owner)
   {
     ConstPtr = ptr;

@@ -16,6 +16,8 @@ namespace MIROZO.OpenNURBS
         internal unsafe ON_TextureMapping* m_ptr;
         internal unsafe ON_TextureMapping* m_cptr;
 
+        public unsafe OnTextureMapping() : this(Module1.ON_TextureMapping_New((ON_TextureMapping*)Module1.@new((uint)sizeof(ON_TextureMapping))), true, null) { }
+
         internal unsafe OnTextureMapping(ON_TextureMapping* ptr, object owner) : base((ON_Object*)ptr, owner)
         {
           m_cptr = ptr;

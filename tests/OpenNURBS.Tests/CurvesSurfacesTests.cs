@@ -103,6 +103,31 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void ArcArcCurveAndPolylineCurve_EvaluateMeasureAndConvert()
+        {
+            var arc = new OnArc();
+            Assert.True(arc.Create(new On3dPoint(1, 0, 0), 2, Math.PI / 2));
+            Near(1, 2, 0, arc.PointAt(Math.PI / 2));
+            Near(Math.PI, arc.Length());
+            var nc = OnNurbsCurve.New();
+            Assert.Equal(2, arc.GetNurbForm(ref nc));
+            Near(1, 2, 0, nc.PointAtEnd());
+            var ac = new OnArcCurve();
+            Assert.True(ac.Arc.Create(new On3dPoint(1, 0, 0), 2, Math.PI / 2));
+            Near(1 + Math.Sqrt(2), Math.Sqrt(2), 0, ac.PointAt(Math.PI));
+            double len = 0;
+            Assert.True(ac.GetLength(ref len)); Near(Math.PI, len, 1e-6);
+            Near(1, 2, 0, ac.NurbsCurve().PointAtEnd());
+            var pc = new OnPolylineCurve();
+            var pl = new OnPolyline();
+            Assert.True(pl.CreateInscribedPolygon(new OnCircle(new OnPlane(), 1), 4));
+            pc.m_pline = pl;
+            Near(0.5, 0.5, 0, pc.PointAt(0.5));
+            Assert.True(pc.GetLength(ref len)); Near(4 * Math.Sqrt(2), len);
+            Near(0, 1, 0, pc.NurbsCurve().PointAt(1));
+        }
+
+        [Fact]
         public void NurbsSurfaceEvaluatesIsoCurvesAndTransforms()
         {
             var s = Patch();
@@ -142,6 +167,16 @@ namespace OpenNURBS.Tests
             Near(0, 1, 1.5, rev.PointAt(Math.PI / 2, 1.5));
             Near(0, 1, 1.5, rev.NurbsSurface().PointAt(Math.PI / 2, 1.5));
             Near(0, 1, 1.5, OnUtil.ON_BrepCylinder(cyl, false, false).Face(0).PointAt(Math.PI / 2, 1.5));   // a face is a surface proxy
+        }
+
+        [Fact]
+        public void OffsetSurface_OfAPlaneLiesAlongTheNormal()
+        {
+            var plane = new OnPlaneSurface(new OnPlane(new On3dPoint(0, 0, 3), new On3dVector(0, 0, 1)));
+            var off = new OnOffsetSurface();
+            Assert.True(off.SetBaseSurface(plane));
+            Assert.True(off.OffsetFunction().SetOffsetPoint(0.5, 0.5, 1));
+            Near(0.25, 0.5, 4, off.PointAt(0.25, 0.5));
         }
 
         [Fact]

@@ -13,6 +13,7 @@ static unsafe partial class OnNative
     public static ON_Leader2* ON_Leader2_New(ON_Leader2* a) => Ann.Init(a, "ON_Leader2", 6);
     public static ON_TextEntity2* ON_TextEntity2_New(ON_TextEntity2* a) => Ann.Init(a, "ON_TextEntity2", 7);
     public static ON_TextDot* ON_TextDot_New(ON_TextDot* a) { Ann.Init(a, "ON_TextDot"); a->m_height = 14; WString.Set(&a->m_fontface, "Arial"); return a; }
+    public static ON_AnnotationTextDot* ON_AnnotationTextDot_New(ON_AnnotationTextDot* a) => Ann.Init(a, "ON_AnnotationTextDot");
     public static ON_Hatch* ON_Hatch_New(ON_Hatch* a) => (ON_Hatch*)Ann.NewHatch(Ann.Init(a, "ON_Hatch"));
     public static ON_DimStyle* ON_DimStyle_New(ON_DimStyle* a) { Components.DimStyleDefaults(Ann.Init(a, "ON_DimStyle")); return a; }
     public static ON_HatchPattern* ON_HatchPattern_New(ON_HatchPattern* a) { Ann.Init(a, "ON_HatchPattern")->m_hatchpattern_index = -1; return a; }

@@ -41,6 +41,8 @@ static unsafe partial class OnNative
     public static ON_LineCurve* ON_LineCurve_Duplicate(ON_LineCurve* a) => (ON_LineCurve*)ONClass.Duplicate(a);
     public static ON_LineCurve* ON_LineCurve_New(ON_3dPoint* a, ON_3dPoint* b) => Crv.NewLine(&a->x, &b->x, 3);
     public static ON_LineCurve* ON_LineCurve_New(ON_2dPoint* a, ON_2dPoint* b) => Crv.NewLine(&a->x, &b->x, 2);
+    public static ON_ArcCurve* ON_ArcCurve_New(ON_ArcCurve* a) { ON_Arc_New(&((ON_ArcCurve*)ONClass.Init(a, "ON_ArcCurve"))->m_arc); a->m_t = a->m_arc.m_angle; a->m_dim = 3; return a; }
+    public static ON_PolylineCurve* ON_PolylineCurve_New(ON_PolylineCurve* a) { ((ON_PolylineCurve*)ONClass.Init(a, "ON_PolylineCurve"))->m_dim = 3; return a; }
     public static ON_PolyCurve* ON_PolyCurve_New() => (ON_PolyCurve*)Crv.New("ON_PolyCurve", 48);
     public static ON_BezierCurve* ON_BezierCurve_NEW(ON_BezierCurve* a) => a;
     public static ON_BezierCurve* ON_BezierCurve_NEW(ON_BezierCurve* a, ON_4dPointArray* b) { if (b->m_count >= 2 && Bez.Create(a, 3, true, b->m_count)) for (int i = 0; i < b->m_count; i++) Bez.Set(a, i, &b->m_a[i].x, 1); return a; }
@@ -851,9 +853,15 @@ internal static unsafe partial class Crv
         return true;
     }
 
+    /// <summary>The parameters of a polyline curve; points set without them (through m_pline) take 0, 1, ..., n-1.</summary>
+    static double* PolyT(ON_PolylineCurve* c)
+    {
+        if (c->m_t.m_count != c->m_pline.m_count) { NativeArray.Empty(&c->m_t); for (double i = 0; i < c->m_pline.m_count; i++) NativeArray.Append(&c->m_t, 8, &i); }
+        return c->m_t.m_a;
+    }
     public static bool EvPolyline(void* p, double t, int n, int side, double* v)
     {
-        var c = (ON_PolylineCurve*)p; int m = c->m_pline.m_count; double* T = c->m_t.m_a;
+        var c = (ON_PolylineCurve*)p; int m = c->m_pline.m_count; double* T = PolyT(c);
         if (m < 2 || c->m_t.m_count != m) return false;
         int i = Span(2, m, T, t, side);
         Vec a = VG.R(&c->m_pline.m_a[i].x), b = VG.R(&c->m_pline.m_a[i + 1].x);
@@ -1024,13 +1032,13 @@ internal static unsafe partial class Crv
         });
 
         ONClass y = C("ON_PolylineCurve");
-        Common(y, 52, EvPolyline, (p, dir, d) => { var c = (ON_PolylineCurve*)p; if (c->m_t.m_count > 1) { d[0] = c->m_t.m_a[0]; d[1] = c->m_t.m_a[c->m_t.m_count - 1]; } }, p => 1);
+        Common(y, 52, EvPolyline, (p, dir, d) => { var c = (ON_PolylineCurve*)p; PolyT(c); if (c->m_t.m_count > 1) { d[0] = c->m_t.m_a[0]; d[1] = c->m_t.m_a[c->m_t.m_count - 1]; } }, p => 1);
         y.Set<IntFn>(p => ((ON_PolylineCurve*)p)->m_dim, "Dimension");
-        y.Set<IsValidFn>((p, log) => { var c = (ON_PolylineCurve*)p; if (c->m_pline.m_count < 2 || c->m_t.m_count != c->m_pline.m_count) return false; for (int i = 1; i < c->m_t.m_count; i++) if (!(c->m_t.m_a[i - 1] < c->m_t.m_a[i])) return false; return true; });
+        y.Set<IsValidFn>((p, log) => { var c = (ON_PolylineCurve*)p; PolyT(c); if (c->m_pline.m_count < 2 || c->m_t.m_count != c->m_pline.m_count) return false; for (int i = 1; i < c->m_t.m_count; i++) if (!(c->m_t.m_a[i - 1] < c->m_t.m_a[i])) return false; return true; });
         y.Set<CopyFn>((d, s) => { NativeArray.Unshare(&((ON_PolylineCurve*)d)->m_pline, 24); NativeArray.Unshare(&((ON_PolylineCurve*)d)->m_t, 8); });
         y.Set<DestroyFn>(p => { NativeArray.Destroy(&((ON_PolylineCurve*)p)->m_pline); NativeArray.Destroy(&((ON_PolylineCurve*)p)->m_t); });
-        y.Set<SpanFn>((p, dir, s) => { var c = (ON_PolylineCurve*)p; if (s != null) for (int i = 0; i < c->m_t.m_count; i++) s[i] = c->m_t.m_a[i]; return c->m_t.m_count - 1; });
-        y.Set<NurbFormFn>((p, q) => { var c = (ON_PolylineCurve*)p; NurbsLine((ON_NurbsCurve*)q, c->m_t.m_a, c->m_t.m_count, c->m_pline.m_a, c->m_dim > 0 ? c->m_dim : 3); return 1; });
+        y.Set<SpanFn>((p, dir, s) => { var c = (ON_PolylineCurve*)p; PolyT(c); if (s != null) for (int i = 0; i < c->m_t.m_count; i++) s[i] = c->m_t.m_a[i]; return c->m_t.m_count - 1; });
+        y.Set<NurbFormFn>((p, q) => { var c = (ON_PolylineCurve*)p; NurbsLine((ON_NurbsCurve*)q, PolyT(c), c->m_t.m_count, c->m_pline.m_a, c->m_dim > 0 ? c->m_dim : 3); return 1; });
         y.Set<IntervalFn>((p, dir, t0, t1) => { var c = (ON_PolylineCurve*)p; double* T = c->m_t.m_a; int m = c->m_t.m_count; double a0 = T[0], a1 = T[m - 1]; for (int i = 0; i < m; i++) T[i] = t0 + (T[i] - a0) * (t1 - t0) / (a1 - a0); return true; }, "SetDomain");
         y.Set<IntervalFn>((p, dir, t0, t1) =>
         {

@@ -166,6 +166,8 @@ static unsafe partial class OnNative
     public static ON_RevSurface* ON_RevSurface_Cast(ON_Object* a) => (ON_RevSurface*)ONClass.Cast(a, "ON_RevSurface");
     public static int ON_RevSurface_Dimension(ON_RevSurface* a) => ONClass.Dimension(a);
     public static void ON_PointCloud_propset_m_P(ON_3dPointArray* a, ON_3dPointArray* b) => NativeArray.Copy(a, b, 24);
+    public static ON_PointCloud* ON_PointCloud_New(ON_PointCloud* a) { ON_Plane_New(&((ON_PointCloud*)ONClass.Init(a, "ON_PointCloud"))->m_plane); ON_PointCloud_InvalidateBoundingBox(a); return a; }
+    public static ON_PointGrid* ON_PointGrid_New(ON_PointGrid* a) => (ON_PointGrid*)ONClass.Init(a, "ON_PointGrid");
     public static void ON_PointCloud_Destroy(ON_PointCloud* a) { NativeArray.Destroy(&a->m_P); NativeArray.Destroy(&a->m_N); NativeArray.Destroy(&a->m_C); ON_PointCloud_DestroyHiddenPointArray(a); a->m_flags = 0; ON_PointCloud_InvalidateBoundingBox(a); }
     public static void ON_PointCloud_EmergencyDestroy(ON_PointCloud* a) { a->m_P = default; a->m_N = default; a->m_C = default; a->m_H = default; a->m_hidden_count = 0; a->m_flags = 0; }
     public static int ON_PointCloud_PointCount(ON_PointCloud* a) => a->m_P.m_count;

@@ -23,6 +23,16 @@ static unsafe class Module1
     public static ON_DimStyle* ON_DimStyle_New(ON_DimStyle* a) => OnNative.ON_DimStyle_New(a);
     public static ON_HatchPattern* ON_HatchPattern_New(ON_HatchPattern* a) => OnNative.ON_HatchPattern_New(a);
     public static ON_Font* ON_Font_New(ON_Font* a) => OnNative.ON_Font_New(a);
+    public static ON_Arc* ON_Arc_New(ON_Arc* a) => OnNative.ON_Arc_New(a);
+    public static ON_ArcCurve* ON_ArcCurve_New(ON_ArcCurve* a) => OnNative.ON_ArcCurve_New(a);
+    public static ON_PolylineCurve* ON_PolylineCurve_New(ON_PolylineCurve* a) => OnNative.ON_PolylineCurve_New(a);
+    public static ON_OffsetSurface* ON_OffsetSurface_New(ON_OffsetSurface* a) => OnNative.ON_OffsetSurface_New(a);
+    public static ON_AnnotationTextDot* ON_AnnotationTextDot_New(ON_AnnotationTextDot* a) => OnNative.ON_AnnotationTextDot_New(a);
+    public static ON_MorphControl* ON_MorphControl_New(ON_MorphControl* a) => OnNative.ON_MorphControl_New(a);
+    public static ON_BezierCageMorph* ON_BezierCageMorph_New(ON_BezierCageMorph* a) => OnNative.ON_BezierCageMorph_New(a);
+    public static ON_TextureMapping* ON_TextureMapping_New(ON_TextureMapping* a) => OnNative.ON_TextureMapping_New(a);
+    public static ON_PointCloud* ON_PointCloud_New(ON_PointCloud* a) => OnNative.ON_PointCloud_New(a);
+    public static ON_PointGrid* ON_PointGrid_New(ON_PointGrid* a) => OnNative.ON_PointGrid_New(a);
     public static void ON_BezierCage_dtor(ON_BezierCage* a) => OnNative.ON_BezierCage_Dtor_Delete(a);
     public static bool ON_BezierCage_IsValid(ON_BezierCage* a) => OnNative.ON_BezierCage_IsValid(a);
     public static void ON_BezierCage_Dump(ON_BezierCage* a, ON_TextLog* b) => OnNative.ON_BezierCage_Dump(a, b);

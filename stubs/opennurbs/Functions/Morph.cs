@@ -66,6 +66,7 @@ static unsafe partial class OnNative
     public static void ON_BezierCage_Domain(ON_BezierCage* a, int b, ON_Interval* c) { c->m_t[0] = 0; c->m_t[1] = 1; }
     public static void ON_BezierCage_PointAt(ON_BezierCage* a, ON_3dPoint* b, ON_3dPoint* c) => ON_BezierCage_PointAt(a, b->x, b->y, b->z, c);
     public static void ON_BezierCage_PointAt(ON_BezierCage* a, double b, double c, double d, ON_3dPoint* e) => Cage.BEval(a, b, c, d, (double*)e);
+    public static ON_BezierCageMorph* ON_BezierCageMorph_New(ON_BezierCageMorph* a) { Cage.Tag(a) = Cage.BezierMorph; VG.Id(Cage.MXform(a)); return a; }
     public static bool ON_BezierCageMorph_New_Create(ON_BezierCageMorph* a, ON_3dPoint b, ON_3dPoint c, ON_3dPoint d, ON_3dPoint e, int f, int g, int h)
     {
         VG.V o = VG.R(&b), x = VG.R(&c) - o, y = VG.R(&d) - o, z = VG.R(&e) - o;
@@ -240,6 +241,7 @@ static unsafe partial class OnNative
     public static void ON_NurbsCage_PointAt(ON_NurbsCage* a, ON_3dPoint* b, ON_3dPoint* c) => ON_NurbsCage_PointAt(a, b->x, b->y, b->z, c);
     public static void ON_NurbsCage_PointAt(ON_NurbsCage* a, double b, double c, double d, ON_3dPoint* e) { double** k = stackalloc double*[3]; for (int i = 0; i < 3; i++) k[i] = Cage.NK(a, i); Cage.Eval(a->m_dim, a->m_is_rat, a->m_order, a->m_cv_count, a->m_cv_stride, k, Cage.NCV(a), b, c, d, (double*)e); }
     public static void ON_TextureMapping_Default(ON_TextureMapping* a) { a->m_type = a->m_projection = a->m_texture_space = 0; a->m_bCapped = false; VG.Id(a->m_Pxyz.m_xform); VG.Id(a->m_Nxyz.m_xform); VG.Id(a->m_uvw.m_xform); }
+    public static ON_TextureMapping* ON_TextureMapping_New(ON_TextureMapping* a) { ON_TextureMapping_Default((ON_TextureMapping*)ONClass.Init(a, "ON_TextureMapping")); return a; }
     public static bool ON_TextureMapping_RequiresVertexNormals(ON_TextureMapping* a) => a->m_type > 1 && (a->m_projection == 2 || a->m_type == 5);
     public static bool ON_TextureMapping_IsPeriodic(ON_TextureMapping* a) => a->m_type == 3 || a->m_type == 4;
     public static bool ON_TextureMapping_SetSurfaceParameterMapping(ON_TextureMapping* a) { ON_TextureMapping_Default(a); a->m_type = 1; return true; }
@@ -288,11 +290,10 @@ static unsafe partial class OnNative
         if (n.L == 0) n = q;
         int ax = Math.Abs(n.x) >= Math.Abs(n.y) && Math.Abs(n.x) >= Math.Abs(n.z) ? 0 : Math.Abs(n.y) >= Math.Abs(n.z) ? 1 : 2;
         if (!a->m_bCapped && ax == 2) ax = Math.Abs(n.x) >= Math.Abs(n.y) ? 0 : 1;
-        bool neg = n[ax] < 0; int side = 2 * ax + (neg ? 2 : 1);
+        bool neg = n[ax] < 0; int side = 2 * ax + (neg ? 1 : 2);
         double u = ax == 0 ? r.y : r.x, v = ax == 2 ? r.y : r.z;
-        if (ax == 0 ? !neg : ax == 1 && neg) u = 1 - u;
-        if (ax == 2 && neg) u = 1 - u;
-        if (a->m_texture_space == 1) u = (side - 1 + u) / (a->m_bCapped ? 6 : 4);
+        if (ax == 1 ? !neg : neg) u = 1 - u;
+        if (a->m_texture_space == 1) u = (new[] { 3, 1, 0, 2, 4, 5 }[side - 1] + u) / (a->m_bCapped ? 6 : 4);
         Tex.Out(a, new VG.V(u, v, r[ax]), d);
         return side;
     }
@@ -319,6 +320,11 @@ static unsafe partial class OnNative
         Crv.DupBuf(a, 84);
     }
     public static void ON_MorphControl_Destroy(ON_MorphControl* a) { a->m_varient = 0; NativeArray.Destroy(Cage.Locs(a)); Crv.Destroy(&a->m_nurbs_curve0); Crv.Destroy(&a->m_nurbs_curve); Srf.Destroy(&a->m_nurbs_surface0); Srf.Destroy(&a->m_nurbs_surface); ON_NurbsCage_doDestroy(&a->m_nurbs_cage); }
+    public static ON_MorphControl* ON_MorphControl_New(ON_MorphControl* a)
+    {
+        ONClass.Init(a, "ON_MorphControl"); ONClass.Init(&a->m_nurbs_curve0, "ON_NurbsCurve"); ONClass.Init(&a->m_nurbs_curve, "ON_NurbsCurve");
+        ONClass.Init(&a->m_nurbs_surface0, "ON_NurbsSurface"); ONClass.Init(&a->m_nurbs_surface, "ON_NurbsSurface"); ONClass.Init(&a->m_nurbs_cage, "ON_NurbsCage"); VG.Id(a->m_nurbs_cage0.m_xform); return a;
+    }
     public static bool ON_MorphControl_IsRational(ON_MorphControl* a) => a->m_varient == 1 ? a->m_nurbs_curve.m_is_rat != 0 : a->m_varient == 2 ? a->m_nurbs_surface.m_is_rat != 0 : a->m_varient == 3 && a->m_nurbs_cage.m_is_rat;
     public static bool ON_MorphControl_MakeRational(ON_MorphControl* a) => a->m_varient == 1 ? Crv.MakeRational(&a->m_nurbs_curve, true) : a->m_varient == 2 ? ON_NurbsSurface_MakeRational(&a->m_nurbs_surface) != 0 : a->m_varient == 3 && ON_NurbsCage_doMakeRational(&a->m_nurbs_cage);
     public static bool ON_MorphControl_MakeNonRational(ON_MorphControl* a) => a->m_varient == 1 ? Crv.MakeRational(&a->m_nurbs_curve, false) : a->m_varient == 2 ? ON_NurbsSurface_MakeNonRational(&a->m_nurbs_surface) != 0 : a->m_varient == 3 && ON_NurbsCage_doMakeNonRational(&a->m_nurbs_cage);

@@ -227,6 +227,7 @@ static unsafe partial class OnNative
     public static bool ON_BezierSurface_GetLocalClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g) => ON_BezierSurface_GetClosestPoint(a, b, ref e, ref f, 0, g, null);
     public static bool ON_BezierSurface_GetLocalClosestPoint(ON_BezierSurface* a, ON_3dPoint* b, double c, double d, ref double e, ref double f, ON_Interval* g, ON_Interval* h) => ON_BezierSurface_GetClosestPoint(a, b, ref e, ref f, 0, g, h);
     public static ON_OffsetSurface* ON_OffsetSurface_op_Implicit(ON_OffsetSurface* a, ON_OffsetSurface* b) { NativeHeap.Copy(a, b, 112); ((int*)a)[1] = 0; ONClass.Of(a)?.Find<CopyFn>()?.Invoke(a, b); return a; }
+    public static ON_OffsetSurface* ON_OffsetSurface_New(ON_OffsetSurface* a) => (ON_OffsetSurface*)ONClass.Init(a, "ON_OffsetSurface");
     public static bool ON_OffsetSurface_SetBaseSurface(ON_OffsetSurface* a, ON_Surface* b) => Offset.SetBase(a, b, false);
     public static bool ON_OffsetSurface_SetBaseSurface(ON_OffsetSurface* a, ON_Surface* b, bool c) => Offset.SetBase(a, b, c);
     public static ON_Surface* ON_OffsetSurface_BaseSurface(ON_OffsetSurface* a) => (ON_Surface*)Srf.Real(a);
