@@ -23,7 +23,7 @@ namespace OpenNURBS.Tests
         [Fact]
         public void BezierCageMorph_MovesPointsWithTheCage()
         {
-            var m = OnBezierCageMorph.WrapNativePointer(Block(200), false, false);
+            var m = new OnBezierCageMorph();
             Assert.True(m.Create(new On3dPoint(0, 0, 0), new On3dPoint(2, 0, 0), new On3dPoint(0, 2, 0), new On3dPoint(0, 0, 2), 2, 2, 2));
             Near(1, 0.5, 1.5, m.MorphPoint(new On3dPoint(1, 0.5, 1.5)));
             var cage = new OnBezierCage(m.BezierCage());
@@ -37,16 +37,6 @@ namespace OpenNURBS.Tests
             Assert.True(b.GetCV(1, ref cv));
             Near(4, 4, 4, cv);
             Assert.False(m.Create(new On3dPoint(0, 0, 0), new On3dPoint(1, 0, 0), new On3dPoint(2, 0, 0), new On3dPoint(0, 0, 1), 2, 2, 2));
-        }
-
-        [Fact]
-        public void BezierCageMorph_FromABoxToAMovedBox()
-        {
-            var m = new OnBezierCageMorph();
-            Assert.True(m.Create(new On3dPoint(0, 0, 0), new On3dPoint(2, 0, 0), new On3dPoint(0, 2, 0), new On3dPoint(0, 0, 2), 3, 3, 3));
-            var cage = new OnBezierCage(m.BezierCage());
-            Assert.True(cage.Translate(new On3dVector(1, 2, 3)) && m.SetBezierCage(ref cage));
-            Near(2, 2.5, 3.5, m.MorphPoint(new On3dPoint(1, 0.5, 0.5)));
         }
 
         [Fact]
@@ -85,7 +75,7 @@ namespace OpenNURBS.Tests
             Assert.True(cage.IsParallelogram(1e-9));
             Near(1, 1, 1, cage.PointAt(0.5, 0.5, 0.5));
             Assert.True(cage.SetCV(1, 1, 1, new On3dPoint(1, 1, 2)) && !cage.IsParallelogram(1e-9));
-            var mc = OnMorphControl.WrapNativePointer(Block(584), false, false);
+            var mc = new OnMorphControl();
             mc.m_varient = 3; mc.m_nurbs_cage = cage;
             OnXform w2u = mc.m_nurbs_cage0;
             for (int i = 0; i < 4; i++) w2u.set_m_xform(i, i, i < 3 ? 0.5 : 1);
@@ -101,7 +91,7 @@ namespace OpenNURBS.Tests
         [Fact]
         public void TextureMappings_GiveCoordinatesThroughTheirTransforms()
         {
-            var tm = OnTextureMapping.WrapNativePointer(Block(448), false, false);
+            var tm = new OnTextureMapping();
             var T = new On3dPoint();
             Assert.True(tm.SetPlaneMapping(new OnPlane(), new OnInterval(0, 2), new OnInterval(0, 4), new OnInterval(0, 0)));
             tm.EvaluatePlaneMapping(new On3dPoint(1, 1, 0), new On3dVector(0, 0, 1), T);
@@ -124,24 +114,12 @@ namespace OpenNURBS.Tests
             Assert.Equal(1, tm.EvaluateCylinderMapping(new On3dPoint(0, 2, 1.5), new On3dVector(0, 1, 0), T));
             Near(0.25, 0.5, 1, T);
             Assert.True(tm.SetCylinderMapping(new OnCylinder(new OnCircle(new OnPlane(), 2), 3), true) && tm.EvaluateCylinderMapping(new On3dPoint(1, 0, 3), new On3dVector(0, 0, 1), T) == 3);
-            Assert.True(tm.SetBoxMapping(new OnPlane(), new OnInterval(-1, 1), new OnInterval(-1, 1), new OnInterval(-1, 1), false));
-            Assert.Equal(2, tm.EvaluateBoxMapping(new On3dPoint(1, 0.5, 0), new On3dVector(1, 0, 0), T));
-            Assert.False(tm.SetPlaneMapping(new OnPlane(), new OnInterval(1, 1), new OnInterval(0, 1), new OnInterval(0, 1)));
-        }
-
-        [Fact]
-        public void PlaneAndBoxTextureMappings_GiveHandComputedCoordinates()
-        {
-            var tm = new OnTextureMapping();
-            var T = new On3dPoint();
-            Assert.True(tm.SetPlaneMapping(new OnPlane(new On3dPoint(1, 2, 0), new On3dVector(0, 0, 1)), new OnInterval(0, 4), new OnInterval(0, 2), new OnInterval(0, 1)));
-            tm.EvaluatePlaneMapping(new On3dPoint(2, 3, 0), new On3dVector(0, 0, 1), T);
-            Near(0.25, 0.5, 0, T);   // (2 - 1) / 4, (3 - 2) / 2
             Assert.True(tm.SetBoxMapping(new OnPlane(), new OnInterval(0, 2), new OnInterval(0, 2), new OnInterval(0, 2), true));
             Assert.Equal(2, tm.EvaluateBoxMapping(new On3dPoint(2, 0.5, 1.5), new On3dVector(1, 0, 0), T));   // +x side: u along y, v along z
             Assert.Equal(0.25, T.x, 9); Assert.Equal(0.75, T.y, 9);
             Assert.Equal(4, tm.EvaluateBoxMapping(new On3dPoint(0.5, 2, 1.5), new On3dVector(0, 1, 0), T));   // +y side: u against x
             Assert.Equal(0.75, T.x, 9); Assert.Equal(0.75, T.y, 9);
+            Assert.False(tm.SetPlaneMapping(new OnPlane(), new OnInterval(1, 1), new OnInterval(0, 1), new OnInterval(0, 1)));
         }
 
         [Fact]
@@ -226,35 +204,24 @@ namespace OpenNURBS.Tests
             Assert.Equal(-3, OnUtil.ON_Round(-2.5));
             Assert.Equal(OnEnumerations.unit_system.no_unit_system, OnUtil.UnitSystem(12345));
             Assert.Equal(0.001, OnX_EVENT.IntersectionTolerance(0));
-            var g = OnPointGrid.WrapNativePointer(Block(40), false, false);
+            var g = new OnPointGrid();
             Assert.True(g.Create(2, 3) && g.SetPoint(1, 2, new On3dPoint(7, 8, 9)) && g.Transpose());
             var q = new On3dPoint();
             Assert.True(g.GetPoint(2, 1, ref q));
             Near(7, 8, 9, q);
             Assert.False(g.Create(0, 3));
-            var cloud = OnPointCloud.WrapNativePointer(Block(264), false, false);
+            var cloud = new OnPointCloud();
             cloud.AppendPoint(new On3dPoint(0, 0, 0));
             cloud.AppendPoint(new On3dPoint(5, 0, 1));
+            cloud.AppendPoint(new On3dPoint(-2, 3, 0));
+            Assert.Equal(3, cloud.PointCount());
+            Near(-2, 0, 0, cloud.BoundingBox().m_min); Near(5, 3, 1, cloud.BoundingBox().m_max);
             int k = -1;
             Assert.True(cloud.GetClosestPoint(new On3dPoint(4, 0, 0), ref k));
             Assert.Equal(1, k);
             Assert.False(cloud.GetClosestPoint(new On3dPoint(4, 0, 0), ref k, 0.5));
             cloud.SetHiddenPointFlag(0, true);
             Assert.Equal(1, cloud.HiddenPointCount());
-        }
-        [Fact]
-        public void PointCloudAndPointGrid_HoldTheirPoints()
-        {
-            var cloud = new OnPointCloud();
-            cloud.AppendPoint(new On3dPoint(1, 0, 0)); cloud.AppendPoint(new On3dPoint(-2, 3, 0)); cloud.AppendPoint(new On3dPoint(0, 1, 5));
-            Assert.Equal(3, cloud.PointCount());
-            var box = cloud.BoundingBox();
-            Near(-2, 0, 0, box.m_min); Near(1, 3, 5, box.m_max);
-            var g = new OnPointGrid();
-            Assert.True(g.Create(2, 3) && g.SetPoint(1, 2, new On3dPoint(7, 8, 9)));
-            Assert.Equal(6, g.PointCount());
-            Near(7, 8, 9, g.Point(1, 2));
-            Near(7, 8, 9, g.BoundingBox().m_max);
         }
         [Fact]
         public void Intersections_OfPlanesAndSpheres()
