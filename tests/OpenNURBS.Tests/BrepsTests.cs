@@ -1,3 +1,4 @@
+using System;
 using System.IO;
 using MIROZO.OpenNURBS;
 using Xunit;
@@ -134,6 +135,18 @@ namespace OpenNURBS.Tests
             Assert.NotNull(b.Face(0).Mesh(OnEnumerations.mesh_type.render_mesh));
             b.Destroy();
             Assert.Equal(0, b.Faces.Count());
+        }
+
+        [Fact]
+        public void CurvedFacesMeshByTheParameters()
+        {
+            OnMesh[] meshes = null;
+            Assert.Equal(3, OnUtil.ON_BrepCylinder(new OnCylinder(new OnCircle(new OnPlane(), 1), 3), true, true).CreateMesh(new OnMeshParameters(), ref meshes));
+            double area = 0;
+            foreach (OnMesh m in meshes) area += m.Area();
+            Assert.Equal(8 * Math.PI, area, 8 * Math.PI * 0.02);
+            OnMesh sphere = OnUtil.ON_BrepSphere(new OnSphere(new On3dPoint(0, 0, 0), 2)).Face(0).CreateMesh(new OnMeshParameters());
+            Assert.Equal(16 * Math.PI, sphere.Area(), 16 * Math.PI * 0.03);
         }
 
         [Fact]

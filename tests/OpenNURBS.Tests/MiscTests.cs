@@ -187,6 +187,19 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void BrepMassProperties_MeetTheRelativeTolerance()
+        {
+            var mp = new OnMassProperties();
+            OnBrep sphere = OnUtil.ON_BrepSphere(new OnSphere(new On3dPoint(0, 0, 0), 2));
+            Assert.True(sphere.AreaMassProperties(ref mp, true, true, true, true, 1e-9));
+            Assert.Equal(16 * Math.PI, mp.Area(), 1e-6);
+            Assert.True(sphere.VolumeMassProperties(ref mp, true, true, true, true, new On3dPoint(0, 0, 0), 1e-6));
+            Assert.Equal(32 * Math.PI / 3, mp.Volume(), 1e-6);
+            Assert.True(OnUtil.ON_BrepCylinder(new OnCylinder(new OnCircle(new OnPlane(), 1), 3), true, true).VolumeMassProperties(ref mp));
+            Assert.Equal(3 * Math.PI, mp.Volume(), 1e-6);
+        }
+
+        [Fact]
         public void ComponentIndicesGridsCloudsAndUtilityMath()
         {
             var e = new OnCOMPONENT_INDEX(IOnCOMPONENT_INDEX.TYPE.brep_edge, 2);

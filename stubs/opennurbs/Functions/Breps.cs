@@ -14,8 +14,8 @@ static unsafe partial class OnNative
     public static ON_Brep* ON_Brep_New(ON_Brep* a) => BrepOps.New(a);
     public static ON_Brep* ON_Brep_New_Copy(ON_Brep* a) => (ON_Brep*)ONClass.Duplicate(a);
     public static ON_Brep* ON_BrepRegion_RegionBoundaryBrep(ON_BrepRegion* a, ON_Brep* b) => BrepOps.RegionBoundary(a, b);
-    public static bool ON_BrepRegion_AreaMassProperties(ON_BrepRegion* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => BrepOps.Mass(ON_BrepRegion_Brep(a), BrepOps.RegionFaces(a), b, null, false, c, d, e, f);
-    public static bool ON_BrepRegion_VolumeMassProperties(ON_BrepRegion* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) { ON_Brep* r = BrepOps.RegionBoundary(a, null); if (r == null) return false; bool rc = BrepOps.Mass(r, null, b, &g, true, c, d, e, f); ONClass.Delete(r); return rc; }
+    public static bool ON_BrepRegion_AreaMassProperties(ON_BrepRegion* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => BrepOps.Mass(ON_BrepRegion_Brep(a), BrepOps.RegionFaces(a), b, null, false, c, d, e, f, g);
+    public static bool ON_BrepRegion_VolumeMassProperties(ON_BrepRegion* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) { ON_Brep* r = BrepOps.RegionBoundary(a, null); if (r == null) return false; bool rc = BrepOps.Mass(r, null, b, &g, true, c, d, e, f, h); ONClass.Delete(r); return rc; }
     public static bool ON_BrepRegion_IsPointInside(ON_BrepRegion* a, ON_3dPoint b, double c, bool d) => a->m_type == 1 ? BrepOps.IsPointInside(ON_BrepRegion_Brep(a), BrepOps.RegionFaces(a), b, c, d) : !BrepOps.IsPointInside(ON_BrepRegion_Brep(a), BrepOps.RegionFaces(a), b, c, !d);
     public static ON_BrepRegion* ON_BrepRegion_Duplicate(ON_BrepRegion* a) => (ON_BrepRegion*)ONClass.Duplicate(a);
     public static ON_BrepFaceArray* ON_BrepFaceArray_New_instance(ON_BrepFaceArray* a) => (ON_BrepFaceArray*)BrepOps.NewArray(a);
@@ -86,9 +86,9 @@ static unsafe partial class OnNative
     public static void ON_Brep_Destroy(ON_Brep* a) => BrepOps.Destroy(a);
     public static void ON_Brep_EmergencyDestroy(ON_Brep* a) { for (int k = 24; k < 152; k += 16) ((int*)((byte*)a + k))[1] = ((int*)((byte*)a + k))[2] = ((int*)((byte*)a + k))[3] = 0; }
     public static void ON_Brep_DestroyMesh(ON_Brep* a, MIROZO.OpenNURBS.OnEnumerations.mesh_type b, bool c) { for (int i = 0; i < BrepOps.N(a, BrepOps.F); i++) BrepOps.Fc(a, i)->DestroyMesh(b, c); }
-    public static bool ON_Brep_AreaMassProperties(ON_Brep* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => BrepOps.Mass(a, null, b, null, false, c, d, e, f);
-    public static bool ON_Brep_VolumeMassProperties(ON_Brep* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint* g, double h, double i) => BrepOps.Mass(a, null, b, g, true, c, d, e, f);
-    public static bool ON_Brep_VolumeMassProperties(ON_Brep* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => BrepOps.Mass(a, null, b, &g, true, c, d, e, f);
+    public static bool ON_Brep_AreaMassProperties(ON_Brep* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => BrepOps.Mass(a, null, b, null, false, c, d, e, f, g);
+    public static bool ON_Brep_VolumeMassProperties(ON_Brep* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint* g, double h, double i) => BrepOps.Mass(a, null, b, g, true, c, d, e, f, h);
+    public static bool ON_Brep_VolumeMassProperties(ON_Brep* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => BrepOps.Mass(a, null, b, &g, true, c, d, e, f, h);
     public static bool ON_Brep_IsValidTopology(ON_Brep* a, ON_TextLog* b) => BrepOps.IsValidTopology(a, b);
     public static bool ON_Brep_IsValidGeometry(ON_Brep* a, ON_TextLog* b) => BrepOps.IsValidGeometry(a, b);
     public static bool ON_Brep_IsValidTolerancesAndFlags(ON_Brep* a, ON_TextLog* b) => BrepOps.IsValidFlags(a, b);
@@ -1534,26 +1534,27 @@ internal static unsafe partial class BrepOps
 
 internal static unsafe partial class BrepOps
 {
-    /// <summary>A grid mesh of the face's surface over its domain (sqrt(m_grid_min_count) quads a side), normals and texture coordinates, turned with m_bRev.</summary>
-    public static ON_Mesh* FaceMesh(ON_Brep* b, ON_BrepFace* f, ON_MeshParameters* mp, int n = 0)
+    /// <summary>A grid mesh of the face's surface over its domain (as many quads as the parameters ask), normals and texture coordinates, turned with m_bRev.</summary>
+    public static ON_Mesh* FaceMesh(ON_Brep* b, ON_BrepFace* f, ON_MeshParameters* mp)
     {
         var s = f->SurfaceOf();
         if (s == null || f->m_face_index < 0) return null;
-        if (n == 0) n = Math.Max(1, (int)Math.Ceiling(Math.Sqrt(mp == null ? 16 : Math.Max(mp->m_grid_min_count, 1))));
+        int[] g = Shapes.GridCounts(s, mp);
+        int nu = g[0], nv = g[1];
         double* d = (double*)((byte*)f + 120), p = stackalloc double[3];
-        ON_Mesh* m = MeshOps.New((ON_Mesh*)NativeHeap.New(sizeof(ON_Mesh)), n * n, (n + 1) * (n + 1), true, true);
-        for (int j = 0, k = 0; j <= n; j++)
-            for (int i = 0; i <= n; i++, k++)
+        ON_Mesh* m = MeshOps.New((ON_Mesh*)NativeHeap.New(sizeof(ON_Mesh)), nu * nv, (nu + 1) * (nv + 1), true, true);
+        for (int j = 0, k = 0; j <= nv; j++)
+            for (int i = 0; i <= nu; i++, k++)
             {
-                double u = d[0] + (d[1] - d[0]) * i / n, v = d[2] + (d[3] - d[2]) * j / n, sg = f->m_bRev ? -1 : 1;
+                double u = d[0] + (d[1] - d[0]) * i / nu, v = d[2] + (d[3] - d[2]) * j / nv, sg = f->m_bRev ? -1 : 1;
                 OnNative.ON_Surface_PointAt(s, u, v, (ON_3dPoint*)p); MeshOps.SetVertex(m, k, p[0], p[1], p[2]);
                 OnNative.ON_Surface_NormalAt(s, u, v, (ON_3dVector*)p); MeshOps.SetVertexNormal(m, k, sg * p[0], sg * p[1], sg * p[2]);
-                MeshOps.SetTextureCoord(m, k, (double)i / n, (double)j / n);
+                MeshOps.SetTextureCoord(m, k, (double)i / nu, (double)j / nv);
             }
-        for (int j = 0, q = 0; j < n; j++)
-            for (int i = 0; i < n; i++, q++)
+        for (int j = 0, q = 0; j < nv; j++)
+            for (int i = 0; i < nu; i++, q++)
             {
-                int a = j * (n + 1) + i, c = a + n + 2;
+                int a = j * (nu + 1) + i, c = a + nu + 2;
                 if (f->m_bRev) MeshOps.SetQuad(m, q, a, c - 1, c, a + 1); else MeshOps.SetQuad(m, q, a, a + 1, c, c - 1);
             }
         return m;
@@ -1723,19 +1724,26 @@ internal static unsafe partial class BrepOps
         }
         return r;
     }
-    /// <summary>Mass properties of the tessellation on 32 and 64 grids, extrapolated (the chord error falls with the square of the grid step).</summary>
-    public static bool Mass(ON_Brep* b, int[] faces, ON_MassProperties* mp, ON_3dPoint* bp, bool volume, bool c, bool d, bool e, bool f)
+    /// <summary>
+    /// Mass properties of the tessellation on grids of 8, 16, ... 128, extrapolated by Romberg's rule (the chord error falls with even powers
+    /// of the grid step) until two successive estimates of the mass agree within rel_tol; their difference is each value's error.
+    /// </summary>
+    public static bool Mass(ON_Brep* b, int[] faces, ON_MassProperties* mp, ON_3dPoint* bp, bool volume, bool c, bool d, bool e, bool f, double rel_tol)
     {
-        ON_MassProperties coarse;
-        for (int n = 32; n <= 64; n *= 2)
+        double* x = (double*)((byte*)mp + 16);
+        double[][] prev = null;
+        for (int n = 8, i = 0; n <= 128; n *= 2, i++)
         {
             ON_Mesh* m = Tessellate(b, faces, n);
-            bool rc = MeshX.MassProperties(m, n == 32 ? &coarse : mp, bp, volume, c, d, e, f);
+            bool rc = MeshX.MassProperties(m, mp, bp, volume, c, d, e, f);
             ONClass.Delete(m);
             if (!rc) return false;
+            var row = new double[i + 1][];
+            for (int j = 0; j <= i; j++) { row[j] = new double[23]; for (int k = 0; k < 23; k++) row[j][k] = j == 0 ? x[2 * k] : row[j - 1][k] + (row[j - 1][k] - prev[j - 1][k]) / (Math.Pow(4, j) - 1); }
+            if (i > 0) for (int k = 0; k < 23; k++) { x[2 * k] = row[i][k]; x[2 * k + 1] = Math.Abs(row[i][k] - prev[i - 1][k]); }
+            if (i > 0 && x[1] <= rel_tol * Math.Abs(x[0])) break;
+            prev = row;
         }
-        double* x = (double*)((byte*)mp + 16), y = (double*)((byte*)&coarse + 16);
-        for (int k = 0; k < 46; k += 2) { double v = (4 * x[k] - y[k]) / 3; x[k + 1] = Math.Abs(x[k] - y[k]) / 3; x[k] = v; }
         return true;
     }
 

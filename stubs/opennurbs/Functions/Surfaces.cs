@@ -89,8 +89,8 @@ static unsafe partial class OnNative
     public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => Shapes.VolumeMass(a, b, VG.R(&g.x));
     public static ON_Surface* ON_Surface_Duplicate(ON_Surface* a) => (ON_Surface*)ONClass.Duplicate(a);
     public static ON_Surface* ON_Surface_DuplicateSurface(ON_Surface* a) => (ON_Surface*)ONClass.Duplicate(a);
-    public static ON_Mesh* ON_Surface_CreateMesh(ON_Surface* a, ON_MeshParameters* b) => ON_MeshSurface(a, 4, null);
-    public static ON_Mesh* ON_Surface_CreateMesh(ON_Surface* a, ON_MeshParameters* b, ON_Mesh* c) => ON_MeshSurface(a, 4, c);
+    public static ON_Mesh* ON_Surface_CreateMesh(ON_Surface* a, ON_MeshParameters* b) => ON_Surface_CreateMesh(a, b, null);
+    public static ON_Mesh* ON_Surface_CreateMesh(ON_Surface* a, ON_MeshParameters* b, ON_Mesh* c) { int[] n = Shapes.GridCounts(a, b); int su = Srf.Spans(a, 0, null), sv = Srf.Spans(a, 1, null); return Shapes.Mesh(a, (n[0] + su - 1) / su, (n[1] + sv - 1) / sv, c); }
     public static bool ON_Surface_GetDomain(ON_Surface* a, int b, ref double c, ref double d) { if (b < 0 || b > 1) return false; c = Srf.T(a, b, 0); d = Srf.T(a, b, 1); return c < d; }
     public static void ON_Surface_Domain(ON_Surface* a, int b, ON_Interval* c) => Srf.Domain(a, b, c->m_t);
     public static bool ON_Surface_GetSurfaceSize(ON_Surface* a, ref double b, ref double c) { double[] u = Srf.Grid(a, 0), v = Srf.Grid(a, 1); b = c = 0; for (int j = 0; j < v.Length; j++) { double L = 0; for (int i = 1; i < u.Length; i++) L += (Srf.At(a, u[i], v[j]) - Srf.At(a, u[i - 1], v[j])).L; b = Math.Max(b, L); } for (int i = 0; i < u.Length; i++) { double L = 0; for (int j = 1; j < v.Length; j++) L += (Srf.At(a, u[i], v[j]) - Srf.At(a, u[i], v[j - 1])).L; c = Math.Max(c, L); } return true; }
@@ -171,7 +171,7 @@ static unsafe partial class OnNative
     public static void ON_OffsetSurfaceFunction_OffsetSurfaceParameter(ON_OffsetSurfaceFunction* a, int b, ON_2dPoint* c) { bool ok = b >= 0 && b < Offset.Count(a); c->x = ok ? *(double*)Offset.Value(a, b) : Globals.ON_UNSET_VALUE; c->y = ok ? Offset.Value(a, b)->m_t : Globals.ON_UNSET_VALUE; }
     public static bool ON_OffsetSurfaceFunction_EvaluateDistance(ON_OffsetSurfaceFunction* a, double b, double c, int d, out double[] e) { e = new double[(d + 1) * (d + 2) / 2]; if (Offset.Base(a) == null) return false; e[0] = Offset.DistanceAt(a, b, c); if (d > 0) { double h = 1e-6; e[1] = (Offset.DistanceAt(a, b + h, c) - Offset.DistanceAt(a, b - h, c)) / (2 * h); e[2] = (Offset.DistanceAt(a, b, c + h) - Offset.DistanceAt(a, b, c - h)) / (2 * h); } return true; }
     public static void ON_OffsetSurfaceFunction_PointAt(ON_OffsetSurfaceFunction* a, double b, double c, ON_3dPoint* d) => VG.R(&d->x) = (Offset.Base(a) != null ? Offset.PointAt(a, b, c) : new Vec(VG.Unset, VG.Unset, VG.Unset));
-    public static ON_Mesh* ON_MeshSurface(ON_Surface* a, int b, ON_Mesh* c) => Shapes.Mesh(a, Math.Max(1, b), c);
+    public static ON_Mesh* ON_MeshSurface(ON_Surface* a, int b, ON_Mesh* c) => Shapes.Mesh(a, Math.Max(1, b), Math.Max(1, b), c);
     public static ON_Mesh* ON_ControlPolygonMesh(ON_NurbsSurface* a, bool b, ON_Mesh* c) { int n0 = a->m_cv_count[0], n1 = a->m_cv_count[1]; if (n0 < 2 || n1 < 2) return null; var m = c != null ? c : MeshOps.New((ON_Mesh*)NativeHeap.New(760), (n0 - 1) * (n1 - 1), n0 * n1, false, false); for (int i = 0; i < n0; i++) for (int j = 0; j < n1; j++) { Vec p = Srf.CVPoint(a, i, j); MeshOps.SetVertex(m, i * n1 + j, p.x, p.y, p.z); } int f = 0; for (int i = 0; i + 1 < n0; i++) for (int j = 0; j + 1 < n1; j++) MeshOps.SetQuad(m, f++, i * n1 + j, (i + 1) * n1 + j, (i + 1) * n1 + j + 1, i * n1 + j + 1); if (b) MeshOps.ComputeVertexNormals(m); return m; }
     public static void ON_NurbsSurface_op_Assign(ON_NurbsSurface* a, ON_NurbsSurface* b) => Srf.Assign(a, b);
     public static void ON_ClippingPlaneSurface_Default(ON_ClippingPlaneSurface* a) { Srf.Init(); ONClass.Init(a, "ON_ClippingPlaneSurface"); Srf.DefaultPlane((ON_PlaneSurface*)a); }
@@ -961,12 +961,13 @@ internal static unsafe class Shapes
         return true;
     }
 
-    public static ON_Mesh* Mesh(void* p, int density, ON_Mesh* m)
+    /// <summary>A grid mesh of the surface, each span cut into du pieces along u and dv along v.</summary>
+    public static ON_Mesh* Mesh(void* p, int du, int dv, ON_Mesh* m)
     {
         var u = new System.Collections.Generic.List<double>(); var v = new System.Collections.Generic.List<double>();
         for (int d = 0; d < 2; d++)
         {
-            double[] s = Srf.SpanVector(p, d); var l = d == 0 ? u : v;
+            double[] s = Srf.SpanVector(p, d); var l = d == 0 ? u : v; int density = d == 0 ? du : dv;
             for (int i = 0; i + 1 < s.Length; i++) for (int j = 0; j < density; j++) l.Add(s[i] + (s[i + 1] - s[i]) * j / density);
             l.Add(s[s.Length - 1]);
         }
@@ -984,6 +985,55 @@ internal static unsafe class Shapes
         for (int i = 0; i + 1 < n0; i++) for (int j = 0; j + 1 < n1; j++) MeshOps.SetQuad(m, f++, i * n1 + j, (i + 1) * n1 + j, (i + 1) * n1 + j + 1, i * n1 + j + 1);
         return m;
     }
+    /// <summary>
+    /// The quads along u and along v that mesh the surface over its domain by the parameters (the defaults when null), measured on 9 iso
+    /// lines each way: across a quad the normals and the iso lines' tangents (where not degenerate) turn at most the grid angle (and the
+    /// refine angle when refining), the chord height stays within the tolerance (the smaller of m_tolerance and m_relative_tolerance of the
+    /// size, not under m_min_tolerance), the edges within m_max_edge_length and the aspect ratio; then at least m_grid_min_count quads and
+    /// at most m_grid_max_count.
+    /// </summary>
+    public static int[] GridCounts(void* p, ON_MeshParameters* mp)
+    {
+        ON_MeshParameters dp;
+        if (mp == null) mp = MeshX.DefaultParams(&dp);
+        const int S = 8;
+        double* D = stackalloc double[4];
+        Srf.Domain(p, 0, D); Srf.Domain(p, 1, D + 2);
+        double[] turn = new double[2], len = new double[2];
+        for (int d = 0; d < 2; d++)
+            for (int j = 0; j <= S; j++)
+            {
+                double l = 0; Vec[] a = null;
+                for (int k = 0; k <= S; k++)
+                {
+                    double s = D[2 * d] + (D[2 * d + 1] - D[2 * d]) * k / S, t = D[2 - 2 * d] + (D[3 - 2 * d] - D[2 - 2 * d]) * j / S;
+                    Vec[] e = d == 0 ? Srf.Ev(p, s, t, 1, 0) : Srf.Ev(p, t, s, 1, 0);
+                    double sc = e[1].L + e[2].L; Vec N = e[1] ^ e[2];
+                    Vec[] b = { e[0], e[1 + d].L > 1e-8 * sc ? e[1 + d] : new Vec(), N.L > 1e-8 * sc * sc ? N : new Vec() };
+                    if (a != null) { l += (b[0] - a[0]).L; turn[d] = Math.Max(turn[d], S * Math.Max(Turn(a[1], b[1]), Turn(a[2], b[2]))); }
+                    a = b;
+                }
+                len[d] = Math.Max(len[d], l);
+            }
+        double tol = mp->m_relative_tolerance > 0 ? Math.Max(mp->m_min_tolerance, mp->m_relative_tolerance * Math.Max(len[0], len[1])) : 0;
+        if (mp->m_tolerance > 0 && (tol == 0 || mp->m_tolerance < tol)) tol = mp->m_tolerance;
+        var n = new int[2];
+        for (int d = 0; d < 2; d++)
+        {
+            double c = 1;
+            if (mp->m_grid_angle > 0) c = Math.Max(c, turn[d] / mp->m_grid_angle);
+            if (mp->m_bRefine && mp->m_refine_angle > 0) c = Math.Max(c, turn[d] / mp->m_refine_angle);
+            if (tol > 0) c = Math.Max(c, Math.Sqrt(len[d] * turn[d] / (8 * tol)));
+            if (mp->m_max_edge_length > 0) c = Math.Max(c, len[d] / mp->m_max_edge_length);
+            n[d] = (int)Math.Ceiling(c - 1e-9);
+        }
+        for (int d = 0; d < 2; d++) if (mp->m_grid_aspect_ratio > 0 && len[1 - d] > 0) n[d] = Math.Max(n[d], (int)Math.Ceiling(len[d] * n[1 - d] / (len[1 - d] * mp->m_grid_aspect_ratio) - 1e-9));
+        if (n[0] * n[1] < mp->m_grid_min_count) { double g = Math.Sqrt((double)mp->m_grid_min_count / (n[0] * n[1])); n[0] = (int)Math.Ceiling(n[0] * g); n[1] = (int)Math.Ceiling(n[1] * g); }
+        int mx = mp->m_grid_max_count;
+        if (mx > 0 && n[0] * n[1] > mx) { n[0] = Math.Max(1, Math.Min(mx, (int)Math.Sqrt((double)mx * n[0] / n[1]))); n[1] = mx / n[0]; }
+        return n;
+    }
+    static double Turn(Vec a, Vec b) => a.L * b.L > 0 ? Math.Atan2((a ^ b).L, a * b) : 0;
 
     public static MIROZO.OpenNURBS.IOnSurface.ISO Iso(void* p, double x0, double x1, double y0, double y1)
     {
