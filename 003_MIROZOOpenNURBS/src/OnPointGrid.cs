@@ -142,7 +142,7 @@ namespace MIROZO.OpenNURBS
                 // The indexer needs a writable grid even for reading, so it throws on a read-only
                 // instance.
                 if (null == a0) throw new ConstException("OnPointGrid", "indexer");
-                ON_3dPoint* a2 = NativeMethods.ON_PointGrid_Point(a0, j);
+                ON_3dPoint* a2 = NativeMethods.ON_PointGrid_Point(a0, i * a0->m_point_stride0 + j);
                 // The returned point is owned by this grid and not deleted by its own wrapper.
                 if (null == a2) return null;
                 return new On3dPoint(a2, false, this);

@@ -222,6 +222,7 @@ namespace OpenNURBS.Tests
             var q = new On3dPoint();
             Assert.True(g.GetPoint(2, 1, ref q));
             Near(7, 8, 9, q);
+            Near(7, 8, 9, g[2, 1]);
             Assert.False(g.Create(0, 3));
             var cloud = new OnPointCloud();
             cloud.AppendPoint(new On3dPoint(0, 0, 0));

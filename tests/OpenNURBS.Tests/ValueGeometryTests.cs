@@ -176,7 +176,9 @@ namespace OpenNURBS.Tests
             var corners = new On3dPointArray();
             Assert.True(new OnBoundingBox(new On3dPoint(0, 0, 0), new On3dPoint(1, 2, 3)).GetCorners(ref corners));
             Assert.Equal(8, corners.Count());
-            for (int i = 0; i < 8; i++) Near(i & 1, 2 * ((i >> 1) & 1), 3 * (i >> 2), new On3dPoint(corners[i].X, corners[i].Y, corners[i].Z));
+            for (int i = 0; i < 8; i++) Near(i >> 2, 2 * ((i >> 1) & 1), 3 * (i & 1), new On3dPoint(corners[i].X, corners[i].Y, corners[i].Z));
+            Assert.True(new OnBox(new OnBoundingBox(new On3dPoint(1, 2, 3), new On3dPoint(4, 6, 8))).GetCorners(out ArrayOn3dPoint bc));
+            Near(1, 2, 8, new On3dPoint(bc[1].X, bc[1].Y, bc[1].Z)); Near(4, 6, 8, bc.Last());
         }
 
         [Fact]
