@@ -187,6 +187,12 @@ namespace OpenNURBS.Tests
             Assert.True(off.SetBaseSurface(plane));
             Assert.True(off.OffsetFunction().SetOffsetPoint(0.5, 0.5, 1));
             Near(0.25, 0.5, 4, off.PointAt(0.25, 0.5));
+            var big = new OnPlaneSurface(new OnPlane(new On3dPoint(0, 0, 1), new On3dVector(0, 0, 1)));
+            Assert.True(big.SetExtents(0, new OnInterval(0, 10), true) && big.SetExtents(1, new OnInterval(0, 10), true));
+            var bump = new OnOffsetSurface();
+            Assert.True(bump.SetBaseSurface(big) && bump.OffsetFunction().SetOffsetPoint(5, 5, 2, 1));
+            Near(5, 5, 3, bump.PointAt(5, 5));
+            Near(7, 5, 1, bump.PointAt(7, 5));
         }
 
         [Fact]

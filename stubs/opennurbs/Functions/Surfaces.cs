@@ -799,15 +799,17 @@ internal static unsafe class Offset
     public static int Count(void* f) => Values(f)->m_count;
     public static double DistanceAt(void* f, double s, double t)
     {
-        int n = Count(f); double sw = 0, sd = 0;
+        int n = Count(f); double sw = 0, sd = 0, bump = 0, hit = double.NaN;
         void* b = Base(f); double ds = b != null ? Srf.T(b, 0, 1) - Srf.T(b, 0, 0) : 1, dt = b != null ? Srf.T(b, 1, 1) - Srf.T(b, 1, 0) : 1;
         for (int i = 0; i < n; i++)
         {
             ON_OffsetSurfaceValue* v = Value(f, i); double a = (s - *(double*)v) / ds, c = (t - v->m_t) / dt, r2 = a * a + c * c;
-            if (r2 == 0) return v->m_distance;
-            sw += 1 / r2; sd += v->m_distance / r2;
+            // radius > 0: a bump falling smoothly from the distance at (s, t) to 0 at the radius (in parameters); else inverse-distance weights
+            if (v->m_radius > 0) { double q = 1 - (a * a * ds * ds + c * c * dt * dt) / (v->m_radius * v->m_radius); if (q > 0) bump += v->m_distance * q * q * q; }
+            else if (r2 == 0) { if (double.IsNaN(hit)) hit = v->m_distance; }
+            else { sw += 1 / r2; sd += v->m_distance / r2; }
         }
-        return sw > 0 ? sd / sw : 0;
+        return bump + (!double.IsNaN(hit) ? hit : sw > 0 ? sd / sw : 0);
     }
     public static Vec PointAt(void* f, double s, double t) => Srf.At(Base(f), s, t) + Srf.Normal(Base(f), s, t) * DistanceAt(f, s, t);
     public static void Copy(void* f) => NativeArray.Unshare(Values(f), 40);
