@@ -40,6 +40,17 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void BezierCageMorph_TransformMovesOnlyTheCage()
+        {
+            var m = new OnBezierCageMorph();
+            Assert.True(m.Create(new On3dPoint(0, 0, 0), new On3dPoint(2, 0, 0), new On3dPoint(0, 3, 0), new On3dPoint(0, 0, 4), 2, 2, 2));
+            var x = new OnXform();
+            x.Scale(2, 1, 1);
+            Assert.True(m.Transform(x));
+            Near(1, 1, 1, m.MorphPoint(new On3dPoint(0.5, 1, 1)));
+        }
+
+        [Fact]
         public void BezierCage_EvaluatesAndRejectsBadOrders()
         {
             var c = new OnBezierCage(new OnBoundingBox(new On3dPoint(0, 0, 0), new On3dPoint(1, 2, 3)), 3, 2, 2);

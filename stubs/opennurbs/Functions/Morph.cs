@@ -81,13 +81,7 @@ static unsafe partial class OnNative
     public static ON_BezierCage* ON_BezierCageMorph_BezierCage(ON_BezierCageMorph* a) => Cage.MCage(a);
     public static bool ON_BezierCageMorph_Read(ON_BezierCageMorph* a, ON_BinaryArchive* b) => Archive.R(b, Cage.MXform(a), 128) && ON_BezierCage_Read(Cage.MCage(a), b) && (Cage.MValid(a) = true) && (Cage.Tag(a) = Cage.BezierMorph) > 0;
     public static bool ON_BezierCageMorph_Write(ON_BezierCageMorph* a, ON_BinaryArchive* b) => Archive.W(b, Cage.MXform(a), 128) && ON_BezierCage_Write(Cage.MCage(a), b);
-    public static bool ON_BezierCageMorph_Transform(ON_BezierCageMorph* a, ON_Xform* b)
-    {
-        double* inv = stackalloc double[16]; for (int i = 0; i < 16; i++) inv[i] = b->m_xform[i];
-        if (!VG.Inv(inv, 4, 0)) return false;
-        VG.Mul(Cage.MXform(a), inv, Cage.MXform(a));
-        return ON_BezierCage_Transform(Cage.MCage(a), b);
-    }
+    public static bool ON_BezierCageMorph_Transform(ON_BezierCageMorph* a, ON_Xform* b) => ON_BezierCage_Transform(Cage.MCage(a), b);
     public static void ON_BezierCageMorph_MorphPoint(ON_BezierCageMorph* a, ON_3dPoint* b, ON_3dPoint* c) { VG.V r = VG.XP(Cage.MXform(a), VG.R(b)); ON_BezierCage_PointAt(Cage.MCage(a), r.x, r.y, r.z, c); }
     public static double ON_SpaceMorph_Tolerance(ON_SpaceMorph* a) => a->m_tolerance;
     public static void ON_SpaceMorph_SetTolerance(ON_SpaceMorph* a, double b) => a->m_tolerance = b > 0 ? b : 0;
