@@ -174,10 +174,13 @@ namespace OpenNURBS.Tests
             Assert.Equal(15, mp.m_world_xx, 6);
             Assert.Equal(3.75, mp.m_ccs_xx, 6);
             var ps = new OnPlaneSurface(new OnPlane());
-            Assert.True(ps.SetExtents(0, new OnInterval(0, 4), true) && ps.SetExtents(1, new OnInterval(0, 2), true));
-            Assert.True(ps.AreaMassProperties(ref mp));
-            Assert.Equal(8, mp.Area(), 6);
-            Near(2, 1, 0, mp.Centroid());
+            Assert.True(ps.SetExtents(0, new OnInterval(0, 2), true) && ps.SetExtents(1, new OnInterval(0, 3), true));
+            Assert.True(ps.AreaMassProperties(ref mp, true, true, true, true));
+            Assert.Equal(6, mp.Area(), 6);
+            Near(1, 1.5, 0, mp.Centroid());
+            Near(6, 9, 0, new On3dPoint(mp.WorldCoordFirstMoments()));
+            Near(8, 18, 0, new On3dPoint(mp.WorldCoordSecondMoments()));
+            Near(2, 4.5, 0, new On3dPoint(mp.CentroidCoordSecondMoments()));
             Assert.True(OnUtil.ON_BrepSphere(new OnSphere(new On3dPoint(0, 0, 0), 1)).VolumeMassProperties(ref mp));
             Assert.Equal(4 * Math.PI / 3, mp.Volume(), 4);
             var cb = OnUtil.ON_BrepCylinder(new OnCylinder(new OnCircle(new OnPlane(), 1), 2), true, true);
@@ -190,6 +193,17 @@ namespace OpenNURBS.Tests
             new OnCircle(new OnPlane(), 2).GetNurbForm(ref nc);
             Assert.True(OnUtil.ON_BrepTrimmedPlane(new OnPlane(), nc).AreaMassProperties(ref mp));   // the circle trims the square plane
             Assert.Equal(4 * Math.PI, mp.Area(), 4 * Math.PI * 1e-3);
+        }
+
+        [Fact]
+        public void CurveAreaMassProperties_GiveTheMoments()
+        {
+            var nc = OnNurbsCurve.New();
+            new OnCircle(new OnPlane(), 1).GetNurbForm(ref nc);
+            var mp = new OnMassProperties();
+            Assert.True(nc.AreaMassProperties(new On3dPoint(0, 0, 0), new On3dVector(0, 0, 1), ref mp, true, true, true, true));
+            Assert.Equal(Math.PI, mp.Area(), 6);
+            Near(Math.PI / 4, Math.PI / 4, 0, new On3dPoint(mp.CentroidCoordSecondMoments()));
         }
 
         [Fact]

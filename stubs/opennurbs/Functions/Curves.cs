@@ -198,7 +198,7 @@ static unsafe partial class OnNative
     public static ON_NurbsCurve* ON_Curve_NurbsCurve(ON_Curve* a, ON_NurbsCurve* b, double c, ON_Interval* d) { var n = b != null ? b : Crv.NewNurbs(); if (ON_Curve_GetNurbForm(a, n, c, d) > 0) return n; if (b == null) ONClass.Delete(n); return null; }
     public static void ON_Curve_DestroyCurveTree(ON_Curve* a) { }
     public static bool ON_Curve_LengthMassProperties(ON_Curve* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Crv.LengthMass(a, b, c, d, e, f);
-    public static bool ON_Curve_AreaMassProperties(ON_Curve* a, ON_3dPoint* b, ON_3dVector* c, ON_MassProperties* d, bool e, bool f, bool g, bool h, double i, double j) => Crv.AreaMass(a, b != null ? VG.R(&b->x) : new Vec(0, 0, 0), c != null ? VG.R(&c->x) : new Vec(0, 0, 0), d, f);
+    public static bool ON_Curve_AreaMassProperties(ON_Curve* a, ON_3dPoint* b, ON_3dVector* c, ON_MassProperties* d, bool e, bool f, bool g, bool h, double i, double j) => Crv.AreaMass(a, b != null ? VG.R(&b->x) : new Vec(0, 0, 0), c != null ? VG.R(&c->x) : new Vec(0, 0, 0), d, e, f, g, h);
     public static ON_Curve* ON_Curve_Duplicate(ON_Curve* a) => (ON_Curve*)ONClass.Duplicate(a);
     public static ON_Curve* ON_Curve_DuplicateCurve(ON_Curve* a) => (ON_Curve*)ONClass.Duplicate(a);
     public static bool ON_Curve_GetDomain(ON_Curve* a, ref double b, ref double c) { double* d = stackalloc double[2]; Crv.Domain(a, d); b = d[0]; c = d[1]; return d[0] < d[1]; }
@@ -1396,21 +1396,27 @@ internal static unsafe class Poly
 
 internal static unsafe partial class Crv
 {
-    /// <summary>Area swept from base point b in the plane with normal n (mass type 2) and its centroid.</summary>
-    public static bool AreaMass(void* p, Vec b, Vec n, ON_MassProperties* m, bool centroid)
+    /// <summary>Area swept from base point b in the plane with normal n (mass type 2) and its moments: a thin triangle's first and second moments about b are 2/3 and 1/2 of its area times those of its far point.</summary>
+    public static bool AreaMass(void* p, Vec b, Vec n, ON_MassProperties* m, bool area, bool first, bool second, bool product)
     {
-        List<double> s = Samples(p, 16); double A = 0; Vec c = new Vec(0, 0, 0); var r = new Vec[2];
+        List<double> s = Samples(p, 16); double A = 0; double* F = stackalloc double[12], S = F + 3, o = stackalloc double[] { b.x, b.y, b.z }; var r = new Vec[2];
         if (n.L == 0 && !FitPlane(s.ConvertAll(t => At(p, t)), out _, out n)) return false;
         n = n.U;
         for (int i = 0; i + 1 < s.Count; i++)
         {
             double a = s[i], h = (s[i + 1] - a) / 2;
             for (int g = 0; g < 5; g++)
-                if (Ev3(p, a + h + h * gx[g], 1, 0, r)) { double w = gw[g] * h * 0.5 * (((r[0] - b) ^ r[1]) * n); A += w; c = c + (b + (r[0] - b) * (2.0 / 3)) * w; }
+                if (Ev3(p, a + h + h * gx[g], 1, 0, r))
+                {
+                    Vec q = r[0] - b; double w = gw[g] * h * 0.5 * ((q ^ r[1]) * n); A += w;
+                    for (int j = 0; j < 3; j++) { F[j] += w * q[j] * 2 / 3; for (int k = 0; k < 3; k++) S[3 * j + k] += w * q[j] * q[k] / 2; }
+                }
         }
         if (A == 0) return false;
-        m->m_mass_type = 2; m->m_mass = Math.Abs(A); m->m_bValidMass = true;
-        if (centroid) { c = c * (1 / A); m->m_x0 = c.x; m->m_y0 = c.y; m->m_z0 = c.z; m->m_bValidCentroid = true; }
+        if (A < 0) { A = -A; for (int j = 0; j < 12; j++) F[j] = -F[j]; }
+        var x = new ON_MassProperties { m_mass_type = 2 };
+        Mass.Moments(&x, A, F, S, o);
+        Mass.Store(m, x, area, first, second, product);
         return true;
     }
 }

@@ -84,9 +84,9 @@ static unsafe partial class OnNative
     public static int ON_Surface_EvNormal(ON_Surface* a, double b, double c, ON_3dPoint* d, ON_3dVector* e, ON_3dVector* f, ON_3dVector* g, int h, int i) { ON_3dVector n; if (ON_Surface_Ev1Der(a, b, c, d, e, f, h, i) == 0 || ON_Surface_EvNormal(a, b, c, &n, h, i) == 0) return 0; *g = n; return 1; }
     public static ON_NurbsSurface* ON_Surface_NurbsSurface(ON_Surface* a, ON_NurbsSurface* b, double c, ON_Interval* d, ON_Interval* e) { var n = b != null ? b : Srf.NewNurbs(); if (Srf.NurbForm(a, n) > 0 && (d == null || Srf.ViaRows(n, 0, q => Crv.Trim(q, d->m_t[0], d->m_t[1]))) && (e == null || Srf.ViaRows(n, 1, q => Crv.Trim(q, e->m_t[0], e->m_t[1])))) return n; if (b == null) ONClass.Delete(n); return null; }
     public static void ON_Surface_DestroySurfaceTree(ON_Surface* a) { }
-    public static bool ON_Surface_AreaMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Shapes.AreaMass(a, b, d);
-    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint* g, double h, double i) => Shapes.VolumeMass(a, b, g != null ? VG.R(&g->x) : new Vec(0, 0, 0));
-    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => Shapes.VolumeMass(a, b, VG.R(&g.x));
+    public static bool ON_Surface_AreaMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, double g, double h) => Shapes.AreaMass(a, b, c, d, e, f);
+    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint* g, double h, double i) => Shapes.VolumeMass(a, b, g != null ? VG.R(&g->x) : new Vec(0, 0, 0), c, d, e, f);
+    public static bool ON_Surface_VolumeMassProperties(ON_Surface* a, ON_MassProperties* b, bool c, bool d, bool e, bool f, ON_3dPoint g, double h, double i) => Shapes.VolumeMass(a, b, VG.R(&g.x), c, d, e, f);
     public static ON_Surface* ON_Surface_Duplicate(ON_Surface* a) => (ON_Surface*)ONClass.Duplicate(a);
     public static ON_Surface* ON_Surface_DuplicateSurface(ON_Surface* a) => (ON_Surface*)ONClass.Duplicate(a);
     public static ON_Mesh* ON_Surface_CreateMesh(ON_Surface* a, ON_MeshParameters* b) => ON_Surface_CreateMesh(a, b, null);
@@ -949,19 +949,23 @@ internal static unsafe class Shapes
             }
         return true;
     }
-    public static bool AreaMass(void* p, ON_MassProperties* m, bool centroid)
+    public static bool AreaMass(void* p, ON_MassProperties* m, bool area, bool first, bool second, bool product)
     {
-        double A = 0; Vec c = new Vec(0, 0, 0);
-        if (!Integrate(p, (P, N, w) => { double d = N.L * w; A += d; c = c + P * d; }) || !(A > 0)) return false;
-        m->m_mass_type = 2; m->m_mass = A; m->m_bValidMass = true;
-        if (centroid) { c = c * (1 / A); m->m_x0 = c.x; m->m_y0 = c.y; m->m_z0 = c.z; m->m_bValidCentroid = true; }
+        double A = 0; double* F = stackalloc double[3], S = stackalloc double[9], o = stackalloc double[3];
+        if (!Integrate(p, (P, N, w) => { double d = N.L * w; A += d; for (int j = 0; j < 3; j++) { F[j] += d * P[j]; for (int k = 0; k < 3; k++) S[3 * j + k] += d * P[j] * P[k]; } }) || !(A > 0)) return false;
+        var r = new ON_MassProperties { m_mass_type = 2 };
+        Mass.Moments(&r, A, F, S, o);
+        Mass.Store(m, r, area, first, second, product);
         return true;
     }
-    public static bool VolumeMass(void* p, ON_MassProperties* m, Vec b)
+    /// <summary>Volume of the cones from base point b to the surface (mass type 3); a cone's first and second moments about b are 3/4 and 3/5 of its volume times those of its base point.</summary>
+    public static bool VolumeMass(void* p, ON_MassProperties* m, Vec b, bool volume, bool first, bool second, bool product)
     {
-        double V = 0;
-        if (!Integrate(p, (P, N, w) => V += ((P - b) * N) * w / 3)) return false;
-        m->m_mass_type = 3; m->m_mass = V; m->m_bValidMass = true;
+        double V = 0; double* F = stackalloc double[3], S = stackalloc double[9], o = stackalloc double[] { b.x, b.y, b.z };
+        if (!Integrate(p, (P, N, w) => { Vec q = P - b; double d = (q * N) * w / 3; V += d; for (int j = 0; j < 3; j++) { F[j] += d * 0.75 * q[j]; for (int k = 0; k < 3; k++) S[3 * j + k] += d * 0.6 * q[j] * q[k]; } })) return false;
+        var r = new ON_MassProperties { m_mass_type = 3 };
+        Mass.Moments(&r, V, F, S, o);
+        Mass.Store(m, r, volume, first, second, product);
         return true;
     }
 
