@@ -1302,7 +1302,7 @@ internal static unsafe partial class Crv
             for (int g = 0; g < 5; g++)
             {
                 double t = a + h + h * gx[g], w = gw[g] * h * At(p, t, 1).L; Vec x = At(p, t); L += w;
-                for (int j = 0; j < 3; j++) { F[j] += w * x[j]; for (int k = 0; k < 3; k++) S[3 * j + k] += w * x[j] * x[k]; }
+                Mass.Add(F, S, w, x);
             }
         }
         if (!(L > 0)) return false;
@@ -1409,7 +1409,7 @@ internal static unsafe partial class Crv
                 if (Ev3(p, a + h + h * gx[g], 1, 0, r))
                 {
                     Vec q = r[0] - b; double w = gw[g] * h * 0.5 * ((q ^ r[1]) * n); A += w;
-                    for (int j = 0; j < 3; j++) { F[j] += w * q[j] * 2 / 3; for (int k = 0; k < 3; k++) S[3 * j + k] += w * q[j] * q[k] / 2; }
+                    Mass.Add(F, S, w, q, 2.0 / 3, 0.5);
                 }
         }
         if (A == 0) return false;

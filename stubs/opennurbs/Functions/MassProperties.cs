@@ -93,6 +93,11 @@ internal static unsafe class Mass
         r->m_ccs_xx = Sw[0] - M * x0[0] * x0[0]; r->m_ccs_yy = Sw[4] - M * x0[1] * x0[1]; r->m_ccs_zz = Sw[8] - M * x0[2] * x0[2];
         r->m_ccs_xy = Sw[1] - M * x0[0] * x0[1]; r->m_ccs_yz = Sw[5] - M * x0[1] * x0[2]; r->m_ccs_zx = Sw[6] - M * x0[2] * x0[0];
     }
+    /// <summary>Adds an element of mass w at q (about the base point) to the first moments F and second moments S, scaled by f and s.</summary>
+    internal static void Add(double* F, double* S, double w, VG.V q, double f = 1, double s = 1)
+    {
+        for (int j = 0; j < 3; j++) { F[j] += w * f * q[j]; for (int k = 0; k < 3; k++) S[3 * j + k] += w * s * q[j] * q[k]; }
+    }
     /// <summary>Stores r in mp with the validity flags of what was asked for.</summary>
     internal static void Store(ON_MassProperties* mp, ON_MassProperties r, bool mass, bool first, bool second, bool product)
     {

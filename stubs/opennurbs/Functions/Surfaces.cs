@@ -954,7 +954,7 @@ internal static unsafe class Shapes
     public static bool AreaMass(void* p, ON_MassProperties* m, bool area, bool first, bool second, bool product)
     {
         double A = 0; double* F = stackalloc double[3], S = stackalloc double[9], o = stackalloc double[3];
-        if (!Integrate(p, (P, N, w) => { double d = N.L * w; A += d; for (int j = 0; j < 3; j++) { F[j] += d * P[j]; for (int k = 0; k < 3; k++) S[3 * j + k] += d * P[j] * P[k]; } }) || !(A > 0)) return false;
+        if (!Integrate(p, (P, N, w) => { double d = N.L * w; A += d; Mass.Add(F, S, d, P); }) || !(A > 0)) return false;
         var r = new ON_MassProperties { m_mass_type = 2 };
         Mass.Moments(&r, A, F, S, o);
         Mass.Store(m, r, area, first, second, product);
@@ -964,7 +964,7 @@ internal static unsafe class Shapes
     public static bool VolumeMass(void* p, ON_MassProperties* m, Vec b, bool volume, bool first, bool second, bool product)
     {
         double V = 0; double* F = stackalloc double[3], S = stackalloc double[9], o = stackalloc double[] { b.x, b.y, b.z };
-        if (!Integrate(p, (P, N, w) => { Vec q = P - b; double d = (q * N) * w / 3; V += d; for (int j = 0; j < 3; j++) { F[j] += d * 0.75 * q[j]; for (int k = 0; k < 3; k++) S[3 * j + k] += d * 0.6 * q[j] * q[k]; } })) return false;
+        if (!Integrate(p, (P, N, w) => { Vec q = P - b; double d = (q * N) * w / 3; V += d; Mass.Add(F, S, d, q, 0.75, 0.6); })) return false;
         var r = new ON_MassProperties { m_mass_type = 3 };
         Mass.Moments(&r, V, F, S, o);
         Mass.Store(m, r, volume, first, second, product);
