@@ -180,6 +180,15 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void VolumeMassProperties_WithNoBasePointUsesTheSurfacesOwn()
+        {
+            var mp = new OnMassProperties();
+            Assert.True(new OnSphere(new On3dPoint(1, 2, 3), 2).RevSurfaceForm().VolumeMassProperties(ref mp));
+            Near(32 * Math.PI / 3, mp.Volume());
+            Near(1, 2, 3, mp.Centroid());
+        }
+
+        [Fact]
         public void OffsetSurface_OfAPlaneLiesAlongTheNormal()
         {
             var plane = new OnPlaneSurface(new OnPlane(new On3dPoint(0, 0, 3), new On3dVector(0, 0, 1)));

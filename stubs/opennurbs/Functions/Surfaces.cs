@@ -960,9 +960,10 @@ internal static unsafe class Shapes
         Mass.Store(m, r, area, first, second, product);
         return true;
     }
-    /// <summary>Volume of the cones from base point b to the surface (mass type 3); a cone's first and second moments about b are 3/4 and 3/5 of its volume times those of its base point.</summary>
+    /// <summary>Volume of the cones from base point b (the bounding box centre when b is unset) to the surface (mass type 3); a cone's first and second moments about b are 3/4 and 3/5 of its volume times those of its base point.</summary>
     public static bool VolumeMass(void* p, ON_MassProperties* m, Vec b, bool volume, bool first, bool second, bool product)
     {
+        if (b.x == Globals.ON_UNSET_VALUE) { double* x = stackalloc double[6]; ONClass.BoundingBox(p, x); b = new Vec((x[0] + x[3]) / 2, (x[1] + x[4]) / 2, (x[2] + x[5]) / 2); }
         double V = 0; double* F = stackalloc double[3], S = stackalloc double[9], o = stackalloc double[] { b.x, b.y, b.z };
         if (!Integrate(p, (P, N, w) => { Vec q = P - b; double d = (q * N) * w / 3; V += d; Mass.Add(F, S, d, q, 0.75, 0.6); })) return false;
         var r = new ON_MassProperties { m_mass_type = 3 };
