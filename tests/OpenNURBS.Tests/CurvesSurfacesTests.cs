@@ -216,6 +216,14 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void CollapseSideWithoutPointUsesSideStart()
+        {
+            var s = OnUtil.ON_NurbsSurfaceQuadrilateral(new On3dPoint(0, 0, 0), new On3dPoint(2, 0, 0), new On3dPoint(2, 3, 0), new On3dPoint(0, 3, 1));
+            Assert.True(s.CollapseSide(0));
+            Near(0, 0, 0, s.PointAt(1, 0));
+        }
+
+        [Fact]
         public void InvalidInputsAreRejected()
         {
             var c = OnNurbsCurve.New();
