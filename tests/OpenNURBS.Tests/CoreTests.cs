@@ -34,7 +34,7 @@ namespace OpenNURBS.Tests
         [Fact]
         public void ClassIdCreatesANewObjectOfItsClass()
         {
-            foreach (OnObject o in new OnObject[] { new OnMesh(0, 0, false, false), new OnLayer(), new OnMaterial(), new OnGroup(), new OnLinetype(), new OnTexture(), new OnXModel_RenderLight().m_light, new OnInstanceDefinition() })
+            foreach (OnObject o in new OnObject[] { new OnMesh(0, 0, false, false), new OnLayer(), new OnMaterial(), new OnGroup(), new OnLinetype(), new OnTexture(), new OnXModel_RenderLight().m_light, new OnInstanceDefinition(), new OnAngularDimension2(), new OnAnnotationTextDot(), new OnHatch(), new OnLeader2(), new OnLinearDimension2(), new OnOrdinateDimension2(), new OnRadialDimension2(), new OnTextDot(), new OnTextEntity2() })
                 Assert.Equal(o.ClassId().ClassName(), o.ClassId().Create().ClassId().ClassName());
         }
 

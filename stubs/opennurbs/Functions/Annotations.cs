@@ -275,7 +275,7 @@ internal static unsafe class Ann
             if (!ok) TextLog.Print(log, "ON_Hatch: the plane or a loop is not valid.\n");
             return ok;
         });
-        h.Set<CtorFn>(p => NewHatch(p));
+        foreach (var (c, n, f) in new (string, int, CtorFn)[] { ("ON_LinearDimension2", sizeof(ON_LinearDimension2), p => OnNative.ON_LinearDimension2_New((ON_LinearDimension2*)p)), ("ON_RadialDimension2", sizeof(ON_RadialDimension2), p => OnNative.ON_RadialDimension2_New((ON_RadialDimension2*)p)), ("ON_AngularDimension2", sizeof(ON_AngularDimension2), p => OnNative.ON_AngularDimension2_New((ON_AngularDimension2*)p)), ("ON_OrdinateDimension2", sizeof(ON_OrdinateDimension2), p => OnNative.ON_OrdinateDimension2_New((ON_OrdinateDimension2*)p)), ("ON_Leader2", sizeof(ON_Leader2), p => OnNative.ON_Leader2_New((ON_Leader2*)p)), ("ON_TextEntity2", sizeof(ON_TextEntity2), p => OnNative.ON_TextEntity2_New((ON_TextEntity2*)p)), ("ON_TextDot", sizeof(ON_TextDot), p => OnNative.ON_TextDot_New((ON_TextDot*)p)), ("ON_AnnotationTextDot", sizeof(ON_AnnotationTextDot), p => OnNative.ON_AnnotationTextDot_New((ON_AnnotationTextDot*)p)), ("ON_Hatch", sizeof(ON_Hatch), p => OnNative.ON_Hatch_New((ON_Hatch*)p)) }) { ONClass.Get(c).Size = n; ONClass.Get(c).Set(f); }
     }
     static double* p_(void* p) => (double*)((byte*)p + 16);
 
