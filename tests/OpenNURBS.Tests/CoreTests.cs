@@ -34,7 +34,7 @@ namespace OpenNURBS.Tests
         [Fact]
         public void ClassIdCreatesANewObjectOfItsClass()
         {
-            foreach (OnObject o in new OnObject[] { new OnMesh(0, 0, false, false), new OnLayer(), new OnMaterial(), new OnGroup(), new OnLinetype(), new OnTexture(), new OnXModel_RenderLight().m_light, new OnInstanceDefinition() })
+            foreach (OnObject o in new OnObject[] { new OnMesh(0, 0, false, false), new OnLayer(), new OnMaterial(), new OnGroup(), new OnLinetype(), new OnTexture(), new OnXModel_RenderLight().m_light, new OnInstanceDefinition(), new OnFont(), new On3dmObjectAttributes(), new OnDimStyle(), new OnHatchPattern(), new OnHistoryRecord(), new OnMorphControl(), new OnPointCloud(), new OnPointGrid(), new OnTextureMapping() })
                 Assert.Equal(o.ClassId().ClassName(), o.ClassId().Create().ClassId().ClassName());
         }
 

@@ -225,6 +225,7 @@ internal static unsafe class Misc
     {
         foreach (string c in new[] { "ON_PointCloud", "ON_PointGrid", "ON_TextureMapping" }) Archive.Hook(c);
         ONClass pc = ONClass.Get("ON_PointCloud"), pg = ONClass.Get("ON_PointGrid"), tm = ONClass.Get("ON_TextureMapping"), vp = ONClass.Get("ON_Viewport");
+        pc.Size = sizeof(ON_PointCloud); pc.Set<CtorFn>(p => OnNative.ON_PointCloud_New((ON_PointCloud*)p)); pg.Size = sizeof(ON_PointGrid); pg.Set<CtorFn>(p => OnNative.ON_PointGrid_New((ON_PointGrid*)p)); tm.Size = sizeof(ON_TextureMapping); tm.Set<CtorFn>(p => OnNative.ON_TextureMapping_New((ON_TextureMapping*)p));
         pc.Set<TransformFn>((p, x) => { var c = (ON_PointCloud*)p; VG.BoxEmpty(&c->m_bbox); if ((c->m_flags & 2) != 0) VG.PXform(&c->m_plane, x); return PointList.Transform(&c->m_P, (ON_Xform*)x, 3, false, false) && PointList.Transform(&c->m_N, (ON_Xform*)x, 3, false, true); });
         pc.Set<BBoxFn>((p, mn, mx) => PointList.Box(&((ON_PointCloud*)p)->m_P, 3, false, mn, mx, false, null));
         pc.Set<DumpFn>((p, log) =>

@@ -371,6 +371,7 @@ internal static unsafe class Cage
         n.Set<IntFn>(p => ((ON_NurbsCage*)p)->m_dim, "Dimension");
         m.Set<CopyFn>((d, s) => { foreach (int o in Bufs) Crv.DupBuf(d, o); NativeArray.Unshare((byte*)d + 544, 80); });
         m.Set<DestroyFn>(p => OnNative.ON_MorphControl_Destroy((ON_MorphControl*)p));
+        m.Size = sizeof(ON_MorphControl); m.Set<CtorFn>(p => OnNative.ON_MorphControl_New((ON_MorphControl*)p));
         return true;
     }
     internal static void* Dup(void* p) => reg ? ONClass.Duplicate(p) : null;
