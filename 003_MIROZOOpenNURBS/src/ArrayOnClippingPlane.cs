@@ -145,10 +145,10 @@ namespace MIROZO.OpenNURBS
 			if( ptr == IntPtr.Zero )
 				return null;
 
-			// A const request ignores doDelete and owner, so a const wrapper never frees the
+			// A const request ignores doDelete, so a const wrapper never frees the
 			// memory.
 			if( isConst )
-				return new ArrayOnClippingPlane( (ClippingPlaneData*)ptr.ToPointer(), null );
+				return new ArrayOnClippingPlane( (ClippingPlaneData*)ptr.ToPointer(), owner );
 			else
 				return new ArrayOnClippingPlane( (ClippingPlaneData*)ptr.ToPointer(), doDelete, owner );
 		}
