@@ -169,9 +169,9 @@ namespace MIROZO.OpenNURBS
 			if( ptr == IntPtr.Zero)
 				return null;
 
-			// With isConst true, doDelete and owner are both ignored: the wrapper never deletes
-			// the memory and keeps no owner reference.
-			return isConst ? new ArrayOnClippingPlaneInfo((NativeClippingPlane*)ptr.ToPointer(),null) : new ArrayOnClippingPlaneInfo((NativeClippingPlane*)ptr.ToPointer(),doDelete,owner);
+			// With isConst true, doDelete is ignored: the wrapper never deletes
+			// the memory but keeps the owner reference.
+			return isConst ? new ArrayOnClippingPlaneInfo((NativeClippingPlane*)ptr.ToPointer(),owner) : new ArrayOnClippingPlaneInfo((NativeClippingPlane*)ptr.ToPointer(),doDelete,owner);
 		}
 
 		/// <summary>Provides clients access to constructor which takes IntPtrs.</summary>
