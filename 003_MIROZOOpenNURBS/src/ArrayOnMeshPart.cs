@@ -53,7 +53,7 @@ namespace MIROZO.OpenNURBS
     if( ptr == IntPtr.Zero )
       return null;
     if( isConst )
-      return new ArrayOnMeshPart((MeshPartNative*)ptr.ToPointer(), null);
+      return new ArrayOnMeshPart((MeshPartNative*)ptr.ToPointer(), owner);
     return new ArrayOnMeshPart((MeshPartNative*)ptr.ToPointer(), doDelete, owner);
     
    }
