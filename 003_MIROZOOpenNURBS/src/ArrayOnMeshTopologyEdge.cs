@@ -102,10 +102,10 @@ public partial class ArrayOnMeshTopologyEdge: IArrayOnMeshTopologyEdge, IDisposa
   public static unsafe ArrayOnMeshTopologyEdge WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, System.Object owner) {
     if (ptr == System.IntPtr.Zero)
       return null;
-    // A const wrapper ignores doDelete and owner, so it neither frees the array nor keeps the
-    // owner referenced.
+    // A const wrapper ignores doDelete, so it never frees the array, but it keeps the owner
+    // referenced.
     if (isConst)
-      return new ArrayOnMeshTopologyEdge((NativeEdgeArray*)ptr.ToPointer(), (System.Object)null);
+      return new ArrayOnMeshTopologyEdge((NativeEdgeArray*)ptr.ToPointer(), owner);
     return new ArrayOnMeshTopologyEdge((NativeEdgeArray*)ptr.ToPointer(), doDelete, owner);
   }
 
