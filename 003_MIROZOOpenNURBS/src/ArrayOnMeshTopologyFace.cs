@@ -90,10 +90,10 @@ public partial class ArrayOnMeshTopologyFace: IArrayOnMeshTopologyFace, IDisposa
   public static unsafe ArrayOnMeshTopologyFace WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, System.Object owner) {
     if (ptr == System.IntPtr.Zero)
       return null;
-    // A const wrapper ignores doDelete and owner, so it neither frees the array nor keeps the
-    // owner referenced.
+    // A const wrapper ignores doDelete, so it never frees the array, but it keeps the owner
+    // referenced.
     if (isConst)
-      return new ArrayOnMeshTopologyFace((NativeFaceArray*)ptr.ToPointer(), (System.Object)null);
+      return new ArrayOnMeshTopologyFace((NativeFaceArray*)ptr.ToPointer(), owner);
     return new ArrayOnMeshTopologyFace((NativeFaceArray*)ptr.ToPointer(), doDelete, owner);
   }
 
