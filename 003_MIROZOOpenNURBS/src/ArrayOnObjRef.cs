@@ -133,9 +133,9 @@ namespace MIROZO.OpenNURBS
 			if( ptr == IntPtr.Zero )
 				return null;
 
-			// A const request ignores doDelete and owner.
+			// A const request ignores doDelete but keeps the owner.
 			if( isConst )
-				return new ArrayOnObjRef( (NativeObjRefArray*)ptr.ToPointer(), null );
+				return new ArrayOnObjRef( (NativeObjRefArray*)ptr.ToPointer(), owner );
 			else
 				return new ArrayOnObjRef( (NativeObjRefArray*)ptr.ToPointer(), doDelete, owner );
 		}
