@@ -107,7 +107,7 @@ namespace MIROZO.OpenNURBS
 			if( ptr!=(System.IntPtr)0 )
 			{
 				if( isConst )
-					return new ArrayOnPlaneEquation((NativePlaneEquationArray*)ptr, null);
+					return new ArrayOnPlaneEquation((NativePlaneEquationArray*)ptr, owner);
 				else
 					return new ArrayOnPlaneEquation((NativePlaneEquationArray*)ptr, doDelete, owner);
 			}
