@@ -125,7 +125,7 @@ namespace MIROZO.OpenNURBS
 			if( ptr == System.IntPtr.Zero ) 
 				return null;
 			if( isConst )
-				return new ArrayOnTextureCoordinates((NativeTextureCoordinatesArray*) ptr.ToPointer(), null);
+				return new ArrayOnTextureCoordinates((NativeTextureCoordinatesArray*) ptr.ToPointer(), owner);
 			return new ArrayOnTextureCoordinates((NativeTextureCoordinatesArray*) ptr.ToPointer(), doDelete, owner);
 		}
 		
