@@ -57,13 +57,13 @@ return true;
 #endregion
 #region WrapNativePointer
 /// <summary>
-/// Zero yields null; a const wrap drops doDelete and owner and never deletes the native light.
+/// Zero yields null; a const wrap drops doDelete, keeps owner and never deletes the native light.
 /// </summary>
 public static unsafe OnLight WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner) {
 if (ptr == System.IntPtr.Zero) {
 return null;
 }if (isConst) {
-return new OnLight((ON_Light *)ptr.ToPointer(), null);
+return new OnLight((ON_Light *)ptr.ToPointer(), owner);
 }return new OnLight((ON_Light *)ptr.ToPointer(), doDelete, owner);
 }
 public static unsafe OnLight WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete) {
