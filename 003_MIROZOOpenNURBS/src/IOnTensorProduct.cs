@@ -135,9 +135,9 @@ namespace MIROZO.OpenNURBS
     {
       if (ptr == IntPtr.Zero)
         return null;
-      // Const wraps ignore doDelete and owner.
+      // Const wraps ignore doDelete.
       if (isConst)
-        return new OnTensorProduct((ON_TensorProduct*)ptr.ToPointer(), null);
+        return new OnTensorProduct((ON_TensorProduct*)ptr.ToPointer(), owner);
       return new OnTensorProduct((ON_TensorProduct*)ptr.ToPointer(), doDelete, owner);
     }
 
