@@ -279,6 +279,8 @@ namespace MIROZO.OpenNURBS {
     {
       // Compound assignment changes the native point of arg1 in place and returns the same object,
       // so every reference to it sees the new value.
+      if( arg1.m_ptr == null )
+        throw new ConstException("On2dPoint", "op_MultiplicationAssignment");
       unsafe { On2dPoint___op_MultiplicationAssignment(arg1.m_ptr, arg2); }
       return arg1;
     }
@@ -289,6 +291,8 @@ namespace MIROZO.OpenNURBS {
     [System.Runtime.CompilerServices.SpecialName]
     public static unsafe On2dPoint op_DivisionAssignment(On2dPoint arg1, double arg2)
     {
+      if( arg1.m_ptr == null )
+        throw new ConstException("On2dPoint", "op_DivisionAssignment");
       unsafe { On2dPoint___op_DivisionAssignment(arg1.m_ptr, arg2); }
       return arg1;
     }
@@ -300,6 +304,8 @@ namespace MIROZO.OpenNURBS {
     public static unsafe On2dPoint op_AdditionAssignment(On2dPoint arg1, IOn2dVector arg2)
     {
       On2dVector  a2 = (On2dVector)arg2;
+      if( arg1.m_ptr == null )
+        throw new ConstException("On2dPoint", "op_AdditionAssignment");
       unsafe { On2dPoint___op_AdditionAssignment_Vector( arg1.m_ptr, a2.m_cptr); }
       return arg1;
     }
@@ -308,6 +314,8 @@ namespace MIROZO.OpenNURBS {
     public static unsafe On2dPoint op_AdditionAssignment(On2dPoint arg1, IOn2dPoint arg2)
     {
       On2dPoint  a2 = (On2dPoint)arg2;
+      if( arg1.m_ptr == null )
+        throw new ConstException("On2dPoint", "op_AdditionAssignment");
       unsafe { On2dPoint___op_AdditionAssignment_Point( arg1.m_ptr, a2.m_cptr); }
       return arg1;
     }
@@ -319,6 +327,8 @@ namespace MIROZO.OpenNURBS {
     public static unsafe On2dPoint op_SubtractionAssignment(On2dPoint arg1, IOn2dVector arg2)
     {
       On2dVector  a2 = (On2dVector)arg2;
+      if( arg1.m_ptr == null )
+        throw new ConstException("On2dPoint", "op_SubtractionAssignment");
       unsafe { On2dPoint___op_SubtractionAssignment_Vector( arg1.m_ptr, a2.m_cptr); }
       return arg1;
     }
@@ -327,6 +337,8 @@ namespace MIROZO.OpenNURBS {
     public static unsafe On2dPoint op_SubtractionAssignment(On2dPoint arg1, IOn2dPoint arg2)
     {
       On2dPoint  a2 = (On2dPoint)arg2;
+      if( arg1.m_ptr == null )
+        throw new ConstException("On2dPoint", "op_SubtractionAssignment");
       unsafe { On2dPoint___op_SubtractionAssignment_Point( arg1.m_ptr, a2.m_cptr); }
       return arg1;
     }
@@ -336,11 +348,11 @@ namespace MIROZO.OpenNURBS {
     /// </summary>
     public static unsafe double operator *(On2dPoint arg1, IOn4dPoint arg2)
     {
-      // Dot product with a 4d point; the native call receives this point's writable pointer.
+      // Dot product with a 4d point; the native call receives this point's read pointer.
       On2dPoint  a1 = (On2dPoint)arg1;
       ON_4dPoint *a2 = ((On4dPoint)arg2).m_cptr;
       double rc;
-      unsafe { rc = On2dPoint___op_Multiplication_4dPoint(a1.m_ptr, a2); }
+      unsafe { rc = On2dPoint___op_Multiplication_4dPoint(a1.m_cptr, a2); }
       return rc;
     }
 
@@ -349,7 +361,7 @@ namespace MIROZO.OpenNURBS {
       On2dPoint  a1 = (On2dPoint)arg1;
       ON_2dVector *a2 = ((On2dVector)arg2).m_cptr;
       double rc;
-      unsafe { rc = On2dPoint___op_Multiplication_Vector(a1.m_ptr, a2); }
+      unsafe { rc = On2dPoint___op_Multiplication_Vector(a1.m_cptr, a2); }
       return rc;
     }
 
@@ -358,7 +370,7 @@ namespace MIROZO.OpenNURBS {
       On2dPoint  a1 = (On2dPoint)arg1;
       ON_2dPoint *a2 = ((On2dPoint)arg2).m_cptr;
       double rc;
-      unsafe { rc = On2dPoint___op_Multiplication_Point(a1.m_ptr, a2); }
+      unsafe { rc = On2dPoint___op_Multiplication_Point(a1.m_cptr, a2); }
       return rc;
     }
 
@@ -381,7 +393,7 @@ namespace MIROZO.OpenNURBS {
         ON_2dPoint *a2 = ((On2dPoint)arg2).m_cptr;
         bool rc;
         // Exact coordinate comparison, not tolerance-based.
-        unsafe { rc = On2dPoint___op_Equality( a1.m_ptr, a2); }
+        unsafe { rc = On2dPoint___op_Equality( a1.m_cptr, a2); }
         return rc;
       }
       return false;
@@ -403,7 +415,7 @@ namespace MIROZO.OpenNURBS {
       On2dPoint  a1 = (On2dPoint)arg1;
       ON_2dPoint *a2 = ((On2dPoint)arg2).m_cptr;
       bool rc;
-      unsafe { rc = On2dPoint___op_LessThanEqual(a1.m_ptr, a2); }
+      unsafe { rc = On2dPoint___op_LessThanEqual(a1.m_cptr, a2); }
       return rc;
     }
 
@@ -412,7 +424,7 @@ namespace MIROZO.OpenNURBS {
       On2dPoint  a1 = (On2dPoint)arg1;
       ON_2dPoint *a2 = ((On2dPoint)arg2).m_cptr;
       bool rc;
-      unsafe { rc = On2dPoint___op_GreaterThanEqual(a1.m_ptr, a2); }
+      unsafe { rc = On2dPoint___op_GreaterThanEqual(a1.m_cptr, a2); }
       return rc;
     }
 
@@ -421,7 +433,7 @@ namespace MIROZO.OpenNURBS {
       On2dPoint  a1 = (On2dPoint)arg1;
       ON_2dPoint *a2 = ((On2dPoint)arg2).m_cptr;
       bool rc;
-      unsafe { rc = On2dPoint___op_LessThan(a1.m_ptr, a2); }
+      unsafe { rc = On2dPoint___op_LessThan(a1.m_cptr, a2); }
       return rc;
     }
 
@@ -430,7 +442,7 @@ namespace MIROZO.OpenNURBS {
       On2dPoint  a1 = (On2dPoint)arg1;
       ON_2dPoint *a2 = ((On2dPoint)arg2).m_cptr;
       bool rc;
-      unsafe { rc = On2dPoint___op_GreaterThan(a1.m_ptr, a2); }
+      unsafe { rc = On2dPoint___op_GreaterThan(a1.m_cptr, a2); }
       return rc;
     }
 #endregion
