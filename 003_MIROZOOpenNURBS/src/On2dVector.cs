@@ -253,10 +253,10 @@ return rc;
 			// A zero pointer gives null instead of a wrapper around nothing.
 			if( ptr==System.IntPtr.Zero )
 				return null;
-			// With isConst the doDelete and owner arguments are ignored: the wrapper is read-only
+			// With isConst the doDelete argument is ignored and owner is kept: the wrapper is read-only
 			// and never frees the memory.
 			if( isConst )
-				return new On2dVector( (ON_2dVector*)ptr, null );
+				return new On2dVector( (ON_2dVector*)ptr, owner );
 			return new On2dVector( (ON_2dVector*)ptr, doDelete, owner );
 		}
 
