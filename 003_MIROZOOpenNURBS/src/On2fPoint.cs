@@ -302,7 +302,7 @@ namespace MIROZO.OpenNURBS
 
       if (true == isConst)
       {
-        return new On2fPoint((ON_2fPoint*)ptr.ToPointer(), null);
+        return new On2fPoint((ON_2fPoint*)ptr.ToPointer(), owner);
       }
       return new On2fPoint((ON_2fPoint*)ptr.ToPointer(), doDelete, owner);
     }
@@ -442,7 +442,7 @@ namespace MIROZO.OpenNURBS
       else if( arg2 != null )
       {
         ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-        return Module1.jkq(arg1.m_ptr, _arg2);
+        return Module1.jkq(arg1.m_cptr, _arg2);
       }
         return false;
     }
