@@ -206,14 +206,14 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
 #endregion
 
         /// <summary>
-        /// Returns null for a zero pointer. Const wraps ignore doDelete and owner.
+        /// Returns null for a zero pointer. Const wraps ignore doDelete.
         /// </summary>
         public static unsafe On2fVector WrapNativePointer(IntPtr ptr, [MarshalAs( UnmanagedType.U1)]bool isConst, [MarshalAs( UnmanagedType.U1)]bool doDelete, object owner)
         {
             if( ptr==IntPtr.Zero )
               return null;
             if( isConst )
-              return new On2fVector((ON_2fVector*)ptr.ToPointer(), null);
+              return new On2fVector((ON_2fVector*)ptr.ToPointer(), owner);
             return new On2fVector((ON_2fVector*)ptr.ToPointer(), doDelete, owner);
         }
         public static unsafe On2fVector WrapNativePointer(IntPtr ptr, [MarshalAs( UnmanagedType.U1)]bool isConst, [MarshalAs( UnmanagedType.U1)]bool doDelete)
