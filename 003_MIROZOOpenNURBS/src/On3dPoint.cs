@@ -202,13 +202,13 @@ namespace MIROZO.OpenNURBS {
 		}
 
 		/// <summary>
-		/// A zero pointer gives null instead of a wrapper. For isConst, doDelete and owner are
-		/// ignored and the result is a read-only, non-owning view.
+		/// A zero pointer gives null instead of a wrapper. For isConst, doDelete is ignored and the
+		/// result is a read-only, non-owning view that keeps owner referenced.
 		/// </summary>
 		public static unsafe On3dPoint WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner) {
 			if (ptr == System.IntPtr.Zero) return null;
 			if (isConst)
-				return new On3dPoint((ON_3dPoint*)ptr.ToPointer(), (object)null);
+				return new On3dPoint((ON_3dPoint*)ptr.ToPointer(), owner);
 			return new On3dPoint((ON_3dPoint*)ptr.ToPointer(), doDelete, owner);
 		}
 
