@@ -270,15 +270,15 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. A const wrapper ignores doDelete and owner, so it is never
-    /// freed and holds no owner reference.
+    /// Returns null for a zero pointer. A const wrapper ignores doDelete, so it is never
+    /// freed, and it keeps the owner reference.
     /// </summary>
     public static unsafe On3dVector WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if( ptr==IntPtr.Zero )
         return null;
       if (isConst)
-        return new On3dVector((ON_3dVector*) ptr, (object)null);
+        return new On3dVector((ON_3dVector*) ptr, owner);
       return new On3dVector((ON_3dVector*) ptr, doDelete, owner);
     }
 
@@ -392,28 +392,28 @@ namespace MIROZO.OpenNURBS
       ON_4dPoint* ptr_arg2 = ((On4dPoint)arg2).m_cptr;
       // Dot product with the other operand; the 0.0F starting value is always overwritten.
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe double operator *(On3dVector arg1, IOn3fVector arg2)
     {
       ON_3fVector* ptr_arg2 = ((On3fVector)arg2).m_cptr;
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe double operator *(On3dVector arg1, IOn3dPoint arg2)
     {
       ON_3dPoint* ptr_arg2 = ((On3dPoint)arg2).constPointer;
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe double operator *(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     /// <summary>
@@ -427,7 +427,7 @@ namespace MIROZO.OpenNURBS
       {
         ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
         bool ret = false;
-        ret = OpenNurbsPINVOKE.jol(arg1.m_ptr, ptr_arg2);
+        ret = OpenNurbsPINVOKE.jol(arg1.m_cptr, ptr_arg2);
         return ret;
       }
       return false;
@@ -446,28 +446,28 @@ namespace MIROZO.OpenNURBS
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jom(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.jom(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe bool operator >=(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jon(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.jon(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe bool operator <(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.joo(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.joo(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe bool operator >(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jop(arg1.m_ptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.jop(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public virtual unsafe bool IsValid()
