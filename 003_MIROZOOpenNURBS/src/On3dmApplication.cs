@@ -206,11 +206,11 @@ public unsafe class On3dmApplication : IOn3dmApplication, IDisposable
   /// <param name="owner">Owner of the Pointer.</param>
   public static On3dmApplication WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
   {
-    // A zero pointer gives null; in the const case doDelete and owner are ignored.
+    // A zero pointer gives null; in the const case doDelete is ignored.
     if (ptr == IntPtr.Zero)
       return null;
     else if(isConst)
-      return new On3dmApplication( (ON_3dmApplication*)ptr.ToPointer(), null );
+      return new On3dmApplication( (ON_3dmApplication*)ptr.ToPointer(), owner );
     else
       return new On3dmApplication( (ON_3dmApplication*)ptr.ToPointer(), doDelete, owner );
   }
@@ -369,6 +369,14 @@ public unsafe class On3dmApplication : IOn3dmApplication, IDisposable
     Dispose(true);
     // No need to finalize the spawned destructor, if NoDelete is clear.
     System.GC.SuppressFinalize(this);
+  }
+
+  /// <summary>
+  /// Finalizer releases the native object when Dispose was not called.
+  /// </summary>
+  ~On3dmApplication()
+  {
+    Dispose(false);
   }
  }
 }
