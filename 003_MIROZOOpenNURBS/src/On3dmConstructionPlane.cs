@@ -222,7 +222,7 @@ namespace MIROZO.OpenNURBS
 		if(ptr==IntPtr.Zero)
 			return null;
 		if(isConst)
-			return new On3dmConstructionPlane((ON_3dmConstructionPlane*)(ptr.ToPointer()), (object)null);
+			return new On3dmConstructionPlane((ON_3dmConstructionPlane*)(ptr.ToPointer()), owner);
 		return new On3dmConstructionPlane((ON_3dmConstructionPlane*)(ptr.ToPointer()), doDelete, owner);
 	}
 
