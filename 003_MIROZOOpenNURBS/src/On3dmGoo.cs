@@ -274,6 +274,11 @@ namespace MIROZO.OpenNURBS
       }
     }
 
+    ~On3dmGoo()
+    {
+      Dispose(false);
+    }
+
     public void Dispose()
     {
       // Both calls suppress finalization; calling it twice is harmless.
