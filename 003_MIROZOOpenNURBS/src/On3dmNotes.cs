@@ -231,7 +231,7 @@ public unsafe class On3dmNotes : IOn3dmNotes, IDisposable
     if (ptr == IntPtr.Zero)
       return null;
     else if(isConst)
-      return new On3dmNotes( (ON_3dmNotes*)ptr.ToPointer(), null );
+      return new On3dmNotes( (ON_3dmNotes*)ptr.ToPointer(), owner );
     else
       return new On3dmNotes( (ON_3dmNotes*)ptr.ToPointer(), doDelete, owner );
   }
