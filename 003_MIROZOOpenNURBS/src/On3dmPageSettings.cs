@@ -235,9 +235,9 @@ namespace MIROZO.OpenNURBS
 
         // A zero pointer gives null rather than an empty wrapper.
         if (nptr == (ON_3dmPageSettings *)0) return null;
-        // isConst wins: doDelete and owner are then ignored, and the wrapper never deletes.
+        // isConst wins: doDelete is then ignored, and the wrapper never deletes.
         if (isConst)
-            return new On3dmPageSettings(nptr, null);
+            return new On3dmPageSettings(nptr, owner);
         return new On3dmPageSettings(nptr, doDelete, owner);
     }
 
