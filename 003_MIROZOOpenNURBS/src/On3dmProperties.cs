@@ -207,11 +207,11 @@ public unsafe class On3dmProperties : IOn3dmProperties, IDisposable
   /// <param name="owner">Owner of the Pointer.</param>
   public static On3dmProperties WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
   {
-    // A zero pointer gives null; in the const case doDelete and owner are ignored.
+    // A zero pointer gives null; in the const case doDelete is ignored.
     if (ptr == IntPtr.Zero)
       return null;
     else if(isConst)
-      return new On3dmProperties( (ON_3dmProperties*)ptr.ToPointer(), null );
+      return new On3dmProperties( (ON_3dmProperties*)ptr.ToPointer(), owner );
     else
       return new On3dmProperties( (ON_3dmProperties*)ptr.ToPointer(), doDelete, owner );
   }
