@@ -222,8 +222,8 @@ namespace MIROZO.OpenNURBS
       this.m_cptr = (ON_3dmRenderSettings*) 0;
     }
     /// <summary>
-    /// A zero pointer yields null rather than a wrapper. When isConst is set, doDelete and owner
-    /// are ignored: the result is read-only, never frees the record, and keeps no owner reference.
+    /// A zero pointer yields null rather than a wrapper. When isConst is set, doDelete is
+    /// ignored: the result is read-only, never frees the record, and keeps a reference to owner.
     /// </summary>
     public static unsafe On3dmRenderSettings WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
     {
@@ -234,7 +234,7 @@ namespace MIROZO.OpenNURBS
       }
       else
       {
-        renderSettings = !isConst ? new On3dmRenderSettings((ON_3dmRenderSettings*) ptr.ToPointer(), doDelete, owner) : new On3dmRenderSettings((ON_3dmRenderSettings*) ptr.ToPointer(), (object) null);
+        renderSettings = !isConst ? new On3dmRenderSettings((ON_3dmRenderSettings*) ptr.ToPointer(), doDelete, owner) : new On3dmRenderSettings((ON_3dmRenderSettings*) ptr.ToPointer(), owner);
       }
       return renderSettings;
     }
