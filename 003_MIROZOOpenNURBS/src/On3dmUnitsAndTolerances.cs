@@ -198,14 +198,14 @@ namespace MIROZO.OpenNURBS
 			return;
 		}
 		/// <summary>
-		/// Returns null for a zero pointer. A const wrapper ignores doDelete and owner, so it never
+		/// Returns null for a zero pointer. A const wrapper ignores doDelete, so it never
 		/// frees the native object.
 		/// </summary>
 		public static unsafe On3dmUnitsAndTolerances WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
 		{
 			if (ptr == System.IntPtr.Zero)
 				return null;
-			return isConst ? new On3dmUnitsAndTolerances((ON_3dmUnitsAndTolerances*)ptr.ToPointer(), null)
+			return isConst ? new On3dmUnitsAndTolerances((ON_3dmUnitsAndTolerances*)ptr.ToPointer(), owner)
 			                        : new On3dmUnitsAndTolerances((ON_3dmUnitsAndTolerances*)ptr.ToPointer(), doDelete, owner);
 		}
 		public static unsafe On3dmUnitsAndTolerances WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete)
