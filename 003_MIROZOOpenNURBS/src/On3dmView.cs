@@ -215,9 +215,9 @@ using System.Runtime.InteropServices;
 
         // A zero pointer gives null.
         if (nptr == (ON_3dmView *)0) return null;
-        // isConst ignores doDelete and owner. The result is read-only and never deletes.
+        // isConst ignores doDelete. The result is read-only and never deletes.
         if (isConst)
-            return new On3dmView(nptr, null);
+            return new On3dmView(nptr, owner);
         return new On3dmView(nptr, doDelete, owner);
     }
 
