@@ -210,8 +210,8 @@ namespace MIROZO.OpenNURBS {
     {
       // A zero pointer yields null rather than a wrapper, so callers must check the result.
       if (ptr==IntPtr.Zero) return null;
-      // A const wrapper never owns the record, so doDelete and owner are ignored here.
-      if (isConst) return new On3dmViewPosition((ON_3dmViewPosition*)ptr.ToPointer(), null);
+      // A const wrapper never owns the record, so doDelete is ignored here; owner is kept alive.
+      if (isConst) return new On3dmViewPosition((ON_3dmViewPosition*)ptr.ToPointer(), owner);
       return new On3dmViewPosition((ON_3dmViewPosition*)ptr.ToPointer(), doDelete, owner);
     }
     static public unsafe On3dmViewPosition WrapNativePointer(IntPtr ptr,
