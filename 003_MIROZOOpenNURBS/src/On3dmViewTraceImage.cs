@@ -170,8 +170,8 @@ namespace MIROZO.OpenNURBS {
                                                    object owner)
     {
       if (ptr==IntPtr.Zero) return null;
-      // A const wrapper never owns the record, so doDelete and owner are ignored.
-      if (isConst) return new On3dmViewTraceImage((ON_3dmViewTraceImage*)ptr.ToPointer(), null);
+      // A const wrapper never owns the record, so doDelete is ignored.
+      if (isConst) return new On3dmViewTraceImage((ON_3dmViewTraceImage*)ptr.ToPointer(), owner);
       return new On3dmViewTraceImage((ON_3dmViewTraceImage*)ptr.ToPointer(), doDelete, owner);
     }
     static public unsafe On3dmViewTraceImage WrapNativePointer(IntPtr ptr,
