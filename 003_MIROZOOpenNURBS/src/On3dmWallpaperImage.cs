@@ -144,8 +144,8 @@ namespace MIROZO.OpenNURBS {
                                                    object owner)
     {
       if (ptr==IntPtr.Zero) return null;
-      // A const wrapper never owns the record, so doDelete and owner are ignored.
-      if (isConst) return new On3dmWallpaperImage((ON_3dmWallpaperImage*)ptr.ToPointer(), null);
+      // A const wrapper never owns the record, so doDelete is ignored; owner is still kept alive.
+      if (isConst) return new On3dmWallpaperImage((ON_3dmWallpaperImage*)ptr.ToPointer(), owner);
       return new On3dmWallpaperImage((ON_3dmWallpaperImage*)ptr.ToPointer(), doDelete, owner);
     }
     static public unsafe On3dmWallpaperImage WrapNativePointer(IntPtr ptr,
