@@ -459,6 +459,10 @@ namespace MIROZO.OpenNURBS
     [SpecialName]
     public static unsafe On3fPoint op_MultiplicationAssignment(On3fPoint arg1, float arg2)
     {
+      if (arg1.m_ptr == null)
+      {
+        throw new ConstException("On3fPoint", "op_MultiplicationAssignment");
+      }
       Module1.gym(arg1.m_ptr, arg2);
       return arg1;
     }
@@ -466,6 +470,10 @@ namespace MIROZO.OpenNURBS
     [SpecialName]
     public static unsafe On3fPoint op_DivisionAssignment(On3fPoint arg1, float arg2)
     {
+      if (arg1.m_ptr == null)
+      {
+        throw new ConstException("On3fPoint", "op_DivisionAssignment");
+      }
       Module1.gyn(arg1.m_ptr, arg2);
       return arg1;
     }
@@ -474,6 +482,10 @@ namespace MIROZO.OpenNURBS
     public static unsafe On3fPoint op_AdditionAssignment(On3fPoint arg1, IOn3fVector arg2)
     {
       On3fVector onv = (On3fVector)arg2;
+      if (arg1.m_ptr == null)
+      {
+        throw new ConstException("On3fPoint", "op_AdditionAssignment");
+      }
       Module1.gyo(arg1.m_ptr, onv.m_cptr);
       return arg1;
     }
@@ -486,6 +498,10 @@ namespace MIROZO.OpenNURBS
     public static unsafe On3fPoint op_AdditionAssignment(On3fPoint arg1, IOn3fPoint arg2)
     {
       On3fPoint mCptr = (On3fPoint)arg2;
+      if (arg1.m_ptr == null)
+      {
+        throw new ConstException("On3fPoint", "op_AdditionAssignment");
+      }
       Module1.gyo(arg1.m_ptr, mCptr.constPointer);
       return arg1;
     }
@@ -494,6 +510,10 @@ namespace MIROZO.OpenNURBS
     public static unsafe On3fPoint op_SubtractionAssignment(On3fPoint arg1, IOn3fVector arg2)
     {
       On3fVector onv = (On3fVector)arg2;
+      if (arg1.m_ptr == null)
+      {
+        throw new ConstException("On3fPoint", "op_SubtractionAssignment");
+      }
       Module1.gyp(arg1.m_ptr, onv.m_cptr);
       return arg1;
     }
@@ -502,6 +522,10 @@ namespace MIROZO.OpenNURBS
     public static unsafe On3fPoint op_SubtractionAssignment(On3fPoint arg1, IOn3fPoint arg2)
     {
       On3fPoint mCptr = (On3fPoint)arg2;
+      if (arg1.m_ptr == null)
+      {
+        throw new ConstException("On3fPoint", "op_SubtractionAssignment");
+      }
       Module1.gyp(arg1.m_ptr, mCptr.constPointer);
       return arg1;
     }
