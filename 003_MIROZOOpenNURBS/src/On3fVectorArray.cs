@@ -65,7 +65,7 @@ namespace MIROZO.OpenNURBS
             // writable pointer.
             if (isConst)
             {
-                return new On3fVectorArray((ON_3fVectorArray*)ptr.ToPointer(), null);
+                return new On3fVectorArray((ON_3fVectorArray*)ptr.ToPointer(), owner);
             }
             return new On3fVectorArray((ON_3fVectorArray*)ptr.ToPointer(), doDelete, owner);
         }
