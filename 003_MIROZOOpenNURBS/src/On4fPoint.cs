@@ -237,15 +237,15 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
 #endregion
 
         /// <summary>
-        /// Returns null for a zero pointer. A const wrap ignores both doDelete and owner, so the
-        /// wrapper never frees the memory and holds no owner reference.
+        /// Returns null for a zero pointer. A const wrap ignores doDelete, so the wrapper never
+        /// frees the memory, and it keeps a reference to the owner.
         /// </summary>
         public static unsafe On4fPoint WrapNativePointer(IntPtr ptr, [MarshalAs( UnmanagedType.U1)]bool isConst, [MarshalAs( UnmanagedType.U1)]bool doDelete, object owner)
         {
             if( ptr==IntPtr.Zero )
               return null;
             if( isConst )
-              return new On4fPoint((ON_4fPoint*)ptr.ToPointer(), null);
+              return new On4fPoint((ON_4fPoint*)ptr.ToPointer(), owner);
             return new On4fPoint((ON_4fPoint*)ptr.ToPointer(), doDelete, owner);
         }
         public static unsafe On4fPoint WrapNativePointer(IntPtr ptr, [MarshalAs( UnmanagedType.U1)]bool isConst, [MarshalAs( UnmanagedType.U1)]bool doDelete)
@@ -329,13 +329,17 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
 #region operators
 
     /// <summary>
-    /// Compound assignment operators act in place on arg1's native object through m_ptr, with no
-    /// const check, and return the same instance.
+    /// Compound assignment operators act in place on arg1's native object through m_ptr, throw
+    /// ConstException if arg1 is read-only, and return the same instance.
     /// </summary>
     [System.Runtime.CompilerServices.SpecialName]
     public static unsafe On4fPoint op_MultiplicationAssignment(On4fPoint arg1, float arg2)
     {
       ON_4fPoint* n1 = arg1.m_ptr;
+      if( n1 == null )
+      {
+        throw new ConstException("On4fPoint", "op_MultiplicationAssignment");
+      }
       ON_4fPoint_MultiplyEquals(n1, arg2);
       return arg1;
     }
@@ -344,6 +348,10 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
     public static unsafe On4fPoint op_DivisionAssignment(On4fPoint arg1, float arg2)
     {
       ON_4fPoint* n1 = arg1.m_ptr;
+      if( n1 == null )
+      {
+        throw new ConstException("On4fPoint", "op_DivisionAssignment");
+      }
       ON_4fPoint_DivideEquals(n1, arg2);
       return arg1;
     }
@@ -354,6 +362,10 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
       On4fPoint temp2 = (On4fPoint)arg2;
       ON_4fPoint* n1 = arg1.m_ptr;
       ON_4fPoint* c2 = temp2.constNativePointer;
+      if( n1 == null )
+      {
+        throw new ConstException("On4fPoint", "op_AdditionAssignment");
+      }
       ON_4fPoint_PlusEquals(n1, c2);
       return arg1;
     }
@@ -364,6 +376,10 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
       On4fPoint temp2 = (On4fPoint)arg2;
       ON_4fPoint* n1 = arg1.m_ptr;
       ON_4fPoint* c2 = temp2.constNativePointer;
+      if( n1 == null )
+      {
+        throw new ConstException("On4fPoint", "op_SubtractionAssignment");
+      }
       ON_4fPoint_MinusEquals(n1, c2);
       return arg1;
     }
