@@ -92,14 +92,14 @@ namespace MIROZO.OpenNURBS
 
         /// <summary>
         /// A zero handle yields null rather than a wrapper around nothing. With isConst, doDelete
-        /// and owner are ignored and a read-only wrapper is built.
+        /// is ignored and a read-only wrapper is built that keeps owner.
         /// </summary>
         public static new OnAnnotation WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
         {
             if (ptr == IntPtr.Zero)
                 return null;
             if (isConst)
-                return new OnAnnotation((ON_Annotation*)ptr.ToPointer(), null);
+                return new OnAnnotation((ON_Annotation*)ptr.ToPointer(), owner);
 
             return new OnAnnotation((ON_Annotation*)ptr.ToPointer(), doDelete, owner);
         }
