@@ -289,10 +289,10 @@ namespace MIROZO.OpenNURBS
       if( ptr == System.IntPtr.Zero )
         return null;
 
-      // A const wrap ignores doDelete and owner: such a wrapper never frees the memory and holds
-      // no owner reference.
+      // A const wrap ignores doDelete: such a wrapper never frees the memory, but it keeps the
+      // owner referenced.
       if( isConst )
-        return new OnBezierCurve( (ON_BezierCurve*)ptr.ToPointer(), null );
+        return new OnBezierCurve( (ON_BezierCurve*)ptr.ToPointer(), owner );
 
       return new OnBezierCurve( (ON_BezierCurve*)ptr.ToPointer(), doDelete, owner );
     }
