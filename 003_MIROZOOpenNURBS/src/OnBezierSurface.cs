@@ -252,11 +252,11 @@ namespace MIROZO.OpenNURBS
 			{
 				return null;
 			}
-			// In the const case, doDelete and owner are ignored. The view never frees the object
-			// and keeps no owner alive.
+			// In the const case, doDelete is ignored. The view never frees the object but keeps
+			// the owner alive.
 			if (isConst)
 			{
-				return new OnBezierSurface((ON_BezierSurface*)(void*)ptr, null);
+				return new OnBezierSurface((ON_BezierSurface*)(void*)ptr, owner);
 			}
 			return new OnBezierSurface((ON_BezierSurface*)(void*)ptr, doDelete, owner);
 		}
