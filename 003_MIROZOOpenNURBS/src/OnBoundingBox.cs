@@ -154,12 +154,12 @@ public unsafe class OnBoundingBox : IDisposable, IOnBoundingBox
   }
   #endregion
   /// <summary>
-  /// Returns null for a zero pointer. A const wrap ignores doDelete and owner, so it never frees
-  /// the box and keeps no owner alive.
+  /// Returns null for a zero pointer. A const wrap ignores doDelete, so it never frees
+  /// the box, but it keeps the owner alive.
   /// </summary>
   public static OnBoundingBox WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner) {
     if (ptr==System.IntPtr.Zero) return null;
-    if (isConst) return new OnBoundingBox((ON_BoundingBox*)(ptr.ToPointer()),null);
+    if (isConst) return new OnBoundingBox((ON_BoundingBox*)(ptr.ToPointer()),owner);
     else return new OnBoundingBox((ON_BoundingBox*)(ptr.ToPointer()),doDelete,owner);
   }
   public static OnBoundingBox WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete) {
