@@ -79,12 +79,12 @@ namespace MIROZO.OpenNURBS
     {
       unsafe
       {
-        // A zero handle gives null. A const wrap ignores doDelete and owner, so it never deletes
+        // A zero handle gives null. A const wrap ignores doDelete, so it never deletes
         // the edge.
         if (ptr == System.IntPtr.Zero) return null;
         else if (isConst)
         {
-          return new OnBrepEdge((ON_BrepEdge*)ptr.ToPointer(), (object)null);
+          return new OnBrepEdge((ON_BrepEdge*)ptr.ToPointer(), owner);
         }
         else return new OnBrepEdge((ON_BrepEdge*)ptr.ToPointer(), doDelete, owner);
       }
