@@ -87,7 +87,7 @@ namespace MIROZO.OpenNURBS
 		{
 			if(ptr == System.IntPtr.Zero)
 				return null;
-			return (isConst) ? new OnBrepFace( (ON_BrepFace *)ptr.ToPointer(), null ) : new OnBrepFace( (ON_BrepFace *)ptr.ToPointer(), doDelete, owner );
+			return (isConst) ? new OnBrepFace( (ON_BrepFace *)ptr.ToPointer(), owner ) : new OnBrepFace( (ON_BrepFace *)ptr.ToPointer(), doDelete, owner );
 		}
 
 		public static unsafe OnBrepFace WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.I1)] bool isConst, [MarshalAs(UnmanagedType.I1)] bool doDelete)
