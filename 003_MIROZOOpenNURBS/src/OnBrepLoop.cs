@@ -102,8 +102,8 @@ namespace MIROZO.OpenNURBS
 		{
 			if(ptr == System.IntPtr.Zero)
 				return null;
-			// A const wrap ignores doDelete and owner and passes a null owner.
-			return (isConst) ? new OnBrepLoop( (ON_BrepLoop *)ptr.ToPointer(), null ) : new OnBrepLoop( (ON_BrepLoop *)ptr.ToPointer(), doDelete, owner );
+			// A const wrap ignores doDelete and keeps the owner.
+			return (isConst) ? new OnBrepLoop( (ON_BrepLoop *)ptr.ToPointer(), owner ) : new OnBrepLoop( (ON_BrepLoop *)ptr.ToPointer(), doDelete, owner );
 		}
 
 		public static unsafe OnBrepLoop WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.I1)] bool isConst, [MarshalAs(UnmanagedType.I1)] bool doDelete)
