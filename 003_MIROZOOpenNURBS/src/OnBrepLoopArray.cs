@@ -150,7 +150,7 @@ namespace MIROZO.OpenNURBS
 			// pointer.
 			if (isConst)
 			{
-				OnBrepLoopArray tmp = new OnBrepLoopArray((ON_BrepLoopArray*)ptr.ToPointer(), null);
+				OnBrepLoopArray tmp = new OnBrepLoopArray((ON_BrepLoopArray*)ptr.ToPointer(), owner);
 				return tmp;
 			}
 			else
