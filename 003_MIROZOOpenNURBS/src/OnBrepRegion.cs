@@ -246,8 +246,8 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments, On3dPoint base_point, double rel_tol, double abs_tol)
     {
       ON_MassProperties* pInMp1 = mp.m_ptr;
-      ON_3dPoint* pInBase_point3 = base_point.m_ptr;
-      // base_point is passed by value to the native call, so its writable pointer must be nonzero.
+      ON_3dPoint* pInBase_point3 = base_point.constPointer;
+      // base_point is passed by value to the native call, so only its read-only pointer is needed.
       bool result = Module1.iya((ON_BrepRegion*)m_cptr, pInMp1, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pInBase_point3, rel_tol, abs_tol);
       return(result);
     }
