@@ -97,7 +97,7 @@ public class OnBrepTrimPoint: IOnBrepTrimPoint, System.IDisposable
   {
     if( IntPtr.Zero==ptr) return null;
     if (isConst)
-        return new OnBrepTrimPoint((ON_BrepTrimPoint*)ptr.ToPointer(), null);
+        return new OnBrepTrimPoint((ON_BrepTrimPoint*)ptr.ToPointer(), owner);
     return new OnBrepTrimPoint((ON_BrepTrimPoint*)ptr.ToPointer(), doDelete, owner);
   }
   unsafe public static OnBrepTrimPoint WrapNativePointer( IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete )
