@@ -88,7 +88,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero handle gives null. A const wrap ignores doDelete and owner, so the wrapper never
+    /// A zero handle gives null. A const wrap ignores doDelete but keeps owner alive, so the wrapper never
     /// deletes the native vertex.
     /// </summary>
     public static new unsafe OnBrepVertex WrapNativePointer(System.IntPtr ptr, [MarshalAsAttribute(UnmanagedType.U1)] bool isConst, [MarshalAsAttribute(UnmanagedType.U1)] bool doDelete, object owner)
@@ -98,7 +98,7 @@ namespace MIROZO.OpenNURBS
         if (ptr == System.IntPtr.Zero) return null;
         else if (isConst)
         {
-          return new OnBrepVertex((ON_BrepVertex*)ptr.ToPointer(), (object)null);
+          return new OnBrepVertex((ON_BrepVertex*)ptr.ToPointer(), owner);
         }
         else return new OnBrepVertex((ON_BrepVertex*)ptr.ToPointer(), doDelete, owner);
       }
