@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
         return null;
       }
       if (isConst)
-        return new OnBrepVertexArray((ON_BrepVertexArray*)ptr.ToPointer(), null);
+        return new OnBrepVertexArray((ON_BrepVertexArray*)ptr.ToPointer(), owner);
       return new OnBrepVertexArray((ON_BrepVertexArray*)ptr.ToPointer(),  doDelete, owner);
     }
 
