@@ -211,8 +211,8 @@ namespace MIROZO.OpenNURBS
 		}
 		
 		/// <summary>
-		/// A null pointer yields null rather than an empty wrapper. With isConst true, doDelete and
-		/// owner are ignored and the result never frees the memory.
+		/// A null pointer yields null rather than an empty wrapper. With isConst true, doDelete is
+		/// ignored, owner is still held, and the result never frees the memory.
 		/// </summary>
 		public static unsafe OnCOMPONENT_INDEX WrapNativePointer(System.IntPtr ptr, [MarshalAsAttribute(UnmanagedType.U1)] bool isConst, [MarshalAsAttribute(UnmanagedType.U1)] bool doDelete, object owner)
 		{
@@ -222,7 +222,7 @@ namespace MIROZO.OpenNURBS
 			}
 			if (isConst)
 			{
-				return new OnCOMPONENT_INDEX((ON_COMPONENT_INDEX*) ptr.ToPointer(), null);
+				return new OnCOMPONENT_INDEX((ON_COMPONENT_INDEX*) ptr.ToPointer(), owner);
 			}
 			return new OnCOMPONENT_INDEX((ON_COMPONENT_INDEX*) ptr.ToPointer(), doDelete, owner);
 		}
