@@ -331,6 +331,10 @@ namespace MIROZO.OpenNURBS
 			Dispose(true);
 			System.GC.SuppressFinalize(this);
 		}
+		~OnCheckSum()
+		{
+			Dispose(false);
+		}
 		#endregion
 
 		public unsafe bool CheckFile(string filename)
