@@ -254,14 +254,14 @@ namespace MIROZO.OpenNURBS {
 			m_cptr = null;
 		}
 		/// <summary>
-		/// A const wrap drops doDelete and owner, so the wrapper never frees that memory.
+		/// A const wrap drops doDelete and keeps the owner, so the wrapper never frees that memory.
 		/// </summary>
 		public static unsafe OnCircle WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner) {
 			if (ptr == System.IntPtr.Zero) {
 				return null;
 			}
 			if (isConst) {
-				return new OnCircle((ON_Circle*)ptr.ToPointer(), null);
+				return new OnCircle((ON_Circle*)ptr.ToPointer(), owner);
 			} else {
 				return new OnCircle((ON_Circle*)ptr.ToPointer(), doDelete, owner);
 			}
