@@ -157,7 +157,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnClassId((ON_ClassId*)ptr.ToPointer(), null);
+        return new OnClassId((ON_ClassId*)ptr.ToPointer(), owner);
       else
         return new OnClassId((ON_ClassId*)ptr.ToPointer(), doDelete, owner);
     }
