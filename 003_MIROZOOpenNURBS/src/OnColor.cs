@@ -251,7 +251,7 @@ namespace MIROZO.OpenNURBS
             }
             if (isConst)
             {
-                return new OnColor((ON_Color*) ptr.ToPointer(), null);
+                return new OnColor((ON_Color*) ptr.ToPointer(), owner);
             }
             return new OnColor((ON_Color*) ptr.ToPointer(), doDelete, owner);
         }
