@@ -238,11 +238,11 @@ namespace MIROZO.OpenNURBS
         {
             if (!(ptr == IntPtr.Zero))
             {
-                // With isConst set, doDelete and owner are dropped. The wrapper is read-only and
-                // never deletes.
+                // With isConst set, doDelete is dropped and the owner is kept. The wrapper is
+                // read-only and never deletes.
                 if (isConst)
                 {
-                    return new OnCone((ON_Cone*)ptr.ToPointer(), null);
+                    return new OnCone((ON_Cone*)ptr.ToPointer(), owner);
                 }
                 else
                 {
