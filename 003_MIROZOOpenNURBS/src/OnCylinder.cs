@@ -302,11 +302,11 @@ namespace MIROZO.OpenNURBS
             // A zero pointer yields null, not an empty wrapper.
             if (!(ptr == IntPtr.Zero))
             {
-                // When isConst is set, doDelete and owner are ignored. The result is read-only and
+                // When isConst is set, doDelete is ignored and owner is kept. The result is read-only and
                 // never frees the memory.
                 if (isConst)
                 {
-                    return new OnCylinder((ON_Cylinder*)ptr.ToPointer(), null);
+                    return new OnCylinder((ON_Cylinder*)ptr.ToPointer(), owner);
                 }
                 else
                 {
