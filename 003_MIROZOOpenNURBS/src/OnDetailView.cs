@@ -91,7 +91,7 @@ namespace MIROZO.OpenNURBS
 			}
 			else if (isConst)
 			{
-				result = new OnDetailView((ON_DetailView*)ptr.ToPointer(), null);
+				result = new OnDetailView((ON_DetailView*)ptr.ToPointer(), owner);
 			}
 			else
 			{
