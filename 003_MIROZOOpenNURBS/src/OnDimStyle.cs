@@ -82,9 +82,9 @@ namespace MIROZO.OpenNURBS
 			if( ptr == System.IntPtr.Zero )
 				return null;
 
-            // The const constructor gets no owner here, even though one was passed.
+            // The const constructor gets the owner that was passed.
             if( isConst )
-    			return new OnDimStyle((ON_DimStyle*)ptr.ToPointer(), null);
+    			return new OnDimStyle((ON_DimStyle*)ptr.ToPointer(), owner);
 
 			return new OnDimStyle((ON_DimStyle*)ptr.ToPointer(), doDelete, owner);
         }
