@@ -147,7 +147,7 @@ namespace MIROZO.OpenNURBS
             }
             if (isConst)
             {
-                return new OnDisplayMaterialRef((ON_DisplayMaterialRef*) ptr.ToPointer(), null);
+                return new OnDisplayMaterialRef((ON_DisplayMaterialRef*) ptr.ToPointer(), owner);
             }
             return new OnDisplayMaterialRef((ON_DisplayMaterialRef*) ptr.ToPointer(), doDelete, owner);
         }
@@ -210,9 +210,9 @@ namespace MIROZO.OpenNURBS
             }
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            // The left side is read through m_ptr, so a const wrapper on the left passes a null
-            // pointer to the native call.
-            return Module1.icb(arg1.m_ptr, refODMRef2);
+            // The left side is read through m_cptr, so a const wrapper on the left is compared
+            // correctly by the native call.
+            return Module1.icb(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -223,7 +223,7 @@ namespace MIROZO.OpenNURBS
 
         /// <summary>
         /// The ordering operators have no null checks, and a non-OnDisplayMaterialRef argument
-        /// throws on the cast. Like ==, they read the left side through m_ptr.
+        /// throws on the cast. Unlike ==, they read the left side through m_ptr.
         /// </summary>
         [return: MarshalAs(UnmanagedType.U1)]
         public static unsafe bool operator <(OnDisplayMaterialRef arg1, IOnDisplayMaterialRef arg2)
