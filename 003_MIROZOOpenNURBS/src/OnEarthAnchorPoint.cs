@@ -153,7 +153,7 @@ namespace MIROZO.OpenNURBS
       if( ptr == IntPtr.Zero ) return null;
       OnEarthAnchorPoint rc;
       if( isConst )
-        rc = new OnEarthAnchorPoint((ON_EarthAnchorPoint*)ptr.ToPointer(), null);
+        rc = new OnEarthAnchorPoint((ON_EarthAnchorPoint*)ptr.ToPointer(), owner);
       else
         rc = new OnEarthAnchorPoint((ON_EarthAnchorPoint*)ptr.ToPointer(), doDelete, owner);
       return rc;
