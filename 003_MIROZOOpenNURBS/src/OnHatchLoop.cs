@@ -283,7 +283,7 @@ namespace MIROZO.OpenNURBS
       {
         if( System.IntPtr.Zero==ptr ) return null;
         if( isConst )
-          return new OnHatchLoop((ON_HatchLoop*)ptr.ToPointer(), null);
+          return new OnHatchLoop((ON_HatchLoop*)ptr.ToPointer(), owner);
         return new OnHatchLoop((ON_HatchLoop*)ptr.ToPointer(), doDelete, owner);
       }
 
