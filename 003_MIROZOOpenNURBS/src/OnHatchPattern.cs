@@ -63,7 +63,7 @@ namespace MIROZO.OpenNURBS
                 return null;
             }
             if (isConst)
-                return new OnHatchPattern((ON_HatchPattern*)ptr.ToPointer(), null);
+                return new OnHatchPattern((ON_HatchPattern*)ptr.ToPointer(), owner);
             else
                 return new OnHatchPattern((ON_HatchPattern*)ptr.ToPointer(), doDelete, owner);
         }
