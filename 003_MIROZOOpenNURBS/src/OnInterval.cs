@@ -193,10 +193,10 @@ namespace MIROZO.OpenNURBS
       bool isConst, bool doDelete, object owner )
     {
       if ( ptr == System.IntPtr.Zero ) return null;
-      // A const wrap ignores doDelete and owner and is never freed by this wrapper. A zero pointer
+      // A const wrap ignores doDelete, keeps owner, and is never freed by this wrapper. A zero pointer
       // gives null rather than an empty wrapper.
       if ( isConst )
-        return new OnInterval( (ON_Interval*)ptr.ToPointer( ), null );
+        return new OnInterval( (ON_Interval*)ptr.ToPointer( ), owner );
       else
         return new OnInterval( (ON_Interval*)ptr.ToPointer( ), doDelete, owner );
     }
