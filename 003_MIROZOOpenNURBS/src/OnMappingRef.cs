@@ -199,9 +199,9 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
 
-      // A const wrapper ignores doDelete and owner and never frees the memory.
+      // A const wrapper ignores doDelete and never frees the memory; it keeps a reference to owner.
       if (isConst)
-        return new OnMappingRef((ON_MappingRef*)ptr.ToPointer(), (object)null);
+        return new OnMappingRef((ON_MappingRef*)ptr.ToPointer(), owner);
 
       return new OnMappingRef((ON_MappingRef*)ptr.ToPointer(), doDelete, owner);
     }
