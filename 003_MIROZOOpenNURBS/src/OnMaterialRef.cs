@@ -374,6 +374,12 @@ namespace MIROZO.OpenNURBS
       this.Dispose(true);
       GC.SuppressFinalize(this);
     }
+
+    /// <summary/>
+    ~OnMaterialRef()
+    {
+      this.Dispose(false);
+    }
     #endregion
   }
 }
