@@ -117,8 +117,8 @@ namespace MIROZO.OpenNURBS
         }
 
         /// <summary>
-        /// Returns null for a zero pointer. For a const wrapper, doDelete and owner are ignored, so
-        /// the const wrapper neither deletes the mesh nor keeps the owner alive.
+        /// Returns null for a zero pointer. For a const wrapper, doDelete is ignored, so the const
+        /// wrapper does not delete the mesh, but it still keeps the owner alive.
         /// </summary>
         public static unsafe OnMesh WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
         {
@@ -127,7 +127,7 @@ namespace MIROZO.OpenNURBS
             OnMesh rc;
             if( isConst )
             {
-                rc = new OnMesh((ON_Mesh*)ptr.ToPointer(), null);
+                rc = new OnMesh((ON_Mesh*)ptr.ToPointer(), owner);
             }
             else
             {
