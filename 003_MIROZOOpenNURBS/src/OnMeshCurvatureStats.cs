@@ -249,9 +249,9 @@ namespace MIROZO.OpenNURBS
     {
       if( ptr == IntPtr.Zero )
         return null;
-      // The const branch ignores doDelete and owner, so the wrapper never deletes and keeps no
+      // The const branch ignores doDelete, so the wrapper never deletes, but it keeps the
       // owner alive.
-      return isConst ? new OnMeshCurvatureStats((ON_MeshCurvatureStats*)ptr.ToPointer(), null) : new OnMeshCurvatureStats((ON_MeshCurvatureStats*)ptr.ToPointer(), doDelete, owner);
+      return isConst ? new OnMeshCurvatureStats((ON_MeshCurvatureStats*)ptr.ToPointer(), owner) : new OnMeshCurvatureStats((ON_MeshCurvatureStats*)ptr.ToPointer(), doDelete, owner);
     }
 
     /// <summary>
