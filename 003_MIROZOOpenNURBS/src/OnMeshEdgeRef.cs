@@ -105,8 +105,8 @@ namespace MIROZO.OpenNURBS
         public static unsafe OnMeshEdgeRef WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
         {
             if (ptr == IntPtr.Zero) return null;
-            // Const wrapping ignores doDelete and owner.
-            if (isConst) return new OnMeshEdgeRef((ON_MeshEdgeRef*)ptr.ToPointer(), null);
+            // Const wrapping ignores doDelete.
+            if (isConst) return new OnMeshEdgeRef((ON_MeshEdgeRef*)ptr.ToPointer(), owner);
             return new OnMeshEdgeRef((ON_MeshEdgeRef*)ptr.ToPointer(), doDelete, owner);
         }
 
