@@ -233,9 +233,9 @@ namespace MIROZO.OpenNURBS
       // A zero pointer yields null rather than a wrapper around nothing.
       if( ptr == IntPtr.Zero )
         return null;
-      // The const branch ignores doDelete and owner: the wrapper never deletes and holds no owner
+      // The const branch ignores doDelete: the wrapper never deletes but keeps the owner
       // reference.
-      return isConst ? new OnMeshParameters((ON_MeshParameters*)ptr.ToPointer(), null) : new OnMeshParameters((ON_MeshParameters*)ptr.ToPointer(), doDelete, owner);
+      return isConst ? new OnMeshParameters((ON_MeshParameters*)ptr.ToPointer(), owner) : new OnMeshParameters((ON_MeshParameters*)ptr.ToPointer(), doDelete, owner);
     }
 
     /// <summary>
@@ -701,8 +701,8 @@ namespace MIROZO.OpenNURBS
         // The cast throws InvalidCastException for an IOnMesh that is not an OnMesh.
         ON_Mesh* rhs = ((OnMesh)arg2).m_cptr;
 
-        // Passes arg1.m_ptr, which is null for a const-wrapped arg1.
-        bool rc = Module1.hrk(arg1.m_ptr, rhs);
+        // Passes arg1.m_cptr, which is set for const-wrapped and owned instances alike.
+        bool rc = Module1.hrk(arg1.m_cptr, rhs);
         return rc;
       }
       else if( arg2 == null )
@@ -729,9 +729,9 @@ namespace MIROZO.OpenNURBS
       // OnMeshParameters.
       ON_MeshParameters* rhs = ((OnMeshParameters)arg2).m_cptr;
 
-      // The left side passes m_ptr and the right side passes m_cptr, so a const-wrapped left
-      // operand reaches the native call as null.
-      bool rc = Module1.hrk(arg1.m_ptr, rhs);
+      // Both sides pass m_cptr, so a const-wrapped operand reaches the native call with its
+      // readable pointer.
+      bool rc = Module1.hrk(arg1.m_cptr, rhs);
       return rc;
     }
 
