@@ -201,10 +201,10 @@ namespace MIROZO.OpenNURBS
 		{
 			// A zero pointer gives null rather than a wrapper around nothing.
 			if( ptr==IntPtr.Zero ) return null;
-			// The const path ignores both doDelete and owner: it passes a null owner and never
-			// takes ownership.
+			// The const path ignores doDelete: it keeps the given owner and never takes
+			// ownership.
 			if( isConst )
-				return new OnMorphControl((ON_MorphControl*)ptr, (object)null);
+				return new OnMorphControl((ON_MorphControl*)ptr, owner);
 			return new OnMorphControl((ON_MorphControl*)ptr, doDelete, owner);
 		}
 
