@@ -68,10 +68,10 @@ unsafe public static new OnNurbsCage WrapNativePointer(System.IntPtr ptr, bool i
 {
     // A zero pointer yields null instead of a wrapper around nothing.
     if (ptr != System.IntPtr.Zero) {
-        // A const wrap ignores doDelete and owner: it never takes ownership and never frees the
-        // native cage.
+        // A const wrap ignores doDelete: it never takes ownership and never frees the
+        // native cage, but it keeps a reference to owner.
         if (isConst)
-            return new OnNurbsCage((ON_NurbsCage*)ptr.ToPointer(), null);
+            return new OnNurbsCage((ON_NurbsCage*)ptr.ToPointer(), owner);
         else
             return new OnNurbsCage((ON_NurbsCage*)ptr.ToPointer(), doDelete, owner);
     }
