@@ -80,7 +80,7 @@ public static unsafe OnNurbsCurve WrapNativePointer (IntPtr ptr, [MarshalAs(Unma
     return null;
   }
   else if (isConst) {
-    return new OnNurbsCurve((ON_NurbsCurve*)ptr.ToPointer(), null);
+    return new OnNurbsCurve((ON_NurbsCurve*)ptr.ToPointer(), owner);
   }
   else {
     return new OnNurbsCurve((ON_NurbsCurve*)ptr.ToPointer(), doDelete, owner);
