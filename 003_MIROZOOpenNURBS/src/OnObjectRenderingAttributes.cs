@@ -215,11 +215,10 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Hides the base Read rather than overriding it, so a call through a base reference reads only
-    /// the base part.
+    /// Overrides the base Read, so a call through a base reference reads the whole object.
     /// </summary>
     [return: MarshalAs(UnmanagedType.U1)]
-    public unsafe bool Read(ref OnBinaryArchive archive)
+    public override unsafe bool Read(ref OnBinaryArchive archive)
     {
         ON_ObjectRenderingAttributes * ptr = m_ptr;
         if (ptr == null)

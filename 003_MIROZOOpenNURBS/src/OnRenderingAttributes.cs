@@ -260,7 +260,7 @@ namespace MIROZO.OpenNURBS
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
-    public unsafe bool Read(ref OnBinaryArchive archive)
+    public virtual unsafe bool Read(ref OnBinaryArchive archive)
     {
         ON_RenderingAttributes * ptr = m_ptr;
         if (ptr == null)
