@@ -93,7 +93,7 @@ namespace MIROZO.OpenNURBS
 			}
 			else if (isConst)
 			{
-				result = new OnOffsetSurface((ON_OffsetSurface*)ptr.ToPointer(), null);
+				result = new OnOffsetSurface((ON_OffsetSurface*)ptr.ToPointer(), owner);
 			}
 			else
 			{
