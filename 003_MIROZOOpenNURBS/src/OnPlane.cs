@@ -325,15 +325,15 @@ namespace MIROZO.OpenNURBS
     }
     
     /// <summary>
-    /// A zero ptr gives null. With isConst the wrapper is read-only and never deletes, and both
-    /// doDelete and owner are ignored.
+    /// A zero ptr gives null. With isConst the wrapper is read-only and never deletes, doDelete is
+    /// ignored and owner is kept alive.
     /// </summary>
     public static unsafe OnPlane WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if( ptr == IntPtr.Zero )
         return null;
       if( isConst )
-        return new OnPlane((ON_Plane*)ptr.ToPointer(), null);
+        return new OnPlane((ON_Plane*)ptr.ToPointer(), owner);
       return new OnPlane((ON_Plane*)ptr.ToPointer(), doDelete, owner);
     }
     public static unsafe OnPlane WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete)
