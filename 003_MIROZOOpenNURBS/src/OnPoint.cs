@@ -118,12 +118,12 @@ namespace MIROZO.OpenNURBS
   /// <param name="owner"></param>
   public new static unsafe OnPoint WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
   {
-   // A zero IntPtr gives null instead of a wrapper. A const wrapper ignores doDelete and owner, so
+   // A zero IntPtr gives null instead of a wrapper. A const wrapper ignores doDelete, so
    // it never frees the native object.
    if( ptr==System.IntPtr.Zero )
     return null;
    else if( isConst )
-    return new OnPoint((ON_Point*) ptr.ToPointer(), (object)null );
+    return new OnPoint((ON_Point*) ptr.ToPointer(), owner );
    else
     return new OnPoint((ON_Point*) ptr.ToPointer(), doDelete, owner);
   }
