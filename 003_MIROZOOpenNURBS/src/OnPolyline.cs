@@ -67,7 +67,7 @@ namespace MIROZO.OpenNURBS {
 		return null;
 	    }
 	    if(isConst) {
-		return new OnPolyline ((ON_Polyline *) ptr.ToPointer(), null);
+		return new OnPolyline ((ON_Polyline *) ptr.ToPointer(), owner);
 	    }
 	    return new OnPolyline ((ON_Polyline *) ptr.ToPointer(), doDelete, owner);
 	}
