@@ -153,7 +153,7 @@ namespace MIROZO.OpenNURBS
     #region static OnSpaceMorph WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     
     /// <summary>
-    /// Zero gives null; with isConst the doDelete and owner arguments are ignored.
+    /// Zero gives null; with isConst the doDelete argument is ignored.
     /// </summary>
     public static OnSpaceMorph WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
@@ -161,7 +161,7 @@ namespace MIROZO.OpenNURBS
         return null;
       if (isConst)
       {
-        return new OnSpaceMorph((ON_SpaceMorph*) ptr.ToPointer(), (object)null);
+        return new OnSpaceMorph((ON_SpaceMorph*) ptr.ToPointer(), owner);
       }
       else
       {
