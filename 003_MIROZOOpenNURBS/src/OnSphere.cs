@@ -226,15 +226,15 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero yields null. isConst builds a read-only view that never deletes and also drops owner,
-    /// so doDelete and owner are ignored in that case.
+    /// Zero yields null. isConst builds a read-only view that never deletes but keeps owner,
+    /// so doDelete is ignored in that case.
     /// </summary>
     public static unsafe OnSphere WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnSphere((ON_Sphere*) ((void*) ptr), (object) null);
+        return new OnSphere((ON_Sphere*) ((void*) ptr), owner);
       return new OnSphere((ON_Sphere*) ((void*) ptr), doDelete, owner);
     }
 
