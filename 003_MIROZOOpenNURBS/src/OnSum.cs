@@ -127,12 +127,12 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// Add a value to the sum
     /// </summary>
-    public static unsafe void op_AdditionAssignment( OnSum arg1, double arg2 ) { I2(arg1.m_ptr, arg2); } 
+    public static unsafe void op_AdditionAssignment( OnSum arg1, double arg2 ) { ON_Sum* p = arg1.m_ptr; if (null == p) { throw new ConstException("OnSum", "op_AdditionAssignment"); } I2(p, arg2); } 
 
     /// <summary>
     /// Subtract a value from the sum
     /// </summary>
-    public static unsafe void op_SubtractionAssignment( OnSum arg1, double arg2 ) { I3(arg1.m_ptr, arg2); } 
+    public static unsafe void op_SubtractionAssignment( OnSum arg1, double arg2 ) { ON_Sum* p = arg1.m_ptr; if (null == p) { throw new ConstException("OnSum", "op_SubtractionAssignment"); } I3(p, arg2); } 
 
     /// <summary>
     /// Start a sum and initialize the running total to zero.
