@@ -199,10 +199,10 @@ namespace MIROZO.OpenNURBS
       OnSurfaceArray result;
       unsafe
       {
-      // Const wraps never delete the native object, so doDelete and owner are ignored on this
+      // Const wraps never delete the native object, so doDelete is ignored on this
       // path.
       if( isConst )
-          result = new OnSurfaceArray( (ON_SurfaceArray*)ptr, null );
+          result = new OnSurfaceArray( (ON_SurfaceArray*)ptr, owner );
       else
           result = new OnSurfaceArray( (ON_SurfaceArray*)ptr, doDelete, owner );
       }
