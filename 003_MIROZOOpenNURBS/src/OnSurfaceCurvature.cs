@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A const wrap ignores doDelete and owner, so a read-only wrapper never frees the memory.
+    /// A const wrap ignores doDelete, so a read-only wrapper never frees the memory.
     /// </summary>
     public static unsafe OnSurfaceCurvature WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
@@ -143,7 +143,7 @@ namespace MIROZO.OpenNURBS
 
       if (true == isConst)
       {
-        return new OnSurfaceCurvature((ON_SurfaceCurvature*)ptr.ToPointer(), null);
+        return new OnSurfaceCurvature((ON_SurfaceCurvature*)ptr.ToPointer(), owner);
       }
       return new OnSurfaceCurvature((ON_SurfaceCurvature*)ptr.ToPointer(), doDelete, owner);
     }
