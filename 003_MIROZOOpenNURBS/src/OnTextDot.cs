@@ -198,9 +198,8 @@ namespace MIROZO.OpenNURBS
     /// <returns>(read-only) 3d point object.</returns>
     public unsafe IOn3dPoint Point( )
 {
-  // Unlike the m_point property, this getter requires a writable wrapper and throws ConstException
-  // on a read-only one.
-  ON_TextDot* ptr = this.m_ptr;
+  // Like the m_point property, this getter reads through m_cptr and works on a read-only wrapper.
+  ON_TextDot* ptr = this.m_cptr;
   if( 0==(nint)ptr )
   {
     throw new ConstException("OnTextDot", "Point");
@@ -231,9 +230,8 @@ namespace MIROZO.OpenNURBS
     /// <returns>Height value in pixels.</returns>
     public unsafe int Height( )
 {
-  // Also throws on read-only wrappers, even though it only reads. The m_height property reads
-  // without that limit.
-  ON_TextDot* ptr = this.m_ptr;
+  // Reads through m_cptr, so this works on read-only wrappers, like the m_height property.
+  ON_TextDot* ptr = this.m_cptr;
   if( 0==(nint)ptr )
   {
     throw new ConstException("OnTextDot", "Height");
