@@ -51,7 +51,7 @@ namespace MIROZO.OpenNURBS
       if (ptr==IntPtr.Zero)
         return null;
       if ( isConst )
-        return new OnTexture( (ON_Texture*)ptr.ToPointer(), null );
+        return new OnTexture( (ON_Texture*)ptr.ToPointer(), owner );
       return new OnTexture((ON_Texture*)ptr.ToPointer(), doDelete, owner); 
     }
 
