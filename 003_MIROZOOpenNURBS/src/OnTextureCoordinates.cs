@@ -127,7 +127,7 @@ public class OnTextureCoordinates: IOnTextureCoordinates, IDisposable
     public static
     unsafe OnTextureCoordinates WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner) {
         if(ptr == IntPtr.Zero) return null;
-        if(isConst) return new OnTextureCoordinates((ON_TextureCoordinates*) ptr.ToPointer(), null);
+        if(isConst) return new OnTextureCoordinates((ON_TextureCoordinates*) ptr.ToPointer(), owner);
         return new OnTextureCoordinates((ON_TextureCoordinates*) ptr.ToPointer(), doDelete, owner);
     }
 
