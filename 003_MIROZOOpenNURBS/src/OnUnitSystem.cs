@@ -232,7 +232,7 @@ namespace MIROZO.OpenNURBS
         }
 
         /// <summary>
-        /// Returns null for a zero pointer. A const wrapper ignores doDelete and owner and never
+        /// Returns null for a zero pointer. A const wrapper ignores doDelete and never
         /// frees the native object.
         /// </summary>
         public static unsafe OnUnitSystem WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
@@ -243,7 +243,7 @@ namespace MIROZO.OpenNURBS
             }
             if (isConst)
             {
-                return new OnUnitSystem((ON_UnitSystem*) ptr.ToPointer(), null);
+                return new OnUnitSystem((ON_UnitSystem*) ptr.ToPointer(), owner);
             }
             return new OnUnitSystem((ON_UnitSystem*) ptr.ToPointer(), doDelete, owner);
         }
