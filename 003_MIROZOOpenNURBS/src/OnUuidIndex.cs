@@ -130,7 +130,7 @@ namespace MIROZO.OpenNURBS
 			}
 			if (isConst)
 			{
-				return new OnUuidIndex((ON_UuidIndex*) ptr.ToPointer(), null);
+				return new OnUuidIndex((ON_UuidIndex*) ptr.ToPointer(), owner);
 			}
 			return new OnUuidIndex((ON_UuidIndex*) ptr.ToPointer(), doDelete, owner);
 		}
