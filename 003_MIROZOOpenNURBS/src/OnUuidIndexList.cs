@@ -198,7 +198,7 @@ namespace MIROZO.OpenNURBS
             }
             if (isConst)
             {
-                return new OnUuidIndexList((ON_UuidIndexList*) ptr.ToPointer(), null);
+                return new OnUuidIndexList((ON_UuidIndexList*) ptr.ToPointer(), owner);
             }
             return new OnUuidIndexList((ON_UuidIndexList*) ptr.ToPointer(), doDelete, owner);
         }
