@@ -196,7 +196,7 @@ namespace MIROZO.OpenNURBS
             }
             if (isConst)
             {
-                return new OnUuidList((ON_UuidList*) ptr.ToPointer(), null);
+                return new OnUuidList((ON_UuidList*) ptr.ToPointer(), owner);
             }
             return new OnUuidList((ON_UuidList*) ptr.ToPointer(), doDelete, owner);
         }
