@@ -185,7 +185,7 @@ namespace MIROZO.OpenNURBS
             }
             if (isConst)
             {
-                return new OnUuidPair((ON_UuidPair*) ptr.ToPointer(), null);
+                return new OnUuidPair((ON_UuidPair*) ptr.ToPointer(), owner);
             }
             return new OnUuidPair((ON_UuidPair*) ptr.ToPointer(), doDelete, owner);
         }
@@ -256,6 +256,11 @@ namespace MIROZO.OpenNURBS
         {
             this.Dispose(true);
             GC.SuppressFinalize(this);
+        }
+
+        ~OnUuidPair()
+        {
+            this.Dispose(false);
         }
     }
 
