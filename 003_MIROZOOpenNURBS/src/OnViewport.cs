@@ -114,9 +114,9 @@ namespace MIROZO.OpenNURBS
       OnViewport result;
       unsafe
       {
-      // Const wraps are not owned, so doDelete and owner are not used on this path.
+      // Const wraps are not owned, so doDelete is not used on this path; owner is kept alive.
       if( isConst )
-          result = new OnViewport( (ON_Viewport *)ptr, null );
+          result = new OnViewport( (ON_Viewport *)ptr, owner );
       else
           result = new OnViewport( (ON_Viewport *)ptr, doDelete, owner );
       }
