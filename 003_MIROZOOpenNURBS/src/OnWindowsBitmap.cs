@@ -88,7 +88,7 @@ namespace MIROZO.OpenNURBS
       if( ptr==IntPtr.Zero )
         return null;
       if( isConst )
-        return new OnWindowsBitmap((ON_WindowsBitmap*)ptr.ToPointer(), null);
+        return new OnWindowsBitmap((ON_WindowsBitmap*)ptr.ToPointer(), owner);
       return new OnWindowsBitmap((ON_WindowsBitmap*)ptr.ToPointer(), doDelete, owner);
     }
 
