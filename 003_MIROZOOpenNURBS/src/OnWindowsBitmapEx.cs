@@ -79,7 +79,7 @@ namespace MIROZO.OpenNURBS
       if( ptr==IntPtr.Zero )
         return null;
       if( isConst )
-        return new OnWindowsBitmapEx((ON_WindowsBitmapEx*)ptr.ToPointer(), null);
+        return new OnWindowsBitmapEx((ON_WindowsBitmapEx*)ptr.ToPointer(), owner);
       return new OnWindowsBitmapEx((ON_WindowsBitmapEx*)ptr.ToPointer(), doDelete, owner);
     }
 
