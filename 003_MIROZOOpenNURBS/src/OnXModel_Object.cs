@@ -183,7 +183,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnXModel_Object((ONX_Model_Object *)ptr.ToPointer(),null);
+        return new OnXModel_Object((ONX_Model_Object *)ptr.ToPointer(), owner);
       return new OnXModel_Object((ONX_Model_Object *)ptr.ToPointer(), doDelete, owner);
     }
 
@@ -260,6 +260,11 @@ namespace MIROZO.OpenNURBS
     {
       // text_log must be non-null; unlike ValueReport there is no null check.
       Module1.hgm(m_cptr, text_log.m_ptr);
+    }
+
+    ~OnXModel_Object()
+    {
+      Dispose(false);
     }
 
     protected virtual void Dispose(bool disposing)
