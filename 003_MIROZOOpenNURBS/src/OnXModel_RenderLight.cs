@@ -181,7 +181,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnXModel_RenderLight((ONX_Model_RenderLight *)ptr.ToPointer(),null);
+        return new OnXModel_RenderLight((ONX_Model_RenderLight *)ptr.ToPointer(),owner);
       return new OnXModel_RenderLight((ONX_Model_RenderLight *)ptr.ToPointer(), doDelete, owner);
     }
 
