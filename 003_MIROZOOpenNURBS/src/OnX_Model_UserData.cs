@@ -197,7 +197,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnX_Model_UserData((ONX_Model_UserData *)ptr.ToPointer(),null);
+        return new OnX_Model_UserData((ONX_Model_UserData *)ptr.ToPointer(),owner);
       return new OnX_Model_UserData((ONX_Model_UserData *)ptr.ToPointer(), doDelete, owner);
     }
 
