@@ -322,10 +322,10 @@ namespace MIROZO.OpenNURBS
 			// A zero pointer yields null rather than an empty wrapper.
 			if (ptr == IntPtr.Zero)
 				return null;
-			// A const wrapper ignores doDelete and keeps no owner reference. It never frees the
-			// memory, and nothing here keeps the memory's owner alive.
+			// A const wrapper ignores doDelete and keeps the owner reference. It never frees the
+			// memory, and the owner reference keeps the memory's owner alive.
 			if (isConst)
-				return new OnXform((ON_Xform*)ptr.ToPointer(), null);
+				return new OnXform((ON_Xform*)ptr.ToPointer(), owner);
 			// A non-const wrapper frees the memory on dispose only when doDelete is true.
 			return new OnXform((ON_Xform*)ptr.ToPointer(), doDelete, owner);
 		}	//	WrapNativePointer( ptr, isConst, doDelete, owner )
