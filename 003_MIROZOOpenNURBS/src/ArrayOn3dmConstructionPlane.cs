@@ -89,10 +89,10 @@ namespace MIROZO.OpenNURBS {
 		public static ArrayOn3dmConstructionPlane WrapNativePointer (IntPtr ptr, bool isConst, bool doDelete, object owner) {
 			if (IntPtr.Zero==ptr)
 				return null;
-			// Const wraps ignore doDelete and owner. They never delete the native list, and they
+			// Const wraps ignore doDelete. They never delete the native list, and they
 			// leave the write pointer null.
 			if (isConst)
-				return new ArrayOn3dmConstructionPlane((ConstructionPlaneNative*)ptr.ToPointer(), (object)null);
+				return new ArrayOn3dmConstructionPlane((ConstructionPlaneNative*)ptr.ToPointer(), owner);
 			return new ArrayOn3dmConstructionPlane((ConstructionPlaneNative*)ptr.ToPointer(), doDelete, owner);
 		}
 		public static ArrayOn3dmConstructionPlane WrapNativePointer (IntPtr ptr, bool isConst, bool doDelete) {

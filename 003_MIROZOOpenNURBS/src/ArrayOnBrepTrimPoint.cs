@@ -100,14 +100,14 @@ namespace MIROZO.OpenNURBS
   }
 
   /// <summary>
-  /// A zero pointer gives null. When isConst is true, doDelete and owner are ignored.
+  /// A zero pointer gives null. When isConst is true, doDelete is ignored.
   /// </summary>
   public static unsafe ArrayOnBrepTrimPoint WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
   {
    if (ptr == System.IntPtr.Zero)
     return null;
    if (isConst)
-    return new ArrayOnBrepTrimPoint((NativeTrimPointArray*)ptr.ToPointer(), null);
+    return new ArrayOnBrepTrimPoint((NativeTrimPointArray*)ptr.ToPointer(), owner);
    return new ArrayOnBrepTrimPoint((NativeTrimPointArray*)ptr.ToPointer(), doDelete, owner);
   }
 

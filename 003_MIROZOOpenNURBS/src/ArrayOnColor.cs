@@ -119,10 +119,10 @@ namespace MIROZO.OpenNURBS
         {
             if (ptr == System.IntPtr.Zero)
                 return null;
-            // A const wrapper gets neither m_ptr nor delete rights, and the doDelete and owner
-            // arguments are ignored.
+            // A const wrapper gets neither m_ptr nor delete rights, and the doDelete
+            // argument is ignored.
             if (isConst)
-                return new ArrayOnColor((NativeColorArray*)ptr.ToPointer(), null);
+                return new ArrayOnColor((NativeColorArray*)ptr.ToPointer(), owner);
             return new ArrayOnColor((NativeColorArray*)ptr.ToPointer(), doDelete, owner);
         }
 

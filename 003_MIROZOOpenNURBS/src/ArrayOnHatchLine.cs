@@ -120,8 +120,8 @@ namespace MIROZO.OpenNURBS
 		}
         
         /// <summary>
-        /// When isConst is true, both doDelete and owner are dropped. The wrapper is built
-        /// read-only with no owner and m_bDoDelete false. A zero pointer gives null, not an empty
+        /// When isConst is true, doDelete is dropped. The wrapper is built read-only,
+        /// keeps the owner and has m_bDoDelete false. A zero pointer gives null, not an empty
         /// wrapper.
         /// </summary>
         public static ArrayOnHatchLine WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, Object owner)
@@ -131,7 +131,7 @@ namespace MIROZO.OpenNURBS
             unsafe
             {
               if (isConst)
-                 return new ArrayOnHatchLine((NativeHatchLineArray *)ptr.ToPointer(), (Object)null);
+                 return new ArrayOnHatchLine((NativeHatchLineArray *)ptr.ToPointer(), owner);
               return new ArrayOnHatchLine((NativeHatchLineArray *)ptr.ToPointer(), doDelete, owner);
             }
         }
@@ -547,7 +547,7 @@ namespace MIROZO.OpenNURBS
 		}
         
         /// <summary>
-        /// When isConst is true, both doDelete and owner are dropped and the wrapper is built
+        /// When isConst is true, doDelete is dropped and the wrapper is built
         /// read-only. A zero pointer gives null.
         /// </summary>
         public static ArrayOnMappingChannel WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, Object owner)
@@ -557,7 +557,7 @@ namespace MIROZO.OpenNURBS
             unsafe
             {
               if (isConst)
-                 return new ArrayOnMappingChannel((NativeMappingChannelArray *)ptr.ToPointer(), (Object)null);
+                 return new ArrayOnMappingChannel((NativeMappingChannelArray *)ptr.ToPointer(), owner);
               return new ArrayOnMappingChannel((NativeMappingChannelArray *)ptr.ToPointer(), doDelete, owner);
             }
         }

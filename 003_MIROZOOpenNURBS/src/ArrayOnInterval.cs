@@ -121,8 +121,8 @@ namespace MIROZO.OpenNURBS
 
 
 		/// <summary>
-		/// Returns null for a zero pointer. When isConst is set, doDelete and owner are ignored,
-		/// and the wrapper never deletes and keeps no owner.
+		/// Returns null for a zero pointer. When isConst is set, doDelete is ignored,
+		/// and the wrapper never deletes but keeps the owner.
 		/// </summary>
 		public static ArrayOnInterval WrapNativePointer(
 			System.IntPtr ptr,
@@ -133,7 +133,7 @@ namespace MIROZO.OpenNURBS
 		{
 			if (ptr == System.IntPtr.Zero) return null;
 			if (isConst)
-				return new ArrayOnInterval((NativeInterval*)ptr, null);
+				return new ArrayOnInterval((NativeInterval*)ptr, owner);
 			return new ArrayOnInterval((NativeInterval*)ptr, doDelete, owner);
 		}
 

@@ -111,15 +111,15 @@ namespace MIROZO.OpenNURBS
   }
 
   /// <summary>
-  /// A zero pointer gives null, not a wrapper. When isConst is true, doDelete and owner are
-  /// ignored, so a const wrapper never deletes and keeps no owner.
+  /// A zero pointer gives null, not a wrapper. When isConst is true, doDelete is
+  /// ignored, so a const wrapper never deletes but keeps the owner.
   /// </summary>
   public static unsafe ArrayOnLight WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
   {
    if (ptr == System.IntPtr.Zero)
     return null;
    if (isConst)
-    return new ArrayOnLight((NativeHandle*)ptr.ToPointer(), null);
+    return new ArrayOnLight((NativeHandle*)ptr.ToPointer(), owner);
    return new ArrayOnLight((NativeHandle*)ptr.ToPointer(), doDelete, owner);
   }
 

@@ -161,9 +161,9 @@ namespace MIROZO.OpenNURBS
 			if( ptr == IntPtr.Zero)
 				return null;
 
-			// isConst overrides doDelete and owner: a const wrapper never deletes and keeps no
+			// isConst overrides doDelete: a const wrapper never deletes but keeps the
 			// owner.
-			return isConst ? new ArrayOnLine((NativeLineArray*)ptr.ToPointer(),null) : new ArrayOnLine((NativeLineArray*)ptr.ToPointer(),doDelete,owner);
+			return isConst ? new ArrayOnLine((NativeLineArray*)ptr.ToPointer(),owner) : new ArrayOnLine((NativeLineArray*)ptr.ToPointer(),doDelete,owner);
 		}
 
 		/// <summary>Provides clients access to constructor which takes IntPtrs.</summary>

@@ -106,8 +106,8 @@ namespace MIROZO.OpenNURBS
 		}
 
 		/// <summary>
-		/// Returns null for a zero pointer. When isConst is set, doDelete and owner are ignored and
-		/// the wrapper keeps no owner reference.
+		/// Returns null for a zero pointer. When isConst is set, doDelete is ignored and
+		/// the wrapper keeps the owner reference.
 		/// </summary>
 		public static unsafe ArrayOnLinetypeSegment WrapNativePointer(System.IntPtr ptr, 
 			bool isConst, 
@@ -117,7 +117,7 @@ namespace MIROZO.OpenNURBS
 			if( ptr!=(System.IntPtr)0 )
 			{
 				if( isConst )
-					return new ArrayOnLinetypeSegment((NativeLinetypeSegmentArray*)ptr, null);
+					return new ArrayOnLinetypeSegment((NativeLinetypeSegmentArray*)ptr, owner);
 				else
 					return new ArrayOnLinetypeSegment((NativeLinetypeSegmentArray*)ptr, doDelete, owner);
 			}

@@ -75,7 +75,7 @@ namespace MIROZO.OpenNURBS {
             }
         }
         /// <summary>
-        /// Returns null for a zero pointer. With isConst set, doDelete and owner are ignored and
+        /// Returns null for a zero pointer. With isConst set, doDelete is ignored and
         /// the wrapper is read-only.
         /// </summary>
         public static unsafe ArrayOnMappingRef WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool doDelete, object owner) {
@@ -83,7 +83,7 @@ namespace MIROZO.OpenNURBS {
                 return null;
             }
             if (isConst) {
-                return new ArrayOnMappingRef((MappingRefNative*)ptr.ToPointer(), (object)null);
+                return new ArrayOnMappingRef((MappingRefNative*)ptr.ToPointer(), owner);
             }
             return new ArrayOnMappingRef((MappingRefNative*)ptr.ToPointer(), doDelete, owner);
         }

@@ -84,15 +84,15 @@ namespace MIROZO.OpenNURBS {
             }
         }
         /// <summary>
-        /// Returns null for a zero pointer. When isConst is set, doDelete and owner are ignored:
-        /// the wrapper is read-only, never frees the memory and keeps no owner.
+        /// Returns null for a zero pointer. When isConst is set, doDelete is ignored:
+        /// the wrapper is read-only, never frees the memory but keeps the owner.
         /// </summary>
         public static unsafe ArrayOnMaterialRef WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool doDelete, object owner) {
             if (ptr == System.IntPtr.Zero) {
                 return null;
             }
             if (isConst) {
-                return new ArrayOnMaterialRef((MaterialRefNative*)ptr.ToPointer(), (object)null);
+                return new ArrayOnMaterialRef((MaterialRefNative*)ptr.ToPointer(), owner);
             }
             return new ArrayOnMaterialRef((MaterialRefNative*)ptr.ToPointer(), doDelete, owner);
         }

@@ -46,7 +46,7 @@ namespace MIROZO.OpenNURBS
     if( ptr == IntPtr.Zero )
       return null;
     if( isConst )
-      return new ArrayOnMeshFace((MeshFaceNative*)ptr.ToPointer(), null);
+      return new ArrayOnMeshFace((MeshFaceNative*)ptr.ToPointer(), owner);
     return new ArrayOnMeshFace((MeshFaceNative*)ptr.ToPointer(), doDelete, owner);
     
    }

@@ -121,8 +121,8 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero handle gives null rather than an empty wrapper. With isConst the doDelete and owner
-    /// arguments are ignored and the view never releases the array.
+    /// A zero handle gives null rather than an empty wrapper. With isConst the doDelete
+    /// argument is ignored and the view never releases the array.
     /// </summary>
     public static ArrayOnMeshTopologyVertex WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
         }
         else if (isConst)
         {
-          return new ArrayOnMeshTopologyVertex((NativeMeshTopologyVertexArray*)ptr, null);
+          return new ArrayOnMeshTopologyVertex((NativeMeshTopologyVertexArray*)ptr, owner);
         }
         return new ArrayOnMeshTopologyVertex((NativeMeshTopologyVertexArray*)ptr, doDelete, owner);
       }

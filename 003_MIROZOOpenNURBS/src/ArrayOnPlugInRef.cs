@@ -98,10 +98,10 @@ namespace MIROZO.OpenNURBS
     }
     }
     /// <summary>
-    /// A zero pointer yields null. A const wrapper is never given delete rights or an owner,
+    /// A zero pointer yields null. A const wrapper is never given delete rights,
     /// whatever doDelete says.
     /// </summary>
-    public static unsafe ArrayOnPlugInRef WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, Object owner) { if (ptr == IntPtr.Zero) return null; if (isConst) { return new ArrayOnPlugInRef((NativeArrayHeader*)ptr.ToPointer(), (Object)null); } return new ArrayOnPlugInRef((NativeArrayHeader*)ptr.ToPointer(), doDelete, owner); }
+    public static unsafe ArrayOnPlugInRef WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, Object owner) { if (ptr == IntPtr.Zero) return null; if (isConst) { return new ArrayOnPlugInRef((NativeArrayHeader*)ptr.ToPointer(), owner); } return new ArrayOnPlugInRef((NativeArrayHeader*)ptr.ToPointer(), doDelete, owner); }
     public static unsafe ArrayOnPlugInRef WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete) { if (ptr == IntPtr.Zero) return null; if (isConst) { return new ArrayOnPlugInRef((NativeArrayHeader*)ptr.ToPointer(), (Object)null); } return new ArrayOnPlugInRef((NativeArrayHeader*)ptr.ToPointer(), doDelete, (Object)null); }
     /// <summary>
     /// The number of elements currently in the array. 

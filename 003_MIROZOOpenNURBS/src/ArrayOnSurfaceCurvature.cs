@@ -140,10 +140,10 @@ namespace MIROZO.OpenNURBS
 			// A zero pointer gives null rather than a wrapper, so callers must check the result.
 			if( ptr == System.IntPtr.Zero ) 
 				return null;
-			// A const wrap ignores doDelete and owner: it never deletes and keeps no owner
+			// A const wrap ignores doDelete: it never deletes but keeps the owner
 			// reference.
 			if( isConst )
-				return new ArrayOnSurfaceCurvature((NativeSurfaceCurvatureArray*) ptr.ToPointer(), null);
+				return new ArrayOnSurfaceCurvature((NativeSurfaceCurvatureArray*) ptr.ToPointer(), owner);
 			return new ArrayOnSurfaceCurvature((NativeSurfaceCurvatureArray*) ptr.ToPointer(), doDelete, owner);
 		}
 		

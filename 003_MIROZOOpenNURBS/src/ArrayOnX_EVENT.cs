@@ -123,8 +123,8 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero handle gives null rather than an empty wrapper. With isConst the doDelete and owner
-    /// arguments are ignored and the view never releases the array.
+    /// A zero handle gives null rather than an empty wrapper. With isConst the doDelete
+    /// argument is ignored and the view never releases the array.
     /// </summary>
     public static ArrayOnX_EVENT WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
@@ -136,7 +136,7 @@ namespace MIROZO.OpenNURBS
         }
         else if (isConst)
         {
-          return new ArrayOnX_EVENT((NativeIntersectionEvent*)ptr, null);
+          return new ArrayOnX_EVENT((NativeIntersectionEvent*)ptr, owner);
         }
         return new ArrayOnX_EVENT((NativeIntersectionEvent*)ptr, doDelete, owner);
       }

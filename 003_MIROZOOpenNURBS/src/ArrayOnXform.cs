@@ -112,7 +112,7 @@ namespace MIROZO.OpenNURBS
 
 
 		/// <summary>
-		/// Returns null for a zero pointer. When isConst is set, doDelete and owner are dropped.
+		/// Returns null for a zero pointer. When isConst is set, doDelete is dropped.
 		/// </summary>
 		public static ArrayOnXform WrapNativePointer(
 			System.IntPtr ptr,
@@ -123,7 +123,7 @@ namespace MIROZO.OpenNURBS
 		{
 			if (ptr == System.IntPtr.Zero) return null;
 			if (isConst)
-				return new ArrayOnXform((NativeXformArray*)ptr, null);
+				return new ArrayOnXform((NativeXformArray*)ptr, owner);
 			return new ArrayOnXform((NativeXformArray*)ptr, doDelete, owner);
 		}
 
