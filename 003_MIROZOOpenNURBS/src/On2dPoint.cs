@@ -214,10 +214,10 @@ namespace MIROZO.OpenNURBS {
       // A zero handle gives null rather than a wrapper around nothing.
       if( ptr == System.IntPtr.Zero )
         return null;
-      // A const wrap ignores doDelete and owner, so the caller keeps the memory and must keep it
-      // alive as long as this wrapper.
+      // A const wrap ignores doDelete, so the caller keeps the memory; the owner is kept alive
+      // as long as this wrapper.
       if( isConst )
-        return new On2dPoint((ON_2dPoint *)ptr.ToPointer(), (object)null);
+        return new On2dPoint((ON_2dPoint *)ptr.ToPointer(), owner);
       else
         return new On2dPoint((ON_2dPoint *)ptr.ToPointer(), doDelete, owner);
     }

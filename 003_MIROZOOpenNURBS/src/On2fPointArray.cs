@@ -57,14 +57,13 @@ namespace MIROZO.OpenNURBS
     /// </param>
     /// <param name="owner">
     /// Owner object of the underlying OpenNURBS object that doDelete could safely be false.
-    /// This is an unused parameter if isConst is true.
     /// </param>
     /// <returns></returns>
     public static unsafe On2fPointArray WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
 		{
 		  if( ptr == System.IntPtr.Zero ) return null;
-      // A const wrapper ignores doDelete and owner.
-      if (isConst) return new On2fPointArray((ON_2fPointArray*)ptr.ToPointer(), null);
+      // A const wrapper ignores doDelete.
+      if (isConst) return new On2fPointArray((ON_2fPointArray*)ptr.ToPointer(), owner);
       return new On2fPointArray((ON_2fPointArray*)ptr.ToPointer(), doDelete, owner);
 		}
 		/// <summary>Use this method to wrap an unmanaged OpenNURBS pointer</summary>

@@ -59,7 +59,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero gives null. Const wrappers ignore doDelete and owner.
+    /// Zero gives null. Const wrappers ignore doDelete.
     /// </summary>
     public static unsafe On2fVectorArray WrapNativePointer(IntPtr ptr,
                                                            [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst,
@@ -71,7 +71,7 @@ namespace MIROZO.OpenNURBS
       }
       if (isConst)
       {
-        return new On2fVectorArray((ON_2fVectorArray*)ptr.ToPointer(), null);
+        return new On2fVectorArray((ON_2fVectorArray*)ptr.ToPointer(), owner);
       }
       return new On2fVectorArray((ON_2fVectorArray*)ptr.ToPointer(), doDelete, owner);
     }

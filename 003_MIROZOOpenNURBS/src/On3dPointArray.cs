@@ -67,7 +67,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. A const wrapper ignores doDelete and owner, so it never
+    /// Returns null for a zero pointer. A const wrapper ignores doDelete, so it never
     /// deletes the native array.
     /// </summary>
     public static unsafe On3dPointArray WrapNativePointer(IntPtr ptr,
@@ -80,7 +80,7 @@ namespace MIROZO.OpenNURBS
       }
       if (isConst)
       {
-        return new On3dPointArray((ON_3dPointArray*)ptr.ToPointer(), null);
+        return new On3dPointArray((ON_3dPointArray*)ptr.ToPointer(), owner);
       }
       return new On3dPointArray((ON_3dPointArray*)ptr.ToPointer(), doDelete, owner);
     }

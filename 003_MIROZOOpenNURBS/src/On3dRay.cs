@@ -141,14 +141,14 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null. A const wrapper drops doDelete and owner and never frees the ray.
+    /// A zero pointer gives null. A const wrapper drops doDelete and never frees the ray.
     /// </summary>
     public static unsafe On3dRay WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if( ptr==IntPtr.Zero )
         return null;
       if (isConst)
-        return new On3dRay((ON_3dRay*) ptr, (object)null);
+        return new On3dRay((ON_3dRay*) ptr, owner);
       return new On3dRay((ON_3dRay*) ptr, doDelete, owner);
     }
 

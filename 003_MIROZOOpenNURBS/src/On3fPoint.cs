@@ -368,8 +368,8 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. With isConst, doDelete and owner are ignored: the wrapper
-    /// is read-only, never frees, and keeps no owner alive.
+    /// Returns null for a zero pointer. With isConst, doDelete is ignored: the wrapper
+    /// is read-only, never frees, and keeps the owner alive.
     /// </summary>
     public static unsafe On3fPoint WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
@@ -381,7 +381,7 @@ namespace MIROZO.OpenNURBS
       {
         return new On3fPoint((ON_3fPoint*)((void*)ptr), doDelete, owner);
       }
-      return new On3fPoint((ON_3fPoint*)((void*)ptr), null);
+      return new On3fPoint((ON_3fPoint*)((void*)ptr), owner);
     }
 
     /// <summary>

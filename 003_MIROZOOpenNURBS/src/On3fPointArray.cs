@@ -57,7 +57,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero gives null. Const wrappers ignore doDelete and owner.
+    /// Zero gives null. Const wrappers ignore doDelete.
     /// </summary>
     public static unsafe On3fPointArray WrapNativePointer(IntPtr ptr,
                                                           [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst,
@@ -69,7 +69,7 @@ namespace MIROZO.OpenNURBS
       }
       if (isConst)
       {
-        return new On3fPointArray((ON_3fPointArray*)ptr.ToPointer(), null);
+        return new On3fPointArray((ON_3fPointArray*)ptr.ToPointer(), owner);
       }
       return new On3fPointArray((ON_3fPointArray*)ptr.ToPointer(), doDelete, owner);
     }

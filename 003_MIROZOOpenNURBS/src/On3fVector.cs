@@ -251,14 +251,13 @@ namespace MIROZO.OpenNURBS
     /// </param>
     /// <param name="owner">
     /// Owner object of the underlying OpenNURBS object that doDelete could safely be false.
-    /// This is an unused parameter if isConst is true.
     /// </param>
     /// <returns></returns>
     public static unsafe On3fVector WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if (ptr == System.IntPtr.Zero) return null;
-      // A const wrapper never deletes and keeps no owner, whatever doDelete and owner say.
-      if (isConst) return new On3fVector((ON_3fVector*)ptr.ToPointer(), null);
+      // A const wrapper never deletes, whatever doDelete says, and keeps the owner.
+      if (isConst) return new On3fVector((ON_3fVector*)ptr.ToPointer(), owner);
       return new On3fVector((ON_3fVector*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -317,9 +317,9 @@ namespace MIROZO.OpenNURBS {
   {
    // A zero pointer gives null instead of a wrapper around nothing.
    if (ptr == IntPtr.Zero) return null;
-   // A const wrapper never owns memory, so doDelete and owner are ignored in this case.
+   // A const wrapper never owns memory, so doDelete is ignored in this case.
    if (isConst)
-    return new On4dPoint((ON_4dPoint*) ptr.ToPointer(), null);
+    return new On4dPoint((ON_4dPoint*) ptr.ToPointer(), owner);
    return new On4dPoint((ON_4dPoint*) ptr.ToPointer(), doDelete, owner);
   }
   public static unsafe On4dPoint WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete)

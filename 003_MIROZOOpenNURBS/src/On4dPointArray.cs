@@ -57,7 +57,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero gives null. Const wrappers ignore doDelete and owner.
+    /// Zero gives null. Const wrappers ignore doDelete.
     /// </summary>
     public static unsafe On4dPointArray WrapNativePointer(IntPtr ptr,
                                                           [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst,
@@ -69,7 +69,7 @@ namespace MIROZO.OpenNURBS
       }
       if (isConst)
       {
-        return new On4dPointArray((ON_4dPointArray*)ptr.ToPointer(), null);
+        return new On4dPointArray((ON_4dPointArray*)ptr.ToPointer(), owner);
       }
       return new On4dPointArray((ON_4dPointArray*)ptr.ToPointer(), doDelete, owner);
     }

@@ -59,7 +59,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero gives null. Const wrappers ignore doDelete and owner.
+    /// Zero gives null. Const wrappers ignore doDelete.
     /// </summary>
     public static unsafe On4fPointArray WrapNativePointer(IntPtr ptr,
                                                           [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst,
@@ -71,7 +71,7 @@ namespace MIROZO.OpenNURBS
       }
       if (isConst)
       {
-        return new On4fPointArray((ON_4fPointArray*)ptr.ToPointer(), null);
+        return new On4fPointArray((ON_4fPointArray*)ptr.ToPointer(), owner);
       }
       return new On4fPointArray((ON_4fPointArray*)ptr.ToPointer(), doDelete, owner);
     }

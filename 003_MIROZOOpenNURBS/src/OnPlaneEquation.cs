@@ -55,8 +55,8 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. A const wrap ignores doDelete and owner, so the wrapper
-    /// never frees that memory and never keeps the owner alive.
+    /// Returns null for a zero pointer. A const wrap ignores doDelete, so the wrapper
+    /// never frees that memory but keeps the owner alive.
     /// </summary>
     public static unsafe OnPlaneEquation WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
@@ -65,7 +65,7 @@ namespace MIROZO.OpenNURBS
 
       if (true == isConst)
       {
-        return new OnPlaneEquation((ON_PlaneEquation*)ptr.ToPointer(), null);
+        return new OnPlaneEquation((ON_PlaneEquation*)ptr.ToPointer(), owner);
       }
       return new OnPlaneEquation((ON_PlaneEquation*)ptr.ToPointer(), doDelete, owner);
     }
