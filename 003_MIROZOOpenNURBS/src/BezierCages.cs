@@ -282,11 +282,11 @@ namespace MIROZO.OpenNURBS {
             if (ptr == System.IntPtr.Zero) {
                 return null;
             }
-            // A const wrap ignores doDelete and owner: the result can never free or modify the
+            // A const wrap ignores doDelete: the result can never free or modify the
             // native cage.
             if (isConst) {
                 return new OnBezierCage(((ON_BezierCage*)ptr.ToPointer()),
-                                        null);
+                                        owner);
             }
             return new OnBezierCage(((ON_BezierCage*)ptr.ToPointer()),
                                     doDelete, owner);
@@ -862,7 +862,7 @@ namespace MIROZO.OpenNURBS {
             }
             if (isConst) {
                 return new OnBezierCageMorph(((ON_BezierCageMorph*)ptr.ToPointer()),
-                                             null);
+                                             owner);
             }
             return new OnBezierCageMorph(((ON_BezierCageMorph*)ptr.ToPointer()),
                                          doDelete, owner);

@@ -115,9 +115,9 @@ namespace MIROZO.OpenNURBS
       // A null native pointer gives a null wrapper rather than an empty instance.
       if (ptr == IntPtr.Zero)
         return null;
-      // Const wrappers never take delete ownership, so doDelete and owner are ignored here.
+      // Const wrappers never take delete ownership, so doDelete is ignored here.
       if (isConst)
-        return new OnCurveOnSurface((ON_CurveOnSurface*)ptr.ToPointer(), null);
+        return new OnCurveOnSurface((ON_CurveOnSurface*)ptr.ToPointer(), owner);
       return new OnCurveOnSurface((ON_CurveOnSurface*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -64,15 +64,15 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. A const wrap ignores doDelete and owner, so the managed
-    /// object never deletes a const native arc and holds no reference to its owner.
+    /// Returns null for a zero pointer. A const wrap ignores doDelete, so the managed
+    /// object never deletes a const native arc but holds a reference to its owner.
     /// </summary>
     public static unsafe OnArc WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)]bool isConst, [MarshalAs(UnmanagedType.U1)]bool doDelete, object owner)
     {
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnArc((ON_Arc*)ptr.ToPointer(), null);
+        return new OnArc((ON_Arc*)ptr.ToPointer(), owner);
       else
         return new OnArc((ON_Arc*)ptr.ToPointer(), doDelete, owner);
     }

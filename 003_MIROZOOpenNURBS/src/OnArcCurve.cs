@@ -100,7 +100,7 @@ public partial class OnArcCurve : OnCurve, IOnArcCurve
     return false;
   }
   /// <summary>
-  /// A const wrapper takes no doDelete or owner, so those arguments are ignored when isConst is
+  /// A const wrapper takes no doDelete, so that argument is ignored when isConst is
   /// true. A zero pointer yields null rather than a wrapper.
   /// </summary>
   public static unsafe OnArcCurve WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -111,7 +111,7 @@ public partial class OnArcCurve : OnCurve, IOnArcCurve
     }
     if (isConst)
     {
-      return new OnArcCurve((ON_ArcCurve*)ptr.ToPointer(), null);
+      return new OnArcCurve((ON_ArcCurve*)ptr.ToPointer(), owner);
     }
     else
     {

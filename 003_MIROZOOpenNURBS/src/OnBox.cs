@@ -190,7 +190,7 @@ namespace MIROZO.OpenNURBS
 			m_cptr = null;
 		}
 		/// <summary>
-		/// A zero pointer yields null. A const wrap ignores doDelete and owner and is never freed
+		/// A zero pointer yields null. A const wrap ignores doDelete and is never freed
 		/// by the wrapper.
 		/// </summary>
 		public static unsafe OnBox WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool doDelete, object owner)
@@ -201,7 +201,7 @@ namespace MIROZO.OpenNURBS
 			}
 			if (isConst)
 			{
-				return new MIROZO.OpenNURBS.OnBox((ON_Box*)ptr.ToPointer(), (object)null);
+				return new MIROZO.OpenNURBS.OnBox((ON_Box*)ptr.ToPointer(), owner);
 			}
 			return new MIROZO.OpenNURBS.OnBox((ON_Box*)ptr.ToPointer(), doDelete, owner);
 		}

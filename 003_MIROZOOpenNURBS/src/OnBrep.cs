@@ -102,8 +102,8 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero yields null rather than an empty wrapper. When isConst is true, both doDelete and owner
-    /// are ignored, so the caller keeps ownership of the native brep.
+    /// Zero yields null rather than an empty wrapper. When isConst is true, doDelete
+    /// is ignored, so the caller keeps ownership of the native brep.
     /// </summary>
     public static unsafe OnBrep WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
@@ -113,7 +113,7 @@ namespace MIROZO.OpenNURBS
       }
       if (isConst)
       {
-        return new OnBrep((ON_Brep*)ptr.ToPointer(), null);
+        return new OnBrep((ON_Brep*)ptr.ToPointer(), owner);
       }
       return new OnBrep((ON_Brep*)ptr.ToPointer(), doDelete, owner);
     }

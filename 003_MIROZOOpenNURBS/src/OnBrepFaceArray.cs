@@ -150,7 +150,7 @@ namespace MIROZO.OpenNURBS
 			// pointer.
 			if (isConst)
 			{
-				OnBrepFaceArray tmp = new OnBrepFaceArray((ON_BrepFaceArray*)ptr.ToPointer(), null);
+				OnBrepFaceArray tmp = new OnBrepFaceArray((ON_BrepFaceArray*)ptr.ToPointer(), owner);
 				return tmp;
 			}
 			else

@@ -63,8 +63,8 @@ namespace MIROZO.OpenNURBS
 		{
 			if(ptr == System.IntPtr.Zero)
 				return null;
-			// A const wrap ignores doDelete and owner.
-			return (isConst) ? new OnBrepFaceSide( (ON_BrepFaceSide *)ptr.ToPointer(), null ) : new OnBrepFaceSide( (ON_BrepFaceSide *)ptr.ToPointer(), doDelete, owner );
+			// A const wrap ignores doDelete.
+			return (isConst) ? new OnBrepFaceSide( (ON_BrepFaceSide *)ptr.ToPointer(), owner ) : new OnBrepFaceSide( (ON_BrepFaceSide *)ptr.ToPointer(), doDelete, owner );
 		}
 
 		public static unsafe OnBrepFaceSide WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.I1)] bool isConst, [MarshalAs(UnmanagedType.I1)] bool doDelete)

@@ -169,15 +169,15 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null rather than an empty wrapper. With isConst, doDelete and owner are
-    /// ignored: the result is a non-deleting read-only view with no owner.
+    /// A zero pointer gives null rather than an empty wrapper. With isConst, doDelete is
+    /// ignored: the result is a non-deleting read-only view that keeps the owner.
     /// </summary>
     public static unsafe OnBrepFaceSideArray WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnBrepFaceSideArray(((ON_BrepFaceSideArray*)ptr.ToPointer()), null);
+        return new OnBrepFaceSideArray(((ON_BrepFaceSideArray*)ptr.ToPointer()), owner);
       return new OnBrepFaceSideArray(((ON_BrepFaceSideArray*)ptr.ToPointer()), doDelete, owner);
     }
 

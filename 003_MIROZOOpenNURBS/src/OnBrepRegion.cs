@@ -67,9 +67,9 @@ namespace MIROZO.OpenNURBS
         return null;
       }
       // A const wrapper gets no writable pointer and never deletes the native object, so doDelete
-      // and owner are ignored in that case.
+      // is ignored in that case.
       if (isConst)
-        return new OnBrepRegion((ON_BrepRegion*)ptr.ToPointer(), null);
+        return new OnBrepRegion((ON_BrepRegion*)ptr.ToPointer(), owner);
       return new OnBrepRegion((ON_BrepRegion*)ptr.ToPointer(),  doDelete, owner);
     }
 

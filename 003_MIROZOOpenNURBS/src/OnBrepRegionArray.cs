@@ -162,7 +162,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null. With isConst, doDelete and owner are ignored, and the result is a
+    /// A zero pointer gives null. With isConst, doDelete is ignored, and the result is a
     /// non-deleting read-only view.
     /// </summary>
     public static unsafe OnBrepRegionArray WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -170,7 +170,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnBrepRegionArray(((ON_BrepRegionArray*)ptr.ToPointer()), null);
+        return new OnBrepRegionArray(((ON_BrepRegionArray*)ptr.ToPointer()), owner);
       return new OnBrepRegionArray(((ON_BrepRegionArray*)ptr.ToPointer()), doDelete, owner);
     }
 

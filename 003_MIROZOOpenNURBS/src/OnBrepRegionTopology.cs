@@ -161,8 +161,8 @@ namespace MIROZO.OpenNURBS
 			}
 			if (isConst)
 			{
-				// A const wrapper ignores doDelete and owner, so it never frees the memory.
-				return new OnBrepRegionTopology((ON_BrepRegionTopology*)ptr.ToPointer(), null);
+				// A const wrapper ignores doDelete, so it never frees the memory.
+				return new OnBrepRegionTopology((ON_BrepRegionTopology*)ptr.ToPointer(), owner);
 			}
 			return new OnBrepRegionTopology((ON_BrepRegionTopology*)ptr.ToPointer(), doDelete, owner);
 		}

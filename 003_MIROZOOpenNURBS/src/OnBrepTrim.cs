@@ -77,11 +77,11 @@ namespace MIROZO.OpenNURBS
     {
       unsafe
       {
-        // A zero handle gives null. A const wrap never deletes and ignores owner.
+        // A zero handle gives null. A const wrap never deletes.
         if (ptr == System.IntPtr.Zero) return null;
         else if (isConst)
         {
-          return new OnBrepTrim((ON_BrepTrim*)ptr.ToPointer(), (object)null);
+          return new OnBrepTrim((ON_BrepTrim*)ptr.ToPointer(), owner);
         }
         else return new OnBrepTrim((ON_BrepTrim*)ptr.ToPointer(), doDelete, owner);
       }

@@ -161,10 +161,10 @@ namespace MIROZO.OpenNURBS
             if (ptr == IntPtr.Zero)
 				return null;
 
-			// When isConst is true, doDelete and owner are ignored. The result never deletes the
-			// list and holds no owner.
+			// When isConst is true, doDelete is ignored. The result never deletes the
+			// list but holds the owner.
 			if (isConst)
-                return new OnBrepTrimArray((ON_BrepTrimArray*)ptr.ToPointer(), (object)null);
+                return new OnBrepTrimArray((ON_BrepTrimArray*)ptr.ToPointer(), owner);
 			
 			return new OnBrepTrimArray((ON_BrepTrimArray*)ptr.ToPointer(), doDelete, owner);
 		}

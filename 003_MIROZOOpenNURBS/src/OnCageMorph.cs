@@ -120,11 +120,11 @@ namespace MIROZO.OpenNURBS
 		/// </returns>
 		public static unsafe OnCageMorph WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
 		{
-			// A zero pointer gives null; the const path passes a null owner and never takes
+			// A zero pointer gives null; the const path keeps the given owner and never takes
 			// ownership, whatever doDelete says.
 			if( ptr==IntPtr.Zero ) return null;
 			if( isConst )
-				return new OnCageMorph((ON_CageMorph*)ptr, (object)null);
+				return new OnCageMorph((ON_CageMorph*)ptr, owner);
 			return new OnCageMorph((ON_CageMorph*)ptr, doDelete, owner);
 		}
 

@@ -129,7 +129,7 @@ namespace MIROZO.OpenNURBS {
 			m_cptr = null;
 		}
 		/// <summary>
-		/// A zero pointer gives null. A const wrap ignores doDelete and owner and never frees the
+		/// A zero pointer gives null. A const wrap ignores doDelete and never frees the
 		/// memory.
 		/// </summary>
 		public static unsafe OnClippingPlane WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner) {
@@ -137,7 +137,7 @@ namespace MIROZO.OpenNURBS {
 				return null;
 			}
 			if (isConst) {
-				return new OnClippingPlane((ON_ClippingPlane*)ptr.ToPointer(), null);
+				return new OnClippingPlane((ON_ClippingPlane*)ptr.ToPointer(), owner);
 			} else {
 				return new OnClippingPlane((ON_ClippingPlane*)ptr.ToPointer(), doDelete, owner);
 			}

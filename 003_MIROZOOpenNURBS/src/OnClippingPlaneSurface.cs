@@ -198,10 +198,10 @@ namespace MIROZO.OpenNURBS
 		/// </returns>
 		public static unsafe OnClippingPlaneSurface WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
 		{
-			// A zero pointer gives null; the const path ignores doDelete and the owner.
+			// A zero pointer gives null; the const path ignores doDelete.
 			if( ptr==IntPtr.Zero ) return null;
 			if( isConst )
-				return new OnClippingPlaneSurface((ON_ClippingPlaneSurface*)ptr, (object)null);
+				return new OnClippingPlaneSurface((ON_ClippingPlaneSurface*)ptr, owner);
 			return new OnClippingPlaneSurface((ON_ClippingPlaneSurface*)ptr, doDelete, owner);
 		}
 

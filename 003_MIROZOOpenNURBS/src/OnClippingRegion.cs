@@ -198,7 +198,7 @@ namespace MIROZO.OpenNURBS
     #region static OnClippingRegion WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     
     /// <summary>
-    /// A zero pointer gives null; with isConst the doDelete and owner arguments are ignored and the
+    /// A zero pointer gives null; with isConst the doDelete argument is ignored and the
     /// wrapper never deletes.
     /// </summary>
     public static OnClippingRegion WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -207,7 +207,7 @@ namespace MIROZO.OpenNURBS
         return null;
       if (isConst)
       {
-        return new OnClippingRegion((ON_ClippingRegion*) ptr.ToPointer(), (object)null);
+        return new OnClippingRegion((ON_ClippingRegion*) ptr.ToPointer(), owner);
       }
       else
       {

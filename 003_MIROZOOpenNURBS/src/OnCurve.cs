@@ -97,14 +97,14 @@ namespace MIROZO.OpenNURBS
 
         /// <summary>
         /// Returns null for a zero pointer instead of building an empty wrapper. With isConst true,
-        /// doDelete and owner are ignored and the wrapper is const with no owner.
+        /// doDelete is ignored and the wrapper is const and keeps the owner.
         /// </summary>
         public static OnCurve WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
         {
             if (ptr == IntPtr.Zero)
                 return null;
 
-            return isConst ? new OnCurve((ON_Curve*)ptr, null) : new OnCurve((ON_Curve*)ptr, doDelete, owner);
+            return isConst ? new OnCurve((ON_Curve*)ptr, owner) : new OnCurve((ON_Curve*)ptr, doDelete, owner);
         }
 
         /// <summary>

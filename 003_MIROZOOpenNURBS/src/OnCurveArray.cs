@@ -118,8 +118,8 @@ namespace MIROZO.OpenNURBS
         return null;
       }
 
-      // A const wrapper never deletes the native memory and drops both doDelete and owner.
-      return isConst ? new OnCurveArray((ON_CurveArray*)ptr, null) : new OnCurveArray((ON_CurveArray*)ptr, doDelete, owner);
+      // A const wrapper never deletes the native memory and drops doDelete.
+      return isConst ? new OnCurveArray((ON_CurveArray*)ptr, owner) : new OnCurveArray((ON_CurveArray*)ptr, doDelete, owner);
     }
 
     public static OnCurveArray WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete)

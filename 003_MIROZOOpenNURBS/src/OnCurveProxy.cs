@@ -96,11 +96,11 @@ namespace MIROZO.OpenNURBS
   /// <param name="owner"></param>
   public new static unsafe OnCurveProxy WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
   {
-   // Returns null for a zero pointer. A const wrapper ignores doDelete and owner.
+   // Returns null for a zero pointer. A const wrapper ignores doDelete.
    if( ptr==System.IntPtr.Zero )
     return null;
    else if( isConst )
-    return new OnCurveProxy((ON_CurveProxy*) ptr.ToPointer(), (object)null );
+    return new OnCurveProxy((ON_CurveProxy*) ptr.ToPointer(), owner );
    else
     return new OnCurveProxy((ON_CurveProxy*) ptr.ToPointer(), doDelete, owner);
   }

@@ -169,8 +169,8 @@ public class OnEllipse : IOnEllipse, IDisposable {
   }
   public static unsafe OnEllipse WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner) {
      if( ptr==System.IntPtr.Zero ) return null;
-     // isConst ignores doDelete and owner, so a const wrapper never frees the memory.
-     if( isConst ) return new OnEllipse((ON_Ellipse*)ptr.ToPointer(),null);
+     // isConst ignores doDelete, so a const wrapper never frees the memory.
+     if( isConst ) return new OnEllipse((ON_Ellipse*)ptr.ToPointer(),owner);
      return new OnEllipse((ON_Ellipse*)ptr.ToPointer(), doDelete, owner );
   }
 

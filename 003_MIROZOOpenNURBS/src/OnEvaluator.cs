@@ -87,7 +87,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe OnEvaluator WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner) {
       if (ptr == IntPtr.Zero) { return null; }
       // A const wrapper never owns the native object, so doDelete is ignored.
-      if (isConst) { return new OnEvaluator((ON_Evaluator*)ptr.ToPointer(), null); }
+      if (isConst) { return new OnEvaluator((ON_Evaluator*)ptr.ToPointer(), owner); }
       return new OnEvaluator((ON_Evaluator*)ptr.ToPointer(), doDelete, owner);
     }
 

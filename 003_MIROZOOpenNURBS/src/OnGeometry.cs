@@ -68,8 +68,8 @@ public partial class OnGeometry : OnObject, IOnGeometry
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. A const wrapper never deletes and keeps no owner, so
-    /// doDelete and owner are ignored when isConst is true.
+    /// Returns null for a zero pointer. A const wrapper never deletes, so
+    /// doDelete is ignored when isConst is true.
     /// </summary>
     public static OnGeometry WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, Object owner)
     {
@@ -77,7 +77,7 @@ public partial class OnGeometry : OnObject, IOnGeometry
         return null;
       unsafe{
         if( isConst )
-          return new OnGeometry((ON_Geometry*)ptr.ToPointer(), null);
+          return new OnGeometry((ON_Geometry*)ptr.ToPointer(), owner);
       }
       unsafe{        
         return new OnGeometry((ON_Geometry*)ptr.ToPointer(), doDelete, owner);

@@ -164,15 +164,15 @@ namespace MIROZO.OpenNURBS {
 	}
 	#endregion
 	/// <summary>
-	/// A zero pointer gives null rather than an empty wrapper. With isConst, doDelete and owner are
-	/// ignored: the result never frees the memory and keeps no owner alive.
+	/// A zero pointer gives null rather than an empty wrapper. With isConst, doDelete is
+	/// ignored: the result never frees the memory but keeps the owner alive.
 	/// </summary>
 	public static unsafe OnLine WrapNativePointer (IntPtr ptr, bool isConst, bool doDelete, Object owner) {
 	    if(ptr == IntPtr.Zero) {
 		return null;
 	    }
 	    if(isConst) {
-		return new OnLine ((ON_Line *) ptr.ToPointer(), null);
+		return new OnLine ((ON_Line *) ptr.ToPointer(), owner);
 	    }
 	    return new OnLine ((ON_Line *) ptr.ToPointer(), doDelete, owner);
 	}

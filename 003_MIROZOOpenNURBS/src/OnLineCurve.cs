@@ -102,7 +102,7 @@ public partial class OnLineCurve : OnCurve, IOnLineCurve
     return false;
   }
   /// <summary>
-  /// A const wrapper takes no doDelete or owner, so those arguments are ignored when isConst is
+  /// A const wrapper takes no doDelete, so that argument is ignored when isConst is
   /// true. A zero pointer yields null rather than a wrapper.
   /// </summary>
   public static unsafe OnLineCurve WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -113,7 +113,7 @@ public partial class OnLineCurve : OnCurve, IOnLineCurve
     }
     if (isConst)
     {
-      return new OnLineCurve((ON_LineCurve*)ptr.ToPointer(), null);
+      return new OnLineCurve((ON_LineCurve*)ptr.ToPointer(), owner);
     }
     else
     {

@@ -209,7 +209,7 @@ namespace MIROZO.OpenNURBS
         return null;
       if (isConst)
       {
-        return new OnLocalizer((ON_Localizer*) ptr.ToPointer(), (object)null);
+        return new OnLocalizer((ON_Localizer*) ptr.ToPointer(), owner);
       }
       else
       {

@@ -118,7 +118,7 @@ namespace MIROZO.OpenNURBS
       m_cptr = (ON_MeshFace*) 0;
     }
     /// <summary>
-    /// A zero pointer gives null, not a wrapper. With isConst set, doDelete and owner are ignored
+    /// A zero pointer gives null, not a wrapper. With isConst set, doDelete is ignored
     /// and the result never frees the face.
     /// </summary>
     public static unsafe OnMeshFace WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, Object owner)
@@ -126,7 +126,7 @@ namespace MIROZO.OpenNURBS
       if ( ptr == IntPtr.Zero )
         return null;
       if ( isConst )
-      return new OnMeshFace( (ON_MeshFace*) ptr.ToPointer(), null ); //isConst
+      return new OnMeshFace( (ON_MeshFace*) ptr.ToPointer(), owner ); //isConst
     return new OnMeshFace( (ON_MeshFace*) ptr.ToPointer(), doDelete, owner );
     }
 

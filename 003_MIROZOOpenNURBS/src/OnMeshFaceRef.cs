@@ -104,8 +104,8 @@ namespace MIROZO.OpenNURBS
         public static unsafe OnMeshFaceRef WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
         {
             if (ptr == IntPtr.Zero) return null;
-            // The const path discards doDelete and owner.
-            if (isConst) return new OnMeshFaceRef((ON_MeshFaceRef*)ptr.ToPointer(), null);
+            // The const path discards doDelete.
+            if (isConst) return new OnMeshFaceRef((ON_MeshFaceRef*)ptr.ToPointer(), owner);
             return new OnMeshFaceRef((ON_MeshFaceRef*)ptr.ToPointer(), doDelete, owner);
         }
 

@@ -150,7 +150,7 @@ namespace MIROZO.OpenNURBS
       m_cptr = (ON_MeshPartition*) 0;
     }
     /// <summary>
-    /// A zero pointer gives null. With isConst set, doDelete and owner are ignored and the result
+    /// A zero pointer gives null. With isConst set, doDelete is ignored and the result
     /// never frees the partition.
     /// </summary>
     public static unsafe OnMeshPartition WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, Object owner)
@@ -158,7 +158,7 @@ namespace MIROZO.OpenNURBS
       if ( ptr == IntPtr.Zero )
         return null;
       if ( isConst )
-      return new OnMeshPartition( (ON_MeshPartition*) ptr.ToPointer(), null ); //isConst
+      return new OnMeshPartition( (ON_MeshPartition*) ptr.ToPointer(), owner ); //isConst
     return new OnMeshPartition( (ON_MeshPartition*) ptr.ToPointer(), doDelete, owner );
     }
 

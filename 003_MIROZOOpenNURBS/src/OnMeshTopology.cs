@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
       m_cptr = (ON_MeshTopology*) 0;
     }
     /// <summary>
-    /// A zero pointer gives null. With isConst set, doDelete and owner are ignored and the result
+    /// A zero pointer gives null. With isConst set, doDelete is ignored and the result
     /// never frees the topology.
     /// </summary>
     public static unsafe OnMeshTopology WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, Object owner)
@@ -142,7 +142,7 @@ namespace MIROZO.OpenNURBS
       if ( ptr == IntPtr.Zero )
         return null;
       if ( isConst )
-      return new OnMeshTopology( (ON_MeshTopology*) ptr.ToPointer(), null ); //isConst
+      return new OnMeshTopology( (ON_MeshTopology*) ptr.ToPointer(), owner ); //isConst
     return new OnMeshTopology( (ON_MeshTopology*) ptr.ToPointer(), doDelete, owner );
     }
 

@@ -109,9 +109,9 @@ namespace MIROZO.OpenNURBS
         public static unsafe OnMeshVertexRef WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
         {
             if (ptr == IntPtr.Zero) return null;
-            // The const path drops both doDelete and owner, so the wrapper is read-only and has no
+            // The const path drops doDelete, so the wrapper is read-only and keeps the
             // owner.
-            if (isConst) return new OnMeshVertexRef((ON_MeshVertexRef*)ptr.ToPointer(), null);
+            if (isConst) return new OnMeshVertexRef((ON_MeshVertexRef*)ptr.ToPointer(), owner);
             return new OnMeshVertexRef((ON_MeshVertexRef*)ptr.ToPointer(), doDelete, owner);
         }
 

@@ -97,10 +97,10 @@ namespace MIROZO.OpenNURBS {
       // A zero pointer gives null rather than a wrapper around nothing.
       if( ptr==System.IntPtr.Zero)
         return null;
-      // A read-only wrapper ignores doDelete and the owner argument and uses the two-argument
+      // A read-only wrapper ignores doDelete and uses the two-argument
       // constructor.
       if (isConst)
-        return new OnNurbsSurface((ON_NurbsSurface*)ptr, null);
+        return new OnNurbsSurface((ON_NurbsSurface*)ptr, owner);
       return new OnNurbsSurface((ON_NurbsSurface*)ptr, doDelete, owner);
     }
     /// <summary>

@@ -189,7 +189,7 @@ namespace MIROZO.OpenNURBS
 			}
 			else if (isConst)
 			{
-				result = new OnOffsetSurfaceFunction((ON_OffsetSurfaceFunction*)ptr.ToPointer(), null);
+				result = new OnOffsetSurfaceFunction((ON_OffsetSurfaceFunction*)ptr.ToPointer(), owner);
 			}
 			else
 			{

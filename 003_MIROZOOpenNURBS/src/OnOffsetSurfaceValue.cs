@@ -134,8 +134,8 @@ namespace MIROZO.OpenNURBS
 			this.m_cptr = null;
 		}
 		/// <summary>
-		/// A zero pointer gives null. With isConst the wrapper is read-only and doDelete and owner
-		/// are ignored, so it never frees the memory.
+		/// A zero pointer gives null. With isConst the wrapper is read-only and doDelete
+		/// is ignored, so it never frees the memory.
 		/// </summary>
 		public static unsafe OnOffsetSurfaceValue WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
 		{
@@ -146,7 +146,7 @@ namespace MIROZO.OpenNURBS
 			}
 			else if (isConst)
 			{
-				result = new OnOffsetSurfaceValue((ON_OffsetSurfaceValue*)ptr.ToPointer(), null);
+				result = new OnOffsetSurfaceValue((ON_OffsetSurfaceValue*)ptr.ToPointer(), owner);
 			}
 			else
 			{

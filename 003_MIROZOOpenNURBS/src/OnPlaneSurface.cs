@@ -163,10 +163,10 @@ namespace MIROZO.OpenNURBS
 		/// </returns>
 		public static unsafe OnPlaneSurface WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
 		{
-			// A zero pointer gives null; the const path ignores doDelete and the owner.
+			// A zero pointer gives null; the const path ignores doDelete.
 			if( ptr==IntPtr.Zero ) return null;
 			if( isConst )
-				return new OnPlaneSurface((ON_PlaneSurface*)ptr, (object)null);
+				return new OnPlaneSurface((ON_PlaneSurface*)ptr, owner);
 			return new OnPlaneSurface((ON_PlaneSurface*)ptr, doDelete, owner);
 		}
 

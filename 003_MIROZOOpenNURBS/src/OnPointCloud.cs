@@ -114,11 +114,11 @@ namespace MIROZO.OpenNURBS
   /// <param name="owner"></param>
   public new static unsafe OnPointCloud WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
   {
-   // Returns null for a zero pointer. A const wrapper drops doDelete and owner.
+   // Returns null for a zero pointer. A const wrapper drops doDelete.
    if( ptr==System.IntPtr.Zero )
     return null;
    else if( isConst )
-    return new OnPointCloud((ON_PointCloud*) ptr.ToPointer(), (object)null );
+    return new OnPointCloud((ON_PointCloud*) ptr.ToPointer(), owner );
    else
     return new OnPointCloud((ON_PointCloud*) ptr.ToPointer(), doDelete, owner);
   }

@@ -103,8 +103,8 @@ namespace MIROZO.OpenNURBS
         public static unsafe OnPointGrid WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
         {
             if (ptr == IntPtr.Zero) return null;
-            // Const wrapping drops doDelete and owner, giving a read-only grid.
-            if (isConst) return new OnPointGrid((ON_PointGrid*)ptr.ToPointer(), null);
+            // Const wrapping drops doDelete, giving a read-only grid.
+            if (isConst) return new OnPointGrid((ON_PointGrid*)ptr.ToPointer(), owner);
             return new OnPointGrid((ON_PointGrid*)ptr.ToPointer(), doDelete, owner);
         }
 

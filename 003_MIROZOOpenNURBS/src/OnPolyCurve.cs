@@ -124,7 +124,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnPolyCurve((ON_PolyCurve*)ptr.ToPointer(), null);
+        return new OnPolyCurve((ON_PolyCurve*)ptr.ToPointer(), owner);
       return new OnPolyCurve((ON_PolyCurve*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -102,7 +102,7 @@ public partial class OnPolylineCurve : OnCurve, IOnPolylineCurve
     return false;
   }
   /// <summary>
-  /// A const wrapper takes no doDelete or owner, so those arguments are ignored when isConst is
+  /// A const wrapper takes no doDelete, so that argument is ignored when isConst is
   /// true. A zero pointer yields null rather than a wrapper.
   /// </summary>
   public static unsafe OnPolylineCurve WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -113,7 +113,7 @@ public partial class OnPolylineCurve : OnCurve, IOnPolylineCurve
     }
     if (isConst)
     {
-      return new OnPolylineCurve((ON_PolylineCurve*)ptr.ToPointer(), null);
+      return new OnPolylineCurve((ON_PolylineCurve*)ptr.ToPointer(), owner);
     }
     else
     {

@@ -321,15 +321,15 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. When isConst is true, doDelete and owner are ignored and
-    /// the result is a non-owning read-only wrapper with no owner reference.
+    /// Returns null for a zero pointer. When isConst is true, doDelete is ignored and
+    /// the result is a non-owning read-only wrapper that keeps the owner reference.
     /// </summary>
     public static unsafe OnPolynomialCurve WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
     {
       if (ptr == IntPtr.Zero)
         return (OnPolynomialCurve)null;
       if (isConst)
-        return new OnPolynomialCurve((ON_PolynomialCurve*)ptr.ToPointer(), (object)null);
+        return new OnPolynomialCurve((ON_PolynomialCurve*)ptr.ToPointer(), owner);
       else
         return new OnPolynomialCurve((ON_PolynomialCurve*)ptr.ToPointer(), doDelete, owner);
     }

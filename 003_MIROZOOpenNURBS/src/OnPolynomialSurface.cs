@@ -275,14 +275,14 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero gives null; isConst ignores doDelete and owner.
+    /// Zero gives null; isConst ignores doDelete.
     /// </summary>
     public static unsafe OnPolynomialSurface WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner)
     {
       if (ptr == IntPtr.Zero)
         return (OnPolynomialSurface)null;
       if (isConst)
-        return new OnPolynomialSurface((ON_PolynomialSurface*)ptr.ToPointer(), (object)null);
+        return new OnPolynomialSurface((ON_PolynomialSurface*)ptr.ToPointer(), owner);
       else
         return new OnPolynomialSurface((ON_PolynomialSurface*)ptr.ToPointer(), doDelete, owner);
     }

@@ -62,14 +62,14 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
   }
 
   /// <summary>
-  /// When isConst is true, doDelete and owner are ignored and the wrapper is read-only. A zero
+  /// When isConst is true, doDelete is ignored and the wrapper is read-only. A zero
   /// pointer gives null rather than an empty wrapper.
   /// </summary>
   unsafe public static OnRevSurface WrapNativePointer( IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner )
   {
     if( IntPtr.Zero==ptr) return null;
     if (isConst)
-        return new OnRevSurface((ON_RevSurface*)ptr.ToPointer(), null);
+        return new OnRevSurface((ON_RevSurface*)ptr.ToPointer(), owner);
     return new OnRevSurface((ON_RevSurface*)ptr.ToPointer(), doDelete, owner);
   }
   unsafe public static OnRevSurface WrapNativePointer( IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete )

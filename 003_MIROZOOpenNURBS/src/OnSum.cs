@@ -110,8 +110,8 @@ namespace MIROZO.OpenNURBS
 
     public static unsafe OnSum WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner) {
       if (ptr == IntPtr.Zero) { return null; }
-      // A const wrapper never owns the native object, so doDelete is ignored and owner is dropped.
-      if (isConst) { return new OnSum((ON_Sum*)ptr.ToPointer(), null); }
+      // A const wrapper never owns the native object, so doDelete is ignored.
+      if (isConst) { return new OnSum((ON_Sum*)ptr.ToPointer(), owner); }
       return new OnSum((ON_Sum*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -54,7 +54,7 @@ public partial class OnSumSurface : OnSurface, IOnSumSurface
   {
     if( IntPtr.Zero==ptr) return null;
     if (isConst)
-        return new OnSumSurface((ON_SumSurface*)ptr.ToPointer(), null);
+        return new OnSumSurface((ON_SumSurface*)ptr.ToPointer(), owner);
     return new OnSumSurface((ON_SumSurface*)ptr.ToPointer(), doDelete, owner);
   }
   unsafe public static OnSumSurface WrapNativePointer( IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete )

@@ -105,7 +105,7 @@ namespace MIROZO.OpenNURBS
         // constructor takes no delete flag.
         if (isConst)
         {
-          return new OnSurface((ON_Surface*)ptr.ToPointer(), null);
+          return new OnSurface((ON_Surface*)ptr.ToPointer(), owner);
         }
         else
         {

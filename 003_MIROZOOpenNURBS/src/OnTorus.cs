@@ -237,7 +237,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Zero returns null. With isConst, doDelete and owner are discarded and the view never
+    /// Zero returns null. With isConst, doDelete is discarded and the view never
     /// deletes.
     /// </summary>
     public static unsafe OnTorus WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -245,7 +245,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnTorus((ON_Torus*) ((void*) ptr), (object) null);
+        return new OnTorus((ON_Torus*) ((void*) ptr), owner);
       return new OnTorus((ON_Torus*) ((void*) ptr), doDelete, owner);
     }
 

@@ -147,8 +147,8 @@ private unsafe void DestroyOnFinalize()
 #endregion
 
 			/// <summary>
-			/// A zero pointer gives null, not a wrapper. With isConst, doDelete and owner are
-			/// ignored, so a const view never frees memory and holds no owner.
+			/// A zero pointer gives null, not a wrapper. With isConst, doDelete is
+			/// ignored, so a const view never frees memory but holds the owner.
 			/// </summary>
 			public static unsafe OnMeshTopologyVertex WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
 			{
@@ -158,7 +158,7 @@ private unsafe void DestroyOnFinalize()
 				}
 				else if (isConst)
 				{
-					return new OnMeshTopologyVertex((ON_MeshTopologyVertex*)ptr, null);
+					return new OnMeshTopologyVertex((ON_MeshTopologyVertex*)ptr, owner);
 				}
 				else
 				{
@@ -355,7 +355,7 @@ private unsafe void DestroyOnFinalize()
 				}
 				else if (isConst)
 				{
-					return new OnMeshTopologyEdge((ON_MeshTopologyEdge*)ptr, null);
+					return new OnMeshTopologyEdge((ON_MeshTopologyEdge*)ptr, owner);
 				}
 				else
 				{
@@ -561,7 +561,7 @@ private unsafe void DestroyOnFinalize()
 				}
 				else if (isConst)
 				{
-					return new OnMeshTopologyFace((ON_MeshTopologyFace*)ptr, null);
+					return new OnMeshTopologyFace((ON_MeshTopologyFace*)ptr, owner);
 				}
 				else
 				{
@@ -803,7 +803,7 @@ private unsafe void DestroyOnFinalize()
 				}
 				else if (isConst)
 				{
-					return new OnMeshPart((ON_MeshPart*)ptr, null);
+					return new OnMeshPart((ON_MeshPart*)ptr, owner);
 				}
 				else
 				{
