@@ -58,14 +58,14 @@ return true;
 #endregion
 #region WrapNativePointer
 /// <summary>
-/// Zero yields null. A const wrap ignores doDelete and owner, so it never deletes the native object
-/// and never holds the owner.
+/// Zero yields null. A const wrap ignores doDelete, so it never deletes the native object
+/// but holds the owner.
 /// </summary>
 public static unsafe OnFont WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner) {
 if (ptr == System.IntPtr.Zero) {
 return null;
 }if (isConst) {
-return new OnFont((ON_Font *)ptr.ToPointer(), null);
+return new OnFont((ON_Font *)ptr.ToPointer(), owner);
 }return new OnFont((ON_Font *)ptr.ToPointer(), doDelete, owner);
 }
 public static unsafe OnFont WrapNativePointer(System.IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete) {

@@ -130,8 +130,8 @@ namespace MIROZO.OpenNURBS
         }
 
     /// <summary>
-    /// A zero pointer returns null. With isConst, the result is a read-only view, and doDelete and
-    /// owner are ignored.
+    /// A zero pointer returns null. With isConst, the result is a read-only view, and doDelete
+    /// is ignored.
     /// </summary>
     public static unsafe On3DM_CHUNK WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, Object owner)
         {
@@ -139,7 +139,7 @@ namespace MIROZO.OpenNURBS
                 return null;
             if (isConst)
             {
-                return new On3DM_CHUNK((ON_3DM_CHUNK*)ptr.ToPointer(), null);
+                return new On3DM_CHUNK((ON_3DM_CHUNK*)ptr.ToPointer(), owner);
             }
             return new On3DM_CHUNK((ON_3DM_CHUNK*)ptr.ToPointer(), doDelete, owner);
         }

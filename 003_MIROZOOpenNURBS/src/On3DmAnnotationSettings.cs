@@ -186,9 +186,9 @@ namespace MIROZO.OpenNURBS
 		{
 			if (ptr == System.IntPtr.Zero)
 				return null;
-			// A const wrapper never deletes its object, so doDelete and owner are ignored in that
+			// A const wrapper never deletes its object, so doDelete is ignored in that
 			// case.
-			return isConst ? new On3dmAnnotationSettings((ON_3dmAnnotationSettings*)ptr.ToPointer(), null)
+			return isConst ? new On3dmAnnotationSettings((ON_3dmAnnotationSettings*)ptr.ToPointer(), owner)
 			                        : new On3dmAnnotationSettings((ON_3dmAnnotationSettings*)ptr.ToPointer(), doDelete, owner);
 		}
 		public static unsafe On3dmAnnotationSettings WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete)

@@ -247,10 +247,10 @@ namespace MIROZO.OpenNURBS
 		// A zero pointer gives null rather than an empty wrapper.
 		if(ptr==IntPtr.Zero)
 			return null;
-		// Const wrapping ignores doDelete and owner, so the wrapper never frees the memory and
-		// holds no owner.
+		// Const wrapping ignores doDelete, so the wrapper never frees the memory but
+		// holds the owner.
 		if(isConst)
-			return new On3dmConstructionPlaneGridDefaults((ON_3dmConstructionPlaneGridDefaults*)(ptr.ToPointer()), (object)null);
+			return new On3dmConstructionPlaneGridDefaults((ON_3dmConstructionPlaneGridDefaults*)(ptr.ToPointer()), owner);
 		return new On3dmConstructionPlaneGridDefaults((ON_3dmConstructionPlaneGridDefaults*)(ptr.ToPointer()), doDelete, owner);
 	}
 

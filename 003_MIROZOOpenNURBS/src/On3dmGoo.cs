@@ -200,10 +200,10 @@ namespace MIROZO.OpenNURBS
     {
       if(ptr==IntPtr.Zero)
         return null;
-      // When isConst is set, doDelete and owner are ignored; the result is read-only and never
+      // When isConst is set, doDelete is ignored; the result is read-only and never
       // frees the instance.
       if( isConst )
-        return new On3dmGoo((ON_3dmGoo*) ptr.ToPointer(), null);
+        return new On3dmGoo((ON_3dmGoo*) ptr.ToPointer(), owner);
       return new On3dmGoo((ON_3dmGoo*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -145,9 +145,9 @@ namespace MIROZO.OpenNURBS
       // A zero pointer gives null rather than a wrapper around nothing.
       if( ptr == IntPtr.Zero ) return null;
       On3dmIOSettings rc;
-      // For a const wrap doDelete and owner are ignored; the wrapper never frees the object.
+      // For a const wrap doDelete is ignored; the wrapper never frees the object.
       if( isConst )
-        rc = new On3dmIOSettings((ON_3dmIOSettings*)ptr.ToPointer(), null);
+        rc = new On3dmIOSettings((ON_3dmIOSettings*)ptr.ToPointer(), owner);
       else
         rc = new On3dmIOSettings((ON_3dmIOSettings*)ptr.ToPointer(), doDelete, owner);
       return rc;

@@ -70,17 +70,17 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null rather than an empty wrapper. For a const wrapper doDelete and
-    /// owner are ignored, so the wrapper never deletes the native object.
+    /// A zero pointer gives null rather than an empty wrapper. For a const wrapper doDelete
+    /// is ignored, so the wrapper never deletes the native object.
     /// </summary>
     public static unsafe On3dmObjectAttributes WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool doDelete, object owner)
     {
       if (ptr == System.IntPtr.Zero)
         return null;
 
-      // The two-argument constructor is the read-only form and is passed a null owner.
+      // The two-argument constructor is the read-only form and is passed the owner.
       if (isConst)
-        return new On3dmObjectAttributes((ON_3dmObjectAttributes*)ptr.ToPointer(), null);
+        return new On3dmObjectAttributes((ON_3dmObjectAttributes*)ptr.ToPointer(), owner);
       return new On3dmObjectAttributes((ON_3dmObjectAttributes*)ptr.ToPointer(), doDelete, owner);
     }
 

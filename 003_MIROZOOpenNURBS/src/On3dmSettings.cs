@@ -211,14 +211,14 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
   }
 
   /// <summary>
-  /// Returns null for a zero pointer. With isConst the doDelete and owner arguments are ignored and
+  /// Returns null for a zero pointer. With isConst the doDelete argument is ignored and
   /// the wrapper never frees the memory.
   /// </summary>
   public unsafe static On3dmSettings WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]   bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]   bool doDelete, object owner)
   {
     if(ptr==System.IntPtr.Zero)return null;
     if(isConst)
-      return new On3dmSettings(((ON_3dmSettings *)ptr.ToPointer()), null);
+      return new On3dmSettings(((ON_3dmSettings *)ptr.ToPointer()), owner);
     return new On3dmSettings(((ON_3dmSettings *)ptr.ToPointer()), doDelete, owner);
   }
 

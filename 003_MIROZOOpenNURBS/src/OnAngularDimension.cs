@@ -77,7 +77,7 @@ namespace MIROZO.OpenNURBS
         }
 
         /// <summary>
-        /// Zero gives null. With isConst a read-only wrapper is built and doDelete and owner are
+        /// Zero gives null. With isConst a read-only wrapper is built and doDelete is
         /// dropped.
         /// </summary>
         public static new OnAngularDimension WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -85,7 +85,7 @@ namespace MIROZO.OpenNURBS
             if (ptr == IntPtr.Zero)
                 return null;
             if (isConst)
-                return new OnAngularDimension((ON_AngularDimension*)ptr.ToPointer(), null);
+                return new OnAngularDimension((ON_AngularDimension*)ptr.ToPointer(), owner);
 
             return new OnAngularDimension((ON_AngularDimension*)ptr.ToPointer(), doDelete, owner);
         }

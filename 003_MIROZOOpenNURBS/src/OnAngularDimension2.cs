@@ -73,10 +73,10 @@ public static unsafe OnAngularDimension2 WrapNativePointer(System.IntPtr ptr, bo
 OnAngularDimension2 rc = null;
 if (ptr != IntPtr.Zero)
 {
-// A const wrap gets no writable pointer, and doDelete and owner are ignored.
+// A const wrap gets no writable pointer, and doDelete is ignored.
 if (isConst)
 {
-rc = new OnAngularDimension2((ON_AngularDimension2*) ptr.ToPointer(), null);
+rc = new OnAngularDimension2((ON_AngularDimension2*) ptr.ToPointer(), owner);
 }
 else
 {

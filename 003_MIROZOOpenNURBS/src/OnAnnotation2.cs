@@ -80,14 +80,14 @@ namespace MIROZO.OpenNURBS
       }
 
       /// <summary>
-      /// A zero pointer returns null. On the const path doDelete and owner are ignored.
+      /// A zero pointer returns null. On the const path doDelete is ignored.
       /// </summary>
       public static unsafe OnAnnotation2 WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete,object owner)
       {
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnAnnotation2((ON_Annotation2*)ptr.ToPointer(), null);
+          return new OnAnnotation2((ON_Annotation2*)ptr.ToPointer(), owner);
         else
           return new OnAnnotation2((ON_Annotation2*)ptr.ToPointer(), doDelete, owner);
 

@@ -98,14 +98,14 @@ namespace MIROZO.OpenNURBS
       }
 
       /// <summary>
-      /// A zero pointer gives null. On the const path doDelete and owner are ignored.
+      /// A zero pointer gives null. On the const path doDelete is ignored.
       /// </summary>
       public static unsafe OnAnnotation2Text WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete,object owner)
       {
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnAnnotation2Text((ON_Annotation2Text*)ptr.ToPointer(), null);
+          return new OnAnnotation2Text((ON_Annotation2Text*)ptr.ToPointer(), owner);
         else
           return new OnAnnotation2Text((ON_Annotation2Text*)ptr.ToPointer(), doDelete, owner);
 

@@ -74,7 +74,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null. A const wrapper ignores doDelete and owner.
+    /// A zero pointer gives null. A const wrapper ignores doDelete.
     /// </summary>
     public static unsafe OnAnnotationArrow WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool doDelete, object owner)
     {
@@ -82,7 +82,7 @@ namespace MIROZO.OpenNURBS
         return null;
 
       if (isConst)
-        return new OnAnnotationArrow((ON_AnnotationArrow*)ptr.ToPointer(), null);
+        return new OnAnnotationArrow((ON_AnnotationArrow*)ptr.ToPointer(), owner);
       return new OnAnnotationArrow((ON_AnnotationArrow*)ptr.ToPointer(), doDelete, owner);
     }
 

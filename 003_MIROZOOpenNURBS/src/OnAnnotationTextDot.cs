@@ -75,7 +75,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null. A const wrapper ignores doDelete and owner and never deletes the
+    /// A zero pointer gives null. A const wrapper ignores doDelete and never deletes the
     /// native object.
     /// </summary>
     public static unsafe OnAnnotationTextDot WrapNativePointer(System.IntPtr ptr, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool isConst, [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)] bool doDelete, object owner)
@@ -84,7 +84,7 @@ namespace MIROZO.OpenNURBS
         return null;
 
       if (isConst)
-        return new OnAnnotationTextDot((ON_AnnotationTextDot*)ptr.ToPointer(), null);
+        return new OnAnnotationTextDot((ON_AnnotationTextDot*)ptr.ToPointer(), owner);
       return new OnAnnotationTextDot((ON_AnnotationTextDot*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -147,15 +147,15 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer yields null, not a wrapper. When isConst is true, doDelete and owner are both
-    /// ignored: the result holds no owner, never deletes, and allows only queries.
+    /// A zero pointer yields null, not a wrapper. When isConst is true, doDelete is
+    /// ignored: the result holds the owner, never deletes, and allows only queries.
     /// </summary>
     public static OnBinaryArchive WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnBinaryArchive((ON_BinaryArchive*)ptr, null);
+        return new OnBinaryArchive((ON_BinaryArchive*)ptr, owner);
       else
         return new OnBinaryArchive((ON_BinaryArchive*)ptr, doDelete, owner);
     }

@@ -62,7 +62,7 @@ namespace MIROZO.OpenNURBS
       if(ptr==IntPtr.Zero)
         return null;
       if( isConst )
-        return new OnBinaryFile((ON_BinaryFile*) ptr.ToPointer(), null);
+        return new OnBinaryFile((ON_BinaryFile*) ptr.ToPointer(), owner);
       return new OnBinaryFile((ON_BinaryFile*)ptr.ToPointer(), doDelete, owner);
     }
 

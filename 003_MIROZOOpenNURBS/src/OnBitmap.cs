@@ -59,7 +59,7 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero handle gives null rather than a wrapper. When isConst is set, doDelete and owner are
+    /// A zero handle gives null rather than a wrapper. When isConst is set, doDelete is
     /// ignored and the wrapper never deletes the native object.
     /// </summary>
     public new unsafe static OnBitmap WrapNativePointer( IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner )
@@ -67,7 +67,7 @@ namespace MIROZO.OpenNURBS
       if( ptr==IntPtr.Zero )
         return null;
       if( isConst )
-        return new OnBitmap((ON_Bitmap*)ptr.ToPointer(), null);
+        return new OnBitmap((ON_Bitmap*)ptr.ToPointer(), owner);
       return new OnBitmap((ON_Bitmap*)ptr.ToPointer(), doDelete, owner);
     }
 

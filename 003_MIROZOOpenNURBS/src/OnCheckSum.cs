@@ -165,7 +165,7 @@ namespace MIROZO.OpenNURBS
 			}
 			if (isConst)
 			{
-				return new OnCheckSum((ON_CheckSum*) ptr.ToPointer(), null);
+				return new OnCheckSum((ON_CheckSum*) ptr.ToPointer(), owner);
 			}
 			return new OnCheckSum((ON_CheckSum*) ptr.ToPointer(), doDelete, owner);
 		}

@@ -154,14 +154,14 @@ namespace MIROZO.OpenNURBS
     }
     
     /// <summary>
-    /// A zero ptr gives null; isConst overrides doDelete and owner.
+    /// A zero ptr gives null; isConst overrides doDelete.
     /// </summary>
     public static unsafe OnClippingPlaneInfo WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
     {
       if( ptr == IntPtr.Zero )
         return null;
       if( isConst )
-        return new OnClippingPlaneInfo((ON_ClippingPlaneInfo*)ptr.ToPointer(), null);
+        return new OnClippingPlaneInfo((ON_ClippingPlaneInfo*)ptr.ToPointer(), owner);
       return new OnClippingPlaneInfo((ON_ClippingPlaneInfo*)ptr.ToPointer(), doDelete, owner);
     }
     public static unsafe OnClippingPlaneInfo WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete)

@@ -78,7 +78,7 @@ namespace MIROZO.OpenNURBS
       if( ptr==IntPtr.Zero )
         return null;
       if( isConst )
-        return new OnEmbeddedBitmap((ON_EmbeddedBitmap*)ptr.ToPointer(), null);
+        return new OnEmbeddedBitmap((ON_EmbeddedBitmap*)ptr.ToPointer(), owner);
       return new OnEmbeddedBitmap((ON_EmbeddedBitmap*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -48,14 +48,14 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null; isConst ignores doDelete and owner.
+    /// A zero pointer gives null; isConst ignores doDelete.
     /// </summary>
     public static OnGroup WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)]bool isConst, [MarshalAs(UnmanagedType.U1)]bool doDelete, object owner)
     {
       if( IntPtr.Zero==ptr )
         return null;
       if( isConst)
-        return new OnGroup((ON_Group*)ptr.ToPointer(), null);
+        return new OnGroup((ON_Group*)ptr.ToPointer(), owner);
       return new OnGroup((ON_Group*)ptr.ToPointer(), doDelete, owner);
     }
     public static OnGroup WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)]bool isConst, [MarshalAs(UnmanagedType.U1)]bool doDelete)

@@ -70,7 +70,7 @@ namespace MIROZO.OpenNURBS
                 return null;
             }
             if (isConst)
-                return new OnHatch((ON_Hatch*)ptr.ToPointer(), null);
+                return new OnHatch((ON_Hatch*)ptr.ToPointer(), owner);
             else
                 return new OnHatch((ON_Hatch*)ptr.ToPointer(), doDelete, owner);
         }

@@ -187,7 +187,7 @@ namespace MIROZO.OpenNURBS
 		}
 
         /// <summary>
-        /// A zero pointer gives null. A const wrapper ignores doDelete and owner and never frees
+        /// A zero pointer gives null. A const wrapper ignores doDelete and never frees
         /// the native line.
         /// </summary>
         static unsafe public OnHatchLine WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -197,7 +197,7 @@ namespace MIROZO.OpenNURBS
                 return null;
             }
             if (isConst)
-                return new OnHatchLine((ON_HatchLine*)ptr.ToPointer(), null);
+                return new OnHatchLine((ON_HatchLine*)ptr.ToPointer(), owner);
             else
                 return new OnHatchLine((ON_HatchLine*)ptr.ToPointer(), doDelete, owner);
         }

@@ -73,9 +73,9 @@ namespace MIROZO.OpenNURBS
     {
       if (ptr == IntPtr.Zero)
         return null;
-      // A const wrap never deletes the native record and ignores doDelete and owner.
+      // A const wrap never deletes the native record and ignores doDelete.
       if (isConst)
-        return new OnHistoryRecord((ON_HistoryRecord *)ptr.ToPointer(),null);
+        return new OnHistoryRecord((ON_HistoryRecord *)ptr.ToPointer(),owner);
       return new OnHistoryRecord((ON_HistoryRecord *)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -61,15 +61,15 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. When isConst is true, doDelete and owner are ignored and
-    /// the wrapper is built read-only with no owner.
+    /// Returns null for a zero pointer. When isConst is true, doDelete is ignored and
+    /// the wrapper is built read-only with the owner.
     /// </summary>
     public static OnLayer WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)]bool isConst, [MarshalAs(UnmanagedType.U1)]bool doDelete, object owner)
     {
       if( IntPtr.Zero==ptr )
         return null;
       if( isConst)
-        return new OnLayer((ON_Layer*)ptr.ToPointer(), null);
+        return new OnLayer((ON_Layer*)ptr.ToPointer(), owner);
       return new OnLayer((ON_Layer*)ptr.ToPointer(), doDelete, owner);
     }
     /// <summary>

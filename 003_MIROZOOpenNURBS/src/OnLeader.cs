@@ -75,14 +75,14 @@ namespace MIROZO.OpenNURBS
       }
 
       /// <summary>
-      /// A zero pointer returns null. Const wrappers ignore doDelete and owner.
+      /// A zero pointer returns null. Const wrappers ignore doDelete.
       /// </summary>
       public static unsafe OnLeader WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete,object owner)
       {
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnLeader((ON_Leader*)ptr.ToPointer(), null);
+          return new OnLeader((ON_Leader*)ptr.ToPointer(), owner);
         else
           return new OnLeader((ON_Leader*)ptr.ToPointer(), doDelete, owner);
 

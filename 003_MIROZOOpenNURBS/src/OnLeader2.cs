@@ -79,14 +79,14 @@ namespace MIROZO.OpenNURBS
   }
 
   /// <summary>
-  /// Const wrappers take no ownership and no owner, whatever doDelete says. A zero pointer returns
+  /// Const wrappers take no ownership, whatever doDelete says. A zero pointer returns
   /// null.
   /// </summary>
   public static unsafe OnLeader2 WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
   {
     if( System.IntPtr.Zero==ptr ) return null;
     if( isConst )
-      return new OnLeader2((ON_Leader2*)ptr.ToPointer(), null);
+      return new OnLeader2((ON_Leader2*)ptr.ToPointer(), owner);
     return new OnLeader2((ON_Leader2*)ptr.ToPointer(), doDelete, owner);
   }
 

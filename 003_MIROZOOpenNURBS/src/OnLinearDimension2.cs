@@ -82,10 +82,10 @@ public static unsafe OnLinearDimension2 WrapNativePointer(System.IntPtr ptr, boo
 OnLinearDimension2 rc = null;
 if (ptr != IntPtr.Zero)
 {
-// A const wrap ignores doDelete and owner, so the wrapper never gets the writable pointer.
+// A const wrap ignores doDelete, so the wrapper never gets the writable pointer.
 if (isConst)
 {
-rc = new OnLinearDimension2((ON_LinearDimension2*) ptr.ToPointer(), null);
+rc = new OnLinearDimension2((ON_LinearDimension2*) ptr.ToPointer(), owner);
 }
 else
 {

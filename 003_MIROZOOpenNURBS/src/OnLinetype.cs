@@ -49,14 +49,14 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A zero pointer gives null; isConst ignores doDelete and owner.
+    /// A zero pointer gives null; isConst ignores doDelete.
     /// </summary>
     public static OnLinetype WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)]bool isConst, [MarshalAs(UnmanagedType.U1)]bool doDelete, object owner)
     {
       if( IntPtr.Zero==ptr )
         return null;
       if( isConst)
-        return new OnLinetype((ON_Linetype*)ptr.ToPointer(), null);
+        return new OnLinetype((ON_Linetype*)ptr.ToPointer(), owner);
       return new OnLinetype((ON_Linetype*)ptr.ToPointer(), doDelete, owner);
     }
     public static OnLinetype WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)]bool isConst, [MarshalAs(UnmanagedType.U1)]bool doDelete)

@@ -130,9 +130,9 @@ namespace MIROZO.OpenNURBS
       bool isConst, bool doDelete, object owner )
     {
       if ( ptr == System.IntPtr.Zero ) return null;
-      // A const wrap ignores doDelete and owner, so the wrapper never frees that memory.
+      // A const wrap ignores doDelete, so the wrapper never frees that memory.
       if ( isConst )
-        return new OnLinetypeSegment( (ON_LinetypeSegment*)ptr.ToPointer(), null );
+        return new OnLinetypeSegment( (ON_LinetypeSegment*)ptr.ToPointer(), owner );
       else
         return new OnLinetypeSegment( (ON_LinetypeSegment*)ptr.ToPointer(), doDelete, owner );
     }

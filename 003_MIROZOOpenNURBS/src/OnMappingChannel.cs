@@ -204,10 +204,10 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
 
-      // A const wrapper never deletes and ignores doDelete and owner, since it has no m_ptr to
+      // A const wrapper never deletes and ignores doDelete, since it has no m_ptr to
       // free through.
       if (isConst)
-        return new OnMappingChannel((ON_MappingChannel*)ptr.ToPointer(), (object)null);
+        return new OnMappingChannel((ON_MappingChannel*)ptr.ToPointer(), owner);
 
       return new OnMappingChannel((ON_MappingChannel*)ptr.ToPointer(), doDelete, owner);
     }

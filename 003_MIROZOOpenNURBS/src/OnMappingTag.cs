@@ -122,13 +122,13 @@ public class OnMappingTag: IOnMappingTag, IDisposable
     }
 
     /// <summary>
-    /// Returns null for a zero pointer. With isConst set, doDelete and owner are both ignored: the
-    /// result never deletes and has no owner reference.
+    /// Returns null for a zero pointer. With isConst set, doDelete is ignored: the
+    /// result never deletes but keeps the owner reference.
     /// </summary>
     public static
     unsafe OnMappingTag WrapNativePointer(IntPtr ptr, [MarshalAs(UnmanagedType.U1)] bool isConst, [MarshalAs(UnmanagedType.U1)] bool doDelete, object owner) {
         if(ptr == IntPtr.Zero) return null;
-        if(isConst) return new OnMappingTag((ON_MappingTag*) ptr.ToPointer(), null);
+        if(isConst) return new OnMappingTag((ON_MappingTag*) ptr.ToPointer(), owner);
         return new OnMappingTag((ON_MappingTag*) ptr.ToPointer(), doDelete, owner);
     }
 

@@ -263,8 +263,7 @@ namespace MIROZO.OpenNURBS
     /// <param name="doDelete">Should the memory block be passed to a native
     ///  delete operation when disposed of.</param>
     /// <param name="owner">An owner represents the underlying instance that's memory
-    ///  block <c>ptr</c> is nested inside. It is only used for non-const
-    ///  memory objects.</param>
+    ///  block <c>ptr</c> is nested inside.</param>
     /// <returns>The constructed wrapper instance</returns>
     ///
     /// !!!WARNING!!!
@@ -279,13 +278,13 @@ namespace MIROZO.OpenNURBS
       }
       else
       {
-        // When isConst is true, doDelete and owner are ignored. The read-only wrapper never
-        // deletes the object and does not keep the owner reachable.
+        // When isConst is true, doDelete is ignored. The read-only wrapper never
+        // deletes the object but keeps the owner reachable.
         if (isConst)
         {
-          // The null argument matches the (pointer, object owner) overload, which creates a
-          // read-only wrapper with no owner.
-          return new OnMassProperties((ON_MassProperties*)ptr.ToPointer(), null);
+          // The (pointer, object owner) overload creates a
+          // read-only wrapper that keeps the owner.
+          return new OnMassProperties((ON_MassProperties*)ptr.ToPointer(), owner);
         }
         else
         {

@@ -51,7 +51,7 @@ namespace MIROZO.OpenNURBS
       if (ptr==IntPtr.Zero)
         return null;
       if ( isConst )
-        return new OnMaterial( (ON_Material*)ptr.ToPointer(), null );
+        return new OnMaterial( (ON_Material*)ptr.ToPointer(), owner );
       return new OnMaterial((ON_Material*)ptr.ToPointer(), doDelete, owner); 
     }
 

@@ -176,9 +176,9 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
 
-      // A const wrapper never deletes and ignores doDelete and owner.
+      // A const wrapper never deletes and ignores doDelete.
       if (isConst)
-        return new OnMaterialRef((ON_MaterialRef*)ptr.ToPointer(), (object)null);
+        return new OnMaterialRef((ON_MaterialRef*)ptr.ToPointer(), owner);
 
       return new OnMaterialRef((ON_MaterialRef*)ptr.ToPointer(), doDelete, owner);
     }

@@ -336,10 +336,10 @@ namespace MIROZO.OpenNURBS
       // A null native pointer gives null rather than a wrapper around nothing.
       if (ptr == IntPtr.Zero)
         return null;
-      // A const wrapper never deletes and keeps no owner, so doDelete and owner are ignored on
+      // A const wrapper never deletes, so doDelete is ignored on
       // this path.
       if (isConst)
-        return new OnMatrix((ON_Matrix*)ptr.ToPointer(), null);
+        return new OnMatrix((ON_Matrix*)ptr.ToPointer(), owner);
       else
         return new OnMatrix((ON_Matrix*)ptr.ToPointer(), doDelete, owner);
     }

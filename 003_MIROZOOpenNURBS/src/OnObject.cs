@@ -92,7 +92,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == IntPtr.Zero)
         return null;
       if (isConst)
-        return new OnObject((ON_Object*)ptr.ToPointer(), null);
+        return new OnObject((ON_Object*)ptr.ToPointer(), owner);
       else
         return new OnObject((ON_Object*)ptr.ToPointer(), doDelete, owner);
     }

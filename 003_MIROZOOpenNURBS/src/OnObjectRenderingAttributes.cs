@@ -48,7 +48,7 @@ namespace MIROZO.OpenNURBS
 
     /// <summary>
     /// A zero pointer returns null. With isConst, the result is a read-only view that never frees
-    /// the memory, and doDelete and owner are ignored.
+    /// the memory, and doDelete is ignored.
     /// </summary>
     public static unsafe OnObjectRenderingAttributes WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, Object owner)
         {
@@ -56,7 +56,7 @@ namespace MIROZO.OpenNURBS
                 return null;
             if (isConst)
             {
-                return new OnObjectRenderingAttributes((ON_ObjectRenderingAttributes*)ptr.ToPointer(), null);
+                return new OnObjectRenderingAttributes((ON_ObjectRenderingAttributes*)ptr.ToPointer(), owner);
             }
             return new OnObjectRenderingAttributes((ON_ObjectRenderingAttributes*)ptr.ToPointer(), doDelete, owner);
         }

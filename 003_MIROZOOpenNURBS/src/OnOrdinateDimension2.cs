@@ -72,10 +72,10 @@ public static unsafe OnOrdinateDimension2 WrapNativePointer(System.IntPtr ptr, b
 OnOrdinateDimension2 rc = null;
 if (ptr != IntPtr.Zero)
 {
-// A const wrap discards doDelete and owner.
+// A const wrap discards doDelete.
 if (isConst)
 {
-rc = new OnOrdinateDimension2((ON_OrdinateDimension2*) ptr.ToPointer(), null);
+rc = new OnOrdinateDimension2((ON_OrdinateDimension2*) ptr.ToPointer(), owner);
 }
 else
 {

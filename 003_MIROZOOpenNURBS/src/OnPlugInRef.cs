@@ -201,7 +201,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
     }
 
     /// <summary>
-    /// A zero pointer yields null. With isConst set, doDelete and owner are ignored, and the result
+    /// A zero pointer yields null. With isConst set, doDelete is ignored, and the result
     /// is a read-only view that never frees the memory.
     /// </summary>
     public static OnPlugInRef WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -210,7 +210,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
         return null;
 
       if( isConst )
-	return new OnPlugInRef( (ON_PlugInRef*)ptr.ToPointer(), null);
+	return new OnPlugInRef( (ON_PlugInRef*)ptr.ToPointer(), owner);
 
       return new OnPlugInRef((ON_PlugInRef*)ptr.ToPointer(), doDelete, owner);
     }

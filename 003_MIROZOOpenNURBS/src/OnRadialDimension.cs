@@ -76,7 +76,7 @@ namespace MIROZO.OpenNURBS
         }
 
         /// <summary>
-        /// Zero gives null. With isConst a read-only wrapper is built and doDelete and owner are
+        /// Zero gives null. With isConst a read-only wrapper is built and doDelete is
         /// dropped.
         /// </summary>
         public static new OnRadialDimension WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
@@ -84,7 +84,7 @@ namespace MIROZO.OpenNURBS
             if (ptr == IntPtr.Zero)
                 return null;
             if (isConst)
-                return new OnRadialDimension((ON_RadialDimension*)ptr.ToPointer(), null);
+                return new OnRadialDimension((ON_RadialDimension*)ptr.ToPointer(), owner);
 
             return new OnRadialDimension((ON_RadialDimension*)ptr.ToPointer(), doDelete, owner);
         }

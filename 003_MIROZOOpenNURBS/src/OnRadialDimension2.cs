@@ -74,10 +74,10 @@ public static unsafe OnRadialDimension2 WrapNativePointer(System.IntPtr ptr, boo
 OnRadialDimension2 rc = null;
 if (ptr != IntPtr.Zero)
 {
-// A const wrap drops doDelete and owner, so no writable pointer exists.
+// A const wrap drops doDelete, so no writable pointer exists.
 if (isConst)
 {
-rc = new OnRadialDimension2((ON_RadialDimension2*) ptr.ToPointer(), null);
+rc = new OnRadialDimension2((ON_RadialDimension2*) ptr.ToPointer(), owner);
 }
 else
 {

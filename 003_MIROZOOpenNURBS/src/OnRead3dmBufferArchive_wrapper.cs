@@ -51,7 +51,7 @@ namespace MIROZO.OpenNURBS
       if(ptr==IntPtr.Zero)
         return null;
       if( isConst )
-        return new OnRead3dmBufferArchive((ON_Read3dmBufferArchive*) ptr.ToPointer(), null);
+        return new OnRead3dmBufferArchive((ON_Read3dmBufferArchive*) ptr.ToPointer(), owner);
       return new OnRead3dmBufferArchive((ON_Read3dmBufferArchive*)ptr.ToPointer(), doDelete, owner);
     }
 

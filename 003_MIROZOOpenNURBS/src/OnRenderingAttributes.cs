@@ -178,7 +178,7 @@ namespace MIROZO.OpenNURBS
 
     /// <summary>
     /// A zero pointer returns null. With isConst, the result is a read-only view that never frees
-    /// the memory, and doDelete and owner are ignored.
+    /// the memory, and doDelete is ignored.
     /// </summary>
     public static unsafe OnRenderingAttributes WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, Object owner)
         {
@@ -186,7 +186,7 @@ namespace MIROZO.OpenNURBS
                 return null;
             if (isConst)
             {
-                return new OnRenderingAttributes((ON_RenderingAttributes*)ptr.ToPointer(), null);
+                return new OnRenderingAttributes((ON_RenderingAttributes*)ptr.ToPointer(), owner);
             }
             return new OnRenderingAttributes((ON_RenderingAttributes*)ptr.ToPointer(), doDelete, owner);
         }

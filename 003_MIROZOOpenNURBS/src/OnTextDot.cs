@@ -82,13 +82,13 @@ namespace MIROZO.OpenNURBS
   }
 
   /// <summary>
-  /// Const wrappers ignore doDelete and owner. A zero pointer yields null.
+  /// Const wrappers ignore doDelete. A zero pointer yields null.
   /// </summary>
   public static unsafe OnTextDot WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
   {
     if( System.IntPtr.Zero==ptr ) return null;
     if( isConst )
-      return new OnTextDot((ON_TextDot*)ptr.ToPointer(), null);
+      return new OnTextDot((ON_TextDot*)ptr.ToPointer(), owner);
     return new OnTextDot((ON_TextDot*)ptr.ToPointer(), doDelete, owner);
   }
 

@@ -81,15 +81,15 @@ namespace MIROZO.OpenNURBS
       }
 
       /// <summary>
-      /// A zero pointer yields null. On the const path doDelete and owner are ignored, and the
-      /// wrapper neither deletes nor keeps an owner.
+      /// A zero pointer yields null. On the const path doDelete is ignored, and the
+      /// wrapper never deletes but keeps the owner.
       /// </summary>
       public static unsafe OnTextEntity WrapNativePointer(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool isConst,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool doDelete,object owner)
       {
         if(ptr == System.IntPtr.Zero)
                     return null;
         if (isConst)
-          return new OnTextEntity((ON_TextEntity*)ptr.ToPointer(), null);
+          return new OnTextEntity((ON_TextEntity*)ptr.ToPointer(), owner);
         else
           return new OnTextEntity((ON_TextEntity*)ptr.ToPointer(), doDelete, owner);
 

@@ -84,14 +84,14 @@ namespace MIROZO.OpenNURBS
   }
 
   /// <summary>
-  /// A const wrapper never deletes and ignores both doDelete and owner. A zero pointer gives null
+  /// A const wrapper never deletes and ignores doDelete. A zero pointer gives null
   /// rather than an empty wrapper.
   /// </summary>
   public static unsafe OnTextEntity2 WrapNativePointer(System.IntPtr ptr, bool isConst, bool doDelete, object owner)
   {
     if( System.IntPtr.Zero==ptr ) return null;
     if( isConst )
-      return new OnTextEntity2((ON_TextEntity2*)ptr.ToPointer(), null);
+      return new OnTextEntity2((ON_TextEntity2*)ptr.ToPointer(), owner);
     return new OnTextEntity2((ON_TextEntity2*)ptr.ToPointer(), doDelete, owner);
   }
 

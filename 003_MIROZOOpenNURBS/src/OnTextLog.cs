@@ -110,7 +110,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe OnTextLog WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner) {
       if (ptr == IntPtr.Zero) { return null; }
       // A const wrapper never owns the native log, so doDelete is ignored.
-      if (isConst) { return new OnTextLog((ON_TextLog*)ptr.ToPointer(), null); }
+      if (isConst) { return new OnTextLog((ON_TextLog*)ptr.ToPointer(), owner); }
       return new OnTextLog((ON_TextLog*)ptr.ToPointer(), doDelete, owner);
     }
 

@@ -61,12 +61,12 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public unsafe static OnTextureMapping WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner)
         {
-          // A zero pointer yields null rather than a wrapper. For a const wrapper, doDelete and
-          // owner are ignored.
+          // A zero pointer yields null rather than a wrapper. For a const wrapper, doDelete
+          // is ignored.
           if (ptr!=IntPtr.Zero)
           {
           if (isConst)
-              return new OnTextureMapping((ON_TextureMapping*)ptr.ToPointer(), null);
+              return new OnTextureMapping((ON_TextureMapping*)ptr.ToPointer(), owner);
           return new OnTextureMapping((ON_TextureMapping*)ptr.ToPointer(), doDelete, owner);
           }
         return null;

@@ -127,7 +127,7 @@ namespace MIROZO.OpenNURBS {
         }
         
         /// <summary>
-        /// Returns null for a zero pointer. A const wrapper ignores doDelete and owner, never
+        /// Returns null for a zero pointer. A const wrapper ignores doDelete, never
         /// deletes and cannot be modified.
         /// </summary>
         public static OnXModel WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner) {
@@ -135,7 +135,7 @@ namespace MIROZO.OpenNURBS {
                 return null;
             }
             if ((isConst == true)) {
-                return new OnXModel((ONX_Model*)ptr, null);
+                return new OnXModel((ONX_Model*)ptr, owner);
             }
             return new OnXModel((ONX_Model*)ptr, doDelete, owner);
         }

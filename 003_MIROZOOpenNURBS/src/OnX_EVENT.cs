@@ -111,7 +111,7 @@ public class OnX_EVENT : IOnX_EVENT, IDisposable {
   }
   public static unsafe OnX_EVENT WrapNativePointer(IntPtr ptr, bool isConst, bool doDelete, object owner) {
      if( ptr==System.IntPtr.Zero ) return null;
-     if( isConst ) return new OnX_EVENT((ON_X_EVENT*)ptr.ToPointer(),null);
+     if( isConst ) return new OnX_EVENT((ON_X_EVENT*)ptr.ToPointer(),owner);
      return new OnX_EVENT((ON_X_EVENT*)ptr.ToPointer(), doDelete, owner );
   }
 
