@@ -318,25 +318,29 @@ if( null==ptr ) throw new ConstException("On2dVector", "property_y");
 		}
 
 		unsafe public static On2dVector op_MultiplicationAssignment(On2dVector arg1, double arg2){
-			// Mutates arg1 in place through m_ptr and returns the same instance, not a copy; m_ptr
-			// is passed without a null check.
+			// Mutates arg1 in place through m_ptr and returns the same instance, not a copy; a
+			// read-only arg1 throws ConstException.
+			if( null==arg1.m_ptr ) throw new ConstException("On2dVector", "op_MultiplicationAssignment");
 			UnsafeNativeMethods.ON_2dVector_MulMemberEqu(arg1.m_ptr, arg2);
 			return arg1;
 		}
 
 		unsafe public static On2dVector op_DivisionAssignment(On2dVector arg1, double arg2){
+			if( null==arg1.m_ptr ) throw new ConstException("On2dVector", "op_DivisionAssignment");
 			UnsafeNativeMethods.ON_2dVector_DivMemberEqu(arg1.m_ptr, arg2);
 			return arg1;
 		}
 
 		unsafe public static On2dVector op_AdditionAssignment(On2dVector arg1, IOn2dVector arg2){
 			On2dVector v1 = (On2dVector) arg2;
+			if( null==arg1.m_ptr ) throw new ConstException("On2dVector", "op_AdditionAssignment");
 			UnsafeNativeMethods.ON_2dVector_EquAddMember(arg1.m_ptr, v1.m_cptr);
 			return arg1;
 		}
 
 		unsafe public static On2dVector op_SubtractionAssignment(On2dVector arg1, IOn2dVector arg2){
 			On2dVector v1 = (On2dVector) arg2;
+			if( null==arg1.m_ptr ) throw new ConstException("On2dVector", "op_SubtractionAssignment");
 			UnsafeNativeMethods.ON_2dVector_EquSubMember(arg1.m_ptr, v1.m_cptr);
 			return arg1;
 		}
