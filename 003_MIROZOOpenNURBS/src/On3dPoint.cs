@@ -258,27 +258,35 @@ namespace MIROZO.OpenNURBS {
 		}
 
 		/// <summary>
-		/// Mutates arg1 in place through m_ptr and returns the same instance. Unlike Set, there is
-		/// no null check, so a read-only arg1 reaches native code with a null pointer.
+		/// Mutates arg1 in place through m_ptr and returns the same instance. Like Set, it throws
+		/// ConstException for a read-only arg1.
 		/// </summary>
 		public static unsafe On3dPoint op_MultiplicationAssignment(On3dPoint arg1, double arg2) {
+			if (arg1.m_ptr == null)
+				throw new ConstException("On3dPoint", "op_MultiplicationAssignment");
 			Module1.ON_3dPoint_op_MultiplyAssign(arg1.m_ptr, arg2);
 			return arg1;
 		}
 
 		public static unsafe On3dPoint op_DivisionAssignment(On3dPoint arg1, double arg2) {
+			if (arg1.m_ptr == null)
+				throw new ConstException("On3dPoint", "op_DivisionAssignment");
 			Module1.ON_3dPoint_op_DivideAssign(arg1.m_ptr, arg2);
 			return arg1;
 		}
 
 		public static unsafe On3dPoint op_AdditionAssignment(On3dPoint arg1, IOn3dVector arg2) {
 			On3dVector arg2Local = (On3dVector)arg2;
+			if (arg1.m_ptr == null)
+				throw new ConstException("On3dPoint", "op_AdditionAssignment");
 			Module1.ON_3dPoint_op_AddAssign(arg1.m_ptr, arg2Local.m_cptr);
 			return arg1;
 		}
 
 		public static unsafe On3dPoint op_AdditionAssignment(On3dPoint arg1, IOn3dPoint arg2) {
 			On3dPoint arg2Local = (On3dPoint)arg2;
+			if (arg1.m_ptr == null)
+				throw new ConstException("On3dPoint", "op_AdditionAssignment");
 			// arg2 is only read, so its constPointer is enough; a read-only right operand is
 			// accepted.
 			Module1.ON_3dPoint_op_AddAssign(arg1.m_ptr, arg2Local.constPointer);
@@ -287,12 +295,16 @@ namespace MIROZO.OpenNURBS {
 
 		public static unsafe On3dPoint op_SubtractionAssignment(On3dPoint arg1, IOn3dVector arg2) {
 			On3dVector arg2Local = (On3dVector)arg2;
+			if (arg1.m_ptr == null)
+				throw new ConstException("On3dPoint", "op_SubtractionAssignment");
 			Module1.ON_3dPoint_op_SubtractAssign(arg1.m_ptr, arg2Local.m_cptr);
 			return arg1;
 		}
 
 		public static unsafe On3dPoint op_SubtractionAssignment(On3dPoint arg1, IOn3dPoint arg2) {
 			On3dPoint arg2Local = (On3dPoint)arg2;
+			if (arg1.m_ptr == null)
+				throw new ConstException("On3dPoint", "op_SubtractionAssignment");
 			Module1.ON_3dPoint_op_SubtractAssign(arg1.m_ptr, arg2Local.constPointer);
 			return arg1;
 		}
