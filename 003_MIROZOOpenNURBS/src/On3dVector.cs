@@ -349,13 +349,14 @@ namespace MIROZO.OpenNURBS
       return ret;
     }
     /// <summary>
-    /// Scales arg1 in place and returns the same instance; a read-only arg1 passes a null pointer
-    /// to native code without a check.
+    /// Scales arg1 in place and returns the same instance; a read-only arg1 throws
+    /// ConstException.
     /// </summary>
     [System.Runtime.CompilerServices.SpecialName]
     public static unsafe On3dVector op_MultiplicationAssignment(On3dVector arg1, double arg2)
     {
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
+      if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_MultiplicationAssignment");
       OpenNurbsPINVOKE.joe(ptr_arg1, arg2);
       return arg1;
     }
@@ -363,6 +364,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe On3dVector op_DivisionAssignment(On3dVector arg1, double arg2)
     {
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
+      if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_DivisionAssignment");
       OpenNurbsPINVOKE.jof(ptr_arg1, arg2);
       return arg1;
     }
@@ -374,6 +376,7 @@ namespace MIROZO.OpenNURBS
     {
       On3dVector real_arg2 = ((On3dVector) arg2);
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
+      if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_AdditionAssignment");
       ON_3dVector* ptr_arg2 = real_arg2.m_cptr;
       OpenNurbsPINVOKE.jog(ptr_arg1, ptr_arg2);
       return arg1;
@@ -383,6 +386,7 @@ namespace MIROZO.OpenNURBS
     {
       On3dVector real_arg2 = ((On3dVector) arg2);
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
+      if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_SubtractionAssignment");
       ON_3dVector* ptr_arg2 = real_arg2.m_cptr;
       OpenNurbsPINVOKE.joh(ptr_arg1, ptr_arg2);
       return arg1;
