@@ -280,13 +280,17 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
 #region operators
 
     /// <summary>
-    /// Compound assignments change arg1's native vector in place through m_ptr, without the const
-    /// check that the setters use.
+    /// Compound assignments change arg1's native vector in place through m_ptr and, like the
+    /// setters, throw ConstException if arg1 is read-only.
     /// </summary>
     [System.Runtime.CompilerServices.SpecialName]
     public static unsafe On2fVector op_MultiplicationAssignment(On2fVector arg1, float arg2)
     {
       ON_2fVector* n1 = arg1.m_ptr;
+      if( n1 == null )
+      {
+        throw new ConstException("On2fVector", "op_MultiplicationAssignment");
+      }
       ON_2fVector_MultiplyEquals(n1, arg2);
       return arg1;
     }
@@ -295,6 +299,10 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
     public static unsafe On2fVector op_DivisionAssignment(On2fVector arg1, float arg2)
     {
       ON_2fVector* n1 = arg1.m_ptr;
+      if( n1 == null )
+      {
+        throw new ConstException("On2fVector", "op_DivisionAssignment");
+      }
       ON_2fVector_DivideEquals(n1, arg2);
       return arg1;
     }
@@ -305,6 +313,10 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
       On2fVector temp2 = (On2fVector)arg2;
       ON_2fVector* n1 = arg1.m_ptr;
       ON_2fVector* c2 = temp2.constNativePointer;
+      if( n1 == null )
+      {
+        throw new ConstException("On2fVector", "op_AdditionAssignment");
+      }
       ON_2fVector_PlusEquals(n1, c2);
       return arg1;
     }
@@ -315,6 +327,10 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
       On2fVector temp2 = (On2fVector)arg2;
       ON_2fVector* n1 = arg1.m_ptr;
       ON_2fVector* c2 = temp2.constNativePointer;
+      if( n1 == null )
+      {
+        throw new ConstException("On2fVector", "op_SubtractionAssignment");
+      }
       ON_2fVector_MinusEquals(n1, c2);
       return arg1;
     }
