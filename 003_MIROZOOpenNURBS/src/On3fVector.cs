@@ -332,7 +332,7 @@ namespace MIROZO.OpenNURBS
     [System.Runtime.CompilerServices.SpecialName]
     public static unsafe On3fVector op_MultiplicationAssignment(On3fVector arg1, float arg2)
     {
-      // Uses arg1.m_ptr without a const check, unlike the named mutators.
+      if (null == arg1.m_ptr) throw new ConstException("On3fVector", "op_MultiplicationAssignment");
       AS.MultiplyAssign(arg1.m_ptr, arg2);
       return arg1;
     }
@@ -340,6 +340,7 @@ namespace MIROZO.OpenNURBS
     [System.Runtime.CompilerServices.SpecialName]
     public static unsafe On3fVector op_DivisionAssignment(On3fVector arg1, float arg2)
     {
+      if (null == arg1.m_ptr) throw new ConstException("On3fVector", "op_DivisionAssignment");
       AS.DivideAssign(arg1.m_ptr, arg2);
       return arg1;
     }
@@ -350,6 +351,7 @@ namespace MIROZO.OpenNURBS
       // Each operand is cast to the concrete wrapper type, so other IOn3fVector implementations
       // throw InvalidCastException.
       On3fVector _arg2 = (On3fVector)arg2;
+      if (null == arg1.m_ptr) throw new ConstException("On3fVector", "op_AdditionAssignment");
       AS.AddAssign(arg1.m_ptr, _arg2.m_cptr);
       return arg1;
     }
@@ -358,6 +360,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe On3fVector op_SubtractionAssignment(On3fVector arg1, IOn3fVector arg2)
     {
       On3fVector _arg2 = (On3fVector)arg2;
+      if (null == arg1.m_ptr) throw new ConstException("On3fVector", "op_SubtractionAssignment");
       AS.SubtractAssign(arg1.m_ptr, _arg2.m_cptr);
       return arg1;
     }
