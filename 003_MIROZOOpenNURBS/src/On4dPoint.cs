@@ -401,11 +401,19 @@ namespace MIROZO.OpenNURBS {
   public static unsafe MIROZO.OpenNURBS.On4dPoint op_MultiplicationAssignment (MIROZO.OpenNURBS.On4dPoint arg1, double arg2) {
    // Changes the left operand in place through its writable pointer and returns that same
    // instance, not a copy.
+   if (arg1.m_ptr == null)
+   {
+    throw new ConstException("On4dPoint", "op_MultiplicationAssignment");
+   }
    MIROZO.OpenNURBS.Module1.iyf(arg1.m_ptr, arg2);
    return arg1;
   }
   [System.Runtime.CompilerServices.SpecialName]
   public static unsafe MIROZO.OpenNURBS.On4dPoint op_DivisionAssignment (MIROZO.OpenNURBS.On4dPoint arg1, double arg2) {
+   if (arg1.m_ptr == null)
+   {
+    throw new ConstException("On4dPoint", "op_DivisionAssignment");
+   }
    MIROZO.OpenNURBS.Module1.iyg(arg1.m_ptr, arg2);
    return arg1;
   }
@@ -413,12 +421,20 @@ namespace MIROZO.OpenNURBS {
   public static unsafe MIROZO.OpenNURBS.On4dPoint op_AdditionAssignment (MIROZO.OpenNURBS.On4dPoint arg1, MIROZO.OpenNURBS.IOn4dPoint arg2) {
    // The right operand must be an On4dPoint; it is read only, through its const pointer.
    MIROZO.OpenNURBS.On4dPoint v0_1 = (MIROZO.OpenNURBS.On4dPoint) (arg2);
+   if (arg1.m_ptr == null)
+   {
+    throw new ConstException("On4dPoint", "op_AdditionAssignment");
+   }
    MIROZO.OpenNURBS.Module1.iyh(arg1.m_ptr, v0_1.m_cptr);
    return arg1;
   }
   [System.Runtime.CompilerServices.SpecialName]
   public static unsafe MIROZO.OpenNURBS.On4dPoint op_SubtractionAssignment (MIROZO.OpenNURBS.On4dPoint arg1, MIROZO.OpenNURBS.IOn4dPoint arg2) {
    MIROZO.OpenNURBS.On4dPoint v0_1 = (MIROZO.OpenNURBS.On4dPoint) (arg2);
+   if (arg1.m_ptr == null)
+   {
+    throw new ConstException("On4dPoint", "op_SubtractionAssignment");
+   }
    MIROZO.OpenNURBS.Module1.iyi(arg1.m_ptr, v0_1.m_cptr);
    return arg1;
   }
@@ -427,7 +443,7 @@ namespace MIROZO.OpenNURBS {
   /// </summary>
   public static unsafe double operator * (MIROZO.OpenNURBS.On4dPoint arg1, MIROZO.OpenNURBS.IOn4dPoint arg2) {
    ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
-   double v0 = MIROZO.OpenNURBS.Module1.iyj(arg1.m_ptr, ptr0);
+   double v0 = MIROZO.OpenNURBS.Module1.iyj(arg1.m_cptr, ptr0);
    return v0;
   }
   /// <summary>
@@ -440,7 +456,7 @@ namespace MIROZO.OpenNURBS {
    if (arg2 != null) {
     ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
     // The right operand is dereferenced and passed by value to the native comparison.
-    bool v0 = MIROZO.OpenNURBS.Module1.iyn(arg1.m_ptr, *ptr0);
+    bool v0 = MIROZO.OpenNURBS.Module1.iyn(arg1.m_cptr, *ptr0);
     return v0;
    }
    return false;
