@@ -357,6 +357,8 @@ namespace MIROZO.OpenNURBS
     [SpecialName]
     public unsafe static On2fPoint op_MultiplicationAssignment( On2fPoint arg1,  float arg2)
     {
+        if (null == arg1.m_ptr)
+          throw new ConstException("On2fPoint", "op_MultiplicationAssignment");
         Module1.jki((arg1.m_ptr), arg2);
         return arg1;
     }
@@ -364,6 +366,8 @@ namespace MIROZO.OpenNURBS
     [SpecialName]
     public unsafe static On2fPoint op_DivisionAssignment( On2fPoint arg1,  float arg2)
     {
+        if (null == arg1.m_ptr)
+          throw new ConstException("On2fPoint", "op_DivisionAssignment");
         Module1.jkj((arg1.m_ptr), arg2);
         return arg1;
     }
@@ -372,6 +376,8 @@ namespace MIROZO.OpenNURBS
     public unsafe static On2fPoint op_AdditionAssignment( On2fPoint arg1,  IOn2fVector arg2)
     {
         On2fVector _arg2 = (On2fVector)arg2;
+        if (null == arg1.m_ptr)
+          throw new ConstException("On2fPoint", "op_AdditionAssignment");
         Module1.jkk((arg1.m_ptr), (_arg2.constNativePointer));
         return arg1;
     }
@@ -380,6 +386,8 @@ namespace MIROZO.OpenNURBS
     public unsafe static On2fPoint op_AdditionAssignment( On2fPoint arg1,  IOn2fPoint arg2)
     {
         On2fPoint _arg2 = (On2fPoint)arg2;
+        if (null == arg1.m_ptr)
+          throw new ConstException("On2fPoint", "op_AdditionAssignment");
         Module1.jkk((arg1.m_ptr), (_arg2.m_cptr));
         return arg1;
     }
@@ -388,6 +396,8 @@ namespace MIROZO.OpenNURBS
     public unsafe static On2fPoint op_SubtractionAssignment( On2fPoint arg1,  IOn2fVector arg2)
     {
         On2fVector _arg2 = (On2fVector)arg2;
+        if (null == arg1.m_ptr)
+          throw new ConstException("On2fPoint", "op_SubtractionAssignment");
         Module1.jkl((arg1.m_ptr), (_arg2.constNativePointer));
         return arg1;
     }
@@ -396,19 +406,21 @@ namespace MIROZO.OpenNURBS
     public unsafe static On2fPoint op_SubtractionAssignment( On2fPoint arg1,  IOn2fPoint arg2)
     {
         On2fPoint _arg2 = (On2fPoint)arg2;
+        if (null == arg1.m_ptr)
+          throw new ConstException("On2fPoint", "op_SubtractionAssignment");
         Module1.jkl((arg1.m_ptr), (_arg2.m_cptr));
         return arg1;
     }
 
     /// <summary>
     /// The multiply operators return a float from native code, not a new point, and they read arg1
-    /// through its writable pointer.
+    /// through its read pointer.
     /// </summary>
     public static unsafe float operator *(On2fPoint arg1,  IOn4fPoint arg2)
     {
         float rval_0;
         ON_4fPoint* _arg2 = ((On4fPoint)(arg2)).constNativePointer;
-        rval_0 = Module1.jkm(arg1.m_ptr, _arg2);
+        rval_0 = Module1.jkm(arg1.m_cptr, _arg2);
         return rval_0;
     }
 
@@ -416,7 +428,7 @@ namespace MIROZO.OpenNURBS
     {
         float rval_0;
         ON_2fVector* _arg2 = ((On2fVector)(arg2)).constNativePointer;
-        rval_0 = Module1.jkm(arg1.m_ptr, _arg2);
+        rval_0 = Module1.jkm(arg1.m_cptr, _arg2);
         return rval_0;
     }
 
@@ -424,7 +436,7 @@ namespace MIROZO.OpenNURBS
     {
         float rval_0;
         ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-        rval_0 = Module1.jkm(arg1.m_ptr, _arg2);
+        rval_0 = Module1.jkm(arg1.m_cptr, _arg2);
         return rval_0;
     }
 
@@ -458,25 +470,25 @@ namespace MIROZO.OpenNURBS
     public static unsafe bool operator <=( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jkr(arg1.m_ptr, _arg2);
+      return Module1.jkr(arg1.m_cptr, _arg2);
     }
 
     public static unsafe bool operator >=( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jks(arg1.m_ptr, _arg2);
+      return Module1.jks(arg1.m_cptr, _arg2);
     }
 
     public static unsafe bool operator <( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jkt(arg1.m_ptr, _arg2);
+      return Module1.jkt(arg1.m_cptr, _arg2);
     }
 
     public static unsafe bool operator >( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jku(arg1.m_ptr, _arg2);
+      return Module1.jku(arg1.m_cptr, _arg2);
     }
 
     #endregion
