@@ -223,14 +223,14 @@ namespace MIROZO.OpenNURBS
 
         /// <summary>
         /// The ordering operators have no null checks, and a non-OnDisplayMaterialRef argument
-        /// throws on the cast. Unlike ==, they read the left side through m_ptr.
+        /// throws on the cast. Like ==, they read the left side through m_cptr.
         /// </summary>
         [return: MarshalAs(UnmanagedType.U1)]
         public static unsafe bool operator <(OnDisplayMaterialRef arg1, IOnDisplayMaterialRef arg2)
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.icc(arg1.m_ptr, refODMRef2);
+            return Module1.icc(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -238,7 +238,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.icd(arg1.m_ptr, refODMRef2);
+            return Module1.icd(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -246,7 +246,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ice(arg1.m_ptr, refODMRef2);
+            return Module1.ice(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -254,7 +254,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.icf(arg1.m_ptr, refODMRef2);
+            return Module1.icf(arg1.m_cptr, refODMRef2);
         }
 
         protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
