@@ -139,6 +139,41 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void ReadOnlyValues_CompareAndMultiplyLikeWritableOnes()
+        {
+            // Read-only views of values that stay alive until their last use on the right.
+            On2dPoint p2 = new On2dPoint(1, 2), p = On2dPoint.WrapNativePointer(p2.InternalPointer, true, false);
+            Assert.True(p == new On2dPoint(1, 2) && p < new On2dPoint(1, 3)); Near(5, p * p2);
+            var x = (On3dVector)On3dVector.UnitVector(0);
+            Assert.True(x == new On3dVector(1, 0, 0) && x < new On3dVector(2, 0, 0)); Near(3, x * new On3dVector(3, 1, 0));
+            On4dPoint q4 = new On4dPoint(1, 2, 3, 1), q = On4dPoint.WrapNativePointer(q4.InternalPointer, true, false);
+            Assert.True(q == new On4dPoint(1, 2, 3, 1)); Near(15, q * q4);
+            On2fPoint f2 = new On2fPoint(1, 2), f = On2fPoint.WrapNativePointer(f2.InternalPointer, true, false);
+            Assert.True(f == new On2fPoint(1, 2) && f < new On2fPoint(1, 3)); Near(5, f * f2);
+            var mp = new OnMeshParameters();
+            Assert.True(OnMeshParameters.WrapNativePointer(mp.InternalPointer, true, false) == mp);
+            var dm = new OnDisplayMaterialRef();
+            var m = OnDisplayMaterialRef.WrapNativePointer(dm.InternalPointer, true, false);
+            Assert.True(m == new OnDisplayMaterialRef() && !(m < new OnDisplayMaterialRef()) && m <= dm);
+        }
+
+        [Fact]
+        public void ReadOnlyValues_RefuseCompoundAssignment()
+        {
+            Assert.Throws<ConstException>(() => On2dPoint.op_AdditionAssignment(On2dPoint.WrapNativePointer(new On2dPoint(1, 2).InternalPointer, true, false), new On2dVector(1, 1)));
+            Assert.Throws<ConstException>(() => On3dPoint.op_MultiplicationAssignment(On3dPoint.WrapNativePointer(new On3dPoint(1, 2, 3).InternalPointer, true, false), 2));
+            Assert.Throws<ConstException>(() => On4dPoint.op_DivisionAssignment(On4dPoint.WrapNativePointer(new On4dPoint(1, 2, 3, 1).InternalPointer, true, false), 2));
+            Assert.Throws<ConstException>(() => On2fPoint.op_MultiplicationAssignment(On2fPoint.WrapNativePointer(new On2fPoint(1, 2).InternalPointer, true, false), 2));
+            Assert.Throws<ConstException>(() => On3fPoint.op_MultiplicationAssignment(On3fPoint.WrapNativePointer(new On3fPoint(1, 2, 3).InternalPointer, true, false), 2));
+            Assert.Throws<ConstException>(() => On4fPoint.op_MultiplicationAssignment(On4fPoint.WrapNativePointer(new On4fPoint(1, 2, 3, 1).InternalPointer, true, false), 2));
+            Assert.Throws<ConstException>(() => On2dVector.op_MultiplicationAssignment((On2dVector)On2dVector.UnitVector(0), 2));
+            Assert.Throws<ConstException>(() => On3dVector.op_SubtractionAssignment((On3dVector)On3dVector.UnitVector(0), new On3dVector(1, 0, 0)));
+            Assert.Throws<ConstException>(() => On2fVector.op_MultiplicationAssignment(On2fVector.WrapNativePointer(new On2fVector(1, 2).InternalPointer, true, false), 2));
+            Assert.Throws<ConstException>(() => On3fVector.op_MultiplicationAssignment((On3fVector)On3fVector.UnitVector(0), 2));
+            Assert.Throws<ConstException>(() => OnSum.op_AdditionAssignment(OnSum.WrapNativePointer(new OnSum().InternalPointer, true, false), 1));
+        }
+
+        [Fact]
         public void Job4_SolidsAndBoxes()
         {
             var s = new OnSphere(new On3dPoint(1, 1, 1), 2);
