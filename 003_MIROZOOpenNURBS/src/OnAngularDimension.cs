@@ -146,10 +146,7 @@ namespace MIROZO.OpenNURBS
 
         public override double NumericValue()
         {
-            ON_AngularDimension* pThis = m_ptr;
-            // Even this read needs the writable pointer, so it throws on a read-only wrapper.
-            if (pThis == null) throw new ConstException("OnAngularDimension", "NumericValue");
-            return Module1.gdo(pThis);
+            return Module1.gdo(m_cptr);
         }
 
 

@@ -109,10 +109,7 @@ namespace MIROZO.OpenNURBS
 
         public override double NumericValue()
         {
-            ON_LinearDimension* pThis = m_ptr;
-            // Even this read needs the writable pointer, so it throws on a read-only wrapper.
-            if (pThis == null) throw new ConstException("OnLinearDimension", "NumericValue");
-            return Module1.jkb(pThis);
+            return Module1.jkb(m_cptr);
         }
 
         public void EmergencyDestroy()

@@ -109,10 +109,7 @@ namespace MIROZO.OpenNURBS
 
         public override double NumericValue()
         {
-            ON_RadialDimension* pThis = m_ptr;
-            // Even this read needs the writable pointer, so it throws on a read-only wrapper.
-            if (pThis == null) throw new ConstException("OnRadialDimension", "NumericValue");
-            return Module1.jib(pThis);
+            return Module1.jib(m_cptr);
         }
 
         public void EmergencyDestroy()
