@@ -118,6 +118,17 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void AReadOnlyDotGivesItsPointAndHeight()
+        {
+            var dot = new OnTextDot();
+            dot.SetPoint(new On3dPoint(1, 2, 3));
+            dot.SetHeight(20);
+            var view = (OnTextDot)OnTextDot.ConstCast(dot);
+            Near(3, view.Point().z);
+            Assert.Equal(20, view.Height());
+        }
+
+        [Fact]
         public void InvalidAnnotationsAreReported()
         {
             var w = new StringWriter();

@@ -142,6 +142,30 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
+        public void ObjectRenderingAttributesReadBackWholeThroughTheBaseClass()
+        {
+            string path = Temp(".bin");
+            OnObjectRenderingAttributes written = new On3dmObjectAttributes().m_rendering_attributes;
+            written.m_mappings.Append(new OnMappingRef());
+            written.m_bCastsShadows = false;
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "wb"))
+            {
+                OnBinaryArchive a = Archive(fp, true);
+                Assert.True(written.Write(ref a) && a.WritePoint(new On3dPoint(1, 2, 3)));
+            }
+            OnObjectRenderingAttributes read = new On3dmObjectAttributes().m_rendering_attributes;
+            OnRenderingAttributes asBase = read;
+            var p = new On3dPoint();
+            using (OnFileHandle fp = OnUtil.OpenFile(path, "rb"))
+            {
+                OnBinaryArchive a = Archive(fp, false);
+                Assert.True(asBase.Read(ref a) && a.ReadPoint(ref p));
+            }
+            Assert.Equal(0, written.Compare(read));
+            Assert.Equal(2, p.y);
+        }
+
+        [Fact]
         public void ALayerNeedsAName()
         {
             var layer = new OnLayer();
