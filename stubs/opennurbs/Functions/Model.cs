@@ -161,8 +161,7 @@ static unsafe partial class OnNative
     public static IntPtr ON_3dmGoo_New() => (IntPtr)NativeHeap.New(sizeof(ON_3dmGoo));
     public static IntPtr ON_3dmGoo_New_New2(ON_3dmGoo* a)
     { void* g = NativeHeap.New(sizeof(ON_3dmGoo)); Archive.CopyGoo(g, a); return (IntPtr)g; }
-    public static void ON_3dmGoo_Dtor_Delete(ON_3dmGoo* a)
-    { Archive.FreeGoo(a); NativeHeap.Delete(a); }
+    public static void ON_3dmGoo_Dtor_Delete(ON_3dmGoo* a) => Archive.FreeGoo(a);
     public static void ON_3dmGoo_Dump(ON_3dmGoo* a, ON_TextLog* b) => TextLog.Print(b, $"goo 0x{*(uint*)a:X8} value {a->m_value}\n");
     public static ON_EarthAnchorPoint* ON_EarthAnchorPoint_New(ON_EarthAnchorPoint* a) => Settings3dm.Default(a);
     public static ON_EarthAnchorPoint* ON_EarthAnchorPoint_New(ON_EarthAnchorPoint* a, ON_EarthAnchorPoint* b) => Archive.New<ON_EarthAnchorPoint>(a, b);
