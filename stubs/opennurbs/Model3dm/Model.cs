@@ -172,7 +172,7 @@ internal static unsafe class Model3dm
     public static ONX_Model_Object* ObjectNew(void* a) { Components.NewAttributes((ON_3dmObjectAttributes*)((byte*)a + 8)); return (ONX_Model_Object*)a; }
     public static ONX_Model_Object* ObjectNew(void* a, void* b)
     {
-        *(byte*)a = *(byte*)b; *Int(a, 4) = *Int(b, 4);
+        *(byte*)a = *(byte*)b; *Int(a, 4) = *(byte*)b != 0 ? Handles.Of(ONClass.Duplicate(Handles.Ptr(*Int(b, 4)))) : *Int(b, 4);
         Components.NewAttributes((ON_3dmObjectAttributes*)((byte*)a + 8), (ON_3dmObjectAttributes*)((byte*)b + 8));
         return (ONX_Model_Object*)a;
     }
