@@ -415,5 +415,19 @@ namespace OpenNURBS.Tests
             props.Dispose();
             Assert.Equal(new[] { 8, 2 }, new[] { dup.Width(), copy.m_PreviewImage.Width() });
         }
+
+        [Fact]
+        public void CopiedModelObjectsOwnTheirGeometry()
+        {
+            var model = new OnXModel();
+            model.m_object_table.Append(Item(Triangle(), "tri", 0, -1));
+            model.Polish();
+            string path = Temp();
+            Assert.True(WriteModel(model, path, 4));
+            OnXModel back = ReadModel(path, out bool ok);
+            Assert.True(ok && back.m_object_table[0].m_bDeleteObject);
+            new OnXModel_Object(back.m_object_table[0]).Dispose();
+            Assert.Equal(3, OnMesh.ConstCast(back.m_object_table[0].m_object).VertexCount());
+        }
     }
 }
