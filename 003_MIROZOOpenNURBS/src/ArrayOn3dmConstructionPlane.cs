@@ -135,7 +135,7 @@ namespace MIROZO.OpenNURBS {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","Remove");
-			Module1.cpu(unmanaged, index);
+			Module1.Array_ON_3dmConstructionPlane_Remove(unmanaged, index);
 		}
 		public void Remove () {
 			ConstructionPlaneNative* unmanaged = m_ptr;
@@ -143,31 +143,31 @@ namespace MIROZO.OpenNURBS {
 				throw new ConstException("ArrayOn3dmConstructionPlane","Remove");
 			// On an empty list this passes -1 as the index. What happens then depends on the
 			// native call.
-			Module1.cpu(unmanaged, CountOf(unmanaged) - 1);
+			Module1.Array_ON_3dmConstructionPlane_Remove(unmanaged, CountOf(unmanaged) - 1);
 		}
 		public void Empty () {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","Empty");
-			Module1.cpv(unmanaged);
+			Module1.Array_ON_3dmConstructionPlane_Empty(unmanaged);
 		}
 		public void Reverse () {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","Reverse");
-			Module1.cpw(unmanaged);
+			Module1.Array_ON_3dmConstructionPlane_Reverse(unmanaged);
 		}
 		public void Swap (int index0, int index1) {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","Swap");
-			Module1.cpx(unmanaged, index0, index1);
+			Module1.Array_ON_3dmConstructionPlane_Swap(unmanaged, index0, index1);
 		}
 		public void Zero () {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","Zero");
-			Module1.cqa(unmanaged);
+			Module1.Array_ON_3dmConstructionPlane_Zero(unmanaged);
 		}
 		public void Reserve (int capacity) {
 			ConstructionPlaneNative* unmanaged = m_ptr;
@@ -176,19 +176,19 @@ namespace MIROZO.OpenNURBS {
 			// Only growing goes to the native call, so asking for less than the current capacity
 			// does nothing here. Use SetCapacity or Shrink to reduce it.
 			if (CapacityOf(unmanaged) < capacity)
-				Module1.cqg(unmanaged, capacity);
+				Module1.Array_ON_3dmConstructionPlane_SetCapacity(unmanaged, capacity);
 		}
 		public void Shrink () {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","Shrink");
-			Module1.cqg(unmanaged, CountOf(unmanaged));
+			Module1.Array_ON_3dmConstructionPlane_SetCapacity(unmanaged, CountOf(unmanaged));
 		}
 		public void Destroy () {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","Destroy");
-			Module1.cqg(unmanaged, 0);
+			Module1.Array_ON_3dmConstructionPlane_SetCapacity(unmanaged, 0);
 		}
 		public void SetCount (int count) {
 			ConstructionPlaneNative* unmanaged = m_ptr;
@@ -203,7 +203,7 @@ namespace MIROZO.OpenNURBS {
 			ConstructionPlaneNative* unmanaged = m_ptr;
 			if (null==unmanaged)
 				throw new ConstException("ArrayOn3dmConstructionPlane","SetCapacity");
-			Module1.cqg(unmanaged, capacity);
+			Module1.Array_ON_3dmConstructionPlane_SetCapacity(unmanaged, capacity);
 		}
 		/// <summary>
 		/// The interface indexer reads through the const pointer and never throws for const wraps.
@@ -264,7 +264,7 @@ namespace MIROZO.OpenNURBS {
 				if (index >= 0 && index < CountOf(unmanaged)) {
 					ON_3dmConstructionPlane* item = ElementAt(unmanaged, index);
 					if (null!=item)
-						Module1.drv(item, value.m_cptr);
+						Module1.ON_3dmConstructionPlane_set_this(item, value.m_cptr);
 				}
 			}
 		}
@@ -298,14 +298,14 @@ namespace MIROZO.OpenNURBS {
 		// The cast throws InvalidCastException for implementations of the interface other than
 		// On3dmConstructionPlane.
 		On3dmConstructionPlane rhsMan = (On3dmConstructionPlane)val;
-		Module1.egg(unmanaged, rhsMan.m_cptr);
+		Module1.Array_ON_3dmConstructionPlane_Append_const(unmanaged, rhsMan.m_cptr);
 		}
 		public void Insert (int index, IOn3dmConstructionPlane val) {
 		ConstructionPlaneNative* unmanaged = m_ptr;
 		if (null==unmanaged)
 			throw new ConstException("ArrayOn3dmConstructionPlane","Insert");
 		On3dmConstructionPlane rhsMan = (On3dmConstructionPlane)val;
-		Module1.egh(unmanaged, index, rhsMan.m_cptr);
+		Module1.Array_ON_3dmConstructionPlane_Insert_const(unmanaged, index, rhsMan.m_cptr);
 		}
 		public virtual IEnumerator GetEnumerator () {
 			return new ArrayOn3dmConstructionPlaneEnumerator(this);

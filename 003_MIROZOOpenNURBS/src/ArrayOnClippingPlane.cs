@@ -260,7 +260,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnClippingPlane","Remove") );
 
-			Module1.dei( p, index );
+			Module1.Array_ON_ClippingPlane_Remove( p, index );
 		}
 
 		/// <summary>
@@ -273,7 +273,7 @@ namespace MIROZO.OpenNURBS
 				throw( new ConstException("ArrayOnClippingPlane","Remove") );
 
 			// The last index is count - 1, read from offset 8 at the time of the call.
-			Module1.dei( p, *(int*)((byte*)p + 0x8) - 1 );
+			Module1.Array_ON_ClippingPlane_Remove( p, *(int*)((byte*)p + 0x8) - 1 );
 		}
 
 		/// <summary>
@@ -285,7 +285,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnClippingPlane","Empty") );
 
-			Module1.dej( p );
+			Module1.Array_ON_ClippingPlane_Empty( p );
 		}
 
 		/// <summary>
@@ -297,7 +297,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnClippingPlane","Reverse") );
 
-			Module1.dek( p );
+			Module1.Array_ON_ClippingPlane_Reverse( p );
 		}
 
 		/// <summary>
@@ -311,7 +311,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnClippingPlane","Swap") );
 
-			Module1.del( p, index0, index1 );
+			Module1.Array_ON_ClippingPlane_Swap( p, index0, index1 );
 		}
 
 		/// <summary>
@@ -324,7 +324,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnClippingPlane","Zero") );
 
-			Module1.deo( p );
+			Module1.Array_ON_ClippingPlane_Zero( p );
 		}
 
 		/// <summary>
@@ -340,7 +340,7 @@ namespace MIROZO.OpenNURBS
 			// Calls the native resize only when growing is needed. A request at or below the
 			// current capacity leaves the buffer untouched.
 			if( *(int*)((byte*)p + 0xc) < capacity )
-				Module1.deu( p, capacity );
+				Module1.Array_ON_ClippingPlane_SetCapacity( p, capacity );
 		}
 
 		/// <summary>
@@ -354,7 +354,7 @@ namespace MIROZO.OpenNURBS
 
 			// Resizes the capacity to the current count. This releases spare slots but keeps every
 			// element.
-			Module1.deu( p, *(int*)((byte*)p + 0x8) );
+			Module1.Array_ON_ClippingPlane_SetCapacity( p, *(int*)((byte*)p + 0x8) );
 		}
 
 		/// <summary>
@@ -367,7 +367,7 @@ namespace MIROZO.OpenNURBS
 				throw( new ConstException("ArrayOnClippingPlane","Destroy") );
 
 			// A capacity of 0 releases the element storage.
-			Module1.deu( p, 0 );
+			Module1.Array_ON_ClippingPlane_SetCapacity( p, 0 );
 		}
 
 		/// <summary>
@@ -396,7 +396,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnClippingPlane","SetCapacity") );
 
-			Module1.deu( p, capacity );
+			Module1.Array_ON_ClippingPlane_SetCapacity( p, capacity );
 		}
 
 		/// <summary>
@@ -553,7 +553,7 @@ namespace MIROZO.OpenNURBS
 			// implementation throws InvalidCastException.
 			OnClippingPlane val_cs = (OnClippingPlane)val;
 
-			Module1.ekk( p, val_cs.m_cptr );
+			Module1.Array_ON_ClippingPlane_Append_const( p, val_cs.m_cptr );
 		}
 
 		/// <summary>
@@ -568,7 +568,7 @@ namespace MIROZO.OpenNURBS
 
 			OnClippingPlane val_cs = (OnClippingPlane)val;
 
-			Module1.ekl( p, index, val_cs.m_cptr );
+			Module1.Array_ON_ClippingPlane_Insert_const( p, index, val_cs.m_cptr );
 		}
 
 		// IEnumerable interface for C# 'foreach' support

@@ -244,7 +244,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnObjRef","Remove") );
 
-			Module1.dfb( p, index );
+			Module1.Array_ON_ObjRef_Remove( p, index );
 		}
 
 		/// <summary>
@@ -257,7 +257,7 @@ namespace MIROZO.OpenNURBS
 				throw( new ConstException("ArrayOnObjRef","Remove") );
 
 			// The last index is count - 1, read from offset 8 at the time of the call.
-			Module1.dfb( p, *(int*)((byte*)p + 0x8) - 1 );
+			Module1.Array_ON_ObjRef_Remove( p, *(int*)((byte*)p + 0x8) - 1 );
 		}
 
 		/// <summary>
@@ -269,7 +269,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnObjRef","Empty") );
 
-			Module1.dfc( p );
+			Module1.Array_ON_ObjRef_Empty( p );
 		}
 
 		/// <summary>
@@ -281,7 +281,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnObjRef","Reverse") );
 
-			Module1.dfd( p );
+			Module1.Array_ON_ObjRef_Reverse( p );
 		}
 
 		/// <summary>
@@ -295,7 +295,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnObjRef","Swap") );
 
-			Module1.dfe( p, index0, index1 );
+			Module1.Array_ON_ObjRef_Swap( p, index0, index1 );
 		}
 
 		/// <summary>
@@ -308,7 +308,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnObjRef","Zero") );
 
-			Module1.dfh( p );
+			Module1.Array_ON_ObjRef_Zero( p );
 		}
 
 		/// <summary>
@@ -323,7 +323,7 @@ namespace MIROZO.OpenNURBS
 
 			// Calls the native resize only when the requested capacity exceeds the current one.
 			if( *(int*)((byte*)p + 0xc) < capacity )
-				Module1.dfn( p, capacity );
+				Module1.Array_ON_ObjRef_SetCapacity( p, capacity );
 		}
 
 		/// <summary>
@@ -336,7 +336,7 @@ namespace MIROZO.OpenNURBS
 				throw( new ConstException("ArrayOnObjRef","Shrink") );
 
 			// Shrinks the capacity to the current count. The elements are kept.
-			Module1.dfn( p, *(int*)((byte*)p + 0x8) );
+			Module1.Array_ON_ObjRef_SetCapacity( p, *(int*)((byte*)p + 0x8) );
 		}
 
 		/// <summary>
@@ -348,7 +348,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnObjRef","Destroy") );
 
-			Module1.dfn( p, 0 );
+			Module1.Array_ON_ObjRef_SetCapacity( p, 0 );
 		}
 
 		/// <summary>
@@ -376,7 +376,7 @@ namespace MIROZO.OpenNURBS
 			if( null == p )
 				throw( new ConstException("ArrayOnObjRef","SetCapacity") );
 
-			Module1.dfn( p, capacity );
+			Module1.Array_ON_ObjRef_SetCapacity( p, capacity );
 		}
 
 		/// <summary>
@@ -486,7 +486,7 @@ namespace MIROZO.OpenNURBS
 					// Passes the slot in place together with the source value's read pointer, so
 					// the slot itself is updated and the array count does not change.
 					if( z != null )
-						Module1.fhv( z, value.m_cptr );
+						Module1.ON_ObjRef_set_this( z, value.m_cptr );
 				}
 			}
 		}
@@ -549,7 +549,7 @@ namespace MIROZO.OpenNURBS
 			// throws InvalidCastException.
 			OnObjRef val_cs = (OnObjRef)val;
 
-			Module1.ekp( p, val_cs.m_cptr );
+			Module1.Array_ON_ObjRef_Append_const( p, val_cs.m_cptr );
 		}
 
 		/// <summary>
@@ -564,7 +564,7 @@ namespace MIROZO.OpenNURBS
 
 			OnObjRef val_cs = (OnObjRef)val;
 
-			Module1.ekq( p, index, val_cs.m_cptr );
+			Module1.Array_ON_ObjRef_Insert_const( p, index, val_cs.m_cptr );
 		}
 
 		// IEnumerable interface for C# 'foreach' support

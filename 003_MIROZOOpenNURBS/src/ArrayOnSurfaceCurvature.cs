@@ -231,7 +231,7 @@ namespace MIROZO.OpenNURBS
 			NativeSurfaceCurvatureArray* ptr = m_ptr;
 			if( ptr == null )
 				throw new ConstException("ArrayOnSurfaceCurvature", "Reverse");
-			Module1.cgp(ptr);
+			Module1.Array_ON_SurfaceCurvature_Reverse(ptr);
 		}
 		
 		public unsafe void Reserve(int capacity)
@@ -243,7 +243,7 @@ namespace MIROZO.OpenNURBS
 			// Only grows the array; a request at or below the current capacity does nothing.
 			if( *((int*)((((System.Byte*)pThis) + 12))) < capacity )
 			{
-				Module1.cgy(pThis, capacity);
+				Module1.Array_ON_SurfaceCurvature_SetCapacity(pThis, capacity);
 			}
 		}
 		
@@ -255,7 +255,7 @@ namespace MIROZO.OpenNURBS
 			NativeSurfaceCurvatureArray* pThis = ptr;
 			// Sets capacity equal to the current count; with a count of 0 this passes 0 to the
 			// capacity call.
-			Module1.cgy(pThis, *((int*)((((System.Byte*)pThis) + 8))));
+			Module1.Array_ON_SurfaceCurvature_SetCapacity(pThis, *((int*)((((System.Byte*)pThis) + 8))));
 		}
 		
 		/// <summary>
@@ -285,7 +285,7 @@ namespace MIROZO.OpenNURBS
 			if( ptr == null )
 				throw new ConstException("ArrayOnSurfaceCurvature", "SetCapacity");
 			NativeSurfaceCurvatureArray* pThis = ptr;
-			Module1.cgy(pThis, capacity);
+			Module1.Array_ON_SurfaceCurvature_SetCapacity(pThis, capacity);
 		}
 		
 		/// <summary>
@@ -442,7 +442,7 @@ namespace MIROZO.OpenNURBS
 			  // The cast throws InvalidCastException for any IOnSurfaceCurvature that is not an
 			  // OnSurfaceCurvature; a null val fails when m_cptr is read.
 			  OnSurfaceCurvature csharpVal = (OnSurfaceCurvature)val;
-			  Module1.edu(pConstThis,csharpVal.m_cptr);
+			  Module1.Array_ON_SurfaceCurvature_Append_const(pConstThis,csharpVal.m_cptr);
 		}
 		
 		/// <seealso cref="Append">
@@ -455,7 +455,7 @@ namespace MIROZO.OpenNURBS
 			   NativeSurfaceCurvatureArray* pConstThis = ptr;
 			   OnSurfaceCurvature csharpVal = (OnSurfaceCurvature)val;
 			   // The index goes to the native call unchecked here.
-			   Module1.edv(pConstThis, index, csharpVal.m_cptr);
+			   Module1.Array_ON_SurfaceCurvature_Insert_const(pConstThis, index, csharpVal.m_cptr);
 		}
 
 		public virtual System.Collections.IEnumerator GetEnumerator()

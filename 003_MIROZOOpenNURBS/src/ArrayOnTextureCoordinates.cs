@@ -210,7 +210,7 @@ namespace MIROZO.OpenNURBS
 			NativeTextureCoordinatesArray* ptr = m_ptr;
 			if( ptr == null )
 				throw new ConstException("ArrayOnTextureCoordinates", "Remove");
-			Module1.cft(ptr, index);
+			Module1.Array_ON_TextureCoordinates_Remove(ptr, index);
 		}
 		
 		public unsafe void Remove()
@@ -219,7 +219,7 @@ namespace MIROZO.OpenNURBS
 			if( ptr == null )
 				throw new ConstException("ArrayOnTextureCoordinates", "Remove");
 			// Removes the last element by passing count - 1; with an empty array that index is -1.
-			Module1.cft(ptr, *((int*)((((System.Byte*)ptr) + 8))) - 1);
+			Module1.Array_ON_TextureCoordinates_Remove(ptr, *((int*)((((System.Byte*)ptr) + 8))) - 1);
 		}
 		
 		/// <summary>
@@ -230,7 +230,7 @@ namespace MIROZO.OpenNURBS
 			NativeTextureCoordinatesArray* ptr = m_ptr;
 			if( ptr == null )
 				throw new ConstException("ArrayOnTextureCoordinates", "Empty");
-			Module1.cfu(ptr);
+			Module1.Array_ON_TextureCoordinates_Empty(ptr);
 		}
 		
 		public unsafe void Reverse()
@@ -238,7 +238,7 @@ namespace MIROZO.OpenNURBS
 			NativeTextureCoordinatesArray* ptr = m_ptr;
 			if( ptr == null )
 				throw new ConstException("ArrayOnTextureCoordinates", "Reverse");
-			Module1.cfv(ptr);
+			Module1.Array_ON_TextureCoordinates_Reverse(ptr);
 		}
 		
 		public unsafe void Swap(int index0, int index1)
@@ -246,7 +246,7 @@ namespace MIROZO.OpenNURBS
 			NativeTextureCoordinatesArray* ptr = m_ptr;
 			if( ptr == null )
 				throw new ConstException("ArrayOnTextureCoordinates", "Swap");
-			Module1.cfw(ptr, index0, index1);
+			Module1.Array_ON_TextureCoordinates_Swap(ptr, index0, index1);
 		}
 		
 		public unsafe void Zero()
@@ -254,7 +254,7 @@ namespace MIROZO.OpenNURBS
 			NativeTextureCoordinatesArray* ptr = m_ptr;
 			if( ptr == null )
 				throw new ConstException("ArrayOnTextureCoordinates", "Zero");
-			Module1.cfz(ptr);
+			Module1.Array_ON_TextureCoordinates_Zero(ptr);
 		}
 		
 		public unsafe void Reserve(int capacity)
@@ -266,7 +266,7 @@ namespace MIROZO.OpenNURBS
 			// Grows only; a request at or below the current capacity is ignored.
 			if( *((int*)((((System.Byte*)pThis) + 12))) < capacity )
 			{
-				Module1.cgf(pThis, capacity);
+				Module1.Array_ON_TextureCoordinates_SetCapacity(pThis, capacity);
 			}
 		}
 		
@@ -277,7 +277,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("ArrayOnTextureCoordinates", "Shrink");
 			NativeTextureCoordinatesArray* pThis = ptr;
 			// Makes capacity match the current count.
-			Module1.cgf(pThis, *((int*)((((System.Byte*)pThis) + 8))));
+			Module1.Array_ON_TextureCoordinates_SetCapacity(pThis, *((int*)((((System.Byte*)pThis) + 8))));
 		}
 		
 		public unsafe void Destroy()
@@ -287,7 +287,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("ArrayOnTextureCoordinates", "Destroy");
 			// Setting capacity to 0 releases the element storage, while the wrapper itself stays
 			// usable.
-			Module1.cgf(ptr, 0);
+			Module1.Array_ON_TextureCoordinates_SetCapacity(ptr, 0);
 		}
 		
 		/// <summary>
@@ -316,7 +316,7 @@ namespace MIROZO.OpenNURBS
 			if( ptr == null )
 				throw new ConstException("ArrayOnTextureCoordinates", "SetCapacity");
 			NativeTextureCoordinatesArray* pThis = ptr;
-			Module1.cgf(pThis, capacity);
+			Module1.Array_ON_TextureCoordinates_SetCapacity(pThis, capacity);
 		}
 		
 		/// <summary>
@@ -469,7 +469,7 @@ namespace MIROZO.OpenNURBS
 			  // Only an OnTextureCoordinates is accepted; any other IOnTextureCoordinates throws
 			  // InvalidCastException on the cast.
 			  OnTextureCoordinates csharpVal = (OnTextureCoordinates)val;
-			  Module1.edp(pConstThis,csharpVal.m_cptr);
+			  Module1.Array_ON_TextureCoordinates_Append_const(pConstThis,csharpVal.m_cptr);
 		}
 		
 		/// <seealso cref="Append">
@@ -482,7 +482,7 @@ namespace MIROZO.OpenNURBS
 			   NativeTextureCoordinatesArray* pConstThis = ptr;
 			   OnTextureCoordinates csharpVal = (OnTextureCoordinates)val;
 			   // The index is passed on without a range check here.
-			   Module1.edq(pConstThis, index, csharpVal.m_cptr);
+			   Module1.Array_ON_TextureCoordinates_Insert_const(pConstThis, index, csharpVal.m_cptr);
 		}
 
 		public virtual System.Collections.IEnumerator GetEnumerator()

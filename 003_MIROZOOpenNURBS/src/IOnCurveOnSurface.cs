@@ -143,7 +143,7 @@ namespace MIROZO.OpenNURBS
     {
       // The copy is a new native object that this wrapper owns, so it is wrapped with delete
       // ownership.
-      ON_CurveOnSurface* rc = Module1.hqj(m_cptr);
+      ON_CurveOnSurface* rc = Module1.ON_CurveOnSurface_Duplicate(m_cptr);
       if (rc == null)
         return null;
       return new OnCurveOnSurface(rc, true, null);
@@ -152,7 +152,7 @@ namespace MIROZO.OpenNURBS
     {
       // Uses the source's writable pointer. The result shares the source's native object, so it
       // does not delete it and keeps the source as owner to keep it alive.
-      ON_CurveOnSurface* rc = Module1.kso(from.m_ptr);
+      ON_CurveOnSurface* rc = Module1.ON_CurveOnSurface_Cast(from.m_ptr);
       if (rc == null)
         return null;
 
@@ -161,7 +161,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe IOnCurveOnSurface ConstCast(IOnObject from)
     {
       // Uses the read pointer, so the result is a const wrapper over the same native object.
-      ON_CurveOnSurface* rc = Module1.hqi(((OnObject)from).m_cptr);
+      ON_CurveOnSurface* rc = Module1.ON_CurveOnSurface_ConstCast(((OnObject)from).m_cptr);
       if (rc == null)
         return null;
 

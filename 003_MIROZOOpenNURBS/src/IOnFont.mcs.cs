@@ -82,16 +82,16 @@ private unsafe void ClearPointers() {m_ptr = null; m_cptr = null;}
 /// </summary>
 public static double m_default_linefeed_ratio {
 get {
-return Module1.bbj;}}
+return Module1.ON_Font_m_default_linefeed_ratio;}}
 public static int m_metrics_char {
 get {
-return Module1.bbk;}}
+return Module1.ON_Font_m_metrics_char;}}
 #region m_font_name
 public unsafe string m_font_name {
 // The name is an ON_wString 12 bytes into the native object; a new managed string is returned, so
 // editing it does not change the font.
 get {ON_Font* ptr = m_cptr;
-{return new string(Module1.ftv((ON_wString *)(((byte *)ptr)+12)));}}
+{return new string(Module1.ON_wString_Array((ON_wString *)(((byte *)ptr)+12)));}}
 }
 #endregion
 #region m_font_weight
@@ -138,7 +138,7 @@ get {ON_Font* ptr = m_cptr;
 #region FontName
 public unsafe string FontName() {
 ON_Font* ptr = m_cptr;
-{return new string( Module1.gjc(ptr));}}
+{return new string( Module1.ON_Font_FontName(ptr));}}
 #endregion
 #region SetFontIndex
 public unsafe  void SetFontIndex (Int32  arg1) {
@@ -146,20 +146,20 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetFontIndex");
 }
- Module1.gjd(ptr , (int)arg1 );
+ Module1.ON_Font_SetFontIndex(ptr , (int)arg1 );
 }
 #endregion
 #region FontIndex
 public unsafe  Int32  FontIndex() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.gje(ptr );
+int rc = Module1.ON_Font_FontIndex(ptr );
 return (Int32)rc;
 }}
 #endregion
 #region LinefeedRatio
 public unsafe  double LinefeedRatio() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.gjf(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Font_LinefeedRatio(ptr));}}
 #endregion
 #region SetLinefeedRatio
 public unsafe  void SetLinefeedRatio (double linefeed_ratio) {
@@ -167,18 +167,18 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetLinefeedRatio");
 }
- Module1.gjg(ptr , System.Convert.ToDouble(linefeed_ratio) );
+ Module1.ON_Font_SetLinefeedRatio(ptr , System.Convert.ToDouble(linefeed_ratio) );
 }
 #endregion
 #region FontFaceName
 public unsafe  string FontFaceName() {
 ON_Font* ptr = m_cptr;
-{return new string(Module1.gjj(ptr));}}
+{return new string(Module1.ON_Font_FontFaceName(ptr));}}
 #endregion
 #region FontWeight
 public unsafe  Int32  FontWeight() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.gjk(ptr );
+int rc = Module1.ON_Font_FontWeight(ptr );
 return (Int32)rc;
 }}
 #endregion
@@ -188,13 +188,13 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetFontWeight");
 }
- Module1.gjl(ptr , (int)arg1 );
+ Module1.ON_Font_SetFontWeight(ptr , (int)arg1 );
 }
 #endregion
 #region IsItalic
 public unsafe  bool IsItalic() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToBoolean(Module1.gjm(ptr));}}
+{return System.Convert.ToBoolean(Module1.ON_Font_IsItalic(ptr));}}
 #endregion
 #region SetIsItalic
 public unsafe  void SetIsItalic ([MarshalAs(UnmanagedType.U1)] bool arg1) {
@@ -202,13 +202,13 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetIsItalic");
 }
- Module1.gjn(ptr , System.Convert.ToBoolean(arg1) );
+ Module1.ON_Font_SetIsItalic(ptr , System.Convert.ToBoolean(arg1) );
 }
 #endregion
 #region IsBold
 public unsafe  bool IsBold() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToBoolean(Module1.gjo(ptr));}}
+{return System.Convert.ToBoolean(Module1.ON_Font_IsBold(ptr));}}
 #endregion
 #region SetBold
 public unsafe  void SetBold ([MarshalAs(UnmanagedType.U1)] bool arg1) {
@@ -216,7 +216,7 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetBold");
 }
- Module1.gjp(ptr , System.Convert.ToBoolean(arg1) );
+ Module1.ON_Font_SetBold(ptr , System.Convert.ToBoolean(arg1) );
 }
 #endregion
 #region Defaults
@@ -225,27 +225,27 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "Defaults");
 }
- Module1.gjq(ptr);
+ Module1.ON_Font_Defaults(ptr);
 }
 #endregion
 #region HeightOfI
 public unsafe  Int32  HeightOfI() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.gjr(ptr );
+int rc = Module1.ON_Font_HeightOfI(ptr );
 return (Int32)rc;
 }}
 #endregion
 #region HeightOfLinefeed
 public unsafe  Int32  HeightOfLinefeed() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.gjs(ptr );
+int rc = Module1.ON_Font_HeightOfLinefeed(ptr );
 return (Int32)rc;
 }}
 #endregion
 #region AscentRatio
 public unsafe  double AscentRatio() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.gjt(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Font_AscentRatio(ptr));}}
 #endregion
 #region Duplicate
 /// <summary>
@@ -254,7 +254,7 @@ ON_Font* ptr = m_cptr;
 /// </summary>
 public unsafe new OnFont Duplicate() {
 ON_Font* ptr = m_cptr;{
-ON_Font* rc = Module1.giy(ptr );
+ON_Font* rc = Module1.ON_Font_Duplicate(ptr );
 if ( null == rc )
 {return null;}else{return new OnFont(rc, true, null);}}
 }
@@ -265,7 +265,7 @@ if ( null == rc )
 /// while the result is in use.
 /// </summary>
 public static unsafe OnFont Cast(OnObject from) {
-ON_Font* ptr = Module1.krr(from.m_ptr);
+ON_Font* ptr = Module1.ON_Font_Cast(from.m_ptr);
 if (ptr == null) {
 return null;
 }return new OnFont(ptr, false, from);
@@ -276,7 +276,7 @@ return null;
 /// The result is always read-only, even when from is writable.
 /// </summary>
 public static unsafe IOnFont ConstCast(IOnObject from) {
-ON_Font* ptr = Module1.gix(((OnObject)from).m_cptr);
+ON_Font* ptr = Module1.ON_Font_ConstCast(((OnObject)from).m_cptr);
 if (ptr == null) {
 return null;
 }return new OnFont(ptr, from);

@@ -91,7 +91,7 @@ get {ON_Light* ptr = m_cptr;
 #region m_light_name
 public unsafe string m_light_name {
 get {ON_Light* ptr = m_cptr;
-{return new string(Module1.ftv((ON_wString *)(((byte *)ptr)+32)));}}
+{return new string(Module1.ON_wString_Array((ON_wString *)(((byte *)ptr)+32)));}}
 }
 #endregion
 #region m_bOn
@@ -161,7 +161,7 @@ return new OnColor((ON_Color *)(((byte *)mptr)+52),false, this);}}
 #region AmbientComponent
 public unsafe System.Drawing.Color AmbientComponent {
 get {ON_Light* ptr = m_cptr;{
-int rc = (int)Module1.icq((ON_Color *)(((byte *)ptr)+44 ));
+int rc = (int)Module1.ON_Color_op_unsigned((ON_Color *)(((byte *)ptr)+44 ));
 return System.Drawing.ColorTranslator.FromWin32(rc);
 }}
 }
@@ -169,7 +169,7 @@ return System.Drawing.ColorTranslator.FromWin32(rc);
 #region DiffuseComponent
 public unsafe System.Drawing.Color DiffuseComponent {
 get {ON_Light* ptr = m_cptr;{
-int rc = (int)Module1.icq((ON_Color *)(((byte *)ptr)+48 ));
+int rc = (int)Module1.ON_Color_op_unsigned((ON_Color *)(((byte *)ptr)+48 ));
 return System.Drawing.ColorTranslator.FromWin32(rc);
 }}
 }
@@ -177,7 +177,7 @@ return System.Drawing.ColorTranslator.FromWin32(rc);
 #region SpecularComponent
 public unsafe System.Drawing.Color SpecularComponent {
 get {ON_Light* ptr = m_cptr;{
-int rc = (int)Module1.icq((ON_Color *)(((byte *)ptr)+52 ));
+int rc = (int)Module1.ON_Color_op_unsigned((ON_Color *)(((byte *)ptr)+52 ));
 return System.Drawing.ColorTranslator.FromWin32(rc);
 }}
 }
@@ -303,7 +303,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "Default");
 }
- Module1.ggg(ptr);
+ Module1.ON_Light_Default(ptr);
 }
 #endregion
 #region Enable
@@ -316,7 +316,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
-bool rc = (1 == Module1.ggh( ptr , ( true ) ? 1:0 ))? true: false;
+bool rc = (1 == Module1.ON_Light_Enable( ptr , ( true ) ? 1:0 ))? true: false;
 return (Boolean)rc;
 }
 public unsafe  bool Enable ([MarshalAs(UnmanagedType.U1)] bool arg1) {
@@ -324,14 +324,14 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
-bool rc = (1 == Module1.ggh( ptr , ( arg1 ) ? 1:0 ))? true: false;
+bool rc = (1 == Module1.ON_Light_Enable( ptr , ( arg1 ) ? 1:0 ))? true: false;
 return (Boolean)rc;
 }
 #endregion
 #region IsEnabled
 public unsafe  bool IsEnabled() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ggi(ptr ))? true: false;
+bool rc = (1 == Module1.ON_Light_IsEnabled(ptr ))? true: false;
 return (Boolean)rc;
 }}
 #endregion
@@ -341,53 +341,53 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetStyle");
 }
-Module1.ggj( ptr, (ON.light_style)arg1 );
+Module1.ON_Light_SetStyle( ptr, (ON.light_style)arg1 );
 }
 #endregion
 #region Style
 public unsafe  OnEnumerations.light_style Style() {
 ON_Light* ptr = m_cptr;
-{return (OnEnumerations.light_style)Module1.ggk(ptr);}}
+{return (OnEnumerations.light_style)Module1.ON_Light_Style(ptr);}}
 #endregion
 #region IsPointLight
 public unsafe  bool IsPointLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ggl(ptr ))? true: false;
+bool rc = (1 == Module1.ON_Light_IsPointLight(ptr ))? true: false;
 return (Boolean)rc;
 }}
 #endregion
 #region IsDirectionalLight
 public unsafe  bool IsDirectionalLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ggm(ptr ))? true: false;
+bool rc = (1 == Module1.ON_Light_IsDirectionalLight(ptr ))? true: false;
 return (Boolean)rc;
 }}
 #endregion
 #region IsSpotLight
 public unsafe  bool IsSpotLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ggn(ptr ))? true: false;
+bool rc = (1 == Module1.ON_Light_IsSpotLight(ptr ))? true: false;
 return (Boolean)rc;
 }}
 #endregion
 #region IsLinearLight
 public unsafe  bool IsLinearLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ggo(ptr ))? true: false;
+bool rc = (1 == Module1.ON_Light_IsLinearLight(ptr ))? true: false;
 return (Boolean)rc;
 }}
 #endregion
 #region IsRectangularLight
 public unsafe  bool IsRectangularLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ggp(ptr ))? true: false;
+bool rc = (1 == Module1.ON_Light_IsRectangularLight(ptr ))? true: false;
 return (Boolean)rc;
 }}
 #endregion
 #region CoordinateSystem
 public unsafe  OnEnumerations.coordinate_system CoordinateSystem() {
 ON_Light* ptr = m_cptr;
-{return (OnEnumerations.coordinate_system)Module1.ggq(ptr);}}
+{return (OnEnumerations.coordinate_system)Module1.ON_Light_CoordinateSystem(ptr);}}
 #endregion
 #region GetLightXform
 /// <summary>
@@ -399,7 +399,7 @@ ON_Light* ptr = m_cptr;{
 ON_Viewport* ptr0 = ((OnViewport)vp).m_cptr;
 ON_Xform* ptr1 = 
 ((OnXform)xform).m_ptr;
-bool rc = (1 == Module1.ggr(ptr , ptr0, (ON.coordinate_system)dest_cs, ptr1 ))? true: false;
+bool rc = (1 == Module1.ON_Light_GetLightXform(ptr , ptr0, (ON.coordinate_system)dest_cs, ptr1 ))? true: false;
 return (Boolean)rc;
 }}
 #endregion
@@ -414,7 +414,7 @@ throw new ConstException("OnLight", "SetLocation");
 }
 On3dPoint 
 a1;a1=(On3dPoint) location;
-Module1.ggs( ptr, a1.constPointer );
+Module1.ON_Light_SetLocation( ptr, a1.constPointer );
 }
 #endregion
 #region SetDirection
@@ -425,13 +425,13 @@ throw new ConstException("OnLight", "SetDirection");
 }
 On3dVector 
 a1;a1=(On3dVector) direction;
-Module1.ggt( ptr, a1.m_cptr );
+Module1.ON_Light_SetDirection( ptr, a1.m_cptr );
 }
 #endregion
 #region Intensity
 public unsafe  double Intensity() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ggx(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_Intensity(ptr));}}
 #endregion
 #region SetIntensity
 public unsafe  void SetIntensity (double arg1) {
@@ -439,23 +439,23 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetIntensity");
 }
-Module1.ggy( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetIntensity( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region PowerWatts
 public unsafe  double PowerWatts() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ggz(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_PowerWatts(ptr));}}
 #endregion
 #region PowerLumens
 public unsafe  double PowerLumens() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.gha(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_PowerLumens(ptr));}}
 #endregion
 #region PowerCandela
 public unsafe  double PowerCandela() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ghb(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_PowerCandela(ptr));}}
 #endregion
 #region SetPowerWatts
 public unsafe  void SetPowerWatts (double arg1) {
@@ -463,7 +463,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetPowerWatts");
 }
-Module1.ghc( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetPowerWatts( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region SetPowerLumens
@@ -472,7 +472,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetPowerLumens");
 }
-Module1.ghd( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetPowerLumens( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region SetPowerCandela
@@ -481,7 +481,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetPowerCandela");
 }
-Module1.ghe( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetPowerCandela( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region SetAmbient
@@ -495,7 +495,7 @@ throw new ConstException("OnLight", "SetAmbient");
 }
  OnColor 
 a1;a1=(OnColor) arg1;
-Module1.ghf(ptr ,*
+Module1.ON_Light_SetAmbient(ptr ,*
 a1.m_cptr);
 }
 #endregion
@@ -507,7 +507,7 @@ throw new ConstException("OnLight", "SetDiffuse");
 }
  OnColor 
 a1;a1=(OnColor) arg1;
-Module1.ghg(ptr ,*
+Module1.ON_Light_SetDiffuse(ptr ,*
 a1.m_cptr);
 }
 #endregion
@@ -519,7 +519,7 @@ throw new ConstException("OnLight", "SetSpecular");
 }
  OnColor 
 a1;a1=(OnColor) arg1;
-Module1.ghh(ptr ,*
+Module1.ON_Light_SetSpecular(ptr ,*
 a1.m_cptr);
 }
 #endregion
@@ -531,7 +531,7 @@ throw new ConstException("OnLight", "SetAttenuation");
 }
 On3dVector 
 a1;a1=(On3dVector) arg1;
-Module1.ghl( ptr, a1.m_cptr );
+Module1.ON_Light_SetAttenuation( ptr, a1.m_cptr );
 }
 /// <summary>
 /// Three coefficients go straight to the native setter, with no vector wrapper needed.
@@ -541,7 +541,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetAttenuation");
 }
-Module1.ghl( ptr, System.Convert.ToDouble(arg1) , System.Convert.ToDouble(arg2) , System.Convert.ToDouble(arg3) );
+Module1.ON_Light_SetAttenuation( ptr, System.Convert.ToDouble(arg1) , System.Convert.ToDouble(arg2) , System.Convert.ToDouble(arg3) );
 }
 #endregion
 #region Attenuation
@@ -550,7 +550,7 @@ Module1.ghl( ptr, System.Convert.ToDouble(arg1) , System.Convert.ToDouble(arg2) 
 /// </summary>
 public unsafe  double Attenuation (double arg1) {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ghm(ptr, System.Convert.ToDouble(arg1)));}}
+{return System.Convert.ToDouble(Module1.ON_Light_Attenuation(ptr, System.Convert.ToDouble(arg1)));}}
 #endregion
 #region SetSpotAngleDegrees
 /// <summary>
@@ -561,13 +561,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetSpotAngleDegrees");
 }
-Module1.ghn( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetSpotAngleDegrees( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region SpotAngleDegrees
 public unsafe  double SpotAngleDegrees() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.gho(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_SpotAngleDegrees(ptr));}}
 #endregion
 #region SetSpotAngleRadians
 public unsafe  void SetSpotAngleRadians (double arg1) {
@@ -575,13 +575,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetSpotAngleRadians");
 }
-Module1.ghp( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetSpotAngleRadians( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region SpotAngleRadians
 public unsafe  double SpotAngleRadians() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ghq(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_SpotAngleRadians(ptr));}}
 #endregion
 #region SetSpotExponent
 public unsafe  void SetSpotExponent (double arg1) {
@@ -589,13 +589,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetSpotExponent");
 }
-Module1.ghr( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetSpotExponent( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region SpotExponent
 public unsafe  double SpotExponent() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ghs(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_SpotExponent(ptr));}}
 #endregion
 #region SetHotSpot
 public unsafe  void SetHotSpot (double arg1) {
@@ -603,13 +603,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetHotSpot");
 }
-Module1.ght( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetHotSpot( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region HotSpot
 public unsafe  double HotSpot() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ghu(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_HotSpot(ptr));}}
 #endregion
 #region SetLength
 public unsafe  void SetLength (IOn3dVector arg1) {
@@ -619,7 +619,7 @@ throw new ConstException("OnLight", "SetLength");
 }
 On3dVector 
 a1;a1=(On3dVector) arg1;
-Module1.ghw( ptr, a1.m_cptr );
+Module1.ON_Light_SetLength( ptr, a1.m_cptr );
 }
 #endregion
 #region SetWidth
@@ -630,7 +630,7 @@ throw new ConstException("OnLight", "SetWidth");
 }
 On3dVector 
 a1;a1=(On3dVector) arg1;
-Module1.ghy( ptr, a1.m_cptr );
+Module1.ON_Light_SetWidth( ptr, a1.m_cptr );
 }
 #endregion
 #region SetShadowIntensity
@@ -639,13 +639,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetShadowIntensity");
 }
-Module1.gia( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetShadowIntensity( ptr, System.Convert.ToDouble(arg1) );
 }
 #endregion
 #region ShadowIntensity
 public unsafe  double ShadowIntensity() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.gib(ptr));}}
+{return System.Convert.ToDouble(Module1.ON_Light_ShadowIntensity(ptr));}}
 #endregion
 #region SetLightIndex
 public unsafe  void SetLightIndex (Int32  arg1) {
@@ -653,13 +653,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetLightIndex");
 }
- Module1.gic( ptr, (int)arg1 );
+ Module1.ON_Light_SetLightIndex( ptr, (int)arg1 );
 }
 #endregion
 #region LightIndex
 public unsafe  Int32  LightIndex() {
 ON_Light* ptr = m_cptr;{
-int rc = Module1.gid(ptr );
+int rc = Module1.ON_Light_LightIndex(ptr );
 return (Int32)rc;
 }}
 #endregion
@@ -669,7 +669,7 @@ return (Int32)rc;
 /// </summary>
 public unsafe  string LightName() {
 ON_Light* ptr = m_cptr;
-{return new string(Module1.ftv(Module1.gif(ptr)));}}
+{return new string(Module1.ON_wString_Array(Module1.ON_Light_LightName(ptr)));}}
 #endregion
 #region Duplicate
 /// <summary>
@@ -677,7 +677,7 @@ ON_Light* ptr = m_cptr;
 /// </summary>
 public unsafe new OnLight Duplicate() {
 ON_Light* ptr = m_cptr;{
-ON_Light* rc = Module1.ggf(ptr );
+ON_Light* rc = Module1.ON_Light_Duplicate(ptr );
 if ( null == rc )
 {return null;}else{return new OnLight(rc, true, null);}}
 }
@@ -687,7 +687,7 @@ if ( null == rc )
 /// Not owned; from is kept as owner so its native object outlives the wrapper.
 /// </summary>
 public static unsafe OnLight Cast(OnObject from) {
-ON_Light* ptr = Module1.krp(from.m_ptr);
+ON_Light* ptr = Module1.ON_Light_Cast(from.m_ptr);
 if (ptr == null) {
 return null;
 }return new OnLight(ptr, false, from);
@@ -698,7 +698,7 @@ return null;
 /// Always read-only regardless of how from was wrapped.
 /// </summary>
 public static unsafe IOnLight ConstCast(IOnObject from) {
-ON_Light* ptr = Module1.gge(((OnObject)from).m_cptr);
+ON_Light* ptr = Module1.ON_Light_ConstCast(((OnObject)from).m_cptr);
 if (ptr == null) {
 return null;
 }return new OnLight(ptr, from);

@@ -12,6 +12,6 @@ internal partial struct ON_BoundingBox
     [SpecialName]
 	public unsafe static void Destroy(ON_BoundingBox* box)
 	{
-		Module1.flo(box);
+		Module1.ON_BoundingBox_Destroy(box);
 	}
 }

@@ -12,6 +12,6 @@ internal partial struct ON_Line
     [SpecialName]
 	public unsafe static void Destroy(ON_Line* line)
 	{
-		Module1.fmr(line);
+		Module1.ON_Line_Destroy(line);
 	}
 }

@@ -12,6 +12,6 @@ internal partial struct ON_Sphere
     [SpecialName]
 	public unsafe static void Destroy(ON_Sphere* sphere)
 	{
-		Module1.fia(sphere);
+		Module1.ON_Sphere_Destroy(sphere);
 	}
 }

@@ -12,6 +12,6 @@ internal partial struct ON_CheckSum
     [SpecialName]
 	public unsafe static void Destroy(ON_CheckSum* checkSum)
 	{
-		Module1.euy(checkSum);
+		Module1.ON_CheckSum_Destroy(checkSum);
 	}
 }

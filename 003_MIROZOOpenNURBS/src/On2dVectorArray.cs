@@ -109,7 +109,7 @@ namespace MIROZO.OpenNURBS
       {
         // Throws InvalidCastException if arg1 is not an OnXform.
         ON_Xform* arg2 = ((OnXform)arg1).m_cptr;
-        return Module1.iiw(ptr, arg2);
+        return Module1.ON_2dVectorArray_Transform(ptr, arg2);
       }
       else 
         throw new ConstException("On2dVectorArray", "Transform");
@@ -120,7 +120,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_2dVectorArray* ptr = m_ptr;
       if (null != ptr)
-        return Module1.iix(ptr, arg1, arg2);
+        return Module1.ON_2dVectorArray_SwapCoordinates(ptr, arg1, arg2);
       else 
         throw new ConstException("On2dVectorArray", "SwapCoordinates");
     }

@@ -32,7 +32,7 @@ namespace MIROZO.OpenNURBS
         // instead of throwing.
         if (mem0 != null)
         {
-          rval0 = Module1.fmw(((ON_2fPoint*)mem0), arg1.X, arg1.Y);
+          rval0 = Module1.ON_2fPoint_New(((ON_2fPoint*)mem0), arg1.X, arg1.Y);
         }
         else
         {
@@ -61,7 +61,7 @@ namespace MIROZO.OpenNURBS
       {          
         if (mem0 != null)
         {
-          rval0 = Module1.fmw(((ON_2fPoint*)mem0), _arg1);
+          rval0 = Module1.ON_2fPoint_New(((ON_2fPoint*)mem0), _arg1);
         }
         else
         {
@@ -88,7 +88,7 @@ namespace MIROZO.OpenNURBS
       {          
         if (mem0 != null)
         {
-          rval0 = Module1.fmw(((ON_2fPoint*)mem0), _arg1);
+          rval0 = Module1.ON_2fPoint_New(((ON_2fPoint*)mem0), _arg1);
         }
         else
         {
@@ -115,7 +115,7 @@ namespace MIROZO.OpenNURBS
       {          
         if (mem0 != null)
         {
-          rval0 = Module1.fmw(((ON_2fPoint*)mem0), _arg1);
+          rval0 = Module1.ON_2fPoint_New(((ON_2fPoint*)mem0), _arg1);
         }
         else
         {
@@ -141,7 +141,7 @@ namespace MIROZO.OpenNURBS
       {          
         if (mem0 != null)
         {
-          rval0 = Module1.fmw(((ON_2fPoint*)mem0), arg1, arg2);
+          rval0 = Module1.ON_2fPoint_New(((ON_2fPoint*)mem0), arg1, arg2);
         }
         else
         {
@@ -168,7 +168,7 @@ namespace MIROZO.OpenNURBS
         if (mem0 != null)
         {
           // The parameterless constructor starts the point at (0, 0).
-          rval0 = Module1.fmw(((ON_2fPoint*)mem0), 0.0f, 0.0f);
+          rval0 = Module1.ON_2fPoint_New(((ON_2fPoint*)mem0), 0.0f, 0.0f);
         }
         else
         {
@@ -359,7 +359,7 @@ namespace MIROZO.OpenNURBS
     {
         if (null == arg1.m_ptr)
           throw new ConstException("On2fPoint", "op_MultiplicationAssignment");
-        Module1.jki((arg1.m_ptr), arg2);
+        Module1.ON_2fPoint_op_MulAssign((arg1.m_ptr), arg2);
         return arg1;
     }
 
@@ -368,7 +368,7 @@ namespace MIROZO.OpenNURBS
     {
         if (null == arg1.m_ptr)
           throw new ConstException("On2fPoint", "op_DivisionAssignment");
-        Module1.jkj((arg1.m_ptr), arg2);
+        Module1.ON_2fPoint_op_DivAssign((arg1.m_ptr), arg2);
         return arg1;
     }
 
@@ -378,7 +378,7 @@ namespace MIROZO.OpenNURBS
         On2fVector _arg2 = (On2fVector)arg2;
         if (null == arg1.m_ptr)
           throw new ConstException("On2fPoint", "op_AdditionAssignment");
-        Module1.jkk((arg1.m_ptr), (_arg2.constNativePointer));
+        Module1.ON_2fPoint_op_AddAssign((arg1.m_ptr), (_arg2.constNativePointer));
         return arg1;
     }
 
@@ -388,7 +388,7 @@ namespace MIROZO.OpenNURBS
         On2fPoint _arg2 = (On2fPoint)arg2;
         if (null == arg1.m_ptr)
           throw new ConstException("On2fPoint", "op_AdditionAssignment");
-        Module1.jkk((arg1.m_ptr), (_arg2.m_cptr));
+        Module1.ON_2fPoint_op_AddAssign((arg1.m_ptr), (_arg2.m_cptr));
         return arg1;
     }
 
@@ -398,7 +398,7 @@ namespace MIROZO.OpenNURBS
         On2fVector _arg2 = (On2fVector)arg2;
         if (null == arg1.m_ptr)
           throw new ConstException("On2fPoint", "op_SubtractionAssignment");
-        Module1.jkl((arg1.m_ptr), (_arg2.constNativePointer));
+        Module1.ON_2fPoint_op_SubAssign((arg1.m_ptr), (_arg2.constNativePointer));
         return arg1;
     }
 
@@ -408,7 +408,7 @@ namespace MIROZO.OpenNURBS
         On2fPoint _arg2 = (On2fPoint)arg2;
         if (null == arg1.m_ptr)
           throw new ConstException("On2fPoint", "op_SubtractionAssignment");
-        Module1.jkl((arg1.m_ptr), (_arg2.m_cptr));
+        Module1.ON_2fPoint_op_SubAssign((arg1.m_ptr), (_arg2.m_cptr));
         return arg1;
     }
 
@@ -420,7 +420,7 @@ namespace MIROZO.OpenNURBS
     {
         float rval_0;
         ON_4fPoint* _arg2 = ((On4fPoint)(arg2)).constNativePointer;
-        rval_0 = Module1.jkm(arg1.m_cptr, _arg2);
+        rval_0 = Module1.ON_2fPoint_op_Mul(arg1.m_cptr, _arg2);
         return rval_0;
     }
 
@@ -428,7 +428,7 @@ namespace MIROZO.OpenNURBS
     {
         float rval_0;
         ON_2fVector* _arg2 = ((On2fVector)(arg2)).constNativePointer;
-        rval_0 = Module1.jkm(arg1.m_cptr, _arg2);
+        rval_0 = Module1.ON_2fPoint_op_Mul(arg1.m_cptr, _arg2);
         return rval_0;
     }
 
@@ -436,7 +436,7 @@ namespace MIROZO.OpenNURBS
     {
         float rval_0;
         ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-        rval_0 = Module1.jkm(arg1.m_cptr, _arg2);
+        rval_0 = Module1.ON_2fPoint_op_Mul(arg1.m_cptr, _arg2);
         return rval_0;
     }
 
@@ -454,7 +454,7 @@ namespace MIROZO.OpenNURBS
       else if( arg2 != null )
       {
         ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-        return Module1.jkq(arg1.m_cptr, _arg2);
+        return Module1.ON_2fPoint_op_Eq(arg1.m_cptr, _arg2);
       }
         return false;
     }
@@ -470,25 +470,25 @@ namespace MIROZO.OpenNURBS
     public static unsafe bool operator <=( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jkr(arg1.m_cptr, _arg2);
+      return Module1.ON_2fPoint_op_Le(arg1.m_cptr, _arg2);
     }
 
     public static unsafe bool operator >=( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jks(arg1.m_cptr, _arg2);
+      return Module1.ON_2fPoint_op_Ge(arg1.m_cptr, _arg2);
     }
 
     public static unsafe bool operator <( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jkt(arg1.m_cptr, _arg2);
+      return Module1.ON_2fPoint_op_Lt(arg1.m_cptr, _arg2);
     }
 
     public static unsafe bool operator >( On2fPoint arg1,  IOn2fPoint arg2) 
     {
       ON_2fPoint* _arg2 = ((On2fPoint)(arg2)).m_cptr;
-      return Module1.jku(arg1.m_cptr, _arg2);
+      return Module1.ON_2fPoint_op_Gt(arg1.m_cptr, _arg2);
     }
 
     #endregion
@@ -499,7 +499,7 @@ namespace MIROZO.OpenNURBS
       if (null == raw)
         throw new ConstException("On2fPoint", "Set");
 
-      Module1.jkv(raw, x, y);
+      Module1.ON_2fPoint_Set(raw, x, y);
     }
 
     /// <summary>
@@ -510,17 +510,17 @@ namespace MIROZO.OpenNURBS
       On2fPoint _arg1 = (On2fPoint)arg1;
       ON_2fPoint* _arg10 = _arg1.m_cptr;
 
-      return Module1.jkw(m_cptr, _arg10);
+      return Module1.ON_2fPoint_DistanceTo(m_cptr, _arg10);
     }
 
     public unsafe int MaximumCoordinateIndex()
     {
-      return Module1.jkx(m_cptr);
+      return Module1.ON_2fPoint_MaximumCoordinateIndex(m_cptr);
     }
 
     public unsafe double MaximumCoordinate()
     {
-      return Module1.jky(m_cptr);
+      return Module1.ON_2fPoint_MaximumCoordinate(m_cptr);
     }
 
     public unsafe void Zero()
@@ -529,7 +529,7 @@ namespace MIROZO.OpenNURBS
       if (null == raw)
         throw new ConstException("On2fPoint", "Zero");
 
-      Module1.jkz(raw);
+      Module1.ON_2fPoint_Zero(raw);
     }
 
     public unsafe void Transform(IOnXform arg1)
@@ -540,7 +540,7 @@ namespace MIROZO.OpenNURBS
 
       OnXform _arg1 = (OnXform)arg1;
       ON_Xform* _arg10 = _arg1.m_cptr;
-      Module1.jla(raw, _arg10);
+      Module1.ON_2fPoint_Transform(raw, _arg10);
     }
 
     /// <summary>
@@ -555,7 +555,7 @@ namespace MIROZO.OpenNURBS
 
       On2fPoint _rotation_center = (On2fPoint)rotation_center;
       ON_2fPoint* _rotation_center0 = _rotation_center.m_cptr;
-      Module1.jlb(raw, sin_angle, cos_angle, _rotation_center0);
+      Module1.ON_2fPoint_Rotate(raw, sin_angle, cos_angle, _rotation_center0);
     }
 
     public unsafe void Rotate(double radians, IOn2fPoint rotation_center)
@@ -566,7 +566,7 @@ namespace MIROZO.OpenNURBS
 
       On2fPoint _rotation_center = (On2fPoint)rotation_center;
       ON_2fPoint* _rotation_center0 = _rotation_center.m_cptr;
-      Module1.jlb(raw, radians, _rotation_center0);
+      Module1.ON_2fPoint_Rotate(raw, radians, _rotation_center0);
     }
 
     /// <summary>
@@ -580,7 +580,7 @@ namespace MIROZO.OpenNURBS
       On2fPoint _other = (On2fPoint)other;
       ON_2fPoint* _other0 = _other.m_cptr;
 
-      return Module1.jkq(m_cptr, _other0);
+      return Module1.ON_2fPoint_op_Eq(m_cptr, _other0);
     }
 
     /// <summary>
@@ -617,9 +617,9 @@ namespace MIROZO.OpenNURBS
         return 1;
 
       On2fPoint _other = (On2fPoint)other;
-      if (Module1.jkt(m_cptr, _other.m_cptr))
+      if (Module1.ON_2fPoint_op_Lt(m_cptr, _other.m_cptr))
         return -1;
-      return (Module1.jku(m_cptr, _other.m_cptr)) ? 1 : 0;
+      return (Module1.ON_2fPoint_op_Gt(m_cptr, _other.m_cptr)) ? 1 : 0;
     }
 #endregion
 

@@ -123,7 +123,7 @@ namespace MIROZO.OpenNURBS
       ON_BoundingBox* arg1 = bbox.m_ptr;
       // A zero grow flag, so the box is recomputed from the points rather than unioned with its
       // input.
-      return Module1.jij(m_cptr, arg1, 0);
+      return Module1.ON_3dPointArray_GetBoundingBox(m_cptr, arg1, 0);
     }
 
     /// <summary>
@@ -144,7 +144,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_BoundingBox* arg1 = bbox.m_ptr;
       // A nonzero bGrowBox unions with bbox when bbox is valid on input.
-      return Module1.jij(m_cptr, arg1, bGrowBox);
+      return Module1.ON_3dPointArray_GetBoundingBox(m_cptr, arg1, bGrowBox);
     }
 
     /// <summary>
@@ -157,7 +157,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_BoundingBox* arg1 = tight_bbox.m_ptr;
       // No grow and no transform.
-      return Module1.jil(m_cptr, arg1, 0, null);
+      return Module1.ON_3dPointArray_GetTightBoundingBox(m_cptr, arg1, 0, null);
     }
 
     /// <summary>
@@ -177,7 +177,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool GetTightBoundingBox(ref OnBoundingBox tight_bbox, int bGrowBox)
     {
       ON_BoundingBox* arg1 = tight_bbox.m_ptr;
-      return Module1.jil(m_cptr, arg1, bGrowBox, null);
+      return Module1.ON_3dPointArray_GetTightBoundingBox(m_cptr, arg1, bGrowBox, null);
     }
 
     /// <summary>
@@ -202,7 +202,7 @@ namespace MIROZO.OpenNURBS
       ON_Xform* arg2 = null;
       if (arg3 != null)
         arg2 = arg3.m_cptr;
-      return Module1.jil(m_cptr, arg1, bGrowBox, arg2);
+      return Module1.ON_3dPointArray_GetTightBoundingBox(m_cptr, arg1, bGrowBox, arg2);
     }
 
     /// <summary>
@@ -218,7 +218,7 @@ namespace MIROZO.OpenNURBS
       {
         // The cast throws InvalidCastException if xform is an IOnXform that is not an OnXform.
         ON_Xform* arg1 = ((OnXform)xform).m_cptr;
-        return Module1.jim(ptr, arg1);
+        return Module1.ON_3dPointArray_Transform(ptr, arg1);
       }
       else 
         throw new ConstException("On3dPointArray", "Transform");
@@ -233,7 +233,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_3dPointArray* ptr = m_ptr;
       if (null != ptr)
-        return Module1.jin(ptr, i, j);
+        return Module1.ON_3dPointArray_SwapCoordinates(ptr, i, j);
       else 
         throw new ConstException("On3dPointArray", "SwapCoordinates");
     }
@@ -250,7 +250,7 @@ namespace MIROZO.OpenNURBS
         // Both casts throw if the arguments are not the concrete wrapper types.
         ON_3dVector* arg2 = ((On3dVector)axis_of_rotation).m_cptr;
         ON_3dPoint* arg3 = ((On3dPoint)center_of_rotation).constPointer;
-        return Module1.jio(ptr, angle_in_radians, arg2, arg3);
+        return Module1.ON_3dPointArray_Rotate(ptr, angle_in_radians, arg2, arg3);
       }
       else 
         throw new ConstException("On3dPointArray", "Rotate");
@@ -269,7 +269,7 @@ namespace MIROZO.OpenNURBS
         ON_3dPoint* arg4 = ((On3dPoint)center_of_rotation).constPointer;
         // Takes a precomputed sine and cosine, which saves recomputing them when the angle is
         // already known as a sin/cos pair.
-        return Module1.jio(ptr, sin_angle, cos_angle, arg3, arg4);
+        return Module1.ON_3dPointArray_Rotate(ptr, sin_angle, cos_angle, arg3, arg4);
       }
       else 
         throw new ConstException("On3dPointArray", "Rotate");
@@ -285,7 +285,7 @@ namespace MIROZO.OpenNURBS
       if (null != ptr)
       {
         ON_3dVector* arg1 = ((On3dVector)delta).m_cptr;
-        return Module1.jip(ptr, arg1);
+        return Module1.ON_3dPointArray_Translate(ptr, arg1);
       }
       else 
         throw new ConstException("On3dPointArray", "Translate");

@@ -109,7 +109,7 @@ namespace MIROZO.OpenNURBS
       {
         // Throws InvalidCastException if arg1 is not an OnXform.
         ON_Xform* arg2 = ((OnXform)arg1).m_cptr;
-        return Module1.jle(ptr, arg2);
+        return Module1.ON_3dVectorArray_Transform(ptr, arg2);
       }
       else 
         throw new ConstException("On3dVectorArray", "Transform");
@@ -120,7 +120,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_3dVectorArray* ptr = m_ptr;
       if (null != ptr)
-        return Module1.jlf(ptr, arg1, arg2);
+        return Module1.ON_3dVectorArray_SwapCoordinates(ptr, arg1, arg2);
       else 
         throw new ConstException("On3dVectorArray", "SwapCoordinates");
     }

@@ -44,7 +44,7 @@ namespace MIROZO.OpenNURBS
       {
         if ((IntPtr) on_3dmRenderSettingsPtr2 != IntPtr.Zero)
         {
-          on_3dmRenderSettingsPtr1 = Module1.eyi(on_3dmRenderSettingsPtr2);
+          on_3dmRenderSettingsPtr1 = Module1.ON_3dmRenderSettings_New(on_3dmRenderSettingsPtr2);
           flag = true;
         }
         else
@@ -79,7 +79,7 @@ namespace MIROZO.OpenNURBS
       {
         if ((IntPtr) on_3dmRenderSettingsPtr2 != IntPtr.Zero)
         {
-          on_3dmRenderSettingsPtr3 = Module1.eyi(on_3dmRenderSettingsPtr2, on_3dmRenderSettingsPtr1);
+          on_3dmRenderSettingsPtr3 = Module1.ON_3dmRenderSettings_New(on_3dmRenderSettingsPtr2, on_3dmRenderSettingsPtr1);
           flag = true;
         }
         else
@@ -191,7 +191,7 @@ namespace MIROZO.OpenNURBS
       if (on_3dmRenderSettingsPtr2 != null && this.m_bDoDelete && !Module1.g_InShutDown)
       {
         on_3dmRenderSettingsPtr1 = on_3dmRenderSettingsPtr2;
-        Module1.eyj(on_3dmRenderSettingsPtr1);
+        Module1.ON_3dmRenderSettings_Dtor(on_3dmRenderSettingsPtr1);
         Module1.delete((void*) on_3dmRenderSettingsPtr1);
       }
       // Clearing the fields makes a second dispose a no-op and stops later writes through a freed
@@ -214,7 +214,7 @@ namespace MIROZO.OpenNURBS
       if (on_3dmRenderSettingsPtr2 != null && this.m_bDoDelete && !Module1.g_InShutDown)
       {
         on_3dmRenderSettingsPtr1 = on_3dmRenderSettingsPtr2;
-        Module1.eyj(on_3dmRenderSettingsPtr1);
+        Module1.ON_3dmRenderSettings_Dtor(on_3dmRenderSettingsPtr1);
         Module1.delete((void*) on_3dmRenderSettingsPtr1);
       }
       this.m_bDoDelete = false;
@@ -383,7 +383,7 @@ namespace MIROZO.OpenNURBS
       {
         // The native string is copied into a new managed string. There is no setter, so the
         // filename cannot be changed through this wrapper.
-        return new string(Module1.ftv((ON_wString*) ((byte*) this.m_cptr + 40)));
+        return new string(Module1.ON_wString_Array((ON_wString*) ((byte*) this.m_cptr + 40)));
       }
     }
     public unsafe bool m_bUseHiddenLights
@@ -608,7 +608,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("On3dmRenderSettings", "Default");
       // Resets the native record in place, so it needs a writable pointer.
-      Module1.glc(ptr);
+      Module1.ON_3dmRenderSettings_Default(ptr);
     }
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool Write(ref OnBinaryArchive arg1)
@@ -616,7 +616,7 @@ namespace MIROZO.OpenNURBS
       ON_BinaryArchive* pArg1 = arg1.m_ptr;
       // Writing only reads this record, so it also works on read-only wrappers. The archive must
       // wrap a valid native pointer.
-      return Module1.gld(this.m_cptr, pArg1);
+      return Module1.ON_3dmRenderSettings_Write(this.m_cptr, pArg1);
     }
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool Read(ref OnBinaryArchive arg1)
@@ -627,18 +627,18 @@ namespace MIROZO.OpenNURBS
       if (pThis == null)
         throw new ConstException("On3dmRenderSettings", "Read");
       ON_BinaryArchive* pArg1 = arg1.m_ptr;
-      return Module1.gle(pThis, pArg1);
+      return Module1.ON_3dmRenderSettings_Read(pThis, pArg1);
     }
     public unsafe void Dump(ref OnTextLog text_log)
     {
-      Module1.glf(this.m_cptr, text_log.m_ptr);
+      Module1.ON_3dmRenderSettings_Dump(this.m_cptr, text_log.m_ptr);
     }
     public unsafe System.Drawing.Color m_background_bottom_color
     {
       get
       {
         // The result is a copy, so changing it does not change the record.
-        return System.Drawing.ColorTranslator.FromWin32((int) Module1.icq((ON_Color*) ((byte*) this.m_cptr + 104)));
+        return System.Drawing.ColorTranslator.FromWin32((int) Module1.ON_Color_op_unsigned((ON_Color*) ((byte*) this.m_cptr + 104)));
       }
     }
     public unsafe bool m_bUsesAmbientAttr

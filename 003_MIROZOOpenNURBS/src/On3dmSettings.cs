@@ -22,7 +22,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     {
       if( ptr!=null )
       {
-      p = Module1.bit(ptr);
+      p = Module1.ON_3dmSettings_New(ptr);
       }
       else
       p = null;
@@ -50,7 +50,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     {
       if( ptr!=null )
       {
-        p = Module1.bit(ptr, const_ptr_other);
+        p = Module1.ON_3dmSettings_New(ptr, const_ptr_other);
       }
       else
       p = null;
@@ -183,7 +183,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* t = p;
       // The native object is finalized in place before its memory is returned, matching the
       // placement construction in the constructors.
-      Module1.fnd(t);
+      Module1.ON_3dmSettings_Dtor(t);
       Module1.delete (t);
     }
     m_bDoDelete = false;
@@ -202,7 +202,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     if (null != p && m_bDoDelete && !Module1.g_InShutDown)
     {
       ON_3dmSettings* t = p;
-      Module1.fnd(t);
+      Module1.ON_3dmSettings_Dtor(t);
       Module1.delete (t);
     }
     m_bDoDelete = false;
@@ -243,7 +243,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     {
       // Copies the native string into a new managed string, so later changes to the settings are
       // not reflected in the returned value.
-      return new string(Module1.ftv(&constPtr->m_model_URL));
+      return new string(Module1.ON_wString_Array(&constPtr->m_model_URL));
     }
   }
 
@@ -299,7 +299,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_earth_anchor_point");}
-      Module1.dub(&ptr->m_earth_anchor_point, value.ConstPointer);
+      Module1.ON_3dmSettings_set_m_earth_anchor_point(&ptr->m_earth_anchor_point, value.ConstPointer);
       }
     }
   }
@@ -326,7 +326,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_ModelUnitsAndTolerances");}
-      Module1.hgg(&ptr->m_ModelUnitsAndTolerances, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_ModelUnitsAndTolerances(&ptr->m_ModelUnitsAndTolerances, value.m_cptr);
       }
     }
   }
@@ -353,7 +353,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_PageUnitsAndTolerances");}
-      Module1.hgg(&ptr->m_PageUnitsAndTolerances, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_ModelUnitsAndTolerances(&ptr->m_PageUnitsAndTolerances, value.m_cptr);
       }
     }
   }
@@ -440,7 +440,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_AnnotationSettings");}
-      Module1.ftw(&ptr->m_AnnotationSettings, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_AnnotationSettings(&ptr->m_AnnotationSettings, value.m_cptr);
       }
     }
   }
@@ -470,7 +470,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_named_cplanes");}
-      Module1.dol(&ptr->m_named_cplanes, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_named_cplanes(&ptr->m_named_cplanes, value.m_cptr);
       }
     }
   }
@@ -500,7 +500,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_named_views");}
-      Module1.dop(&ptr->m_named_views, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_named_views(&ptr->m_named_views, value.m_cptr);
       }
     }
   }
@@ -530,7 +530,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_views");}
-      Module1.dop(&ptr->m_views, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_named_views(&ptr->m_views, value.m_cptr);
       }
     }
   }
@@ -800,7 +800,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_RenderSettings");}
-      Module1.glb(&ptr->m_RenderSettings, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_RenderSettings(&ptr->m_RenderSettings, value.m_cptr);
       }
     }
   }
@@ -827,7 +827,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_GridDefaults");}
-      Module1.gaq(&ptr->m_GridDefaults, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_GridDefaults(&ptr->m_GridDefaults, value.m_cptr);
       }
     }
   }
@@ -873,7 +873,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
       ON_3dmSettings* ptr = m_ptr;
       {
       if( ptr==null ){throw new ConstException( "On3dmSettings", "property_m_plugin_list");}
-      Module1.dou(&ptr->m_plugin_list, value.m_cptr);
+      Module1.ON_3dmSettings_set_m_plugin_list(&ptr->m_plugin_list, value.m_cptr);
       }
     }
   }
@@ -913,7 +913,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     // Resets every setting to its native defaults; only allowed on a writable wrapper.
     ON_3dmSettings* ptr = m_ptr;
     if(null==ptr){throw new ConstException( "On3dmSettings", "Default");}
-    Module1.jnj(ptr);
+    Module1.ON_3dmSettings_Default(ptr);
   }
 
   [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
@@ -925,7 +925,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     if(null==ptr){throw new ConstException( "On3dmSettings", "Read");}
     ON_BinaryArchive* pargs1 = arg1.m_ptr;
 
-    return Module1.jnk(ptr, pargs1);
+    return Module1.ON_3dmSettings_Read(ptr, pargs1);
   }
 
   [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
@@ -935,14 +935,14 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     // by ref only to reach its native pointer; the reference is not replaced.
     ON_BinaryArchive* pargs1 = arg1.m_ptr;
 
-    return Module1.jnl(constPtr, pargs1);
+    return Module1.ON_3dmSettings_Write(constPtr, pargs1);
   }
 
   public unsafe void Dump(ref OnTextLog arg1)
   {
 
     // Writes a text description of every setting to the log; works on read-only wrappers.
-    Module1.jnm(constPtr, arg1.m_ptr);
+    Module1.ON_3dmSettings_Dump(constPtr, arg1.m_ptr);
   }
 
   // END generated from ON_3dmSettings

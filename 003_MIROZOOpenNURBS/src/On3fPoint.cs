@@ -48,7 +48,7 @@ namespace MIROZO.OpenNURBS
       {
         if (onPtr1 != null)
         {
-          onPtr = Module1.ezv(onPtr1, arg1.X, arg1.Y, arg1.Z);
+          onPtr = Module1.ON_3fPoint_New(onPtr1, arg1.X, arg1.Y, arg1.Z);
           flag = true;
         }
         else
@@ -82,7 +82,7 @@ namespace MIROZO.OpenNURBS
       {
         if (onPtr1 != null)
         {
-          onPtr = Module1.ezv(onPtr1, mCptr);
+          onPtr = Module1.ON_3fPoint_New(onPtr1, mCptr);
           flag = true;
         }
         else
@@ -114,7 +114,7 @@ namespace MIROZO.OpenNURBS
       {
         if (onPtr1 != null)
         {
-          onPtr = Module1.ezv(onPtr1, mCptr);
+          onPtr = Module1.ON_3fPoint_New(onPtr1, mCptr);
           flag = true;
         }
         else
@@ -146,7 +146,7 @@ namespace MIROZO.OpenNURBS
       {
         if (onPtr1 != null)
         {
-          onPtr = Module1.ezv(onPtr1, mCptr);
+          onPtr = Module1.ON_3fPoint_New(onPtr1, mCptr);
           flag = true;
         }
         else
@@ -177,7 +177,7 @@ namespace MIROZO.OpenNURBS
       {
         if (onPtr1 != null)
         {
-          onPtr = Module1.ezv(onPtr1, x, y, z);
+          onPtr = Module1.ON_3fPoint_New(onPtr1, x, y, z);
           flag = true;
         }
         else
@@ -208,7 +208,7 @@ namespace MIROZO.OpenNURBS
       {
         if (onPtr1 != null)
         {
-          onPtr = Module1.ezv(onPtr1, 0f, 0f, 0f);
+          onPtr = Module1.ON_3fPoint_New(onPtr1, 0f, 0f, 0f);
           flag = true;
         }
         else
@@ -463,7 +463,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "op_MultiplicationAssignment");
       }
-      Module1.gym(arg1.m_ptr, arg2);
+      Module1.ON_3fPoint_op_MulAssign(arg1.m_ptr, arg2);
       return arg1;
     }
 
@@ -474,7 +474,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "op_DivisionAssignment");
       }
-      Module1.gyn(arg1.m_ptr, arg2);
+      Module1.ON_3fPoint_op_DivAssign(arg1.m_ptr, arg2);
       return arg1;
     }
 
@@ -486,7 +486,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "op_AdditionAssignment");
       }
-      Module1.gyo(arg1.m_ptr, onv.m_cptr);
+      Module1.ON_3fPoint_op_AddAssign(arg1.m_ptr, onv.m_cptr);
       return arg1;
     }
 
@@ -502,7 +502,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "op_AdditionAssignment");
       }
-      Module1.gyo(arg1.m_ptr, mCptr.constPointer);
+      Module1.ON_3fPoint_op_AddAssign(arg1.m_ptr, mCptr.constPointer);
       return arg1;
     }
 
@@ -514,7 +514,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "op_SubtractionAssignment");
       }
-      Module1.gyp(arg1.m_ptr, onv.m_cptr);
+      Module1.ON_3fPoint_op_SubAssign(arg1.m_ptr, onv.m_cptr);
       return arg1;
     }
 
@@ -526,7 +526,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "op_SubtractionAssignment");
       }
-      Module1.gyp(arg1.m_ptr, mCptr.constPointer);
+      Module1.ON_3fPoint_op_SubAssign(arg1.m_ptr, mCptr.constPointer);
       return arg1;
     }
 
@@ -537,7 +537,7 @@ namespace MIROZO.OpenNURBS
     {
       float _gyq;
       ON_4fPoint* onPtr = ((On4fPoint)arg2).constNativePointer;
-      _gyq = Module1.gyq(arg1.constPointer, onPtr);
+      _gyq = Module1.ON_3fPoint_op_Mul(arg1.constPointer, onPtr);
       return _gyq;
     }
 
@@ -545,7 +545,7 @@ namespace MIROZO.OpenNURBS
     {
       float _gyq;
       ON_3fVector* vector = ((On3fVector)arg2).m_cptr;
-      _gyq = Module1.gyq(arg1.constPointer, vector);
+      _gyq = Module1.ON_3fPoint_op_Mul(arg1.constPointer, vector);
       return _gyq;
     }
 
@@ -553,7 +553,7 @@ namespace MIROZO.OpenNURBS
     {
       float _gyq;
       ON_3fPoint* onPtr = ((On3fPoint)arg2).constPointer;
-      _gyq = Module1.gyq(arg1.constPointer, onPtr);
+      _gyq = Module1.ON_3fPoint_op_Mul(arg1.constPointer, onPtr);
       return _gyq;
     }
 
@@ -566,7 +566,7 @@ namespace MIROZO.OpenNURBS
       if (((object)arg1 == null ? false : arg2 != (IOn3fPoint)null))
       {
         ON_3fPoint* mCptr = ((On3fPoint)arg2).constPointer;
-        return Module1.gyu(arg1.constPointer, mCptr);
+        return Module1.ON_3fPoint_op_Eq(arg1.constPointer, mCptr);
       }
       if (((object)arg1 != null ? false : arg2 == (IOn3fPoint)null))
       {
@@ -586,25 +586,25 @@ namespace MIROZO.OpenNURBS
     public static unsafe bool operator <=(On3fPoint arg1, IOn3fPoint arg2)
     {
       ON_3fPoint* mCptr = ((On3fPoint)arg2).constPointer;
-      return Module1.gyv(arg1.constPointer, mCptr);
+      return Module1.ON_3fPoint_op_Le(arg1.constPointer, mCptr);
     }
 
     public static unsafe bool operator >=(On3fPoint arg1, IOn3fPoint arg2)
     {
       ON_3fPoint* mCptr = ((On3fPoint)arg2).constPointer;
-      return Module1.gyw(arg1.constPointer, mCptr);
+      return Module1.ON_3fPoint_op_Ge(arg1.constPointer, mCptr);
     }
 
     public static unsafe bool operator <(On3fPoint arg1, IOn3fPoint arg2)
     {
       ON_3fPoint* mCptr = ((On3fPoint)arg2).constPointer;
-      return Module1.gyx(arg1.constPointer, mCptr);
+      return Module1.ON_3fPoint_op_Lt(arg1.constPointer, mCptr);
     }
 
     public static unsafe bool operator >(On3fPoint arg1, IOn3fPoint arg2)
     {
       ON_3fPoint* mCptr = ((On3fPoint)arg2).constPointer;
-      return Module1.gyy(arg1.constPointer, mCptr);
+      return Module1.ON_3fPoint_op_Gt(arg1.constPointer, mCptr);
     }
 
     /// <summary>
@@ -618,7 +618,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "Set");
       }
-      Module1.gyz(mPtr, (float)x, (float)y, (float)z);
+      Module1.ON_3fPoint_Set(mPtr, (float)x, (float)y, (float)z);
     }
 
     public unsafe void Set(float x, float y, float z)
@@ -628,28 +628,28 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "Set");
       }
-      Module1.gyz(mPtr, x, y, z);
+      Module1.ON_3fPoint_Set(mPtr, x, y, z);
     }
 
     public unsafe double DistanceTo(IOn3fPoint arg1)
     {
       double _gza;
       ON_3fPoint* mCptr = ((On3fPoint)arg1).constPointer;
-      _gza = Module1.gza(this.constPointer, mCptr);
+      _gza = Module1.ON_3fPoint_DistanceTo(this.constPointer, mCptr);
       return _gza;
     }
 
     public unsafe int MaximumCoordinateIndex()
     {
       int _gzb;
-      _gzb = Module1.gzb(this.constPointer);
+      _gzb = Module1.ON_3fPoint_MaximumCoordinateIndex(this.constPointer);
       return _gzb;
     }
 
     public unsafe double MaximumCoordinate()
     {
       double _gzc;
-      _gzc = Module1.gzc(this.constPointer);
+      _gzc = Module1.ON_3fPoint_MaximumCoordinate(this.constPointer);
       return _gzc;
     }
 
@@ -659,14 +659,14 @@ namespace MIROZO.OpenNURBS
     public unsafe double Fuzz()
     {
       double _gzd;
-      _gzd = Module1.gzd(this.constPointer, 1E-12);
+      _gzd = Module1.ON_3fPoint_Fuzz(this.constPointer, 1E-12);
       return _gzd;
     }
 
     public unsafe double Fuzz(double arg1)
     {
       double _gzd;
-      _gzd = Module1.gzd(this.constPointer, arg1);
+      _gzd = Module1.ON_3fPoint_Fuzz(this.constPointer, arg1);
       return _gzd;
     }
 
@@ -680,7 +680,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("On3fPoint", "Zero");
       }
-      Module1.gze(mPtr);
+      Module1.ON_3fPoint_Zero(mPtr);
     }
 
     public unsafe void Transform(IOnXform arg1)
@@ -691,7 +691,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("On3fPoint", "Transform");
       }
       OnXform onXform = (OnXform)arg1;
-      Module1.gzf(mPtr, onXform.m_cptr);
+      Module1.ON_3fPoint_Transform(mPtr, onXform.m_cptr);
     }
 
     /// <summary>
@@ -708,7 +708,7 @@ namespace MIROZO.OpenNURBS
       }
       On3fVector onv = (On3fVector)rotation_axis;
       onPoint = (On3fPoint)rotation_center;
-      Module1.gzg(mPtr, sin_angle, cos_angle, onv.m_cptr, onPoint.constPointer);
+      Module1.ON_3fPoint_Rotate(mPtr, sin_angle, cos_angle, onv.m_cptr, onPoint.constPointer);
     }
 
     public unsafe void Rotate(double radians, IOn3fVector rotation_axis, IOn3fPoint rotation_center)
@@ -721,7 +721,7 @@ namespace MIROZO.OpenNURBS
       }
       On3fVector onv = (On3fVector)rotation_axis;
       onPoint = (On3fPoint)rotation_center;
-      Module1.gzg(mPtr, radians, onv.m_cptr, onPoint.constPointer);
+      Module1.ON_3fPoint_Rotate(mPtr, radians, onv.m_cptr, onPoint.constPointer);
     }
 
     /// <summary>
@@ -733,7 +733,7 @@ namespace MIROZO.OpenNURBS
       if (null != other)
       {
         On3fPoint mCptr = (On3fPoint)other;
-        return Module1.gyu(this.constPointer, mCptr.constPointer);
+        return Module1.ON_3fPoint_op_Eq(this.constPointer, mCptr.constPointer);
       }
       return false;
     }
@@ -775,13 +775,13 @@ namespace MIROZO.OpenNURBS
         return 1;
       }
       On3fPoint mCptr = (On3fPoint)other;
-      if (Module1.gyx(this.constPointer, mCptr.constPointer))
+      if (Module1.ON_3fPoint_op_Lt(this.constPointer, mCptr.constPointer))
       {
         num = -1;
       }
       else
       {
-        num = (!Module1.gyy(this.constPointer, mCptr.constPointer) ? 0 : 1);
+        num = (!Module1.ON_3fPoint_op_Gt(this.constPointer, mCptr.constPointer) ? 0 : 1);
       }
       return num;
     }

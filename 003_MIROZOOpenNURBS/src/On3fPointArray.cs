@@ -107,7 +107,7 @@ namespace MIROZO.OpenNURBS
       {
         // Throws InvalidCastException if arg1 is not an OnXform.
         ON_Xform* arg2 = ((OnXform)arg1).m_cptr;
-        return Module1.jqt(ptr, arg2);
+        return Module1.ON_3fPointArray_Transform(ptr, arg2);
       }
       else 
         throw new ConstException("On3fPointArray", "Transform");
@@ -118,7 +118,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_3fPointArray* ptr = m_ptr;
       if (null != ptr)
-        return Module1.jqu(ptr, arg1, arg2);
+        return Module1.ON_3fPointArray_SwapCoordinates(ptr, arg1, arg2);
       else 
         throw new ConstException("On3fPointArray", "SwapCoordinates");
     }

@@ -99,7 +99,7 @@ namespace MIROZO.OpenNURBS
             // Casts the interface to OnXform, so any other IOnXform implementation throws
             // InvalidCastException here.
             ON_Xform *nativeXform = ((OnXform) xform).m_cptr;
-            return Module1.iqv(nativeArray, nativeXform);
+            return Module1.ON_3fVectorArray_Transform(nativeArray, nativeXform);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -110,7 +110,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("On3fVectorArray", "SwapCoordinates");
             }
-            return Module1.iqw(nativeArray, firstIndex, secondIndex);
+            return Module1.ON_3fVectorArray_SwapCoordinates(nativeArray, firstIndex, secondIndex);
         }
 
 

@@ -32,7 +32,7 @@ namespace MIROZO.OpenNURBS {
    ON_4dPoint* ptr1;
    try {
     if (ptr0 != null) {
-    ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, pt.X, pt.Y, pt.Z, pt.W);
+    ptr1 = MIROZO.OpenNURBS.Module1.ON_4dPoint_New(ptr0, pt.X, pt.Y, pt.Z, pt.W);
     flag0 = true;
     }
     else {
@@ -64,7 +64,7 @@ namespace MIROZO.OpenNURBS {
    bool flag0 = false;
    try {
     if (ptr0 != null) {
-    ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, ptr2);
+    ptr1 = MIROZO.OpenNURBS.Module1.ON_4dPoint_New(ptr0, ptr2);
     flag0 = true;
     }
     else {
@@ -92,7 +92,7 @@ namespace MIROZO.OpenNURBS {
    bool flag0 = false;
    try {
     if (ptr0 != null) {
-    ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, ptr2);
+    ptr1 = MIROZO.OpenNURBS.Module1.ON_4dPoint_New(ptr0, ptr2);
     flag0 = true;
     }
     else {
@@ -120,7 +120,7 @@ namespace MIROZO.OpenNURBS {
    bool flag0 = false;
    try {
     if (ptr0 != null) {
-    ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, ptr2);
+    ptr1 = MIROZO.OpenNURBS.Module1.ON_4dPoint_New(ptr0, ptr2);
     flag0 = true;
     }
     else {
@@ -148,7 +148,7 @@ namespace MIROZO.OpenNURBS {
    bool flag0 = false;
    try {
     if (ptr0 != null) {
-    ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, ptr2);
+    ptr1 = MIROZO.OpenNURBS.Module1.ON_4dPoint_New(ptr0, ptr2);
     flag0 = true;
     }
     else {
@@ -178,7 +178,7 @@ namespace MIROZO.OpenNURBS {
    ON_4dPoint* ptr1;
    try {
     if (ptr0 != null) {
-    ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, v0, v1, v2, v3);
+    ptr1 = MIROZO.OpenNURBS.Module1.ON_4dPoint_New(ptr0, v0, v1, v2, v3);
     flag0 = true;
     }
     else {
@@ -204,7 +204,7 @@ namespace MIROZO.OpenNURBS {
    ON_4dPoint* ptr1;
    try {
     if (ptr0 != null) {
-    ptr1 = MIROZO.OpenNURBS.Module1.fkp(ptr0, 0d, 0d, 0d, 0d);
+    ptr1 = MIROZO.OpenNURBS.Module1.ON_4dPoint_New(ptr0, 0d, 0d, 0d, 0d);
     flag0 = true;
     }
     else {
@@ -405,7 +405,7 @@ namespace MIROZO.OpenNURBS {
    {
     throw new ConstException("On4dPoint", "op_MultiplicationAssignment");
    }
-   MIROZO.OpenNURBS.Module1.iyf(arg1.m_ptr, arg2);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_MulAssign(arg1.m_ptr, arg2);
    return arg1;
   }
   [System.Runtime.CompilerServices.SpecialName]
@@ -414,7 +414,7 @@ namespace MIROZO.OpenNURBS {
    {
     throw new ConstException("On4dPoint", "op_DivisionAssignment");
    }
-   MIROZO.OpenNURBS.Module1.iyg(arg1.m_ptr, arg2);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_DivAssign(arg1.m_ptr, arg2);
    return arg1;
   }
   [System.Runtime.CompilerServices.SpecialName]
@@ -425,7 +425,7 @@ namespace MIROZO.OpenNURBS {
    {
     throw new ConstException("On4dPoint", "op_AdditionAssignment");
    }
-   MIROZO.OpenNURBS.Module1.iyh(arg1.m_ptr, v0_1.m_cptr);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_AddAssign(arg1.m_ptr, v0_1.m_cptr);
    return arg1;
   }
   [System.Runtime.CompilerServices.SpecialName]
@@ -435,7 +435,7 @@ namespace MIROZO.OpenNURBS {
    {
     throw new ConstException("On4dPoint", "op_SubtractionAssignment");
    }
-   MIROZO.OpenNURBS.Module1.iyi(arg1.m_ptr, v0_1.m_cptr);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_SubAssign(arg1.m_ptr, v0_1.m_cptr);
    return arg1;
   }
   /// <summary>
@@ -443,7 +443,7 @@ namespace MIROZO.OpenNURBS {
   /// </summary>
   public static unsafe double operator * (MIROZO.OpenNURBS.On4dPoint arg1, MIROZO.OpenNURBS.IOn4dPoint arg2) {
    ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
-   double v0 = MIROZO.OpenNURBS.Module1.iyj(arg1.m_cptr, ptr0);
+   double v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_op_Mul(arg1.m_cptr, ptr0);
    return v0;
   }
   /// <summary>
@@ -456,7 +456,7 @@ namespace MIROZO.OpenNURBS {
    if (arg2 != null) {
     ON_4dPoint* ptr0 = ((MIROZO.OpenNURBS.On4dPoint) (arg2)).m_cptr;
     // The right operand is dereferenced and passed by value to the native comparison.
-    bool v0 = MIROZO.OpenNURBS.Module1.iyn(arg1.m_cptr, *ptr0);
+    bool v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_op_Eq(arg1.m_cptr, *ptr0);
     return v0;
    }
    return false;
@@ -480,7 +480,7 @@ namespace MIROZO.OpenNURBS {
   [return: MarshalAs(UnmanagedType.U1)]
   public unsafe bool IsValid() {
    ON_4dPoint* ptr0 = this.m_cptr;
-   bool v0 = MIROZO.OpenNURBS.Module1.iyo(ptr0);
+   bool v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_IsValid(ptr0);
    return v0;
   }
   /// <summary>
@@ -498,14 +498,14 @@ namespace MIROZO.OpenNURBS {
    double v1 = y;
    double v2 = z;
    double v3 = w;
-   MIROZO.OpenNURBS.Module1.iyp(ptr0, v0, v1, v2, v3);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_Set(ptr0, v0, v1, v2, v3);
   }
   /// <summary>
   /// Returns index of maximum coordinate value [4dPoint]
   /// </summary>
   public unsafe int MaximumCoordinateIndex() {
    ON_4dPoint* ptr0 = this.m_cptr;
-   int v0 = MIROZO.OpenNURBS.Module1.iyq(ptr0);
+   int v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_MaximumCoordinateIndex(ptr0);
    return v0;
   }
   /// <summary>
@@ -513,7 +513,7 @@ namespace MIROZO.OpenNURBS {
   /// </summary>
   public unsafe double MaximumCoordinate() {
    ON_4dPoint* ptr0 = this.m_cptr;
-   double v0 = MIROZO.OpenNURBS.Module1.iyr(ptr0);
+   double v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_MaximumCoordinate(ptr0);
    return v0;
   }
   /// <summary>
@@ -521,7 +521,7 @@ namespace MIROZO.OpenNURBS {
   /// </summary>
   public unsafe int MinimumCoordinateIndex() {
    ON_4dPoint* ptr0 = this.m_cptr;
-   int v0 = MIROZO.OpenNURBS.Module1.iys(ptr0);
+   int v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_MinimumCoordinateIndex(ptr0);
    return v0;
   }
   /// <summary>
@@ -529,7 +529,7 @@ namespace MIROZO.OpenNURBS {
   /// </summary>
   public unsafe double MinimumCoordinate() {
    ON_4dPoint* ptr0 = this.m_cptr;
-   double v0 = MIROZO.OpenNURBS.Module1.iyt(ptr0);
+   double v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_MinimumCoordinate(ptr0);
    return v0;
   }
   /// <summary>
@@ -541,7 +541,7 @@ namespace MIROZO.OpenNURBS {
    {
     throw new ConstException("On4dPoint", "Zero");
    }
-   MIROZO.OpenNURBS.Module1.iyu(ptr0);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_Zero(ptr0);
   }
   /// <summary>
   /// Normalize vector in Euclidean norm [4dPoint]
@@ -555,7 +555,7 @@ namespace MIROZO.OpenNURBS {
    {
     throw new ConstException("On4dPoint", "Normalize");
    }
-   bool v0 = MIROZO.OpenNURBS.Module1.iyv(ptr0);
+   bool v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_Normalize(ptr0);
    return v0;
   }
   public unsafe void Transform (MIROZO.OpenNURBS.IOnXform arg1) {
@@ -567,7 +567,7 @@ namespace MIROZO.OpenNURBS {
    // The transform must be an OnXform; it is read through its const pointer.
    MIROZO.OpenNURBS.OnXform v0 = (MIROZO.OpenNURBS.OnXform) (arg1);
    ON_Xform* v1 = v0.m_cptr;
-   MIROZO.OpenNURBS.Module1.iyw(ptr0, v1);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_Transform(ptr0, v1);
   }
   [return: MarshalAs(UnmanagedType.U1)]
   public virtual unsafe bool Equals (MIROZO.OpenNURBS.IOn4dPoint other) {
@@ -575,7 +575,7 @@ namespace MIROZO.OpenNURBS {
    if (null == other)
     return false;
    MIROZO.OpenNURBS.On4dPoint localOther = (MIROZO.OpenNURBS.On4dPoint) (other);
-   bool v0 = MIROZO.OpenNURBS.Module1.iyn(this.m_cptr, *localOther.m_cptr);
+   bool v0 = MIROZO.OpenNURBS.Module1.ON_4dPoint_op_Eq(this.m_cptr, *localOther.m_cptr);
    return v0;
   }
   /// <see cref='System.Object.Equals(System.Object)'/>

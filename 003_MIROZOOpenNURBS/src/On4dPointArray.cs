@@ -107,7 +107,7 @@ namespace MIROZO.OpenNURBS
       {
         // Throws InvalidCastException if arg1 is not an OnXform.
         ON_Xform* arg2 = ((OnXform)arg1).m_cptr;
-        return Module1.hiq(ptr, arg2);
+        return Module1.ON_4dPointArray_Transform(ptr, arg2);
       }
       else 
         throw new ConstException("On4dPointArray", "Transform");
@@ -118,7 +118,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_4dPointArray* ptr = m_ptr;
       if (null != ptr)
-        return Module1.hir(ptr, arg1, arg2);
+        return Module1.ON_4dPointArray_SwapCoordinates(ptr, arg1, arg2);
       else 
         throw new ConstException("On4dPointArray", "SwapCoordinates");
     }

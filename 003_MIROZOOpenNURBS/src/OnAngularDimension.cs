@@ -112,7 +112,7 @@ namespace MIROZO.OpenNURBS
         {
             ON_AngularDimension* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAngularDimension", "EmergencyDestroy");
-            Module1.gdn(pThis);
+            Module1.ON_AngularDimension_EmergencyDestroy(pThis);
         }
 
         public void SetAngle(double angle)
@@ -146,14 +146,14 @@ namespace MIROZO.OpenNURBS
 
         public override double NumericValue()
         {
-            return Module1.gdo(m_cptr);
+            return Module1.ON_AngularDimension_NumericValue(m_cptr);
         }
 
 
         public OnAngularDimension Duplicate()
         {
             // The copy is owned and deleted by its new wrapper.
-            ON_AngularDimension* ptr_rc = Module1.gdk(m_cptr);
+            ON_AngularDimension* ptr_rc = Module1.ON_AngularDimension_Duplicate(m_cptr);
             if (ptr_rc == null) return null;
             return new OnAngularDimension(ptr_rc, true, null);
         }
@@ -164,7 +164,7 @@ namespace MIROZO.OpenNURBS
         {
             // Needs the writable pointer of the source; the result shares the object without
             // deleting it.
-            ON_AngularDimension* ptr = Module1.krm(from.m_ptr);
+            ON_AngularDimension* ptr = Module1.ON_AngularDimension_Cast(from.m_ptr);
             if (ptr == null) return null;
             return new OnAngularDimension(ptr, false, from);
         }
@@ -172,7 +172,7 @@ namespace MIROZO.OpenNURBS
         public static IOnAngularDimension ConstCast(IOnObject from)
         {
             // Result is read-only and owned by from.
-            ON_AngularDimension* ptr = Module1.gdj(((OnObject)from).m_cptr);
+            ON_AngularDimension* ptr = Module1.ON_AngularDimension_ConstCast(((OnObject)from).m_cptr);
             if (ptr == null) return null;
             return new OnAngularDimension(ptr, from);
         }

@@ -202,7 +202,7 @@ namespace MIROZO.OpenNURBS
             {
                 // The string is copied into a new managed string, so later native changes do not
                 // show in it.
-                return new string(Module1.ftv((ON_wString*)((byte*)m_cptr + 168)));
+                return new string(Module1.ON_wString_Array((ON_wString*)((byte*)m_cptr + 168)));
             }
         }
 
@@ -210,7 +210,7 @@ namespace MIROZO.OpenNURBS
         {
             get
             {
-                return new string(Module1.ftv((ON_wString*)((byte*)m_cptr + 172)));
+                return new string(Module1.ON_wString_Array((ON_wString*)((byte*)m_cptr + 172)));
             }
         }
 
@@ -235,14 +235,14 @@ namespace MIROZO.OpenNURBS
         {
             ON_Annotation* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAnnotation", "Create");
-            Module1.jit(pThis);
+            Module1.ON_Annotation_Create(pThis);
         }
 
         public void Destroy()
         {
             ON_Annotation* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAnnotation", "Destroy");
-            Module1.jiu(pThis);
+            Module1.ON_Annotation_Destroy(pThis);
         }
 
         public void EmergencyDestroy()
@@ -251,28 +251,28 @@ namespace MIROZO.OpenNURBS
             if (pThis == null) throw new ConstException("OnAnnotation", "EmergencyDestroy");
             // The native call is made only on a writable wrapper; a read-only one throws before
             // reaching it.
-            Module1.jiv(pThis);
+            Module1.ON_Annotation_EmergencyDestroy(pThis);
         }
 
         public static IOn3dmAnnotationSettings AnnotationSettings()
         {
             // Static; the settings wrapper has no owner.
-            return new On3dmAnnotationSettings(Module1.jiw(), null);
+            return new On3dmAnnotationSettings(Module1.ON_Annotation_AnnotationSettings(), null);
         }
 
         public bool IsText()
         {
-            return Module1.jiy(m_cptr);
+            return Module1.ON_Annotation_IsText(m_cptr);
         }
 
         public bool IsLeader()
         {
-            return Module1.jiz(m_cptr);
+            return Module1.ON_Annotation_IsLeader(m_cptr);
         }
 
         public bool IsDimension()
         {
-            return Module1.jja(m_cptr);
+            return Module1.ON_Annotation_IsDimension(m_cptr);
         }
 
         public virtual double NumericValue()
@@ -284,24 +284,24 @@ namespace MIROZO.OpenNURBS
         {
             ON_Annotation* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAnnotation", "SetType");
-            Module1.jjb(pThis, (ON.eAnnotationType)type);
+            Module1.ON_Annotation_SetType(pThis, (ON.eAnnotationType)type);
         }
 
         public OnEnumerations.eAnnotationType Type()
         {
-            return (OnEnumerations.eAnnotationType)Module1.jjc(m_cptr);
+            return (OnEnumerations.eAnnotationType)Module1.ON_Annotation_Type(m_cptr);
         }
 
         public void SetTextDisplayMode(OnEnumerations.eTextDisplayMode mode)
         {
             ON_Annotation* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAnnotation", "SetTextDisplayMode");
-            Module1.jjd(pThis, (ON.eTextDisplayMode)mode);
+            Module1.ON_Annotation_SetTextDisplayMode(pThis, (ON.eTextDisplayMode)mode);
         }
 
         public OnEnumerations.eTextDisplayMode TextDisplayMode()
         {
-            return (OnEnumerations.eTextDisplayMode)Module1.jje(m_cptr);
+            return (OnEnumerations.eTextDisplayMode)Module1.ON_Annotation_TextDisplayMode(m_cptr);
         }
 
         public void SetPlane(IOnPlane plane)
@@ -312,12 +312,12 @@ namespace MIROZO.OpenNURBS
             // The cast throws InvalidCastException if plane is not an OnPlane. The plane is read
             // through its read-only pointer, so a read-only plane can be passed.
             OnPlane p_plane = (OnPlane)plane;
-            Module1.jjf(pThis, p_plane.m_cptr);
+            Module1.ON_Annotation_SetPlane(pThis, p_plane.m_cptr);
         }
 
         public int PointCount()
         {
-            return Module1.jjh(m_cptr);
+            return Module1.ON_Annotation_PointCount(m_cptr);
         }
 
         public void SetPoints(IArrayOn2dPoint points)
@@ -325,12 +325,12 @@ namespace MIROZO.OpenNURBS
             ON_Annotation* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAnnotation", "SetPoints");
             // Any IArrayOn2dPoint that is not an ArrayOn2dPoint throws InvalidCastException here.
-            Module1.jji(pThis, ((ArrayOn2dPoint)points).m_cptr);
+            Module1.ON_Annotation_SetPoints(pThis, ((ArrayOn2dPoint)points).m_cptr);
         }
 
         public IArrayOn2dPoint Points()
         {
-            return new ArrayOn2dPoint(Module1.jjj(m_cptr), this);
+            return new ArrayOn2dPoint(Module1.ON_Annotation_Points(m_cptr), this);
         }
 
         public void SetPoint(int idx, IOn3dPoint point)
@@ -338,29 +338,29 @@ namespace MIROZO.OpenNURBS
             ON_Annotation* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAnnotation", "SetPoint");
             // The point is dereferenced and passed by value; the cast requires an On3dPoint.
-            Module1.jjk(pThis, idx, *((On3dPoint)point).constPointer);
+            Module1.ON_Annotation_SetPoint(pThis, idx, *((On3dPoint)point).constPointer);
         }
 
         public string UserText()
         {
-            return new string(Module1.ftv(Module1.jjn(m_cptr)));
+            return new string(Module1.ON_wString_Array(Module1.ON_Annotation_UserText(m_cptr)));
         }
 
         public string DefaultText()
         {
-            return new string(Module1.ftv(Module1.jjp(m_cptr)));
+            return new string(Module1.ON_wString_Array(Module1.ON_Annotation_DefaultText(m_cptr)));
         }
 
         public void SetUserPositionedText(int bUserPositionedText)
         {
             ON_Annotation* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnAnnotation", "SetUserPositionedText");
-            Module1.jjq(pThis, bUserPositionedText);
+            Module1.ON_Annotation_SetUserPositionedText(pThis, bUserPositionedText);
         }
 
         public bool UserPositionedText()
         {
-            return Module1.jjr(m_cptr);
+            return Module1.ON_Annotation_UserPositionedText(m_cptr);
         }
 
         public bool GetECStoWCSXform(ref OnXform xform)
@@ -368,13 +368,13 @@ namespace MIROZO.OpenNURBS
             // Only the target's writable pointer is passed, so a read-only OnXform hands null to
             // the native call.
             ON_Xform* ptr_xform = xform.m_ptr;
-            return Module1.jjs(m_cptr, ptr_xform);
+            return Module1.ON_Annotation_GetECStoWCSXform(m_cptr, ptr_xform);
         }
 
         public bool GeWCStoECSXform(ref OnXform xform)
         {
             ON_Xform* ptr_xform = xform.m_ptr;
-            return Module1.jjt(m_cptr, ptr_xform);
+            return Module1.ON_Annotation_GeWCStoECSXform(m_cptr, ptr_xform);
         }
 
 
@@ -382,7 +382,7 @@ namespace MIROZO.OpenNURBS
         {
             // The copy is a new native object, so its wrapper is writable and given delete
             // ownership; null from the native side is returned as null.
-            ON_Annotation* ptr_rc = Module1.jis(m_cptr);
+            ON_Annotation* ptr_rc = Module1.ON_Annotation_Duplicate(m_cptr);
             if (ptr_rc == null) return null;
             return new OnAnnotation(ptr_rc, true, null);
         }
@@ -393,7 +393,7 @@ namespace MIROZO.OpenNURBS
         {
             // Uses the writable pointer, so a read-only source yields null. The result keeps from
             // as owner and does not delete the shared object.
-            ON_Annotation* ptr = Module1.ktu(from.m_ptr);
+            ON_Annotation* ptr = Module1.ON_Annotation_Cast(from.m_ptr);
             if (ptr == null) return null;
             return new OnAnnotation(ptr, false, from);
         }
@@ -402,7 +402,7 @@ namespace MIROZO.OpenNURBS
         {
             // Works on the read-only pointer, so any source can be cast. The result is read-only
             // and keeps from as owner.
-            ON_Annotation* ptr = Module1.jir(((OnObject)from).m_cptr);
+            ON_Annotation* ptr = Module1.ON_Annotation_ConstCast(((OnObject)from).m_cptr);
             if (ptr == null) return null;
             return new OnAnnotation(ptr, from);
         }

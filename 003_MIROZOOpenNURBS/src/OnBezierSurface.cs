@@ -40,7 +40,7 @@ namespace MIROZO.OpenNURBS
 				// Every later read through m_cptr then dereferences null.
 				if (ptr2 != null)
 				{
-					ptr = Module1.ezi(ptr2, cptr);
+					ptr = Module1.ON_BezierSurface_New(ptr2, cptr);
 				}
 			}
 			catch
@@ -65,7 +65,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (ptr2 != null)
 				{
-					ptr = Module1.ezi(ptr2, dim, is_rat, order0, order1);
+					ptr = Module1.ON_BezierSurface_New(ptr2, dim, is_rat, order0, order1);
 				}
 			}
 			catch
@@ -86,7 +86,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (ptr2 != null)
 				{
-					ptr = Module1.ezi(ptr2);
+					ptr = Module1.ON_BezierSurface_New(ptr2);
 				}
 			}
 			catch
@@ -109,7 +109,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (ptr2 != null)
 				{
-					ptr = Module1.ezi(ptr2, cptr);
+					ptr = Module1.ON_BezierSurface_New(ptr2, cptr);
 				}
 			}
 			catch
@@ -216,7 +216,7 @@ namespace MIROZO.OpenNURBS
 			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
 			{
 				ON_BezierSurface* ptr2 = ptr;
-				Module1.ezj(ptr2);
+				Module1.ON_BezierSurface_DestroyWrapper(ptr2);
 				Module1.delete((void*)ptr2);
 			}
 			m_bDoDelete = false;
@@ -237,7 +237,7 @@ namespace MIROZO.OpenNURBS
 			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
 			{
 				ON_BezierSurface* ptr2 = ptr;
-				Module1.ezj(ptr2);
+				Module1.ON_BezierSurface_DestroyWrapper(ptr2);
 				Module1.delete((void*)ptr2);
 			}
 			m_bDoDelete = false;
@@ -394,17 +394,17 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsValid()
 		{
-			return Module1.gme(m_cptr);
+			return Module1.ON_BezierSurface_IsValid(m_cptr);
 		}
 
 		public unsafe void Dump(ref OnTextLog arg1)
 		{
-			Module1.gmf(m_cptr, arg1.m_ptr);
+			Module1.ON_BezierSurface_Dump(m_cptr, arg1.m_ptr);
 		}
 
 		public unsafe int Dimension()
 		{
-			return Module1.gmg(m_cptr);
+			return Module1.ON_BezierSurface_Dimension(m_cptr);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -413,7 +413,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmh(ptr, dim, is_rat, order0, order1);
+				return Module1.ON_BezierSurface_Create(ptr, dim, is_rat, order0, order1);
 			}
 			throw new ConstException("OnBezierSurface", "Create");
 		}
@@ -423,7 +423,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				Module1.gmi(ptr);
+				Module1.ON_BezierSurface_Destroy(ptr);
 				return;
 			}
 			throw new ConstException("OnBezierSurface", "Destroy");
@@ -438,7 +438,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				Module1.gmj(ptr);
+				Module1.ON_BezierSurface_EmergencyDestroy(ptr);
 				return;
 			}
 			throw new ConstException("OnBezierSurface", "EmergencyDestroy");
@@ -447,7 +447,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool GetBoundingBox(ref OnBoundingBox bbox, int bGrowBox)
 		{
-			return Module1.gml(m_cptr, bbox.m_ptr, bGrowBox);
+			return Module1.ON_BezierSurface_GetBoundingBox(m_cptr, bbox.m_ptr, bGrowBox);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -456,7 +456,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmn(ptr, ((OnXform)arg1).m_cptr);
+				return Module1.ON_BezierSurface_Transform(ptr, ((OnXform)arg1).m_cptr);
 			}
 			throw new ConstException("OnBezierSurface", "Transform");
 		}
@@ -467,7 +467,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmo(ptr, ((OnSpaceMorph)morph).m_cptr);
+				return Module1.ON_BezierSurface_Morph(ptr, ((OnSpaceMorph)morph).m_cptr);
 			}
 			throw new ConstException("OnBezierSurface", "Morph");
 		}
@@ -478,7 +478,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmp(ptr, rotation_angle, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
+				return Module1.ON_BezierSurface_Rotate(ptr, rotation_angle, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
 			}
 			throw new ConstException("OnBezierSurface", "Rotate");
 		}
@@ -489,7 +489,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmp(ptr, sin_angle, cos_angle, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
+				return Module1.ON_BezierSurface_Rotate(ptr, sin_angle, cos_angle, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
 			}
 			throw new ConstException("OnBezierSurface", "Rotate");
 		}
@@ -500,7 +500,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmq(ptr, ((On3dVector)translation_vector).m_cptr);
+				return Module1.ON_BezierSurface_Translate(ptr, ((On3dVector)translation_vector).m_cptr);
 			}
 			throw new ConstException("OnBezierSurface", "Translate");
 		}
@@ -511,7 +511,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmr(ptr, scale_factor);
+				return Module1.ON_BezierSurface_Scale(ptr, scale_factor);
 			}
 			throw new ConstException("OnBezierSurface", "Scale");
 		}
@@ -522,7 +522,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmt(ptr, arg1);
+				return Module1.ON_BezierSurface_Reverse(ptr, arg1);
 			}
 			throw new ConstException("OnBezierSurface", "Reverse");
 		}
@@ -533,7 +533,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gmu(ptr);
+				return Module1.ON_BezierSurface_Transpose(ptr);
 			}
 			throw new ConstException("OnBezierSurface", "Transpose");
 		}
@@ -542,38 +542,38 @@ namespace MIROZO.OpenNURBS
 		public unsafe bool GetNurbForm(ref OnNurbsSurface arg1)
 		{
 			// The NURBS result is written through arg1.m_ptr, so arg1 must be a writable wrapper.
-			return Module1.gmw(m_cptr, arg1.m_ptr);
+			return Module1.ON_BezierSurface_GetNurbForm(m_cptr, arg1.m_ptr);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsRational()
 		{
-			return Module1.gmx(m_cptr);
+			return Module1.ON_BezierSurface_IsRational(m_cptr);
 		}
 
 		public unsafe int CVSize()
 		{
-			return Module1.gmy(m_cptr);
+			return Module1.ON_BezierSurface_CVSize(m_cptr);
 		}
 
 		public unsafe int Order(int dir)
 		{
-			return Module1.gmz(m_cptr, dir);
+			return Module1.ON_BezierSurface_Order(m_cptr, dir);
 		}
 
 		public unsafe int Degree(int dir)
 		{
-			return Module1.gna(m_cptr, dir);
+			return Module1.ON_BezierSurface_Degree(m_cptr, dir);
 		}
 
 		public unsafe OnEnumerations.point_style CVStyle()
 		{
-			return (OnEnumerations.point_style)Module1.gnb(m_cptr);
+			return (OnEnumerations.point_style)Module1.ON_BezierSurface_CVStyle(m_cptr);
 		}
 
 		public unsafe double Weight(int arg1, int arg2)
 		{
-			return Module1.gnc(m_cptr, arg1, arg2);
+			return Module1.ON_BezierSurface_Weight(m_cptr, arg1, arg2);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -582,7 +582,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gnd(ptr, arg1, arg2, arg3);
+				return Module1.ON_BezierSurface_SetWeight(ptr, arg1, arg2, arg3);
 			}
 			throw new ConstException("OnBezierSurface", "SetWeight");
 		}
@@ -593,7 +593,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gne(ptr, arg1, arg2, ((On4dPoint)arg3).m_cptr);
+				return Module1.ON_BezierSurface_SetCV(ptr, arg1, arg2, ((On4dPoint)arg3).m_cptr);
 			}
 			throw new ConstException("OnBezierSurface", "SetCV");
 		}
@@ -604,7 +604,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gne(ptr, arg1, arg2, ((On3dPoint)arg3).constPointer);
+				return Module1.ON_BezierSurface_SetCV(ptr, arg1, arg2, ((On3dPoint)arg3).constPointer);
 			}
 			throw new ConstException("OnBezierSurface", "SetCV");
 		}
@@ -612,13 +612,13 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool GetCV(int arg1, int arg2, ref On4dPoint arg3)
 		{
-			return Module1.gnf(m_cptr, arg1, arg2, arg3.m_ptr);
+			return Module1.ON_BezierSurface_GetCV(m_cptr, arg1, arg2, arg3.m_ptr);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool GetCV(int arg1, int arg2, ref On3dPoint arg3)
 		{
-			return Module1.gnf(m_cptr, arg1, arg2, arg3.m_ptr);
+			return Module1.ON_BezierSurface_GetCV(m_cptr, arg1, arg2, arg3.m_ptr);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -627,7 +627,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gng(ptr);
+				return Module1.ON_BezierSurface_ZeroCVs(ptr);
 			}
 			throw new ConstException("OnBezierSurface", "ZeroCVs");
 		}
@@ -638,7 +638,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gnh(ptr);
+				return Module1.ON_BezierSurface_MakeRational(ptr);
 			}
 			throw new ConstException("OnBezierSurface", "MakeRational");
 		}
@@ -649,7 +649,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gni(ptr);
+				return Module1.ON_BezierSurface_MakeNonRational(ptr);
 			}
 			throw new ConstException("OnBezierSurface", "MakeNonRational");
 		}
@@ -659,7 +659,7 @@ namespace MIROZO.OpenNURBS
 		{
 			// Both output surfaces are written through their m_ptr, so each must be a writable
 			// wrapper.
-			return Module1.gnj(m_cptr, arg1, t, arg3.m_ptr, arg4.m_ptr);
+			return Module1.ON_BezierSurface_Split(m_cptr, arg1, t, arg3.m_ptr, arg4.m_ptr);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -668,7 +668,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gnk(ptr, dir, ((OnInterval)domain).m_cptr);
+				return Module1.ON_BezierSurface_Trim(ptr, dir, ((OnInterval)domain).m_cptr);
 			}
 			throw new ConstException("OnBezierSurface", "Trim");
 		}
@@ -677,7 +677,7 @@ namespace MIROZO.OpenNURBS
 		{
 			// A null result means no curve was produced. Otherwise the new native curve is owned
 			// by the returned wrapper.
-			ON_BezierCurve* ptr = Module1.gnl(m_cptr, dir, c, null);
+			ON_BezierCurve* ptr = Module1.ON_BezierSurface_IsoCurve(m_cptr, dir, c, null);
 			if (ptr != null)
 			{
 				return new OnBezierCurve(ptr, true, null);
@@ -695,7 +695,7 @@ namespace MIROZO.OpenNURBS
 			// When native code fills the supplied curve, the same managed wrapper is returned,
 			// which avoids creating a second owner for one native object. A different pointer
 			// means a new curve was made, and the returned wrapper owns it.
-			ON_BezierCurve* ptr = Module1.gnl(m_cptr, dir, c, (iso != null) ? iso.m_ptr : null);
+			ON_BezierCurve* ptr = Module1.ON_BezierSurface_IsoCurve(m_cptr, dir, c, (iso != null) ? iso.m_ptr : null);
 			if (ptr != null)
 			{
 				if (ptr == result)
@@ -710,7 +710,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsSingular(int side)
 		{
-			return Module1.gnm(m_cptr, side);
+			return Module1.ON_BezierSurface_IsSingular(m_cptr, side);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -719,7 +719,7 @@ namespace MIROZO.OpenNURBS
 			ON_BezierSurface* ptr = m_ptr;
 			if (ptr != null)
 			{
-				return Module1.gnn(ptr, arg1);
+				return Module1.ON_BezierSurface_ReserveCVCapacity(ptr, arg1);
 			}
 			throw new ConstException("OnBezierSurface", "ReserveCVCapacity");
 		}

@@ -113,7 +113,7 @@ namespace MIROZO.OpenNURBS
     {
       // The name and filename strings sit at offsets 32 and 36. A new managed string is built on
       // each get, so edits to the result do not reach the native object.
-      get { return new string(Module1.ftv((ON_wString*)((byte*)ConstNativePointer + 32))); }
+      get { return new string(Module1.ON_wString_Array((ON_wString*)((byte*)ConstNativePointer + 32))); }
     }
 #endregion
 
@@ -121,7 +121,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe string m_bitmap_filename
     {
-      get { return new string(Module1.ftv((ON_wString*)((byte*)ConstNativePointer + 36))); }
+      get { return new string(Module1.ON_wString_Array((ON_wString*)((byte*)ConstNativePointer + 36))); }
     }
 #endregion
 
@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void EmergencyDestroy()
     {
       ON_Bitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnBitmap", "EmergencyDestroy");
-      Module1.gns(ptr);
+      Module1.ON_Bitmap_EmergencyDestroy(ptr);
     }
 #endregion
 
@@ -143,7 +143,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Destroy()
     {
       ON_Bitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnBitmap", "Destroy");
-      Module1.gnt(ptr);
+      Module1.ON_Bitmap_Destroy(ptr);
     }
 #endregion
 
@@ -152,7 +152,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Defaults()
     {
       ON_Bitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnBitmap", "Defaults");
-      Module1.gnu(ptr);
+      Module1.ON_Bitmap_Defaults(ptr);
     }
 #endregion
 
@@ -162,7 +162,7 @@ namespace MIROZO.OpenNURBS
     {
       // The copy belongs to the new wrapper, which is built with handleDelete true. A null native
       // result gives null.
-      ON_Bitmap* rc_ptr = Module1.gnr(ConstNativePointer);
+      ON_Bitmap* rc_ptr = Module1.ON_Bitmap_Duplicate(ConstNativePointer);
       if( null==rc_ptr ) return null;
       return new OnBitmap(rc_ptr, true, null);
     }
@@ -174,7 +174,7 @@ namespace MIROZO.OpenNURBS
     {
       // The result shares from's native object, so handleDelete is false and from is passed as
       // owner. Only the writable pointer is used, so a const source gives null here.
-      ON_Bitmap* rc_ptr = Module1.krw(from.m_ptr);
+      ON_Bitmap* rc_ptr = Module1.ON_Bitmap_Cast(from.m_ptr);
       if( null==rc_ptr ) return null;
       return new OnBitmap(rc_ptr, false, from);
     }
@@ -186,7 +186,7 @@ namespace MIROZO.OpenNURBS
     {
       // Uses the const pointer of from, so this works even on a const source. The result is always
       // a read-only wrapper.
-      ON_Bitmap* rc_ptr = Module1.gnq(((OnObject)@from).m_cptr);
+      ON_Bitmap* rc_ptr = Module1.ON_Bitmap_ConstCast(((OnObject)@from).m_cptr);
       if( null==rc_ptr ) return null;
       return new OnBitmap(rc_ptr, from);
     }

@@ -34,7 +34,7 @@ namespace MIROZO.OpenNURBS
 				// pointers null.
 				if (memory != null)
 				{
-					box = Module1.hdw(memory, source);
+					box = Module1.ON_Box_New(memory, source);
 				}
 				constructed = true;
 			}
@@ -58,7 +58,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (memory != null)
 				{
-					box = Module1.hdw(memory);
+					box = Module1.ON_Box_New(memory);
 				}
 				constructed = true;
 			}
@@ -165,7 +165,7 @@ namespace MIROZO.OpenNURBS
 			if (owned != null && m_bDoDelete && !Module1.g_InShutDown)
 			{
 				box = owned;
-				Module1.hdx(box);
+				Module1.ON_Box_Dtor(box);
 				Module1.delete((void*)box);
 			}
 			// Both pointers are cleared so that a second Dispose, or a later finalizer run, does
@@ -182,7 +182,7 @@ namespace MIROZO.OpenNURBS
 			if (owned != null && m_bDoDelete && !Module1.g_InShutDown)
 			{
 				box = owned;
-				Module1.hdx(box);
+				Module1.ON_Box_Dtor(box);
 				Module1.delete((void*)box);
 			}
 			m_bDoDelete = false;
@@ -304,7 +304,7 @@ namespace MIROZO.OpenNURBS
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool IsValid()
 		{
-			return Module1.hdy(m_cptr);
+			return Module1.ON_Box_IsValid(m_cptr);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Create(MIROZO.OpenNURBS.IOnBoundingBox bbox)
@@ -317,7 +317,7 @@ namespace MIROZO.OpenNURBS
 			// bbox must be an OnBoundingBox; any other implementation of the interface throws
 			// InvalidCastException.
 			ON_BoundingBox* source = ((MIROZO.OpenNURBS.OnBoundingBox)(object)bbox).m_cptr;
-			return Module1.hdz(box, source);
+			return Module1.ON_Box_Create(box, source);
 		}
 		public unsafe void Destroy()
 		{
@@ -326,7 +326,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnBox", "Destroy");
 			}
-			Module1.hea(box);
+			Module1.ON_Box_Destroy(box);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool GetCorners(out MIROZO.OpenNURBS.ArrayOn3dPoint corners)
@@ -336,7 +336,7 @@ namespace MIROZO.OpenNURBS
 			MIROZO.OpenNURBS.ArrayOn3dPoint points = new MIROZO.OpenNURBS.ArrayOn3dPoint();
 			corners = points;
 			NativeArrayOn3dPoint* nativePoints = points.m_ptr;
-			return Module1.hec(m_cptr, nativePoints);
+			return Module1.ON_Box_GetCorners(m_cptr, nativePoints);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double angle_radians, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation, MIROZO.OpenNURBS.IOn3dPoint center_of_rotation)
@@ -351,7 +351,7 @@ namespace MIROZO.OpenNURBS
 			// implementations throw InvalidCastException.
 			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
 			center = ((MIROZO.OpenNURBS.On3dPoint)(object)center_of_rotation).constPointer;
-			return Module1.heg(box, angle_radians, axis, center);
+			return Module1.ON_Box_Rotate(box, angle_radians, axis, center);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double sin_angle, double cos_angle, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation, MIROZO.OpenNURBS.IOn3dPoint center_of_rotation)
@@ -364,7 +364,7 @@ namespace MIROZO.OpenNURBS
 			ON_3dPoint* center;
 			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
 			center = ((MIROZO.OpenNURBS.On3dPoint)(object)center_of_rotation).constPointer;
-			return Module1.heg(box, sin_angle, cos_angle, axis, center);
+			return Module1.ON_Box_Rotate(box, sin_angle, cos_angle, axis, center);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double angle_radians, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation)
@@ -375,7 +375,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnBox", "Rotate");
 			}
 			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
-			return Module1.heg(box, angle_radians, axis);
+			return Module1.ON_Box_Rotate(box, angle_radians, axis);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Rotate(double sin_angle, double cos_angle, MIROZO.OpenNURBS.IOn3dVector axis_of_rotation)
@@ -386,7 +386,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnBox", "Rotate");
 			}
 			ON_3dVector* axis = ((MIROZO.OpenNURBS.On3dVector)(object)axis_of_rotation).m_cptr;
-			return Module1.heg(box, sin_angle, cos_angle, axis);
+			return Module1.ON_Box_Rotate(box, sin_angle, cos_angle, axis);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Translate(MIROZO.OpenNURBS.IOn3dVector vec)
@@ -397,7 +397,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnBox", "Translate");
 			}
 			ON_3dVector* delta = ((MIROZO.OpenNURBS.On3dVector)(object)vec).m_cptr;
-			return Module1.heh(box, delta);
+			return Module1.ON_Box_Translate(box, delta);
 		}
 		[return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
 		public unsafe bool Transform(MIROZO.OpenNURBS.IOnXform xform)
@@ -408,22 +408,22 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnBox", "Transform");
 			}
 			ON_Xform* matrix = ((MIROZO.OpenNURBS.OnXform)(object)xform).m_cptr;
-			return Module1.hei(box, matrix);
+			return Module1.ON_Box_Transform(box, matrix);
 		}
 		/// <summary>
 		/// Reads through m_cptr, so this works on read-only views as well.
 		/// </summary>
 		public unsafe int IsDegenerate(double tolerance)
 		{
-			return Module1.hej(m_cptr, tolerance);
+			return Module1.ON_Box_IsDegenerate(m_cptr, tolerance);
 		}
 		public unsafe double Volume()
 		{
-			return Module1.hek(m_cptr);
+			return Module1.ON_Box_Volume(m_cptr);
 		}
 		public unsafe double Area()
 		{
-			return Module1.hel(m_cptr);
+			return Module1.ON_Box_Area(m_cptr);
 		}
 		/// <summary>
 		/// Disposing also suppresses finalization; the finalizer path only frees the memory.

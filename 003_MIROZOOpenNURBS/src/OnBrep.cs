@@ -185,7 +185,7 @@ namespace MIROZO.OpenNURBS
         }
         ON_CurveArray* ptr2 = (ON_CurveArray*)((byte*)ptr + 24);
         ON_CurveArray* cptr = value.m_cptr;
-        Module1.bxo((CurveArrayLayout*)ptr2, (CurveArrayLayout*)cptr);
+        Module1.CurveArrayLayout_set_Curves2d((CurveArrayLayout*)ptr2, (CurveArrayLayout*)cptr);
       }
     }
 
@@ -218,7 +218,7 @@ namespace MIROZO.OpenNURBS
         }
         ON_CurveArray* ptr2 = (ON_CurveArray*)((byte*)ptr + 40);
         ON_CurveArray* cptr = value.m_cptr;
-        Module1.bxo((CurveArrayLayout*)ptr2, (CurveArrayLayout*)cptr);
+        Module1.CurveArrayLayout_set_Curves2d((CurveArrayLayout*)ptr2, (CurveArrayLayout*)cptr);
       }
     }
 
@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
         }
         ON_SurfaceArray* ptr2 = (ON_SurfaceArray*)((byte*)ptr + 56);
         ON_SurfaceArray* cptr = value.m_cptr;
-        Module1.byf((NativeSurfaceArray*)ptr2, (NativeSurfaceArray*)cptr);
+        Module1.NativeSurfaceArray_set_Surfaces((NativeSurfaceArray*)ptr2, (NativeSurfaceArray*)cptr);
       }
     }
 
@@ -288,7 +288,7 @@ namespace MIROZO.OpenNURBS
         ON_BrepVertexArray* ptr3 = (ON_BrepVertexArray*)((byte*)ptr + 72);
         if ((IntPtr)ptr3 != (IntPtr)ptr2)
         {
-          Module1.dsg((VertexArrayNative*)ptr3, (VertexArrayNative*)ptr2);
+          Module1.VertexArrayNative_set_Vertices((VertexArrayNative*)ptr3, (VertexArrayNative*)ptr2);
         }
       }
     }
@@ -324,7 +324,7 @@ namespace MIROZO.OpenNURBS
         ON_BrepEdgeArray* ptr3 = (ON_BrepEdgeArray*)((byte*)ptr + 88);
         if ((IntPtr)ptr3 != (IntPtr)ptr2)
         {
-          Module1.dsh((NativeEdgeArray2*)ptr3, (NativeEdgeArray2*)ptr2);
+          Module1.NativeEdgeArray2_set_Edges((NativeEdgeArray2*)ptr3, (NativeEdgeArray2*)ptr2);
         }
       }
     }
@@ -360,7 +360,7 @@ namespace MIROZO.OpenNURBS
         ON_BrepTrimArray* ptr3 = (ON_BrepTrimArray*)((byte*)ptr + 104);
         if ((IntPtr)ptr3 != (IntPtr)ptr2)
         {
-          Module1.dsi((NativeTrimArray*)ptr3, (NativeTrimArray*)ptr2);
+          Module1.NativeTrimArray_set_Trims((NativeTrimArray*)ptr3, (NativeTrimArray*)ptr2);
         }
       }
     }
@@ -396,7 +396,7 @@ namespace MIROZO.OpenNURBS
         ON_BrepLoopArray* ptr3 = (ON_BrepLoopArray*)((byte*)ptr + 120);
         if ((IntPtr)ptr3 != (IntPtr)ptr2)
         {
-          Module1.dsj((NativeLoopArray*)ptr3, (NativeLoopArray*)ptr2);
+          Module1.NativeLoopArray_set_Loops((NativeLoopArray*)ptr3, (NativeLoopArray*)ptr2);
         }
       }
     }
@@ -432,7 +432,7 @@ namespace MIROZO.OpenNURBS
         ON_BrepFaceArray* ptr3 = (ON_BrepFaceArray*)((byte*)ptr + 136);
         if ((IntPtr)ptr3 != (IntPtr)ptr2)
         {
-          Module1.dsk((NativeFaceArray*)ptr3, (NativeFaceArray*)ptr2);
+          Module1.NativeFaceArray_set_Faces((NativeFaceArray*)ptr3, (NativeFaceArray*)ptr2);
         }
       }
     }
@@ -447,7 +447,7 @@ namespace MIROZO.OpenNURBS
       {
         // The cast assumes every IOnBrep is an OnBrep. Any other implementation throws
         // InvalidCastException here.
-        return new OnBrep(Module1.idm(((OnBrep)(object)brep).constNativePtr), true, null);
+        return new OnBrep(Module1.ON_Brep_New_Copy(((OnBrep)(object)brep).constNativePtr), true, null);
       }
       return null;
     }
@@ -458,13 +458,13 @@ namespace MIROZO.OpenNURBS
     public unsafe bool IsDuplicate(IOnBrep other)
     {
       ON_Brep* cptr = ((OnBrep)(object)other).constNativePtr;
-      return Module1.idn(this.constNativePtr, cptr, 1E-12);
+      return Module1.ON_Brep_IsDuplicate(this.constNativePtr, cptr, 1E-12);
     }
 
     public unsafe bool IsDuplicate(IOnBrep other, double tolerance)
     {
       ON_Brep* cptr = ((OnBrep)(object)other).constNativePtr;
-      return Module1.idn(this.constNativePtr, cptr, tolerance);
+      return Module1.ON_Brep_IsDuplicate(this.constNativePtr, cptr, tolerance);
     }
 
     /// <summary>
@@ -478,7 +478,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Destroy");
       }
-      Module1.ido(ptr);
+      Module1.ON_Brep_Destroy(ptr);
     }
 
     public unsafe void EmergencyDestroy()
@@ -488,7 +488,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "EmergencyDestroy");
       }
-      Module1.idp(ptr);
+      Module1.ON_Brep_EmergencyDestroy(ptr);
     }
 
     public unsafe void DestroyMesh(OnEnumerations.mesh_type mesh_type)
@@ -500,7 +500,7 @@ namespace MIROZO.OpenNURBS
       }
       // Passing true deletes the cached mesh as well as detaching it. Use the two-argument
       // overload to keep it.
-      Module1.idr(ptr, (ON.mesh_type)mesh_type, true);
+      Module1.ON_Brep_DestroyMesh(ptr, (ON.mesh_type)mesh_type, true);
     }
 
     public unsafe void DestroyMesh(OnEnumerations.mesh_type mesh_type, bool bDeleteMesh)
@@ -510,7 +510,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "DestroyMesh");
       }
-      Module1.idr(ptr, (ON.mesh_type)mesh_type, bDeleteMesh);
+      Module1.ON_Brep_DestroyMesh(ptr, (ON.mesh_type)mesh_type, bDeleteMesh);
     }
 
     /// <summary>
@@ -521,43 +521,43 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idt(this.constNativePtr, ptr, true, true, true, true, 1E-06, 1E-06);
+      return Module1.ON_Brep_AreaMassProperties(this.constNativePtr, ptr, true, true, true, true, 1E-06, 1E-06);
     }
 
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, bool bArea)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idt(this.constNativePtr, ptr, bArea, true, true, true, 1E-06, 1E-06);
+      return Module1.ON_Brep_AreaMassProperties(this.constNativePtr, ptr, bArea, true, true, true, 1E-06, 1E-06);
     }
 
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, bool bArea, bool bFirstMoments)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idt(this.constNativePtr, ptr, bArea, bFirstMoments, true, true, 1E-06, 1E-06);
+      return Module1.ON_Brep_AreaMassProperties(this.constNativePtr, ptr, bArea, bFirstMoments, true, true, 1E-06, 1E-06);
     }
 
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idt(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, true, 1E-06, 1E-06);
+      return Module1.ON_Brep_AreaMassProperties(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, true, 1E-06, 1E-06);
     }
 
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments, bool bProductMoments)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idt(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, bProductMoments, 1E-06, 1E-06);
+      return Module1.ON_Brep_AreaMassProperties(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, bProductMoments, 1E-06, 1E-06);
     }
 
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, double rel_tol)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idt(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1E-06);
+      return Module1.ON_Brep_AreaMassProperties(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1E-06);
     }
 
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, bool bArea, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, double rel_tol, double abs_tol)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idt(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
+      return Module1.ON_Brep_AreaMassProperties(this.constNativePtr, ptr, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
     }
 
     /// <summary>
@@ -567,50 +567,50 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idu(this.constNativePtr, ptr, true, true, true, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, ptr, true, true, true, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, bool bVolume)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idu(this.constNativePtr, ptr, bVolume, true, true, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, ptr, bVolume, true, true, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, bool bVolume, bool bFirstMoments)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idu(this.constNativePtr, ptr, bVolume, bFirstMoments, true, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, ptr, bVolume, bFirstMoments, true, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, bool bVolume, bool bFirstMoments, bool bSecondMoments)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idu(this.constNativePtr, ptr, bVolume, bFirstMoments, bSecondMoments, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, ptr, bVolume, bFirstMoments, bSecondMoments, true, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, bool bVolume, bool bFirstMoments, bool bSecondMoments, bool bProductMoments)
     {
       ON_MassProperties* ptr = mp.m_ptr;
-      return Module1.idu(this.constNativePtr, ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, bool bVolume, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, IOn3dPoint base_point)
     {
       // The point is copied by value into the call, so base_point can be a const wrapper.
       ON_3dPoint* ptr = ((On3dPoint)(object)base_point).constPointer;
-      return Module1.idu(this.constNativePtr, mp.m_ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *ptr, 1E-06, 1E-06);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, mp.m_ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *ptr, 1E-06, 1E-06);
     }
 
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, bool bVolume, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, IOn3dPoint base_point, double rel_tol)
     {
       ON_3dPoint* ptr = ((On3dPoint)(object)base_point).constPointer;
-      return Module1.idu(this.constNativePtr, mp.m_ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *ptr, rel_tol, 1E-06);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, mp.m_ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *ptr, rel_tol, 1E-06);
     }
 
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, bool bVolume, bool bFirstMoments, bool bSecondMoments, bool bProductMoments, IOn3dPoint base_point, double rel_tol, double abs_tol)
     {
       ON_3dPoint* ptr = ((On3dPoint)(object)base_point).constPointer;
-      return Module1.idu(this.constNativePtr, mp.m_ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *ptr, rel_tol, abs_tol);
+      return Module1.ON_Brep_VolumeMassProperties(this.constNativePtr, mp.m_ptr, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *ptr, rel_tol, abs_tol);
     }
 
     /// <summary>
@@ -619,7 +619,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe bool IsValidTopology()
     {
-      return Module1.idw(this.constNativePtr, (ON_TextLog *)0);
+      return Module1.ON_Brep_IsValidTopology(this.constNativePtr, (ON_TextLog *)0);
     }
 
     public unsafe bool IsValidTopology(OnTextLog text_log)
@@ -629,12 +629,12 @@ namespace MIROZO.OpenNURBS
       {
         ptr = text_log.m_ptr;
       }
-      return Module1.idw(this.constNativePtr, ptr);
+      return Module1.ON_Brep_IsValidTopology(this.constNativePtr, ptr);
     }
 
     public unsafe bool IsValidGeometry()
     {
-      return Module1.iea(this.constNativePtr, (ON_TextLog *)0);
+      return Module1.ON_Brep_IsValidGeometry(this.constNativePtr, (ON_TextLog *)0);
     }
 
     public unsafe bool IsValidGeometry(OnTextLog text_log)
@@ -644,12 +644,12 @@ namespace MIROZO.OpenNURBS
       {
         ptr = text_log.m_ptr;
       }
-      return Module1.iea(this.constNativePtr, ptr);
+      return Module1.ON_Brep_IsValidGeometry(this.constNativePtr, ptr);
     }
 
     public unsafe bool IsValidTolerancesAndFlags()
     {
-      return Module1.ieb(this.constNativePtr, (ON_TextLog *)0);
+      return Module1.ON_Brep_IsValidTolerancesAndFlags(this.constNativePtr, (ON_TextLog *)0);
     }
 
     public unsafe bool IsValidTolerancesAndFlags(OnTextLog text_log)
@@ -659,7 +659,7 @@ namespace MIROZO.OpenNURBS
       {
         ptr = text_log.m_ptr;
       }
-      return Module1.ieb(this.constNativePtr, ptr);
+      return Module1.ON_Brep_IsValidTolerancesAndFlags(this.constNativePtr, ptr);
     }
 
     /// <summary>
@@ -669,18 +669,18 @@ namespace MIROZO.OpenNURBS
     public unsafe bool IsValidForV2(IOnBrepEdge edge)
     {
       ON_BrepEdge* cptr = ((OnBrepEdge)(object)edge).m_cptr;
-      return Module1.iec(this.constNativePtr, cptr);
+      return Module1.ON_Brep_IsValidForV2(this.constNativePtr, cptr);
     }
 
     public unsafe bool IsValidForV2(IOnBrepTrim trim)
     {
       ON_BrepTrim* cptr = ((OnBrepTrim)(object)trim).m_cptr;
-      return Module1.iec(this.constNativePtr, cptr);
+      return Module1.ON_Brep_IsValidForV2(this.constNativePtr, cptr);
     }
 
     public unsafe bool IsValidForV2()
     {
-      return Module1.iec(this.constNativePtr);
+      return Module1.ON_Brep_IsValidForV2(this.constNativePtr);
     }
 
     public unsafe bool MakeValidForV2()
@@ -690,7 +690,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "MakeValidForV2");
       }
-      return Module1.ied(ptr);
+      return Module1.ON_Brep_MakeValidForV2(ptr);
     }
 
     /// <summary>
@@ -705,7 +705,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "RebuildTrimsForV2");
       }
       ON_NurbsSurface* cptr = ((OnNurbsSurface)(object)nurbs_surface).m_cptr;
-      Module1.iee(ptr, face.m_ptr, cptr);
+      Module1.ON_Brep_RebuildTrimsForV2(ptr, face.m_ptr, cptr);
     }
 
     public unsafe bool SplitKinkyFaces()
@@ -717,7 +717,7 @@ namespace MIROZO.OpenNURBS
       }
       // The default kink tolerance is one degree in radians, and the brep is compacted afterwards
       // if needed.
-      return Module1.ief(ptr, 0.017453292519943295, true);
+      return Module1.ON_Brep_SplitKinkyFaces(ptr, 0.017453292519943295, true);
     }
 
     public unsafe bool SplitKinkyFaces(double kink_tol_radians)
@@ -727,7 +727,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SplitKinkyFaces");
       }
-      return Module1.ief(ptr, kink_tol_radians, true);
+      return Module1.ON_Brep_SplitKinkyFaces(ptr, kink_tol_radians, true);
     }
 
     public unsafe bool SplitKinkyFaces(double kink_tol_radians, bool bCompactIfNeeded)
@@ -737,7 +737,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SplitKinkyFaces");
       }
-      return Module1.ief(ptr, kink_tol_radians, bCompactIfNeeded);
+      return Module1.ON_Brep_SplitKinkyFaces(ptr, kink_tol_radians, bCompactIfNeeded);
     }
 
     /// <summary>
@@ -753,7 +753,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "AddTrimCurve");
       }
       ON_Curve* cptr = curve.m_ptr;
-      int num = Module1.ieg(ptr, cptr);
+      int num = Module1.ON_Brep_AddTrimCurve(ptr, cptr);
       if (-1 != num)
       {
         curve.m_bDoDelete = false;
@@ -772,7 +772,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "AddEdgeCurve");
       }
       ON_Curve* cptr = curve.m_ptr;
-      int num = Module1.ieh(ptr, cptr);
+      int num = Module1.ON_Brep_AddEdgeCurve(ptr, cptr);
       if (-1 != num)
       {
         curve.m_bDoDelete = false;
@@ -792,7 +792,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "AddSurface");
       }
       ON_Surface* cptr = surface.m_ptr;
-      int num = Module1.iei(ptr, cptr);
+      int num = Module1.ON_Brep_AddSurface(ptr, cptr);
       if (-1 != num)
       {
         surface.m_bDoDelete = false;
@@ -811,7 +811,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetEdgeCurve");
       }
       ON_BrepEdge* ptr2 = edge.m_ptr;
-      return Module1.iej(ptr, ptr2, c3_index, (ON_Interval *)0);
+      return Module1.ON_Brep_SetEdgeCurve(ptr, ptr2, c3_index, (ON_Interval *)0);
     }
 
     public unsafe bool SetEdgeCurve(ref OnBrepEdge edge, int c3_index, IOnInterval sub_domain)
@@ -830,7 +830,7 @@ namespace MIROZO.OpenNURBS
       {
         ptr3 = onInterval.m_cptr;
       }
-      return Module1.iej(ptr, ptr2, c3_index, ptr3);
+      return Module1.ON_Brep_SetEdgeCurve(ptr, ptr2, c3_index, ptr3);
     }
 
     public unsafe bool SetTrimCurve(ref OnBrepTrim trim, int c2_index)
@@ -841,7 +841,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimCurve");
       }
       ON_BrepTrim* ptr2 = trim.m_ptr;
-      return Module1.iek(ptr, ptr2, c2_index, (ON_Interval *)0);
+      return Module1.ON_Brep_SetTrimCurve(ptr, ptr2, c2_index, (ON_Interval *)0);
     }
 
     public unsafe bool SetTrimCurve(ref OnBrepTrim trim, int c2_index, IOnInterval sub_domain)
@@ -858,7 +858,7 @@ namespace MIROZO.OpenNURBS
       {
         ptr3 = onInterval.m_cptr;
       }
-      return Module1.iek(ptr, ptr2, c2_index, ptr3);
+      return Module1.ON_Brep_SetTrimCurve(ptr, ptr2, c2_index, ptr3);
     }
 
     /// <summary>
@@ -876,7 +876,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* cptr = ((On3dPoint)(object)vertex_point).constPointer;
       // This large negative constant is passed in place of a tolerance when the caller gives none.
       // It is the same value the NewEdge overloads use.
-      return new OnBrepVertex(Module1.iel(ptr, *cptr, -1.23432101234321E+308), false, this);
+      return new OnBrepVertex(Module1.ON_Brep_NewVertex(ptr, *cptr, -1.23432101234321E+308), false, this);
     }
 
     public unsafe OnBrepVertex NewVertex(IOn3dPoint vertex_point, double vertex_tolerance)
@@ -887,7 +887,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "NewVertex");
       }
       ON_3dPoint* cptr = ((On3dPoint)(object)vertex_point).constPointer;
-      return new OnBrepVertex(Module1.iel(ptr, *cptr, vertex_tolerance), false, this);
+      return new OnBrepVertex(Module1.ON_Brep_NewVertex(ptr, *cptr, vertex_tolerance), false, this);
     }
 
     public unsafe OnBrepVertex NewVertex()
@@ -897,7 +897,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewVertex");
       }
-      return new OnBrepVertex(Module1.iel(ptr), false, this);
+      return new OnBrepVertex(Module1.ON_Brep_NewVertex(ptr), false, this);
     }
 
     /// <summary>
@@ -913,7 +913,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* ptr2 = start_vertex.m_ptr;
       ON_BrepVertex* ptr3 = end_vertex.m_ptr;
-      return new OnBrepEdge(Module1.iem(ptr, ptr2, ptr3, -1, (ON_Interval *)0, -1.23432101234321E+308), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, -1, (ON_Interval *)0, -1.23432101234321E+308), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge(ref OnBrepVertex start_vertex, ref OnBrepVertex end_vertex, int index)
@@ -925,7 +925,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* ptr2 = start_vertex.m_ptr;
       ON_BrepVertex* ptr3 = end_vertex.m_ptr;
-      return new OnBrepEdge(Module1.iem(ptr, ptr2, ptr3, index, (ON_Interval *)0, -1.23432101234321E+308), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, index, (ON_Interval *)0, -1.23432101234321E+308), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge(ref OnBrepVertex start_vertex, ref OnBrepVertex end_vertex, int index, IOnInterval sub_domain)
@@ -943,7 +943,7 @@ namespace MIROZO.OpenNURBS
       {
         ptr4 = onInterval.m_cptr;
       }
-      return new OnBrepEdge(Module1.iem(ptr, ptr2, ptr3, index, ptr4, -1.23432101234321E+308), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, index, ptr4, -1.23432101234321E+308), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge(ref OnBrepVertex start_vertex, ref OnBrepVertex end_vertex, int index, IOnInterval sub_domain, double edge_tolerance)
@@ -961,7 +961,7 @@ namespace MIROZO.OpenNURBS
       {
         ptr4 = onInterval.m_cptr;
       }
-      return new OnBrepEdge(Module1.iem(ptr, ptr2, ptr3, index, ptr4, edge_tolerance), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, index, ptr4, edge_tolerance), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge()
@@ -973,7 +973,7 @@ namespace MIROZO.OpenNURBS
       }
       // An edge with no vertices and no curve (index -1). The caller must fill it in before
       // validation can pass.
-      return new OnBrepEdge(Module1.iem(ptr, -1), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, -1), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge(int index)
@@ -983,7 +983,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewEdge");
       }
-      return new OnBrepEdge(Module1.iem(ptr, index), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, index), false, this);
     }
 
     /// <summary>
@@ -998,7 +998,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "NewFace");
       }
       ON_Surface* cptr = ((OnSurface)(object)surface).m_cptr;
-      ON_BrepFace* ptr2 = Module1.ien(ptr, cptr);
+      ON_BrepFace* ptr2 = Module1.ON_Brep_NewFace(ptr, cptr);
       if (!(IntPtr.Zero != (IntPtr)ptr2))
       {
         return null;
@@ -1017,7 +1017,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewFace");
       }
-      return new OnBrepFace(Module1.ien(ptr, -1), false, this);
+      return new OnBrepFace(Module1.ON_Brep_NewFace(ptr, -1), false, this);
     }
 
     public unsafe OnBrepFace NewFace(int si)
@@ -1027,7 +1027,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewFace");
       }
-      return new OnBrepFace(Module1.ien(ptr, si), false, this);
+      return new OnBrepFace(Module1.ON_Brep_NewFace(ptr, si), false, this);
     }
 
     /// <summary>
@@ -1043,7 +1043,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepEdge* cptr = ((OnBrepEdge)(object)edgeA).m_cptr;
       ON_BrepEdge* cptr2 = ((OnBrepEdge)(object)edgeB).m_cptr;
-      ON_BrepFace* ptr2 = Module1.ieo(ptr, cptr, bRevEdgeA, cptr2, bRevEdgeB);
+      ON_BrepFace* ptr2 = Module1.ON_Brep_NewRuledFace(ptr, cptr, bRevEdgeA, cptr2, bRevEdgeB);
       if (!(IntPtr.Zero != (IntPtr)ptr2))
       {
         return null;
@@ -1060,7 +1060,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* cptr = ((OnBrepVertex)(object)vertex).m_cptr;
       ON_BrepEdge* cptr2 = ((OnBrepEdge)(object)edge).m_cptr;
-      ON_BrepFace* ptr2 = Module1.iep(ptr, cptr, cptr2, bRevEdge);
+      ON_BrepFace* ptr2 = Module1.ON_Brep_NewConeFace(ptr, cptr, cptr2, bRevEdge);
       if (!(IntPtr.Zero != (IntPtr)ptr2))
       {
         return null;
@@ -1079,7 +1079,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "NewLoop");
       }
       ON_BrepFace* ptr2 = face.m_ptr;
-      return new OnBrepLoop(Module1.ieq(ptr, (ON_BrepLoop.TYPE)loop_type, ptr2), false, this);
+      return new OnBrepLoop(Module1.ON_Brep_NewLoop(ptr, (ON_BrepLoop.TYPE)loop_type, ptr2), false, this);
     }
 
     public unsafe OnBrepLoop NewLoop(IOnBrepLoop.TYPE lt)
@@ -1089,7 +1089,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewLoop");
       }
-      return new OnBrepLoop(Module1.ieq(ptr, (ON_BrepLoop.TYPE)lt), false, this);
+      return new OnBrepLoop(Module1.ON_Brep_NewLoop(ptr, (ON_BrepLoop.TYPE)lt), false, this);
     }
 
     public unsafe OnBrepLoop NewOuterLoop(int face_index)
@@ -1099,7 +1099,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewOuterLoop");
       }
-      return new OnBrepLoop(Module1.ier(ptr, face_index), false, this);
+      return new OnBrepLoop(Module1.ON_Brep_NewOuterLoop(ptr, face_index), false, this);
     }
 
     /// <summary>
@@ -1116,7 +1116,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepEdge* ptr2 = edge.m_ptr;
       int num = (!bRev3d ? 0 : 1);
       ON_BrepLoop* ptr3 = loop.m_ptr;
-      return new OnBrepTrim(Module1.iet(ptr, ptr2, num, ptr3, -1), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, ptr2, num, ptr3, -1), false, this);
     }
 
     public unsafe OnBrepTrim NewTrim(ref OnBrepEdge edge, bool bRev3d, ref OnBrepLoop loop, int c2i)
@@ -1129,7 +1129,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepEdge* ptr2 = edge.m_ptr;
       int num = (!bRev3d ? 0 : 1);
       ON_BrepLoop* ptr3 = loop.m_ptr;
-      return new OnBrepTrim(Module1.iet(ptr, ptr2, num, ptr3, c2i), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, ptr2, num, ptr3, c2i), false, this);
     }
 
     public unsafe OnBrepTrim NewTrim(ref OnBrepEdge edge, bool bRev3d)
@@ -1141,7 +1141,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepEdge* ptr2 = edge.m_ptr;
       int num = (!bRev3d ? 0 : 1);
-      return new OnBrepTrim(Module1.iet(ptr, ptr2, num, -1), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, ptr2, num, -1), false, this);
     }
 
     public unsafe OnBrepTrim NewTrim(ref OnBrepEdge edge, bool bRev3d, int c2i)
@@ -1153,7 +1153,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepEdge* ptr2 = edge.m_ptr;
       int num = (!bRev3d ? 0 : 1);
-      return new OnBrepTrim(Module1.iet(ptr, ptr2, num, c2i), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, ptr2, num, c2i), false, this);
     }
 
     /// <summary>
@@ -1169,7 +1169,7 @@ namespace MIROZO.OpenNURBS
       }
       int num = (!bRev3d ? 0 : 1);
       ON_BrepLoop* ptr2 = loop.m_ptr;
-      return new OnBrepTrim(Module1.iet(ptr, num, ptr2, -1), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, num, ptr2, -1), false, this);
     }
 
     public unsafe OnBrepTrim NewTrim(bool bRev3d, ref OnBrepLoop loop, int c2i)
@@ -1181,7 +1181,7 @@ namespace MIROZO.OpenNURBS
       }
       int num = (!bRev3d ? 0 : 1);
       ON_BrepLoop* ptr2 = loop.m_ptr;
-      return new OnBrepTrim(Module1.iet(ptr, num, ptr2, c2i), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, num, ptr2, c2i), false, this);
     }
 
     public unsafe OnBrepTrim NewTrim()
@@ -1191,7 +1191,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewTrim");
       }
-      return new OnBrepTrim(Module1.iet(ptr, -1), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, -1), false, this);
     }
 
     public unsafe OnBrepTrim NewTrim(int c2i)
@@ -1201,7 +1201,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "NewTrim");
       }
-      return new OnBrepTrim(Module1.iet(ptr, c2i), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewTrim(ptr, c2i), false, this);
     }
 
     /// <summary>
@@ -1217,7 +1217,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* cptr = ((OnBrepVertex)(object)vertex).m_cptr;
       ON_BrepLoop* ptr2 = loop.m_ptr;
-      return new OnBrepTrim(Module1.ieu(ptr, cptr, ptr2, (ON_Surface.ISO)iso, -1), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewSingularTrim(ptr, cptr, ptr2, (ON_Surface.ISO)iso, -1), false, this);
     }
 
     public unsafe OnBrepTrim NewSingularTrim(IOnBrepVertex vertex, ref OnBrepLoop loop, IOnSurface.ISO iso, int c2i)
@@ -1229,7 +1229,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* cptr = ((OnBrepVertex)(object)vertex).m_cptr;
       ON_BrepLoop* ptr2 = loop.m_ptr;
-      return new OnBrepTrim(Module1.ieu(ptr, cptr, ptr2, (ON_Surface.ISO)iso, c2i), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewSingularTrim(ptr, cptr, ptr2, (ON_Surface.ISO)iso, c2i), false, this);
     }
 
     public unsafe OnBrepVertex NewPointOnFace(ref OnBrepFace face, double s, double t)
@@ -1240,7 +1240,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "NewPointOnFace");
       }
       ON_BrepFace* ptr2 = face.m_ptr;
-      return new OnBrepVertex(Module1.iev(ptr, ptr2, s, t), false, this);
+      return new OnBrepVertex(Module1.ON_Brep_NewPointOnFace(ptr, ptr2, s, t), false, this);
     }
 
     public unsafe OnBrepTrim NewCurveOnFace(ref OnBrepFace face, ref OnBrepEdge edge)
@@ -1253,7 +1253,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFace* ptr2 = face.m_ptr;
       ON_BrepEdge* ptr3 = edge.m_ptr;
       // Without bRev3d, 0 is passed, so the trim follows the edge's own direction.
-      return new OnBrepTrim(Module1.iew(ptr, ptr2, ptr3, 0, -1), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewCurveOnFace(ptr, ptr2, ptr3, 0, -1), false, this);
     }
 
     public unsafe OnBrepTrim NewCurveOnFace(ref OnBrepFace face, ref OnBrepEdge edge, bool bRev3d)
@@ -1266,7 +1266,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFace* ptr2 = face.m_ptr;
       ON_BrepEdge* ptr3 = edge.m_ptr;
       int num = (!bRev3d ? 0 : 1);
-      return new OnBrepTrim(Module1.iew(ptr, ptr2, ptr3, num, -1), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewCurveOnFace(ptr, ptr2, ptr3, num, -1), false, this);
     }
 
     public unsafe OnBrepTrim NewCurveOnFace(ref OnBrepFace face, ref OnBrepEdge edge, bool bRev3d, int c2i)
@@ -1279,7 +1279,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFace* ptr2 = face.m_ptr;
       ON_BrepEdge* ptr3 = edge.m_ptr;
       int num = (!bRev3d ? 0 : 1);
-      return new OnBrepTrim(Module1.iew(ptr, ptr2, ptr3, num, c2i), false, this);
+      return new OnBrepTrim(Module1.ON_Brep_NewCurveOnFace(ptr, ptr2, ptr3, num, c2i), false, this);
     }
 
     /// <summary>
@@ -1294,7 +1294,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "Append");
       }
       OnBrep onBrep = (OnBrep)(object)brep;
-      Module1.iex(ptr, onBrep.constNativePtr);
+      Module1.ON_Brep_Append(ptr, onBrep.constNativePtr);
     }
 
     public unsafe void SetVertices()
@@ -1304,7 +1304,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SetVertices");
       }
-      Module1.iey(ptr);
+      Module1.ON_Brep_SetVertices(ptr);
     }
 
     public unsafe bool SetTrimIsoFlags(ref OnBrepTrim trim)
@@ -1315,7 +1315,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimIsoFlags");
       }
       ON_BrepTrim* ptr2 = trim.m_ptr;
-      return Module1.iez(ptr, ptr2);
+      return Module1.ON_Brep_SetTrimIsoFlags(ptr, ptr2);
     }
 
     public unsafe bool SetTrimIsoFlags(ref OnBrepLoop loop)
@@ -1326,7 +1326,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimIsoFlags");
       }
       ON_BrepLoop* ptr2 = loop.m_ptr;
-      return Module1.iez(ptr, ptr2);
+      return Module1.ON_Brep_SetTrimIsoFlags(ptr, ptr2);
     }
 
     public unsafe bool SetTrimIsoFlags(ref OnBrepFace face)
@@ -1337,7 +1337,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimIsoFlags");
       }
       ON_BrepFace* ptr2 = face.m_ptr;
-      return Module1.iez(ptr, ptr2);
+      return Module1.ON_Brep_SetTrimIsoFlags(ptr, ptr2);
     }
 
     public unsafe bool SetTrimIsoFlags()
@@ -1347,7 +1347,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SetTrimIsoFlags");
       }
-      return Module1.iez(ptr);
+      return Module1.ON_Brep_SetTrimIsoFlags(ptr);
     }
 
     public unsafe IOnBrepTrim.TYPE TrimType(IOnBrepTrim trim)
@@ -1355,14 +1355,14 @@ namespace MIROZO.OpenNURBS
       ON_BrepTrim* cptr = ((OnBrepTrim)(object)trim).m_cptr;
       // With no bLazy argument, 1 is passed for it here. The SetTrimTypeFlags overloads pass 0
       // instead.
-      return (IOnBrepTrim.TYPE)Module1.ifa(this.constNativePtr, cptr, 1);
+      return (IOnBrepTrim.TYPE)Module1.ON_Brep_TrimType(this.constNativePtr, cptr, 1);
     }
 
     public unsafe IOnBrepTrim.TYPE TrimType(IOnBrepTrim trim, bool bLazy)
     {
       ON_BrepTrim* cptr = ((OnBrepTrim)(object)trim).m_cptr;
       int num = (!bLazy ? 0 : 1);
-      return (IOnBrepTrim.TYPE)Module1.ifa(this.constNativePtr, cptr, num);
+      return (IOnBrepTrim.TYPE)Module1.ON_Brep_TrimType(this.constNativePtr, cptr, num);
     }
 
     public unsafe bool SetTrimTypeFlags(ref OnBrepTrim trim)
@@ -1374,7 +1374,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepTrim* ptr2 = trim.m_ptr;
       // The no-bLazy overloads of the tolerance and flag setters pass 0.
-      return Module1.ifb(ptr, ptr2, 0);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, ptr2, 0);
     }
 
     public unsafe bool SetTrimTypeFlags(ref OnBrepTrim trim, bool bLazy)
@@ -1386,7 +1386,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepTrim* ptr2 = trim.m_ptr;
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifb(ptr, ptr2, num);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, ptr2, num);
     }
 
     public unsafe bool SetTrimTypeFlags(ref OnBrepLoop loop)
@@ -1397,7 +1397,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimTypeFlags");
       }
       ON_BrepLoop* ptr2 = loop.m_ptr;
-      return Module1.ifb(ptr, ptr2, 0);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, ptr2, 0);
     }
 
     public unsafe bool SetTrimTypeFlags(ref OnBrepLoop face, bool bLazy)
@@ -1409,7 +1409,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepLoop* ptr2 = face.m_ptr;
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifb(ptr, ptr2, num);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, ptr2, num);
     }
 
     public unsafe bool SetTrimTypeFlags(ref OnBrepFace face)
@@ -1420,7 +1420,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimTypeFlags");
       }
       ON_BrepFace* ptr2 = face.m_ptr;
-      return Module1.ifb(ptr, ptr2, 0);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, ptr2, 0);
     }
 
     public unsafe bool SetTrimTypeFlags(ref OnBrepFace face, bool bLazy)
@@ -1432,7 +1432,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepFace* ptr2 = face.m_ptr;
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifb(ptr, ptr2, num);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, ptr2, num);
     }
 
     public unsafe bool SetTrimTypeFlags()
@@ -1442,7 +1442,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SetTrimTypeFlags");
       }
-      return Module1.ifb(ptr, 0);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, 0);
     }
 
     public unsafe bool SetTrimTypeFlags(bool bLazy)
@@ -1453,7 +1453,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimTypeFlags");
       }
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifb(ptr, num);
+      return Module1.ON_Brep_SetTrimTypeFlags(ptr, num);
     }
 
     /// <summary>
@@ -1463,31 +1463,31 @@ namespace MIROZO.OpenNURBS
     public unsafe bool GetTrim2dStart(int trim_index, ref On2dPoint arg2)
     {
       ON_2dPoint* ptr = arg2.m_ptr;
-      return Module1.ifc(this.constNativePtr, trim_index, ptr);
+      return Module1.ON_Brep_GetTrim2dStart(this.constNativePtr, trim_index, ptr);
     }
 
     public unsafe bool GetTrim2dEnd(int trim_index, ref On2dPoint arg2)
     {
       ON_2dPoint* ptr = arg2.m_ptr;
-      return Module1.ifd(this.constNativePtr, trim_index, ptr);
+      return Module1.ON_Brep_GetTrim2dEnd(this.constNativePtr, trim_index, ptr);
     }
 
     public unsafe bool GetTrim3dStart(int trim_index, ref On3dPoint arg2)
     {
       ON_3dPoint* ptr = arg2.m_ptr;
-      return Module1.ife(this.constNativePtr, trim_index, ptr);
+      return Module1.ON_Brep_GetTrim3dStart(this.constNativePtr, trim_index, ptr);
     }
 
     public unsafe bool GetTrim3dEnd(int trim_index, ref On3dPoint arg2)
     {
       ON_3dPoint* ptr = arg2.m_ptr;
-      return Module1.iff(this.constNativePtr, trim_index, ptr);
+      return Module1.ON_Brep_GetTrim3dEnd(this.constNativePtr, trim_index, ptr);
     }
 
     public unsafe IOnBrepLoop.TYPE ComputeLoopType(IOnBrepLoop loop)
     {
       ON_BrepLoop* cptr = ((OnBrepLoop)(object)loop).m_cptr;
-      return (IOnBrepLoop.TYPE)Module1.ifg(this.constNativePtr, cptr);
+      return (IOnBrepLoop.TYPE)Module1.ON_Brep_ComputeLoopType(this.constNativePtr, cptr);
     }
 
     /// <summary>
@@ -1497,14 +1497,14 @@ namespace MIROZO.OpenNURBS
     public unsafe bool SetVertexTolerance(ref OnBrepVertex vertex)
     {
       ON_BrepVertex* ptr = vertex.m_ptr;
-      return Module1.ifh(this.constNativePtr, ptr, 0);
+      return Module1.ON_Brep_SetVertexTolerance(this.constNativePtr, ptr, 0);
     }
 
     public unsafe bool SetVertexTolerance(ref OnBrepVertex vertex, bool bLazy)
     {
       ON_BrepVertex* ptr = vertex.m_ptr;
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifh(this.constNativePtr, ptr, num);
+      return Module1.ON_Brep_SetVertexTolerance(this.constNativePtr, ptr, num);
     }
 
     public unsafe bool SetVertexTolerances()
@@ -1514,7 +1514,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SetVertexTolerances");
       }
-      return Module1.ifi(ptr, 0);
+      return Module1.ON_Brep_SetVertexTolerances(ptr, 0);
     }
 
     public unsafe bool SetVertexTolerances(bool bLazy)
@@ -1525,7 +1525,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetVertexTolerances");
       }
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifi(ptr, num);
+      return Module1.ON_Brep_SetVertexTolerances(ptr, num);
     }
 
     public unsafe bool SetTrimTolerances()
@@ -1535,7 +1535,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SetTrimTolerances");
       }
-      return Module1.ifj(ptr, 0);
+      return Module1.ON_Brep_SetTrimTolerances(ptr, 0);
     }
 
     public unsafe bool SetTrimTolerances(bool bLazy)
@@ -1546,7 +1546,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimTolerances");
       }
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifj(ptr, num);
+      return Module1.ON_Brep_SetTrimTolerances(ptr, num);
     }
 
     public unsafe bool SetEdgeTolerances()
@@ -1556,7 +1556,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SetEdgeTolerances");
       }
-      return Module1.ifk(ptr, 0);
+      return Module1.ON_Brep_SetEdgeTolerances(ptr, 0);
     }
 
     public unsafe bool SetEdgeTolerances(bool bLazy)
@@ -1567,7 +1567,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetEdgeTolerances");
       }
       int num = (!bLazy ? 0 : 1);
-      return Module1.ifk(ptr, num);
+      return Module1.ON_Brep_SetEdgeTolerances(ptr, num);
     }
 
     /// <summary>
@@ -1582,7 +1582,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SetTolerancesBoxesAndFlags");
       }
-      Module1.ifl(ptr, 0, 1, 1, 1, 1, 1, 1, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, 0, 1, 1, 1, 1, 1, 1, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy)
@@ -1593,7 +1593,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTolerancesBoxesAndFlags");
       }
       int num = (!bLazy ? 0 : 1);
-      Module1.ifl(ptr, num, 1, 1, 1, 1, 1, 1, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, 1, 1, 1, 1, 1, 1, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy, bool bSetVertexTolerances)
@@ -1605,7 +1605,7 @@ namespace MIROZO.OpenNURBS
       }
       int num = (!bLazy ? 0 : 1);
       int num2 = (!bSetVertexTolerances ? 0 : 1);
-      Module1.ifl(ptr, num, num2, 1, 1, 1, 1, 1, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, num2, 1, 1, 1, 1, 1, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy, bool bSetVertexTolerances, bool bSetEdgeTolerances)
@@ -1618,7 +1618,7 @@ namespace MIROZO.OpenNURBS
       int num = (!bLazy ? 0 : 1);
       int num2 = (!bSetVertexTolerances ? 0 : 1);
       int num3 = (!bSetEdgeTolerances ? 0 : 1);
-      Module1.ifl(ptr, num, num2, num3, 1, 1, 1, 1, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, num2, num3, 1, 1, 1, 1, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy, bool bSetVertexTolerances, bool bSetEdgeTolerances, bool bSetTrimTolerances)
@@ -1632,7 +1632,7 @@ namespace MIROZO.OpenNURBS
       int num2 = (!bSetVertexTolerances ? 0 : 1);
       int num3 = (!bSetEdgeTolerances ? 0 : 1);
       int num4 = (!bSetTrimTolerances ? 0 : 1);
-      Module1.ifl(ptr, num, num2, num3, num4, 1, 1, 1, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, num2, num3, num4, 1, 1, 1, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy, bool bSetVertexTolerances, bool bSetEdgeTolerances, bool bSetTrimTolerances, bool bSetTrimIsoFlags)
@@ -1647,7 +1647,7 @@ namespace MIROZO.OpenNURBS
       int num3 = (!bSetEdgeTolerances ? 0 : 1);
       int num4 = (!bSetTrimTolerances ? 0 : 1);
       int num5 = (!bSetTrimIsoFlags ? 0 : 1);
-      Module1.ifl(ptr, num, num2, num3, num4, num5, 1, 1, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, num2, num3, num4, num5, 1, 1, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy, bool bSetVertexTolerances, bool bSetEdgeTolerances, bool bSetTrimTolerances, bool bSetTrimIsoFlags, bool bSetTrimTypeFlags)
@@ -1663,7 +1663,7 @@ namespace MIROZO.OpenNURBS
       int num4 = (!bSetTrimTolerances ? 0 : 1);
       int num5 = (!bSetTrimIsoFlags ? 0 : 1);
       int num6 = (!bSetTrimTypeFlags ? 0 : 1);
-      Module1.ifl(ptr, num, num2, num3, num4, num5, num6, 1, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, num2, num3, num4, num5, num6, 1, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy, bool bSetVertexTolerances, bool bSetEdgeTolerances, bool bSetTrimTolerances, bool bSetTrimIsoFlags, bool bSetTrimTypeFlags, bool bSetLoopTypeFlags)
@@ -1680,7 +1680,7 @@ namespace MIROZO.OpenNURBS
       int num5 = (!bSetTrimIsoFlags ? 0 : 1);
       int num6 = (!bSetTrimTypeFlags ? 0 : 1);
       int num7 = (!bSetLoopTypeFlags ? 0 : 1);
-      Module1.ifl(ptr, num, num2, num3, num4, num5, num6, num7, 1);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, num2, num3, num4, num5, num6, num7, 1);
     }
 
     public unsafe void SetTolerancesBoxesAndFlags(bool bLazy, bool bSetVertexTolerances, bool bSetEdgeTolerances, bool bSetTrimTolerances, bool bSetTrimIsoFlags, bool bSetTrimTypeFlags, bool bSetLoopTypeFlags, bool bSetTrimBoxes)
@@ -1698,7 +1698,7 @@ namespace MIROZO.OpenNURBS
       int num6 = (!bSetTrimTypeFlags ? 0 : 1);
       int num7 = (!bSetLoopTypeFlags ? 0 : 1);
       int num8 = (!bSetTrimBoxes ? 0 : 1);
-      Module1.ifl(ptr, num, num2, num3, num4, num5, num6, num7, num8);
+      Module1.ON_Brep_SetTolerancesBoxesAndFlags(ptr, num, num2, num3, num4, num5, num6, num7, num8);
     }
 
     /// <summary>
@@ -1707,32 +1707,32 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe int SurfaceUseCount(int surface_index)
     {
-      return Module1.ifm(this.constNativePtr, surface_index, 0);
+      return Module1.ON_Brep_SurfaceUseCount(this.constNativePtr, surface_index, 0);
     }
 
     public unsafe int SurfaceUseCount(int surface_index, int max_count)
     {
-      return Module1.ifm(this.constNativePtr, surface_index, max_count);
+      return Module1.ON_Brep_SurfaceUseCount(this.constNativePtr, surface_index, max_count);
     }
 
     public unsafe int EdgeCurveUseCount(int c3_index)
     {
-      return Module1.ifn(this.constNativePtr, c3_index, 0);
+      return Module1.ON_Brep_EdgeCurveUseCount(this.constNativePtr, c3_index, 0);
     }
 
     public unsafe int EdgeCurveUseCount(int c3_index, int max_count)
     {
-      return Module1.ifn(this.constNativePtr, c3_index, max_count);
+      return Module1.ON_Brep_EdgeCurveUseCount(this.constNativePtr, c3_index, max_count);
     }
 
     public unsafe int TrimCurveUseCount(int c2_index)
     {
-      return Module1.ifo(this.constNativePtr, c2_index, 0);
+      return Module1.ON_Brep_TrimCurveUseCount(this.constNativePtr, c2_index, 0);
     }
 
     public unsafe int TrimCurveUseCount(int c2_index, int max_count)
     {
-      return Module1.ifo(this.constNativePtr, c2_index, max_count);
+      return Module1.ON_Brep_TrimCurveUseCount(this.constNativePtr, c2_index, max_count);
     }
 
     /// <summary>
@@ -1785,7 +1785,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_BrepLoop* cptr2 = ((OnBrepLoop)(object)loop).m_cptr;
-      ON_Curve* ptr = Module1.ifp(cptr, cptr2, 0);
+      ON_Curve* ptr = Module1.ON_Brep_Loop3dCurve(cptr, cptr2, 0);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -1798,7 +1798,7 @@ namespace MIROZO.OpenNURBS
       ON_Brep* cptr = this.constNativePtr;
       ON_BrepLoop* cptr2 = ((OnBrepLoop)(object)loop).m_cptr;
       int num = (!bRevCurveIfFaceRevIsTrue ? 0 : 1);
-      ON_Curve* ptr = Module1.ifp(cptr, cptr2, num);
+      ON_Curve* ptr = Module1.ON_Brep_Loop3dCurve(cptr, cptr2, num);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -1810,7 +1810,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_BrepLoop* cptr2 = ((OnBrepLoop)(object)loop).m_cptr;
-      ON_Curve* ptr = Module1.ifq(cptr, cptr2);
+      ON_Curve* ptr = Module1.ON_Brep_Loop2dCurve(cptr, cptr2);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -1820,34 +1820,34 @@ namespace MIROZO.OpenNURBS
 
     public unsafe bool IsSolid()
     {
-      return Module1.ifr(this.constNativePtr);
+      return Module1.ON_Brep_IsSolid(this.constNativePtr);
     }
 
     public unsafe bool IsManifold()
     {
       // Null out-pointers are passed, so only the manifold verdict is asked for.
-      return Module1.ifs(this.constNativePtr, (int *)0, (IntPtr)0);
+      return Module1.ON_Brep_IsManifold(this.constNativePtr, (int *)0, (IntPtr)0);
     }
 
     public unsafe bool IsPointInside(IOn3dPoint P, double tolerance, bool bStrictlyInside)
     {
       ON_3dPoint* cptr = ((On3dPoint)(object)P).constPointer;
-      return Module1.ift(this.constNativePtr, *cptr, tolerance, bStrictlyInside);
+      return Module1.ON_Brep_IsPointInside(this.constNativePtr, *cptr, tolerance, bStrictlyInside);
     }
 
     public unsafe bool IsSurface()
     {
-      return Module1.ifu(this.constNativePtr);
+      return Module1.ON_Brep_IsSurface(this.constNativePtr);
     }
 
     public unsafe bool FaceIsSurface(int face_index)
     {
-      return Module1.ifv(this.constNativePtr, face_index);
+      return Module1.ON_Brep_FaceIsSurface(this.constNativePtr, face_index);
     }
 
     public unsafe bool LoopIsSurfaceBoundary(int loop_index)
     {
-      return Module1.ifw(this.constNativePtr, loop_index);
+      return Module1.ON_Brep_LoopIsSurfaceBoundary(this.constNativePtr, loop_index);
     }
 
     public unsafe bool FlipReversedSurfaces()
@@ -1857,7 +1857,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "FlipReversedSurfaces");
       }
-      return Module1.ifx(ptr);
+      return Module1.ON_Brep_FlipReversedSurfaces(ptr);
     }
 
     public unsafe bool SetTrimDomain(int trim_index, IOnInterval arg2)
@@ -1868,7 +1868,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetTrimDomain");
       }
       ON_Interval* cptr = ((OnInterval)(object)arg2).m_cptr;
-      return Module1.ify(ptr, trim_index, cptr);
+      return Module1.ON_Brep_SetTrimDomain(ptr, trim_index, cptr);
     }
 
     public unsafe bool SetEdgeDomain(int edge_index, IOnInterval arg2)
@@ -1879,7 +1879,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SetEdgeDomain");
       }
       ON_Interval* cptr = ((OnInterval)(object)arg2).m_cptr;
-      return Module1.ifz(ptr, edge_index, cptr);
+      return Module1.ON_Brep_SetEdgeDomain(ptr, edge_index, cptr);
     }
 
     public unsafe void Flip()
@@ -1889,7 +1889,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Flip");
       }
-      Module1.iga(ptr);
+      Module1.ON_Brep_Flip(ptr);
     }
 
     public unsafe void FlipFace(ref OnBrepFace face)
@@ -1900,7 +1900,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "FlipFace");
       }
       ON_BrepFace* ptr2 = face.m_ptr;
-      Module1.igb(ptr, ptr2);
+      Module1.ON_Brep_FlipFace(ptr, ptr2);
     }
 
     public unsafe void FlipLoop(ref OnBrepLoop loop)
@@ -1911,7 +1911,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "FlipLoop");
       }
       ON_BrepLoop* ptr2 = loop.m_ptr;
-      Module1.igc(ptr, ptr2);
+      Module1.ON_Brep_FlipLoop(ptr, ptr2);
     }
 
     /// <summary>
@@ -1920,7 +1920,7 @@ namespace MIROZO.OpenNURBS
     public unsafe int LoopDirection(IOnBrepLoop loop)
     {
       ON_BrepLoop* cptr = ((OnBrepLoop)(object)loop).m_cptr;
-      return Module1.igd(this.constNativePtr, cptr);
+      return Module1.ON_Brep_LoopDirection(this.constNativePtr, cptr);
     }
 
     /// <summary>
@@ -1929,7 +1929,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool SortFaceLoops(ref OnBrepFace face)
     {
       ON_BrepFace* ptr = face.m_ptr;
-      return Module1.ige(this.constNativePtr, ptr);
+      return Module1.ON_Brep_SortFaceLoops(this.constNativePtr, ptr);
     }
 
     public unsafe bool RebuildEdges(ref OnBrepFace face, double tolerance, bool bRebuildSharedEdges, bool bRebuildVertices)
@@ -1942,7 +1942,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFace* ptr2 = face.m_ptr;
       int num = (!bRebuildSharedEdges ? 0 : 1);
       int num2 = (!bRebuildVertices ? 0 : 1);
-      return Module1.igf(ptr, ptr2, tolerance, num, num2);
+      return Module1.ON_Brep_RebuildEdges(ptr, ptr2, tolerance, num, num2);
     }
 
     public unsafe bool JoinEdges(ref OnBrepEdge edge, ref OnBrepEdge other_edge, double join_tolerance)
@@ -1955,7 +1955,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepEdge* ptr2 = edge.m_ptr;
       ON_BrepEdge* ptr3 = other_edge.m_ptr;
       // Face orientation is checked (1) unless the caller opts out.
-      return Module1.igg(ptr, ptr2, ptr3, join_tolerance, 1);
+      return Module1.ON_Brep_JoinEdges(ptr, ptr2, ptr3, join_tolerance, 1);
     }
 
     public unsafe bool JoinEdges(ref OnBrepEdge edge, ref OnBrepEdge other_edge, double join_tolerance, bool bCheckFaceOrientaion)
@@ -1968,7 +1968,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepEdge* ptr2 = edge.m_ptr;
       ON_BrepEdge* ptr3 = other_edge.m_ptr;
       int num = (!bCheckFaceOrientaion ? 0 : 1);
-      return Module1.igg(ptr, ptr2, ptr3, join_tolerance, num);
+      return Module1.ON_Brep_JoinEdges(ptr, ptr2, ptr3, join_tolerance, num);
     }
 
     public unsafe bool CombineCoincidentVertices(ref OnBrepVertex vertex0, ref OnBrepVertex vertex1)
@@ -1980,7 +1980,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* ptr2 = vertex0.m_ptr;
       ON_BrepVertex* ptr3 = vertex1.m_ptr;
-      return Module1.igh(ptr, ptr2, ptr3);
+      return Module1.ON_Brep_CombineCoincidentVertices(ptr, ptr2, ptr3);
     }
 
     public unsafe bool CombineCoincidentEdges(ref OnBrepEdge edge0, ref OnBrepEdge edge1)
@@ -1992,7 +1992,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepEdge* ptr2 = edge0.m_ptr;
       ON_BrepEdge* ptr3 = edge1.m_ptr;
-      return Module1.igi(ptr, ptr2, ptr3);
+      return Module1.ON_Brep_CombineCoincidentEdges(ptr, ptr2, ptr3);
     }
 
     public unsafe OnBrepEdge CombineContiguousEdges(int edge_index0, int edge_index1)
@@ -2004,7 +2004,7 @@ namespace MIROZO.OpenNURBS
       }
       // Returns null when the two edges cannot be combined. The default angle tolerance is one
       // degree in radians.
-      ON_BrepEdge* ptr2 = Module1.igj(ptr, edge_index0, edge_index1, 0.017453292519943295);
+      ON_BrepEdge* ptr2 = Module1.ON_Brep_CombineContiguousEdges(ptr, edge_index0, edge_index1, 0.017453292519943295);
       if (!(IntPtr.Zero != (IntPtr)ptr2))
       {
         return null;
@@ -2019,7 +2019,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CombineContiguousEdges");
       }
-      ON_BrepEdge* ptr2 = Module1.igj(ptr, edge_index0, edge_index1, angle_tolerance_radians);
+      ON_BrepEdge* ptr2 = Module1.ON_Brep_CombineContiguousEdges(ptr, edge_index0, edge_index1, angle_tolerance_radians);
       if (!(IntPtr.Zero != (IntPtr)ptr2))
       {
         return null;
@@ -2039,7 +2039,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SplitEdge");
       }
       NativeDoubleArray* cptr = ((Arraydouble)(object)trim_t).m_cptr;
-      return Module1.igk(ptr, edge_index, edge_t, cptr, -1, true);
+      return Module1.ON_Brep_SplitEdge(ptr, edge_index, edge_t, cptr, -1, true);
     }
 
     public unsafe bool SplitEdge(int edge_index, double edge_t, IArraydouble trim_t, int vertex_index)
@@ -2050,7 +2050,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SplitEdge");
       }
       NativeDoubleArray* cptr = ((Arraydouble)(object)trim_t).m_cptr;
-      return Module1.igk(ptr, edge_index, edge_t, cptr, vertex_index, true);
+      return Module1.ON_Brep_SplitEdge(ptr, edge_index, edge_t, cptr, vertex_index, true);
     }
 
     public unsafe bool SplitEdge(int edge_index, double edge_t, IArraydouble trim_t, int vertex_index, bool bSetTrimBoxesAndFlags)
@@ -2061,7 +2061,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SplitEdge");
       }
       NativeDoubleArray* cptr = ((Arraydouble)(object)trim_t).m_cptr;
-      return Module1.igk(ptr, edge_index, edge_t, cptr, vertex_index, bSetTrimBoxesAndFlags);
+      return Module1.ON_Brep_SplitEdge(ptr, edge_index, edge_t, cptr, vertex_index, bSetTrimBoxesAndFlags);
     }
 
     public unsafe bool SplitClosedFaces()
@@ -2072,7 +2072,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "SplitClosedFaces");
       }
       // min_degree 0 is passed when none is given.
-      return Module1.igl(ptr, 0);
+      return Module1.ON_Brep_SplitClosedFaces(ptr, 0);
     }
 
     public unsafe bool SplitClosedFaces(int min_degree)
@@ -2082,7 +2082,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SplitClosedFaces");
       }
-      return Module1.igl(ptr, min_degree);
+      return Module1.ON_Brep_SplitClosedFaces(ptr, min_degree);
     }
 
     public unsafe bool SplitBipolarFaces()
@@ -2092,7 +2092,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "SplitBipolarFaces");
       }
-      return Module1.igm(ptr);
+      return Module1.ON_Brep_SplitBipolarFaces(ptr);
     }
 
     public unsafe void DeleteVertex(ref OnBrepVertex vertex)
@@ -2103,7 +2103,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "DeleteVertex");
       }
       ON_BrepVertex* ptr2 = vertex.m_ptr;
-      Module1.ign(ptr, ptr2);
+      Module1.ON_Brep_DeleteVertex(ptr, ptr2);
     }
 
     public unsafe void DeleteEdge(ref OnBrepEdge edge, bool bDeleteEdgeVertices)
@@ -2115,7 +2115,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepEdge* ptr2 = edge.m_ptr;
       int num = (!bDeleteEdgeVertices ? 0 : 1);
-      Module1.igo(ptr, ptr2, num);
+      Module1.ON_Brep_DeleteEdge(ptr, ptr2, num);
     }
 
     public unsafe void DeleteTrim(ref OnBrepTrim trim, bool bDeleteTrimEdges)
@@ -2127,7 +2127,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepTrim* ptr2 = trim.m_ptr;
       int num = (!bDeleteTrimEdges ? 0 : 1);
-      Module1.igp(ptr, ptr2, num);
+      Module1.ON_Brep_DeleteTrim(ptr, ptr2, num);
     }
 
     public unsafe void DeleteLoop(ref OnBrepLoop loop, bool bDeleteLoopEdges)
@@ -2139,7 +2139,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepLoop* ptr2 = loop.m_ptr;
       int num = (!bDeleteLoopEdges ? 0 : 1);
-      Module1.igq(ptr, ptr2, num);
+      Module1.ON_Brep_DeleteLoop(ptr, ptr2, num);
     }
 
     public unsafe void DeleteFace(ref OnBrepFace face, bool bDeleteFaceEdges)
@@ -2151,7 +2151,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepFace* ptr2 = face.m_ptr;
       int num = (!bDeleteFaceEdges ? 0 : 1);
-      Module1.igr(ptr, ptr2, num);
+      Module1.ON_Brep_DeleteFace(ptr, ptr2, num);
     }
 
     public unsafe void DeleteSurface(int s_index)
@@ -2161,7 +2161,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "DeleteSurface");
       }
-      Module1.igs(ptr, s_index);
+      Module1.ON_Brep_DeleteSurface(ptr, s_index);
     }
 
     public unsafe void Delete2dCurve(int c2_index)
@@ -2171,7 +2171,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Delete2dCurve");
       }
-      Module1.igt(ptr, c2_index);
+      Module1.ON_Brep_Delete2dCurve(ptr, c2_index);
     }
 
     public unsafe void Delete3dCurve(int c3_index)
@@ -2181,7 +2181,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Delete3dCurve");
       }
-      Module1.igu(ptr, c3_index);
+      Module1.ON_Brep_Delete3dCurve(ptr, c3_index);
     }
 
     public unsafe void LabelConnectedComponent(int face_index, int label)
@@ -2191,7 +2191,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "LabelConnectedComponent");
       }
-      Module1.igv(ptr, face_index, label);
+      Module1.ON_Brep_LabelConnectedComponent(ptr, face_index, label);
     }
 
     public unsafe int LabelConnectedComponents()
@@ -2201,17 +2201,17 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "LabelConnectedComponents");
       }
-      return Module1.igw(ptr);
+      return Module1.ON_Brep_LabelConnectedComponents(ptr);
     }
 
     public unsafe bool HasRegionTopology()
     {
-      return Module1.igz(this.constNativePtr);
+      return Module1.ON_Brep_HasRegionTopology(this.constNativePtr);
     }
 
     public unsafe IOnBrepRegionTopology RegionTopology()
     {
-      return new OnBrepRegionTopology(Module1.iha(this.constNativePtr), this);
+      return new OnBrepRegionTopology(Module1.ON_Brep_RegionTopology(this.constNativePtr), this);
     }
 
     public unsafe void DestroyRegionTopology()
@@ -2221,7 +2221,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "DestroyRegionTopology");
       }
-      Module1.ihb(ptr);
+      Module1.ON_Brep_DestroyRegionTopology(ptr);
     }
 
     /// <summary>
@@ -2231,7 +2231,7 @@ namespace MIROZO.OpenNURBS
     public unsafe OnBrep DuplicateFace(int face_index, bool bDuplicateMeshes)
     {
       int num = (!bDuplicateMeshes ? 0 : 1);
-      ON_Brep* ptr = Module1.ihc(this.constNativePtr, face_index, num);
+      ON_Brep* ptr = Module1.ON_Brep_DuplicateFace(this.constNativePtr, face_index, num);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2250,7 +2250,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "ExtractFace");
       }
-      return new OnBrep(Module1.ihe(ptr, face_index), true, null);
+      return new OnBrep(Module1.ON_Brep_ExtractFace(ptr, face_index), true, null);
     }
 
     public unsafe bool StandardizeEdgeCurve(int edge_index, bool bAdjustEnds)
@@ -2260,7 +2260,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "StandardizeEdgeCurve");
       }
-      return Module1.ihf(ptr, edge_index, bAdjustEnds);
+      return Module1.ON_Brep_StandardizeEdgeCurve(ptr, edge_index, bAdjustEnds);
     }
 
     public unsafe void StandardizeEdgeCurves(bool bAdjustEnds)
@@ -2270,7 +2270,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "StandardizeEdgeCurves");
       }
-      Module1.ihg(ptr, bAdjustEnds);
+      Module1.ON_Brep_StandardizeEdgeCurves(ptr, bAdjustEnds);
     }
 
     public unsafe bool StandardizeTrimCurve(int trim_index)
@@ -2280,7 +2280,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "StandardizeTrimCurve");
       }
-      return Module1.ihh(ptr, trim_index);
+      return Module1.ON_Brep_StandardizeTrimCurve(ptr, trim_index);
     }
 
     public unsafe void StandardizeTrimCurves()
@@ -2290,7 +2290,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "StandardizeTrimCurves");
       }
-      Module1.ihi(ptr);
+      Module1.ON_Brep_StandardizeTrimCurves(ptr);
     }
 
     public unsafe bool StandardizeFaceSurface(int face_index)
@@ -2300,7 +2300,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "StandardizeFaceSurface");
       }
-      return Module1.ihj(ptr, face_index);
+      return Module1.ON_Brep_StandardizeFaceSurface(ptr, face_index);
     }
 
     public unsafe void StardardizeFaceSurfaces()
@@ -2310,7 +2310,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "StardardizeFaceSurfaces");
       }
-      Module1.ihk(ptr);
+      Module1.ON_Brep_StardardizeFaceSurfaces(ptr);
     }
 
     public unsafe void Standardize()
@@ -2320,7 +2320,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Standardize");
       }
-      Module1.ihl(ptr);
+      Module1.ON_Brep_Standardize(ptr);
     }
 
     public unsafe bool ShrinkSurface(ref OnBrepFace face)
@@ -2332,7 +2332,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepFace* ptr2 = face.m_ptr;
       // DisableSide 0 is passed when none is given.
-      return Module1.ihm(ptr, ptr2, 0);
+      return Module1.ON_Brep_ShrinkSurface(ptr, ptr2, 0);
     }
 
     public unsafe bool ShrinkSurface(ref OnBrepFace face, int DisableSide)
@@ -2343,7 +2343,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "ShrinkSurface");
       }
       ON_BrepFace* ptr2 = face.m_ptr;
-      return Module1.ihm(ptr, ptr2, DisableSide);
+      return Module1.ON_Brep_ShrinkSurface(ptr, ptr2, DisableSide);
     }
 
     public unsafe bool ShrinkSurfaces()
@@ -2353,7 +2353,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "ShrinkSurfaces");
       }
-      return Module1.ihn(ptr);
+      return Module1.ON_Brep_ShrinkSurfaces(ptr);
     }
 
     /// <summary>
@@ -2367,7 +2367,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Compact");
       }
-      return Module1.iho(ptr);
+      return Module1.ON_Brep_Compact(ptr);
     }
 
     public unsafe bool CullUnusedFaces()
@@ -2377,7 +2377,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnusedFaces");
       }
-      return Module1.ihp(ptr);
+      return Module1.ON_Brep_CullUnusedFaces(ptr);
     }
 
     public unsafe bool CullUnusedLoops()
@@ -2387,7 +2387,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnusedLoops");
       }
-      return Module1.ihq(ptr);
+      return Module1.ON_Brep_CullUnusedLoops(ptr);
     }
 
     public unsafe bool CullUnusedTrims()
@@ -2397,7 +2397,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnusedTrims");
       }
-      return Module1.ihr(ptr);
+      return Module1.ON_Brep_CullUnusedTrims(ptr);
     }
 
     public unsafe bool CullUnusedEdges()
@@ -2407,7 +2407,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnusedEdges");
       }
-      return Module1.ihs(ptr);
+      return Module1.ON_Brep_CullUnusedEdges(ptr);
     }
 
     public unsafe bool CullUnusedVertices()
@@ -2417,7 +2417,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnusedVertices");
       }
-      return Module1.iht(ptr);
+      return Module1.ON_Brep_CullUnusedVertices(ptr);
     }
 
     public unsafe bool CullUnused3dCurves()
@@ -2427,7 +2427,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnused3dCurves");
       }
-      return Module1.ihu(ptr);
+      return Module1.ON_Brep_CullUnused3dCurves(ptr);
     }
 
     public unsafe bool CullUnused2dCurves()
@@ -2437,7 +2437,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnused2dCurves");
       }
-      return Module1.ihv(ptr);
+      return Module1.ON_Brep_CullUnused2dCurves(ptr);
     }
 
     public unsafe bool CullUnusedSurfaces()
@@ -2447,28 +2447,28 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CullUnusedSurfaces");
       }
-      return Module1.ihw(ptr);
+      return Module1.ON_Brep_CullUnusedSurfaces(ptr);
     }
 
     public unsafe int PrevTrim(int index)
     {
-      return Module1.ihx(this.constNativePtr, index);
+      return Module1.ON_Brep_PrevTrim(this.constNativePtr, index);
     }
 
     public unsafe int NextTrim(int index)
     {
-      return Module1.ihy(this.constNativePtr, index);
+      return Module1.ON_Brep_NextTrim(this.constNativePtr, index);
     }
 
     public unsafe int PrevEdge(int current_edge_index, int endi)
     {
       // The trailing 0 is passed as the last native argument in the Prev and Next edge calls.
-      return Module1.ihz(this.constNativePtr, current_edge_index, endi, 0);
+      return Module1.ON_Brep_PrevEdge(this.constNativePtr, current_edge_index, endi, 0);
     }
 
     public unsafe int NextEdge(int current_edge_index, int endi)
     {
-      return Module1.iia(this.constNativePtr, current_edge_index, endi, 0);
+      return Module1.ON_Brep_NextEdge(this.constNativePtr, current_edge_index, endi, 0);
     }
 
     /// <summary>
@@ -2479,7 +2479,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_COMPONENT_INDEX* cptr2 = ((OnCOMPONENT_INDEX)(object)component_index).m_cptr;
-      ON_Geometry* ptr = Module1.iib(cptr, *cptr2);
+      ON_Geometry* ptr = Module1.ON_Brep_BrepComponent(cptr, *cptr2);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2491,7 +2491,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_COMPONENT_INDEX* cptr2 = ((OnCOMPONENT_INDEX)(object)vertex_index).m_cptr;
-      ON_BrepVertex* ptr = Module1.iic(cptr, *cptr2);
+      ON_BrepVertex* ptr = Module1.ON_Brep_Vertex(cptr, *cptr2);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2505,7 +2505,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe OnBrepVertex Vertex(int vertex_index)
     {
-      ON_BrepVertex* ptr = Module1.iic(this.constNativePtr, vertex_index);
+      ON_BrepVertex* ptr = Module1.ON_Brep_Vertex(this.constNativePtr, vertex_index);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2517,7 +2517,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_COMPONENT_INDEX* cptr2 = ((OnCOMPONENT_INDEX)(object)edge_index).m_cptr;
-      ON_BrepEdge* ptr = Module1.iid(cptr, *cptr2);
+      ON_BrepEdge* ptr = Module1.ON_Brep_Edge(cptr, *cptr2);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2527,7 +2527,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrepEdge Edge(int edge_index)
     {
-      ON_BrepEdge* ptr = Module1.iid(this.constNativePtr, edge_index);
+      ON_BrepEdge* ptr = Module1.ON_Brep_Edge(this.constNativePtr, edge_index);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2539,7 +2539,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_COMPONENT_INDEX* cptr2 = ((OnCOMPONENT_INDEX)(object)trim_index).m_cptr;
-      ON_BrepTrim* ptr = Module1.iie(cptr, *cptr2);
+      ON_BrepTrim* ptr = Module1.ON_Brep_Trim(cptr, *cptr2);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2549,7 +2549,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrepTrim Trim(int trim_index)
     {
-      ON_BrepTrim* ptr = Module1.iie(this.constNativePtr, trim_index);
+      ON_BrepTrim* ptr = Module1.ON_Brep_Trim(this.constNativePtr, trim_index);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2561,7 +2561,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_COMPONENT_INDEX* cptr2 = ((OnCOMPONENT_INDEX)(object)loop_index).m_cptr;
-      ON_BrepLoop* ptr = Module1.iif(cptr, *cptr2);
+      ON_BrepLoop* ptr = Module1.ON_Brep_Loop(cptr, *cptr2);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2571,7 +2571,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrepLoop Loop(int loop_index)
     {
-      ON_BrepLoop* ptr = Module1.iif(this.constNativePtr, loop_index);
+      ON_BrepLoop* ptr = Module1.ON_Brep_Loop(this.constNativePtr, loop_index);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2583,7 +2583,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_Brep* cptr = this.constNativePtr;
       ON_COMPONENT_INDEX* cptr2 = ((OnCOMPONENT_INDEX)(object)face_index).m_cptr;
-      ON_BrepFace* ptr = Module1.iig(cptr, *cptr2);
+      ON_BrepFace* ptr = Module1.ON_Brep_Face(cptr, *cptr2);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2593,7 +2593,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrepFace Face(int face_index)
     {
-      ON_BrepFace* ptr = Module1.iig(this.constNativePtr, face_index);
+      ON_BrepFace* ptr = Module1.ON_Brep_Face(this.constNativePtr, face_index);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2609,7 +2609,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrep", "RemoveSlits");
       }
       ON_BrepFace* ptr2 = F.m_ptr;
-      return Module1.iih(ptr, ptr2);
+      return Module1.ON_Brep_RemoveSlits(ptr, ptr2);
     }
 
     public unsafe bool RemoveSlits()
@@ -2619,7 +2619,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "RemoveSlits");
       }
-      return Module1.iih(ptr);
+      return Module1.ON_Brep_RemoveSlits(ptr);
     }
 
     public unsafe bool RemoveNesting(bool bExtractSingleSegments)
@@ -2629,7 +2629,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "RemoveNesting");
       }
-      return Module1.iii(ptr, bExtractSingleSegments, true, true);
+      return Module1.ON_Brep_RemoveNesting(ptr, bExtractSingleSegments, true, true);
     }
 
     public unsafe bool RemoveNesting(bool bExtractSingleSegments, bool bEdges)
@@ -2639,7 +2639,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "RemoveNesting");
       }
-      return Module1.iii(ptr, bExtractSingleSegments, bEdges, true);
+      return Module1.ON_Brep_RemoveNesting(ptr, bExtractSingleSegments, bEdges, true);
     }
 
     public unsafe bool RemoveNesting(bool bExtractSingleSegments, bool bEdges, bool bTrimCurves)
@@ -2649,7 +2649,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "RemoveNesting");
       }
-      return Module1.iii(ptr, bExtractSingleSegments, bEdges, bTrimCurves);
+      return Module1.ON_Brep_RemoveNesting(ptr, bExtractSingleSegments, bEdges, bTrimCurves);
     }
 
     public unsafe bool CollapseEdge(int edge_index)
@@ -2661,7 +2661,7 @@ namespace MIROZO.OpenNURBS
       }
       // The default closes the trim gap, and a vertex_index of -1 lets the native call pick the
       // surviving vertex.
-      return Module1.iij(ptr, edge_index, true, -1);
+      return Module1.ON_Brep_CollapseEdge(ptr, edge_index, true, -1);
     }
 
     public unsafe bool CollapseEdge(int edge_index, bool bCloseTrimGap)
@@ -2671,7 +2671,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CollapseEdge");
       }
-      return Module1.iij(ptr, edge_index, bCloseTrimGap, -1);
+      return Module1.ON_Brep_CollapseEdge(ptr, edge_index, bCloseTrimGap, -1);
     }
 
     public unsafe bool CollapseEdge(int edge_index, bool bCloseTrimGap, int vertex_index)
@@ -2681,7 +2681,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "CollapseEdge");
       }
-      return Module1.iij(ptr, edge_index, bCloseTrimGap, vertex_index);
+      return Module1.ON_Brep_CollapseEdge(ptr, edge_index, bCloseTrimGap, vertex_index);
     }
 
     public unsafe bool ChangeVertex(int old_vi, int new_vi, bool bClearTolerances)
@@ -2691,7 +2691,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "ChangeVertex");
       }
-      return Module1.iik(ptr, old_vi, new_vi, bClearTolerances);
+      return Module1.ON_Brep_ChangeVertex(ptr, old_vi, new_vi, bClearTolerances);
     }
 
     public unsafe bool CloseTrimGap(ref OnBrepTrim trim0, ref OnBrepTrim trim1)
@@ -2703,7 +2703,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepTrim* ptr2 = trim0.m_ptr;
       ON_BrepTrim* ptr3 = trim1.m_ptr;
-      return Module1.iil(ptr, ptr2, ptr3);
+      return Module1.ON_Brep_CloseTrimGap(ptr, ptr2, ptr3);
     }
 
     public unsafe int RemoveWireEdges()
@@ -2715,7 +2715,7 @@ namespace MIROZO.OpenNURBS
       }
       // Deletes the wire edges' vertices too unless told otherwise. The int result is passed on
       // unchanged from the native call.
-      return Module1.iim(ptr, true);
+      return Module1.ON_Brep_RemoveWireEdges(ptr, true);
     }
 
     public unsafe int RemoveWireEdges(bool bDeleteVertices)
@@ -2725,7 +2725,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "RemoveWireEdges");
       }
-      return Module1.iim(ptr, bDeleteVertices);
+      return Module1.ON_Brep_RemoveWireEdges(ptr, bDeleteVertices);
     }
 
     public unsafe int RemoveWireVertices()
@@ -2735,7 +2735,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "RemoveWireVertices");
       }
-      return Module1.iin(ptr);
+      return Module1.ON_Brep_RemoveWireVertices(ptr);
     }
 
     /// <summary>
@@ -2748,7 +2748,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Clear_vertex_user_i");
       }
-      Module1.iio(ptr);
+      Module1.ON_Brep_Clear_vertex_user_i(ptr);
     }
 
     public unsafe void Clear_edge_user_i()
@@ -2758,7 +2758,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Clear_edge_user_i");
       }
-      Module1.iip(ptr);
+      Module1.ON_Brep_Clear_edge_user_i(ptr);
     }
 
     public unsafe void Clear_edge_user_i(int i)
@@ -2768,7 +2768,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Clear_edge_user_i");
       }
-      Module1.iip(ptr, i);
+      Module1.ON_Brep_Clear_edge_user_i(ptr, i);
     }
 
     public unsafe void Clear_trim_user_i()
@@ -2778,7 +2778,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Clear_trim_user_i");
       }
-      Module1.iiq(ptr);
+      Module1.ON_Brep_Clear_trim_user_i(ptr);
     }
 
     public unsafe void Clear_loop_user_i()
@@ -2788,7 +2788,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Clear_loop_user_i");
       }
-      Module1.iir(ptr);
+      Module1.ON_Brep_Clear_loop_user_i(ptr);
     }
 
     public unsafe void Clear_face_user_i()
@@ -2798,7 +2798,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Clear_face_user_i");
       }
-      Module1.iis(ptr);
+      Module1.ON_Brep_Clear_face_user_i(ptr);
     }
 
     public unsafe void Clear_user_i()
@@ -2808,14 +2808,14 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnBrep", "Clear_user_i");
       }
-      Module1.iit(ptr);
+      Module1.ON_Brep_Clear_user_i(ptr);
     }
 
     public unsafe OnBrep Duplicate()
     {
       // A deep native copy owned by the result, so it is independent of this wrapper's const
       // state.
-      ON_Brep* ptr = Module1.idl(this.constNativePtr);
+      ON_Brep* ptr = Module1.ON_Brep_Duplicate(this.constNativePtr);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2829,7 +2829,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe static OnBrep Cast(OnObject from)
     {
-      ON_Brep* ptr = Module1.ktb(from.m_ptr);
+      ON_Brep* ptr = Module1.ON_Brep_Cast(from.m_ptr);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;
@@ -2842,7 +2842,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe static IOnBrep ConstCast(IOnObject from)
     {
-      ON_Brep* ptr = Module1.idk(((OnObject)(object)from).m_cptr);
+      ON_Brep* ptr = Module1.ON_Brep_ConstCast(((OnObject)(object)from).m_cptr);
       if (!(IntPtr.Zero != (IntPtr)ptr))
       {
         return null;

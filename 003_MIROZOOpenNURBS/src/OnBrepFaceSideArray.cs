@@ -64,7 +64,7 @@ namespace MIROZO.OpenNURBS
       {
         try
         {
-          ON_BrepFaceSideArray* constructed = Module1.bhg(ptr);
+          ON_BrepFaceSideArray* constructed = Module1.ON_BrepFaceSideArray_New(ptr);
           ptr = constructed;
         }
         catch
@@ -248,7 +248,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Remove");
-      Module1.cng((FaceSideArrayHeader*)ptr, index);
+      Module1.Array_ON_BrepFaceSide_Remove((FaceSideArrayHeader*)ptr, index);
     }
     /// <summary>
     /// Removes the last item in the array.
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Remove");
-      Module1.cng((FaceSideArrayHeader*)ptr, *CountField(ptr)-1);
+      Module1.Array_ON_BrepFaceSide_Remove((FaceSideArrayHeader*)ptr, *CountField(ptr)-1);
     }
     /// <summary>
     /// Empties the array.
@@ -268,7 +268,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Empty");
-      Module1.cnh((FaceSideArrayHeader*)ptr);
+      Module1.Array_ON_BrepFaceSide_Empty((FaceSideArrayHeader*)ptr);
     }
     /// <summary>
     /// Reverses the layout of items in the array.
@@ -278,7 +278,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Reverse");
-      Module1.cni((FaceSideArrayHeader*)ptr);
+      Module1.Array_ON_BrepFaceSide_Reverse((FaceSideArrayHeader*)ptr);
     }
     /// <summary>
     /// Swaps the items in the array between the specified indices.
@@ -290,7 +290,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Swap");
-      Module1.cnj((FaceSideArrayHeader*)ptr, index0, index1);
+      Module1.Array_ON_BrepFaceSide_Swap((FaceSideArrayHeader*)ptr, index0, index1);
     }
     /// <summary>
     /// Zeroes the internal memory of the array.
@@ -300,7 +300,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Zero");
-      Module1.cnm((FaceSideArrayHeader*)ptr);
+      Module1.Array_ON_BrepFaceSide_Zero((FaceSideArrayHeader*)ptr);
     }
     /// <summary>
     /// Sets the capacity to the specified value if it is currently less than that number. This will keep the current data intact.
@@ -312,7 +312,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Reserve");
       if (*CapacityField(ptr) < capacity)
-        Module1.cns((FaceSideArrayHeader*)ptr, capacity);
+        Module1.Array_ON_BrepFaceSide_SetCapacity((FaceSideArrayHeader*)ptr, capacity);
     }
     /// <summary>
     /// Shrinks the array to the smallest size needed to contain all its current items.
@@ -323,7 +323,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Shrink");
       // Sets the capacity to the current count.
-      Module1.cns((FaceSideArrayHeader*)ptr, *CountField(ptr));
+      Module1.Array_ON_BrepFaceSide_SetCapacity((FaceSideArrayHeader*)ptr, *CountField(ptr));
     }
     /// <summary>
     /// Destroys the existing array by deallocating its m_a[].
@@ -334,7 +334,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Destroy");
       // Sets the capacity to zero through the same call used by Shrink and SetCapacity.
-      Module1.cns((FaceSideArrayHeader*)ptr, 0);
+      Module1.Array_ON_BrepFaceSide_SetCapacity((FaceSideArrayHeader*)ptr, 0);
     }
     /// <summary>
     /// Sets the count of the array.
@@ -359,7 +359,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "SetCapacity");
-      Module1.cns((FaceSideArrayHeader*)ptr, capacity);
+      Module1.Array_ON_BrepFaceSide_SetCapacity((FaceSideArrayHeader*)ptr, capacity);
     }
     /// <summary>
     /// Indexer property to access the array at an index.
@@ -447,7 +447,7 @@ namespace MIROZO.OpenNURBS
         if ((index >= 0) && (index < *CountField(cptr))) {
           ptr = ItemAt(cptr, index);
           if (ptr != null)
-            Module1.fjs(ptr, value.m_cptr);
+            Module1.ON_BrepFaceSide_set_this(ptr, value.m_cptr);
         }
       }
     }
@@ -497,7 +497,7 @@ namespace MIROZO.OpenNURBS
       // The cast throws InvalidCastException if val is some other IOnBrepFaceSide implementation.
       // A null val fails when m_cptr is read.
       OnBrepFaceSide side = (OnBrepFaceSide) val;
-      Module1.efp((FaceSideArrayHeader*)ptr, side.m_cptr);
+      Module1.Array_ON_BrepFaceSide_Append_const((FaceSideArrayHeader*)ptr, side.m_cptr);
     }
     /// <summary>
     /// Inserts an item into the array at the specified index.
@@ -510,7 +510,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Insert");
       OnBrepFaceSide side = (OnBrepFaceSide) val;
-      Module1.efq((FaceSideArrayHeader*)ptr, index, side.m_cptr);
+      Module1.Array_ON_BrepFaceSide_Insert_const((FaceSideArrayHeader*)ptr, index, side.m_cptr);
     }
     /// <summary>
     /// Gets an enumerator over the items in this array.
@@ -532,7 +532,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepFaceSideArray", "Read");
       ON_BinaryArchive* archive2 = archive.m_ptr;
-      return ((flag == Module1.fsu(ptr, archive2)) ? true : false);
+      return ((flag == Module1.ON_BrepFaceSideArray_Read(ptr, archive2)) ? true : false);
     }
     /// <summary>
     /// Writes this class to an archive.
@@ -543,7 +543,7 @@ namespace MIROZO.OpenNURBS
     {
       bool flag = true;
       ON_BinaryArchive* archive2 = archive.m_ptr;
-      return ((flag == Module1.fsv(m_cptr, archive2)) ? true : false);
+      return ((flag == Module1.ON_BrepFaceSideArray_Write(m_cptr, archive2)) ? true : false);
     }
     /// <summary>
     /// Gets the size of this instance.
@@ -551,7 +551,7 @@ namespace MIROZO.OpenNURBS
     /// <returns>Size in bytes.</returns>
     public unsafe uint SizeOf()
     {
-      return Module1.fsw(m_cptr);
+      return Module1.ON_BrepFaceSideArray_SizeOf(m_cptr);
     }
     #endregion
     private void kfz()

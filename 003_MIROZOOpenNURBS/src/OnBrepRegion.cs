@@ -116,7 +116,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrep Brep()
     {
-      ON_Brep* tempThis = (ON_Brep*)Module1.ixt((ON_BrepRegion*)m_cptr);
+      ON_Brep* tempThis = (ON_Brep*)Module1.ON_BrepRegion_Brep((ON_BrepRegion*)m_cptr);
       if (0 == (Int32)tempThis)
         return null;
       return new OnBrep(tempThis, false, this);
@@ -124,7 +124,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrepRegionTopology RegionTopology()
     {
-      ON_BrepRegionTopology* tempThis = (ON_BrepRegionTopology*)Module1.ixu((ON_BrepRegion*)m_cptr);
+      ON_BrepRegionTopology* tempThis = (ON_BrepRegionTopology*)Module1.ON_BrepRegion_RegionTopology((ON_BrepRegion*)m_cptr);
       if (0 == (Int32)tempThis)
         return null;
       return new OnBrepRegionTopology(tempThis, false, this);
@@ -132,7 +132,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrepFaceSide FaceSide([In] int fsi)
     {
-      ON_BrepFaceSide* tempThis = (ON_BrepFaceSide*)Module1.ixv((ON_BrepRegion*)m_cptr, fsi);
+      ON_BrepFaceSide* tempThis = (ON_BrepFaceSide*)Module1.ON_BrepRegion_FaceSide((ON_BrepRegion*)m_cptr, fsi);
       if (0 == (Int32)tempThis)
         return null;
       return new OnBrepFaceSide(tempThis, false, this);
@@ -141,12 +141,12 @@ namespace MIROZO.OpenNURBS
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool IsFinite()
     {
-      return Module1.ixw((ON_BrepRegion*)m_cptr);
+      return Module1.ON_BrepRegion_IsFinite((ON_BrepRegion*)m_cptr);
     }
 
     public unsafe IOnBoundingBox BoundingBox()
     {
-      ON_BoundingBox* tempRet = Module1.ixx((ON_BrepRegion*)m_cptr);
+      ON_BoundingBox* tempRet = Module1.ON_BrepRegion_BoundingBox((ON_BrepRegion*)m_cptr);
       return new OnBoundingBox(tempRet, this);
     }
 
@@ -218,7 +218,7 @@ namespace MIROZO.OpenNURBS
       OnBrep pTempsharedBrep;
       if (null != brep)
       {
-        pTempsharedBrep = new OnBrep(Module1.idm((ON_Brep*)((OnBrep)brep).constNativePtr), true, null);
+        pTempsharedBrep = new OnBrep(Module1.ON_Brep_New_Copy((ON_Brep*)((OnBrep)brep).constNativePtr), true, null);
       }
       else
         pTempsharedBrep = null;
@@ -226,7 +226,7 @@ namespace MIROZO.OpenNURBS
       {
         pTempBrep = brep.m_ptr;
       }
-      ON_Brep* tempThis = (ON_Brep*)Module1.ixy((ON_BrepRegion*)m_cptr, pTempBrep);
+      ON_Brep* tempThis = (ON_Brep*)Module1.ON_BrepRegion_RegionBoundaryBrep((ON_BrepRegion*)m_cptr, pTempBrep);
       if (0 == (Int32)tempThis)
         return null;
       return new OnBrep(tempThis, false, this);
@@ -238,7 +238,7 @@ namespace MIROZO.OpenNURBS
       // The result is written into mp's native object, so mp must wrap a writable object; a const
       // mp has a zero m_ptr here.
       ON_MassProperties* pInMp0 = mp.m_ptr;
-      bool result = Module1.ixz((ON_BrepRegion*)m_cptr, pInMp0, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
+      bool result = Module1.ON_BrepRegion_AreaMassProperties((ON_BrepRegion*)m_cptr, pInMp0, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
       return(result);
     }
 
@@ -248,7 +248,7 @@ namespace MIROZO.OpenNURBS
       ON_MassProperties* pInMp1 = mp.m_ptr;
       ON_3dPoint* pInBase_point3 = base_point.constPointer;
       // base_point is passed by value to the native call, so only its read-only pointer is needed.
-      bool result = Module1.iya((ON_BrepRegion*)m_cptr, pInMp1, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pInBase_point3, rel_tol, abs_tol);
+      bool result = Module1.ON_BrepRegion_VolumeMassProperties((ON_BrepRegion*)m_cptr, pInMp1, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pInBase_point3, rel_tol, abs_tol);
       return(result);
     }
 
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS
       // P must be an On3dPoint, since the cast to the concrete class fails for any other
       // IOn3dPoint implementation.
       ON_3dPoint* pInP0 = ((On3dPoint)P).constPointer;
-      bool result = Module1.iyb((ON_BrepRegion*)m_cptr, *pInP0, tolerance, bStrictlyInside);
+      bool result = Module1.ON_BrepRegion_IsPointInside((ON_BrepRegion*)m_cptr, *pInP0, tolerance, bStrictlyInside);
       return(result);
     }
 
@@ -266,7 +266,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnBrepRegion Duplicate()
     {
-      ON_BrepRegion* tempThis = (ON_BrepRegion*)Module1.ixr((ON_BrepRegion*)m_cptr);
+      ON_BrepRegion* tempThis = (ON_BrepRegion*)Module1.ON_BrepRegion_Duplicate((ON_BrepRegion*)m_cptr);
       if (0 == (Int32)tempThis)
         return null;
       // The duplicate is a new native object that this wrapper owns and deletes, with no owner
@@ -276,7 +276,7 @@ namespace MIROZO.OpenNURBS
 
     public static unsafe OnBrepRegion Cast(OnObject from)
     {
-      ON_BrepRegion* tempThat = (ON_BrepRegion*)Module1.ktm((ON_Object*)from.m_ptr);
+      ON_BrepRegion* tempThat = (ON_BrepRegion*)Module1.ON_BrepRegion_Cast((ON_Object*)from.m_ptr);
       if (0 == (Int32)tempThat)
         return null;
       // The result shares native memory with from and keeps from as owner so that it stays alive
@@ -287,7 +287,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe IOnBrepRegion ConstCast(IOnObject from)
     {
       // Only the read-only pointer of from is used, so the result is a const wrapper.
-      ON_BrepRegion* tempThat = (ON_BrepRegion*)Module1.ixq((ON_Object*)((OnObject)from).m_cptr);
+      ON_BrepRegion* tempThat = (ON_BrepRegion*)Module1.ON_BrepRegion_ConstCast((ON_Object*)((OnObject)from).m_cptr);
       if (0 == (Int32)tempThat)
         return null;
       return new OnBrepRegion(tempThat, from);

@@ -62,7 +62,7 @@ namespace MIROZO.OpenNURBS
       {
         try
         {
-          ON_BrepRegionArray* constructed = Module1.bhi(ptr);
+          ON_BrepRegionArray* constructed = Module1.ON_BrepRegionArray_New(ptr);
           ptr = constructed;
         }
         catch
@@ -241,7 +241,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Remove");
-      Module1.cod((RegionArrayHeader*)ptr, index);
+      Module1.Array_ON_BrepRegion_Remove((RegionArrayHeader*)ptr, index);
     }
     /// <summary>
     /// Removes the last item in the array.
@@ -251,7 +251,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Remove");
-      Module1.cod((RegionArrayHeader*)ptr, *CountField(ptr)-1);
+      Module1.Array_ON_BrepRegion_Remove((RegionArrayHeader*)ptr, *CountField(ptr)-1);
     }
     /// <summary>
     /// Empties the array.
@@ -261,7 +261,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Empty");
-      Module1.coe((RegionArrayHeader*)ptr);
+      Module1.Array_ON_BrepRegion_Empty((RegionArrayHeader*)ptr);
     }
     /// <summary>
     /// Reverses the layout of items in the array.
@@ -271,7 +271,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Reverse");
-      Module1.cof((RegionArrayHeader*)ptr);
+      Module1.Array_ON_BrepRegion_Reverse((RegionArrayHeader*)ptr);
     }
     /// <summary>
     /// Swaps the items in the array between the specified indices.
@@ -283,7 +283,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Swap");
-      Module1.cog((RegionArrayHeader*)ptr, index0, index1);
+      Module1.Array_ON_BrepRegion_Swap((RegionArrayHeader*)ptr, index0, index1);
     }
     /// <summary>
     /// Zeroes the internal memory of the array.
@@ -293,7 +293,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Zero");
-      Module1.coj((RegionArrayHeader*)ptr);
+      Module1.Array_ON_BrepRegion_Zero((RegionArrayHeader*)ptr);
     }
     /// <summary>
     /// Sets the capacity to the specified value if it is currently less than that number. This will keep the current data intact.
@@ -305,7 +305,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Reserve");
       if (*CapacityField(ptr) < capacity)
-        Module1.cop((RegionArrayHeader*)ptr, capacity);
+        Module1.Array_ON_BrepRegion_SetCapacity((RegionArrayHeader*)ptr, capacity);
     }
     /// <summary>
     /// Shrinks the array to the smallest size needed to contain all its current items.
@@ -316,7 +316,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Shrink");
       // Sets the capacity to the current count.
-      Module1.cop((RegionArrayHeader*)ptr, *CountField(ptr));
+      Module1.Array_ON_BrepRegion_SetCapacity((RegionArrayHeader*)ptr, *CountField(ptr));
     }
     /// <summary>
     /// Destroys the existing array by deallocating its m_a[].
@@ -327,7 +327,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Destroy");
       // Sets the capacity to zero through the same call used by Shrink and SetCapacity.
-      Module1.cop((RegionArrayHeader*)ptr, 0);
+      Module1.Array_ON_BrepRegion_SetCapacity((RegionArrayHeader*)ptr, 0);
     }
     /// <summary>
     /// Sets the count of the array.
@@ -352,7 +352,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "SetCapacity");
-      Module1.cop((RegionArrayHeader*)ptr, capacity);
+      Module1.Array_ON_BrepRegion_SetCapacity((RegionArrayHeader*)ptr, capacity);
     }
     /// <summary>
     /// Indexer property to access the array at an index.
@@ -440,7 +440,7 @@ namespace MIROZO.OpenNURBS
         if ((index >= 0) && (index < *CountField(cptr))) {
           ptr = ItemAt(cptr, index);
           if (ptr != null)
-            Module1.fko(ptr, value.m_cptr);
+            Module1.ON_BrepRegion_set_this(ptr, value.m_cptr);
         }
       }
     }
@@ -489,7 +489,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrepRegionArray", "Append");
       // The cast throws InvalidCastException for any other IOnBrepRegion implementation.
       OnBrepRegion region = (OnBrepRegion) val;
-      Module1.efv((RegionArrayHeader*)ptr, region.m_cptr);
+      Module1.Array_ON_BrepRegion_Append_const((RegionArrayHeader*)ptr, region.m_cptr);
     }
     /// <summary>
     /// Inserts an item into the array at the specified index.
@@ -502,7 +502,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Insert");
       OnBrepRegion region = (OnBrepRegion) val;
-      Module1.efw((RegionArrayHeader*)ptr, index, region.m_cptr);
+      Module1.Array_ON_BrepRegion_Insert_const((RegionArrayHeader*)ptr, index, region.m_cptr);
     }
     /// <summary>
     /// Gets an enumerator over the items in this array.
@@ -524,7 +524,7 @@ namespace MIROZO.OpenNURBS
       if (ptr == null)
         throw new ConstException("OnBrepRegionArray", "Read");
       ON_BinaryArchive* archive2 = archive.m_ptr;
-      return ((flag == Module1.gma(ptr, archive2)) ? true : false);
+      return ((flag == Module1.ON_BrepRegionArray_Read(ptr, archive2)) ? true : false);
     }
     /// <summary>
     /// Writes this class to an archive.
@@ -535,7 +535,7 @@ namespace MIROZO.OpenNURBS
     {
       bool flag = true;
       ON_BinaryArchive* archive2 = archive.m_ptr;
-      return ((flag == Module1.gmb(m_cptr, archive2)) ? true : false);
+      return ((flag == Module1.ON_BrepRegionArray_Write(m_cptr, archive2)) ? true : false);
     }
     /// <summary>
     /// Gets the size of this instance.
@@ -543,7 +543,7 @@ namespace MIROZO.OpenNURBS
     /// <returns>Size in bytes.</returns>
     public unsafe uint SizeOf()
     {
-      return Module1.gmc(m_cptr);
+      return Module1.ON_BrepRegionArray_SizeOf(m_cptr);
     }
     #endregion
     private void kgb()

@@ -24,7 +24,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (ptr != null)
 				{
-					m_cptr = m_ptr = Module1.fnb(ptr, cptr);
+					m_cptr = m_ptr = Module1.ON_BrepRegionTopology_New(ptr, cptr);
 					flag = true;
 				}
 				else
@@ -127,7 +127,7 @@ namespace MIROZO.OpenNURBS
                 if (m_bDoDelete && !Module1.g_InShutDown)
                 {
                     ON_BrepRegionTopology* pself = ptr;
-                    Module1.fnc(pself);
+                    Module1.ON_BrepRegionTopology_Dtor(pself);
                     Module1.delete(pself);
                 }
             }
@@ -144,7 +144,7 @@ namespace MIROZO.OpenNURBS
                 if (m_bDoDelete && !Module1.g_InShutDown)
                 {
                     ON_BrepRegionTopology* pself = ptr;
-                    Module1.fnc(pself);
+                    Module1.ON_BrepRegionTopology_Dtor(pself);
                     Module1.delete(pself);
                 }
             }
@@ -211,7 +211,7 @@ namespace MIROZO.OpenNURBS
 				// is overwriting.
 				if (ptr2 != cptr)
 				{
-					Module1.dsl((FaceSideArrayHeader*)ptr2, (FaceSideArrayHeader*)cptr);
+					Module1.FaceSideArrayHeader_set_FaceSides((FaceSideArrayHeader*)ptr2, (FaceSideArrayHeader*)cptr);
 				}
 			}
 		}
@@ -246,7 +246,7 @@ namespace MIROZO.OpenNURBS
                 ON_BrepRegionArray* ptr2 = (ON_BrepRegionArray*)((byte*)ptr + 16);
 				if (ptr2 != cptr)
 				{
-					Module1.dsm((RegionArrayHeader*)ptr2, (RegionArrayHeader*)cptr);
+					Module1.RegionArrayHeader_set_Regions((RegionArrayHeader*)ptr2, (RegionArrayHeader*)cptr);
 				}
 			}
 		}
@@ -264,11 +264,11 @@ namespace MIROZO.OpenNURBS
 			{
 				cptr = ((OnBrep)brep).constNativePtr;
 			}
-			return Module1.jnd(ptr, cptr);
+			return Module1.ON_BrepRegionTopology_Create(ptr, cptr);
 		}
 		public unsafe OnBrep Brep()
 		{
-            ON_Brep* brep = Module1.jne(m_cptr);
+            ON_Brep* brep = Module1.ON_BrepRegionTopology_Brep(m_cptr);
             if (brep == null)
 			{
 				return null;
@@ -280,7 +280,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsValid()
 		{
-            return Module1.jnf(m_cptr, null);
+            return Module1.ON_BrepRegionTopology_IsValid(m_cptr, null);
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsValid(OnTextLog text_log)
@@ -291,7 +291,7 @@ namespace MIROZO.OpenNURBS
 			{
 				text_log2 = text_log.m_ptr;
 			}
-			return Module1.jnf(m_cptr, text_log2);
+			return Module1.ON_BrepRegionTopology_IsValid(m_cptr, text_log2);
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool Read(ref OnBinaryArchive archive)
@@ -302,17 +302,17 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnBrepRegionTopology", "Read");
 			}
 			ON_BinaryArchive* archive2 = archive.m_ptr;
-			return Module1.jng(ptr, archive2);
+			return Module1.ON_BrepRegionTopology_Read(ptr, archive2);
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool Write(ref OnBinaryArchive archive)
 		{
 			ON_BinaryArchive* archive2 = archive.m_ptr;
-			return Module1.jnh(m_cptr, archive2);
+			return Module1.ON_BrepRegionTopology_Write(m_cptr, archive2);
 		}
 		public unsafe uint SizeOf()
 		{
-            return Module1.jni(m_cptr);
+            return Module1.ON_BrepRegionTopology_SizeOf(m_cptr);
 		}
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
 		{

@@ -34,7 +34,7 @@ namespace MIROZO.OpenNURBS
       {
         if (ret_value != null)
         {
-          tempret_value = Module1.bgw((ON_BrepVertexArray*)ret_value);
+          tempret_value = Module1.ON_BrepVertexArray_New((ON_BrepVertexArray*)ret_value);
         }
         else
           tempret_value = (ON_BrepVertexArray*)0;
@@ -211,7 +211,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepVertexArray* tempThis = m_ptr;
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Remove");
-      Module1.civ((VertexArrayNative*)tempThis, index);
+      Module1.Array_ON_BrepVertex_Remove((VertexArrayNative*)tempThis, index);
     }
 
     public unsafe void Remove()
@@ -220,7 +220,7 @@ namespace MIROZO.OpenNURBS
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Remove");
       // This removes the last element, at index count - 1; on an empty array that index is -1.
-      Module1.civ((VertexArrayNative*)tempThis, *(Int32*)((byte*)tempThis + 8) - 1);
+      Module1.Array_ON_BrepVertex_Remove((VertexArrayNative*)tempThis, *(Int32*)((byte*)tempThis + 8) - 1);
     }
 
     public unsafe void Empty()
@@ -228,7 +228,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepVertexArray* tempThis = m_ptr;
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Empty");
-      Module1.ciw((VertexArrayNative*)tempThis);
+      Module1.Array_ON_BrepVertex_Empty((VertexArrayNative*)tempThis);
     }
 
     public unsafe void Reverse()
@@ -236,7 +236,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepVertexArray* tempThis = m_ptr;
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Reverse");
-      Module1.cix((VertexArrayNative*)tempThis);
+      Module1.Array_ON_BrepVertex_Reverse((VertexArrayNative*)tempThis);
     }
 
     public unsafe void Swap([In] int index0, [In] int index1)
@@ -244,7 +244,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepVertexArray* tempThis = m_ptr;
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Swap");
-      Module1.ciy((VertexArrayNative*)tempThis, index0, index1);
+      Module1.Array_ON_BrepVertex_Swap((VertexArrayNative*)tempThis, index0, index1);
     }
 
     public unsafe void Zero()
@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepVertexArray* tempThis = m_ptr;
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Zero");
-      Module1.cjb((VertexArrayNative*)tempThis);
+      Module1.Array_ON_BrepVertex_Zero((VertexArrayNative*)tempThis);
     }
 
     public unsafe void Reserve([In] int capacity)
@@ -266,7 +266,7 @@ namespace MIROZO.OpenNURBS
       // the array here.
       if (*(Int32*)((byte*)tempThis + 12) < capacity)
       {
-        Module1.cjh(tempThis, capacity);
+        Module1.Array_ON_BrepVertex_SetCapacity(tempThis, capacity);
       }
     }
 
@@ -276,7 +276,7 @@ namespace MIROZO.OpenNURBS
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Shrink");
       // Reallocating to exactly the current count drops unused capacity.
-      Module1.cjh((VertexArrayNative*)tempThis, *(Int32*)((byte*)tempThis + 8));
+      Module1.Array_ON_BrepVertex_SetCapacity((VertexArrayNative*)tempThis, *(Int32*)((byte*)tempThis + 8));
     }
 
     public unsafe void Destroy()
@@ -285,7 +285,7 @@ namespace MIROZO.OpenNURBS
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Destroy");
       // A capacity of zero releases all element storage.
-      Module1.cjh((VertexArrayNative*)tempThis, 0);
+      Module1.Array_ON_BrepVertex_SetCapacity((VertexArrayNative*)tempThis, 0);
     }
 
     public unsafe void SetCount([In] int count)
@@ -308,7 +308,7 @@ namespace MIROZO.OpenNURBS
       ON_BrepVertexArray* tempThis = m_ptr;
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "SetCapacity");
-      Module1.cjh((VertexArrayNative*)tempThis, capacity);
+      Module1.Array_ON_BrepVertex_SetCapacity((VertexArrayNative*)tempThis, capacity);
     }
 
     unsafe MIROZO.OpenNURBS.IOnBrepVertex MIROZO.OpenNURBS.IOnBrepVertexArray.this[int index]
@@ -401,7 +401,7 @@ namespace MIROZO.OpenNURBS
           {
             // The value is copied into the existing slot, so the array keeps no reference to
             // value.
-            Module1.fjv((ON_BrepVertex*)retval, (ON_BrepVertex*)value.m_cptr);
+            Module1.ON_BrepVertex_set_this((ON_BrepVertex*)retval, (ON_BrepVertex*)value.m_cptr);
           }
         }
       }
@@ -451,7 +451,7 @@ namespace MIROZO.OpenNURBS
       // val must be an OnBrepVertex, and its contents are copied into the array from its read-only
       // pointer.
       OnBrepVertex tempval0 = (OnBrepVertex)val;
-      Module1.eel((VertexArrayNative*)tempThis, (ON_BrepVertex*)tempval0.m_cptr);
+      Module1.Array_ON_BrepVertex_Append_const((VertexArrayNative*)tempThis, (ON_BrepVertex*)tempval0.m_cptr);
     }
 
     public unsafe void Insert([In] int index, IOnBrepVertex val)
@@ -460,7 +460,7 @@ namespace MIROZO.OpenNURBS
       if (0 == (Int32)tempThis)
         throw new ConstException("OnBrepVertexArray", "Insert");
       OnBrepVertex tempval1 = (OnBrepVertex)val;
-      Module1.eem((VertexArrayNative*)tempThis, index, (ON_BrepVertex*)tempval1.m_cptr);
+      Module1.Array_ON_BrepVertex_Insert_const((VertexArrayNative*)tempThis, index, (ON_BrepVertex*)tempval1.m_cptr);
     }
 
     public virtual System.Collections.IEnumerator GetEnumerator()
@@ -477,7 +477,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnBrepVertexArray", "Read");
       ON_BinaryArchive* pInArchive0 = archive.m_ptr;
       // The native call reports success as 1, and any other result is treated as failure.
-      bool result_true_false = Module1.jnn((ON_BrepVertexArray*)tempThis, pInArchive0) == 1;
+      bool result_true_false = Module1.ON_BrepVertexArray_Read((ON_BrepVertexArray*)tempThis, pInArchive0) == 1;
       return(result_true_false);
     }
 
@@ -486,13 +486,13 @@ namespace MIROZO.OpenNURBS
     {
       ON_BrepVertexArray* tempThis = (ON_BrepVertexArray*)m_cptr;
       ON_BinaryArchive* pInArchive0 = archive.m_ptr;
-      bool result_true_false = Module1.jno((ON_BrepVertexArray*)tempThis, pInArchive0) == 1;
+      bool result_true_false = Module1.ON_BrepVertexArray_Write((ON_BrepVertexArray*)tempThis, pInArchive0) == 1;
       return(result_true_false);
     }
 
     public unsafe uint SizeOf()
     {
-      uint result = Module1.jnp((ON_BrepVertexArray*)m_cptr);
+      uint result = Module1.ON_BrepVertexArray_SizeOf((ON_BrepVertexArray*)m_cptr);
       return(result);
     }
 

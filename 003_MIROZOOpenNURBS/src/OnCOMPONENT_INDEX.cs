@@ -43,7 +43,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (ptr2 != null)
 				{
-					ptr = Module1.iwq(ptr2, (ON_COMPONENT_INDEX.TYPE) type, index);
+					ptr = Module1.ON_COMPONENT_INDEX_New(ptr2, (ON_COMPONENT_INDEX.TYPE) type, index);
 					flag = true;
 				}
 				else
@@ -75,7 +75,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (ptr2 != null)
 				{
-					ptr = Module1.iwq(ptr2);
+					ptr = Module1.ON_COMPONENT_INDEX_New(ptr2);
 					flag = true;
 				}
 				else
@@ -278,7 +278,7 @@ namespace MIROZO.OpenNURBS
 		
 		public static IOnCOMPONENT_INDEX.TYPE Type(int i)
 		{
-			return (IOnCOMPONENT_INDEX.TYPE) Module1.iwo(i);
+			return (IOnCOMPONENT_INDEX.TYPE) Module1.ON_COMPONENT_INDEX_Type(i);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
@@ -294,7 +294,7 @@ namespace MIROZO.OpenNURBS
 				// The cast throws InvalidCastException if arg2 implements the interface through
 				// some other class.
 				ON_COMPONENT_INDEX* ptr = ((OnCOMPONENT_INDEX)arg2).m_cptr;
-				return Module1.iwr(arg1.m_cptr, ptr);
+				return Module1.ON_COMPONENT_INDEX_op_Eq(arg1.m_cptr, ptr);
 			}
 			return false;
 		}
@@ -311,28 +311,28 @@ namespace MIROZO.OpenNURBS
 			// These ordering operators do no null check, so a null on either side fails when the
 			// pointer is read.
 			ON_COMPONENT_INDEX* ptr = ((OnCOMPONENT_INDEX)arg2).m_cptr;
-			return Module1.iws(arg1.m_cptr, ptr);
+			return Module1.ON_COMPONENT_INDEX_op_Lt(arg1.m_cptr, ptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public static unsafe bool operator <=(OnCOMPONENT_INDEX arg1, IOnCOMPONENT_INDEX arg2)
 		{
 			ON_COMPONENT_INDEX* ptr = ((OnCOMPONENT_INDEX)arg2).m_cptr;
-			return Module1.iwt(arg1.m_cptr, ptr);
+			return Module1.ON_COMPONENT_INDEX_op_Le(arg1.m_cptr, ptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public static unsafe bool operator >(OnCOMPONENT_INDEX arg1, IOnCOMPONENT_INDEX arg2)
 		{
 			ON_COMPONENT_INDEX* ptr = ((OnCOMPONENT_INDEX)arg2).m_cptr;
-			return Module1.iwu(arg1.m_cptr, ptr);
+			return Module1.ON_COMPONENT_INDEX_op_Gt(arg1.m_cptr, ptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public static unsafe bool operator >=(OnCOMPONENT_INDEX arg1, IOnCOMPONENT_INDEX arg2)
 		{
 			ON_COMPONENT_INDEX* ptr = ((OnCOMPONENT_INDEX)arg2).m_cptr;
-			return Module1.iwv(arg1.m_cptr, ptr);
+			return Module1.ON_COMPONENT_INDEX_op_Ge(arg1.m_cptr, ptr);
 		}
 		
 		/// <summary>
@@ -345,7 +345,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnCOMPONENT_INDEX", "Set");
 			}
-			Module1.iww(ptr, (ON_COMPONENT_INDEX.TYPE) type, index);
+			Module1.ON_COMPONENT_INDEX_Set(ptr, (ON_COMPONENT_INDEX.TYPE) type, index);
 		}
 		
 		public unsafe void UnSet()
@@ -355,55 +355,55 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnCOMPONENT_INDEX", "UnSet");
 			}
-			Module1.iwx(ptr);
+			Module1.ON_COMPONENT_INDEX_UnSet(ptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsSet()
 		{
-			return Module1.iwy(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsSet(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsMeshComponentIndex()
 		{
-			return Module1.iwz(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsMeshComponentIndex(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsBrepComponentIndex()
 		{
-			return Module1.ixa(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsBrepComponentIndex(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsIDefComponentIndex()
 		{
-			return Module1.ixb(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsIDefComponentIndex(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsPolyCurveComponentIndex()
 		{
-			return Module1.ixc(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsPolyCurveComponentIndex(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsGroupMemberComponentIndex()
 		{
-			return Module1.ixd(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsGroupMemberComponentIndex(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsPointCloudComponentIndex()
 		{
-			return Module1.ixe(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsPointCloudComponentIndex(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsAnnotationComponentIndex()
 		{
-			return Module1.ixf(this.m_cptr);
+			return Module1.ON_COMPONENT_INDEX_IsAnnotationComponentIndex(this.m_cptr);
 		}
 		
 		#region IDisposable implementation

@@ -27,7 +27,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (ptr2 != null)
 				{
-					ptr = Module1.fzh(ptr2);
+					ptr = Module1.ON_CheckSum_New(ptr2);
 					flag = true;
 				}
 				else
@@ -131,9 +131,9 @@ namespace MIROZO.OpenNURBS
 			if (ptr2 != null && this.m_bDoDelete && !Module1.g_InShutDown)
 			{
 				ptr = ptr2;
-				// euy runs on the object before the raw delete; removing it would skip that step
+				// ON_CheckSum_Destroy runs on the object before the raw delete; removing it would skip that step
 				// and free the memory straight away.
-				Module1.euy(ptr);
+				Module1.ON_CheckSum_Destroy(ptr);
 				Module1.delete((void*) ptr);
 			}
 			this.m_bDoDelete = false;
@@ -149,7 +149,7 @@ namespace MIROZO.OpenNURBS
 			if (ptr2 != null && this.m_bDoDelete && !Module1.g_InShutDown)
 			{
 				ptr = ptr2;
-				Module1.euy(ptr);
+				Module1.ON_CheckSum_Destroy(ptr);
 				Module1.delete((void*) ptr);
 			}
 			this.m_bDoDelete = false;
@@ -260,13 +260,13 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnCheckSum", "Zero");
 			}
-			Module1.fzi(ptr);
+			Module1.ON_CheckSum_Zero(ptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool IsSet()
 		{
-			return Module1.fzj(this.m_cptr);
+			return Module1.ON_CheckSum_IsSet(this.m_cptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
@@ -279,20 +279,20 @@ namespace MIROZO.OpenNURBS
 			}
 			// fp is dereferenced without a check, so a null handle throws NullReferenceException,
 			// and a disposed handle passes a null native pointer.
-			return Module1.fzk(ptr, fp.m_ptr);
+			return Module1.ON_CheckSum_SetFileCheckSum(ptr, fp.m_ptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool CheckFile(OnFileHandle fp)
 		{
 			// This overload always performs the time check.
-			return Module1.fzl(this.m_cptr, fp.m_ptr, false);
+			return Module1.ON_CheckSum_CheckFile(this.m_cptr, fp.m_ptr, false);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
 		public unsafe bool CheckFile(OnFileHandle fp, [MarshalAsAttribute(UnmanagedType.U1)] bool bSkipTimeCheck)
 		{
-			return Module1.fzl(this.m_cptr, fp.m_ptr, bSkipTimeCheck);
+			return Module1.ON_CheckSum_CheckFile(this.m_cptr, fp.m_ptr, bSkipTimeCheck);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
@@ -301,7 +301,7 @@ namespace MIROZO.OpenNURBS
 			// Write only reads the checksum, so it works on a const wrapper, while Read needs a
 			// writable one.
 			ON_BinaryArchive* ptr = arg1.m_ptr;
-			return Module1.fzm(this.m_cptr, ptr);
+			return Module1.ON_CheckSum_Write(this.m_cptr, ptr);
 		}
 		
 		[return: MarshalAsAttribute(UnmanagedType.U1)]
@@ -313,7 +313,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnCheckSum", "Read");
 			}
 			ON_BinaryArchive* ptr2 = arg1.m_ptr;
-			return Module1.fzn(ptr, ptr2);
+			return Module1.ON_CheckSum_Read(ptr, ptr2);
 		}
 		
 		#region IDisposable implementation

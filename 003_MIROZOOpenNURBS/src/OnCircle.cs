@@ -28,7 +28,7 @@ namespace MIROZO.OpenNURBS {
 			bool flag1 = false;
 			try {
 				if (local1 != null) {
-					tmpThis = Module1.hpl(local1, tmpArg1, tmpArg2, tmpArg3);
+					tmpThis = Module1.ON_Circle_New(local1, tmpArg1, tmpArg2, tmpArg3);
 					flag1 = true;
 				} else {
 					tmpThis = null;
@@ -58,7 +58,7 @@ namespace MIROZO.OpenNURBS {
 			bool flag1 = false;
 			try {
 				if (local1 != null) {
-					tmpThis = Module1.hpl(local1, tmpArg1, tmpArg2, tmpArg3);
+					tmpThis = Module1.ON_Circle_New(local1, tmpArg1, tmpArg2, tmpArg3);
 					flag1 = true;
 				} else {
 					tmpThis = null;
@@ -86,7 +86,7 @@ namespace MIROZO.OpenNURBS {
 			bool flag1 = false;
 			try {
 				if (local1 != null) {
-					tmpThis = Module1.hpl(local1, tmpArg1, tmpArg2, radius);
+					tmpThis = Module1.ON_Circle_New(local1, tmpArg1, tmpArg2, radius);
 					flag1 = true;
 				} else {
 					tmpThis = null;
@@ -109,7 +109,7 @@ namespace MIROZO.OpenNURBS {
 			bool flag1 = false;
 			try {
 				if (local1 != null) {
-					tmpThis = Module1.hpl(local1, tmpArg1, radius);
+					tmpThis = Module1.ON_Circle_New(local1, tmpArg1, radius);
 					flag1 = true;
 				} else {
 					tmpThis = null;
@@ -132,7 +132,7 @@ namespace MIROZO.OpenNURBS {
 			bool flag1 = false;
 			try {
 				if (local1 != null) {
-					tmpThis = Module1.hpl(local1, tmpArg1, radius);
+					tmpThis = Module1.ON_Circle_New(local1, tmpArg1, radius);
 					flag1 = true;
 				} else {
 					tmpThis = null;
@@ -156,7 +156,7 @@ namespace MIROZO.OpenNURBS {
 			bool flag1 = false;
 			try {
 				if (local1 != null) {
-					tmpThis = Module1.hpl(local1);
+					tmpThis = Module1.ON_Circle_New(local1);
 					flag1 = true;
 				} else {
 					tmpThis = null;
@@ -236,7 +236,7 @@ namespace MIROZO.OpenNURBS {
 		/// </summary>
 		private unsafe void DisposeNative() {
 			if ((((ON_Circle*)m_ptr) != null) && (m_bDoDelete && !Module1.g_InShutDown)) {
-				Module1.feh(((ON_Circle*)m_ptr));
+				Module1.ON_Circle_Dtor(((ON_Circle*)m_ptr));
 				Module1.delete(((ON_Circle*)m_ptr));
 			}
 			m_bDoDelete = false;
@@ -246,7 +246,7 @@ namespace MIROZO.OpenNURBS {
 		}
 		private unsafe void FinalizeNative() {
 			if ((((ON_Circle*)m_ptr) != null) && (m_bDoDelete && !Module1.g_InShutDown)) {
-				Module1.feh(((ON_Circle*)m_ptr));
+				Module1.ON_Circle_Dtor(((ON_Circle*)m_ptr));
 				Module1.delete(((ON_Circle*)m_ptr));
 			}
 			m_bDoDelete = false;
@@ -337,7 +337,7 @@ namespace MIROZO.OpenNURBS {
 			tmpArg2 = (ON_3dVector*)((On3dVector)tangent_at_P).m_cptr;
 			tmpArg3 = (ON_3dPoint*)((On3dPoint)Q).constPointer;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpm(tmpThis, tmpArg1, tmpArg2, tmpArg3);
+			tmpThis2 = Module1.ON_Circle_Create(tmpThis, tmpArg1, tmpArg2, tmpArg3);
 			return tmpThis2;
 		}
 
@@ -355,7 +355,7 @@ namespace MIROZO.OpenNURBS {
 			tmpArg2 = (ON_2dVector*)((On2dVector)tangent_at_P).m_cptr;
 			tmpArg3 = (ON_2dPoint*)((On2dPoint)Q).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpm(tmpThis, tmpArg1, tmpArg2, tmpArg3);
+			tmpThis2 = Module1.ON_Circle_Create(tmpThis, tmpArg1, tmpArg2, tmpArg3);
 			return tmpThis2;
 		}
 
@@ -373,7 +373,7 @@ namespace MIROZO.OpenNURBS {
 			tmpArg2 = (ON_3dPoint*)((On3dPoint)Q).constPointer;
 			tmpArg3 = (ON_3dPoint*)((On3dPoint)R).constPointer;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpm(tmpThis, tmpArg1, tmpArg2, tmpArg3);
+			tmpThis2 = Module1.ON_Circle_Create(tmpThis, tmpArg1, tmpArg2, tmpArg3);
 			return tmpThis2;
 		}
 
@@ -391,7 +391,7 @@ namespace MIROZO.OpenNURBS {
 			tmpArg2 = (ON_2dPoint*)((On2dPoint)Q).m_cptr;
 			tmpArg3 = (ON_2dPoint*)((On2dPoint)R).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpm(tmpThis, tmpArg1, tmpArg2, tmpArg3);
+			tmpThis2 = Module1.ON_Circle_Create(tmpThis, tmpArg1, tmpArg2, tmpArg3);
 			return tmpThis2;
 		}
 
@@ -407,7 +407,7 @@ namespace MIROZO.OpenNURBS {
 			tmpArg1 = (ON_Plane*)((OnPlane)plane).m_cptr;
 			tmpArg2 = (ON_3dPoint*)((On3dPoint)center).constPointer;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpm(tmpThis, tmpArg1, tmpArg2, radius);
+			tmpThis2 = Module1.ON_Circle_Create(tmpThis, tmpArg1, tmpArg2, radius);
 			return tmpThis2;
 		}
 
@@ -421,7 +421,7 @@ namespace MIROZO.OpenNURBS {
 			}
 			tmpArg1 = (ON_3dPoint*)((On3dPoint)center).constPointer;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpm(tmpThis, tmpArg1, radius);
+			tmpThis2 = Module1.ON_Circle_Create(tmpThis, tmpArg1, radius);
 			return tmpThis2;
 		}
 
@@ -435,7 +435,7 @@ namespace MIROZO.OpenNURBS {
 			}
 			tmpArg1 = (ON_Plane*)((OnPlane)plane).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpm(tmpThis, tmpArg1, radius);
+			tmpThis2 = Module1.ON_Circle_Create(tmpThis, tmpArg1, radius);
 			return tmpThis2;
 		}
 
@@ -444,7 +444,7 @@ namespace MIROZO.OpenNURBS {
 			ON_Circle* tmpThis;
 			tmpThis = (ON_Circle*)m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpn(tmpThis);
+			tmpThis2 = Module1.ON_Circle_IsValid(tmpThis);
 			return tmpThis2;
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -456,7 +456,7 @@ namespace MIROZO.OpenNURBS {
 			bool tmpThis2;
 			// Uses a fixed tolerance of 1E-12; the overload below takes the tolerance from the
 			// caller.
-			tmpThis2 = Module1.hpo(tmpThis, tmpArg1, 1E-12);
+			tmpThis2 = Module1.ON_Circle_IsInPlane(tmpThis, tmpArg1, 1E-12);
 			return tmpThis2;
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -466,28 +466,28 @@ namespace MIROZO.OpenNURBS {
 			tmpThis = (ON_Circle*)m_cptr;
 			tmpArg1 = (ON_Plane*)((OnPlane)arg1).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpo(tmpThis, tmpArg1, arg2);
+			tmpThis2 = Module1.ON_Circle_IsInPlane(tmpThis, tmpArg1, arg2);
 			return tmpThis2;
 		}
 		public unsafe double Diameter() {
 			ON_Circle* tmpThis;
 			tmpThis = (ON_Circle*)m_cptr;
 			double tmpThis2;
-			tmpThis2 = Module1.hpp(tmpThis);
+			tmpThis2 = Module1.ON_Circle_Diameter(tmpThis);
 			return tmpThis2;
 		}
 		public unsafe double Circumference() {
 			ON_Circle* tmpThis;
 			tmpThis = (ON_Circle*)m_cptr;
 			double tmpThis2;
-			tmpThis2 = Module1.hpq(tmpThis);
+			tmpThis2 = Module1.ON_Circle_Circumference(tmpThis);
 			return tmpThis2;
 		}
 		public unsafe IOn3dPoint Center() {
 			ON_Circle* tmpThis;
 			tmpThis = (ON_Circle*)m_cptr;
 			ON_3dPoint* local1;
-			local1 = Module1.hpr(tmpThis);
+			local1 = Module1.ON_Circle_Center(tmpThis);
 			On3dPoint tmpThis2;
 			// The point wraps native memory returned for this circle and references the circle, so
 			// the circle must outlive it.
@@ -498,7 +498,7 @@ namespace MIROZO.OpenNURBS {
 			ON_Circle* tmpThis;
 			tmpThis = (ON_Circle*)m_cptr;
 			ON_3dVector* local1;
-			local1 = Module1.hps(tmpThis);
+			local1 = Module1.ON_Circle_Normal(tmpThis);
 			On3dVector tmpThis2;
 			// Wraps native memory tied to this circle, the same as Center.
 			tmpThis2 = new On3dVector(local1, this);
@@ -512,7 +512,7 @@ namespace MIROZO.OpenNURBS {
 			tmpThis = (ON_Circle*)m_cptr;
 			tmpArg1 = (ON_BoundingBox*)tight_bbox.m_ptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpu(tmpThis, tmpArg1, 0, null);
+			tmpThis2 = Module1.ON_Circle_GetTightBoundingBox(tmpThis, tmpArg1, 0, null);
 			return tmpThis2;
 		}
 
@@ -523,7 +523,7 @@ namespace MIROZO.OpenNURBS {
 			tmpThis = (ON_Circle*)m_cptr;
 			tmpArg1 = (ON_BoundingBox*)tight_bbox.m_ptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpu(tmpThis, tmpArg1, bGrowBox, null);
+			tmpThis2 = Module1.ON_Circle_GetTightBoundingBox(tmpThis, tmpArg1, bGrowBox, null);
 			return tmpThis2;
 		}
 
@@ -543,7 +543,7 @@ namespace MIROZO.OpenNURBS {
 				tmpArg3 = (ON_Xform*)local1.m_cptr;
 			}
 			bool tmpThis2;
-			tmpThis2 = Module1.hpu(tmpThis, tmpArg1, bGrowBox, tmpArg3);
+			tmpThis2 = Module1.ON_Circle_GetTightBoundingBox(tmpThis, tmpArg1, bGrowBox, tmpArg3);
 			return tmpThis2;
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -556,7 +556,7 @@ namespace MIROZO.OpenNURBS {
 			}
 			tmpArg1 = (ON_Xform*)((OnXform)arg1).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hpv(tmpThis, tmpArg1);
+			tmpThis2 = Module1.ON_Circle_Transform(tmpThis, tmpArg1);
 			return tmpThis2;
 		}
 		public unsafe double EquationAt(IOn2dPoint plane_point) {
@@ -566,7 +566,7 @@ namespace MIROZO.OpenNURBS {
 			// The point is taken in the circle plane's 2D coordinates, not in world space.
 			tmpArg1 = (ON_2dPoint*)((On2dPoint)plane_point).m_cptr;
 			double tmpThis2;
-			tmpThis2 = Module1.hqa(tmpThis, tmpArg1);
+			tmpThis2 = Module1.ON_Circle_EquationAt(tmpThis, tmpArg1);
 			return tmpThis2;
 		}
 
@@ -582,7 +582,7 @@ namespace MIROZO.OpenNURBS {
 			tmpArg2 = (ON_3dVector*)((On3dVector)axis_of_rotation).m_cptr;
 			tmpArg3 = (ON_3dPoint*)((On3dPoint)center_of_rotation).constPointer;
 			bool tmpThis2;
-			tmpThis2 = Module1.hqc(tmpThis, angle_in_radians, tmpArg2, tmpArg3);
+			tmpThis2 = Module1.ON_Circle_Rotate(tmpThis, angle_in_radians, tmpArg2, tmpArg3);
 			return tmpThis2;
 		}
 
@@ -598,7 +598,7 @@ namespace MIROZO.OpenNURBS {
 			tmpArg3 = (ON_3dVector*)((On3dVector)axis_of_rotation).m_cptr;
 			tmpArg4 = (ON_3dPoint*)((On3dPoint)center_of_rotation).constPointer;
 			bool tmpThis2;
-			tmpThis2 = Module1.hqc(tmpThis, sin_angle, cos_angle, tmpArg3, tmpArg4);
+			tmpThis2 = Module1.ON_Circle_Rotate(tmpThis, sin_angle, cos_angle, tmpArg3, tmpArg4);
 			return tmpThis2;
 		}
 
@@ -612,7 +612,7 @@ namespace MIROZO.OpenNURBS {
 			}
 			tmpArg2 = (ON_3dVector*)((On3dVector)axis_of_rotation).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hqc(tmpThis, angle_in_radians, tmpArg2);
+			tmpThis2 = Module1.ON_Circle_Rotate(tmpThis, angle_in_radians, tmpArg2);
 			return tmpThis2;
 		}
 
@@ -626,7 +626,7 @@ namespace MIROZO.OpenNURBS {
 			}
 			tmpArg3 = (ON_3dVector*)((On3dVector)axis_of_rotation).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hqc(tmpThis, sin_angle, cos_angle, tmpArg3);
+			tmpThis2 = Module1.ON_Circle_Rotate(tmpThis, sin_angle, cos_angle, tmpArg3);
 			return tmpThis2;
 		}
 
@@ -640,7 +640,7 @@ namespace MIROZO.OpenNURBS {
 			}
 			tmpArg1 = (ON_3dVector*)((On3dVector)delta).m_cptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.hqd(tmpThis, tmpArg1);
+			tmpThis2 = Module1.ON_Circle_Translate(tmpThis, tmpArg1);
 			return tmpThis2;
 		}
 
@@ -652,7 +652,7 @@ namespace MIROZO.OpenNURBS {
 				throw new ConstException("OnCircle", "Reverse");
 			}
 			bool tmpThis2;
-			tmpThis2 = Module1.hqe(tmpThis);
+			tmpThis2 = Module1.ON_Circle_Reverse(tmpThis);
 			return tmpThis2;
 		}
 		/// <summary>
@@ -665,7 +665,7 @@ namespace MIROZO.OpenNURBS {
 			tmpThis = (ON_Circle*)m_cptr;
 			tmpArg1 = (ON_NurbsCurve*)nurbs_curve.m_ptr;
 			int tmpThis2;
-			tmpThis2 = Module1.hqf(tmpThis, tmpArg1);
+			tmpThis2 = Module1.ON_Circle_GetNurbForm(tmpThis, tmpArg1);
 			return tmpThis2;
 		}
 		/// <summary>

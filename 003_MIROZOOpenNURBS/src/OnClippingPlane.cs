@@ -22,7 +22,7 @@ namespace MIROZO.OpenNURBS {
 			bool flag1 = false;
 			try {
 				if (local1 != null) {
-					tmpThis = Module1.bef(local1);
+					tmpThis = Module1.ON_ClippingPlane_New(local1);
 					flag1 = true;
 				} else {
 					// A failed allocation leaves both pointers null rather than throwing, so later
@@ -111,7 +111,7 @@ namespace MIROZO.OpenNURBS {
 		/// </summary>
 		private unsafe void DisposeNative() {
 			if ((((ON_ClippingPlane*)m_ptr) != null) && (m_bDoDelete && !Module1.g_InShutDown)) {
-				Module1.fif(((ON_ClippingPlane*)m_ptr));
+				Module1.ON_ClippingPlane_Dtor(((ON_ClippingPlane*)m_ptr));
 				Module1.delete(((ON_ClippingPlane*)m_ptr));
 			}
 			m_bDoDelete = false;
@@ -121,7 +121,7 @@ namespace MIROZO.OpenNURBS {
 		}
 		private unsafe void FinalizeNative() {
 			if ((((ON_ClippingPlane*)m_ptr) != null) && (m_bDoDelete && !Module1.g_InShutDown)) {
-				Module1.fif(((ON_ClippingPlane*)m_ptr));
+				Module1.ON_ClippingPlane_Dtor(((ON_ClippingPlane*)m_ptr));
 				Module1.delete(((ON_ClippingPlane*)m_ptr));
 			}
 			m_bDoDelete = false;
@@ -190,9 +190,9 @@ namespace MIROZO.OpenNURBS {
 			get {
 				int index;
 				_GUID* tmpThis;
-				tmpThis = (_GUID*)Module1.hsl((ON_UuidList*)(((byte*)m_cptr) + 128));
+				tmpThis = (_GUID*)Module1.ON_UuidList_get_m_viewport_ids((ON_UuidList*)(((byte*)m_cptr) + 128));
 				int tmpThis2;
-				tmpThis2 = Module1.hsk((ON_UuidList*)(((byte*)m_cptr) + 128));
+				tmpThis2 = Module1.ON_UuidList_Count((ON_UuidList*)(((byte*)m_cptr) + 128));
 				System.Guid[] tmpThis3;
 				tmpThis3 = new Guid[tmpThis2];
 				index = 0;
@@ -238,7 +238,7 @@ namespace MIROZO.OpenNURBS {
 				throw new ConstException("OnClippingPlane", "Default");
 			}
 			// Resets the plane in place, so it requires a writable wrapper.
-			Module1.inr(tmpThis);
+			Module1.ON_ClippingPlane_Default(tmpThis);
 		}
 
 		[return: MarshalAs(UnmanagedType.U1)]
@@ -253,7 +253,7 @@ namespace MIROZO.OpenNURBS {
 			bool tmpThis2;
 			// Reading overwrites this object, so a writable wrapper is required. Write below only
 			// needs the read pointer.
-			tmpThis2 = Module1.inu(tmpThis, tmpArg1);
+			tmpThis2 = Module1.ON_ClippingPlane_Read(tmpThis, tmpArg1);
 			return tmpThis2;
 		}
 
@@ -264,7 +264,7 @@ namespace MIROZO.OpenNURBS {
 			ON_BinaryArchive* tmpArg1;
 			tmpArg1 = (ON_BinaryArchive*)arg1.m_ptr;
 			bool tmpThis2;
-			tmpThis2 = Module1.inv(tmpThis, tmpArg1);
+			tmpThis2 = Module1.ON_ClippingPlane_Write(tmpThis, tmpArg1);
 			return tmpThis2;
 		}
 
@@ -278,7 +278,7 @@ namespace MIROZO.OpenNURBS {
 			ON_ClippingPlaneInfo* tmpThis2;
 			try {
 				if (local1 != null) {
-					tmpThis2 = Module1.ins(tmpThis, local1);
+					tmpThis2 = Module1.ON_ClippingPlane_ClippingPlaneInfo(tmpThis, local1);
 					flag1 = true;
 				} else {
 					tmpThis2 = null;

@@ -27,7 +27,7 @@ namespace MIROZO.OpenNURBS
                 {
                     // Colour channel bytes are widened to int for the native constructor; native
                     // alpha 0 is opaque.
-                    PTR = Module1.fho(mem, (int)color.R, (int)color.G, (int)color.B, 255 - color.A);
+                    PTR = Module1.ON_Color_New(mem, (int)color.R, (int)color.G, (int)color.B, 255 - color.A);
                 }
                 constructed = true;
             }
@@ -55,7 +55,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    PTR = Module1.fho(mem, arg1);
+                    PTR = Module1.ON_Color_New(mem, arg1);
                 }
                 constructed = true;
             }
@@ -79,7 +79,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    PTR = Module1.fho(mem, red, green, blue, alpha);
+                    PTR = Module1.ON_Color_New(mem, red, green, blue, alpha);
                 }
                 constructed = true;
             }
@@ -103,7 +103,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    PTR = Module1.fho(mem, red, green, blue);
+                    PTR = Module1.ON_Color_New(mem, red, green, blue);
                 }
                 constructed = true;
             }
@@ -127,7 +127,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    PTR = Module1.fho(mem);
+                    PTR = Module1.ON_Color_New(mem);
                 }
                 constructed = true;
             }
@@ -279,7 +279,7 @@ namespace MIROZO.OpenNURBS
         public static unsafe implicit operator uint (OnColor arg)
         {
             ON_Color* refOC1 = arg.m_cptr;
-            uint num = Module1.icq(refOC1);
+            uint num = Module1.ON_Color_op_unsigned(refOC1);
             return num;
         }
         
@@ -290,10 +290,10 @@ namespace MIROZO.OpenNURBS
         public static unsafe implicit operator System.Drawing.Color (OnColor arg)
         {
             ON_Color* pThis = arg.m_cptr;
-            int num6 = Module1.icv(pThis);
-            int num5 = Module1.ics(pThis);
-            int num4 = Module1.ict(pThis);
-            int num3 = Module1.icu(pThis);
+            int num6 = Module1.ON_Color_Alpha(pThis);
+            int num5 = Module1.ON_Color_op_implicit(pThis);
+            int num4 = Module1.ON_Color_Green(pThis);
+            int num3 = Module1.ON_Color_Blue(pThis);
             System.Drawing.Color eT2 = System.Drawing.Color.FromArgb(255 - num6, num5, num4, num3);
             return eT2;
         }
@@ -306,47 +306,47 @@ namespace MIROZO.OpenNURBS
         {
             OnColor refET4 = (OnColor) arg1;
             ON_Color* refOC1 = refET4.m_cptr;
-            return Module1.icr(this.m_cptr, refOC1);
+            return Module1.ON_Color_Compare(this.m_cptr, refOC1);
         }
 
         public unsafe int Red()
         {
-            return Module1.ics(this.m_cptr);
+            return Module1.ON_Color_op_implicit(this.m_cptr);
         }
 
         public unsafe int Green()
         {
-            return Module1.ict(this.m_cptr);
+            return Module1.ON_Color_Green(this.m_cptr);
         }
 
         public unsafe int Blue()
         {
-            return Module1.icu(this.m_cptr);
+            return Module1.ON_Color_Blue(this.m_cptr);
         }
         
         public unsafe int Alpha()
         {
-            return Module1.icv(this.m_cptr);
+            return Module1.ON_Color_Alpha(this.m_cptr);
         }
 
         public unsafe double FractionRed()
         {
-            return Module1.icw(this.m_cptr);
+            return Module1.ON_Color_FractionRed(this.m_cptr);
         }
 
         public unsafe double FractionGreen()
         {
-            return Module1.icx(this.m_cptr);
+            return Module1.ON_Color_FractionGreen(this.m_cptr);
         }
 
         public unsafe double FractionBlue()
         {
-            return Module1.icy(this.m_cptr);
+            return Module1.ON_Color_FractionBlue(this.m_cptr);
         }
 
         public unsafe double FractionAlpha()
         {
-            return Module1.icz(this.m_cptr);
+            return Module1.ON_Color_FractionAlpha(this.m_cptr);
         }
 
         public unsafe void SetRGB(int red, int green, int blue)
@@ -356,7 +356,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnColor", "SetRGB");
             }
-            Module1.ida(cptr, red, green, blue);
+            Module1.ON_Color_SetRGB(cptr, red, green, blue);
             return;
         }
 
@@ -367,7 +367,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnColor", "SetFractionalRGB");
             }
-            Module1.idb(cptr, red, green, blue);
+            Module1.ON_Color_SetFractionalRGB(cptr, red, green, blue);
             return;
         }
 
@@ -378,7 +378,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnColor", "SetAlpha");
             }
-            Module1.idc(cptr, alpha);
+            Module1.ON_Color_SetAlpha(cptr, alpha);
             return;
         }
 
@@ -389,7 +389,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnColor", "SetFractionalAlpha");
             }
-            Module1.idd(cptr, alpha);
+            Module1.ON_Color_SetFractionalAlpha(cptr, alpha);
             return;
         }
 
@@ -400,7 +400,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnColor", "SetRGBA");
             }
-            Module1.ide(cptr, red, green, blue, alpha);
+            Module1.ON_Color_SetRGBA(cptr, red, green, blue, alpha);
             return;
         }
 
@@ -411,25 +411,25 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnColor", "SetFractionalRGBA");
             }
-            Module1.idf(cptr, red, green, blue, alpha);
+            Module1.ON_Color_SetFractionalRGBA(cptr, red, green, blue, alpha);
             return;
         }
 
         public unsafe double Hue()
         {
-            return Module1.idg(this.m_cptr);
+            return Module1.ON_Color_Hue(this.m_cptr);
         }
 
 
         public unsafe double Saturation()
         {
-            return Module1.idh(this.m_cptr);
+            return Module1.ON_Color_Saturation(this.m_cptr);
         }
 
 
         public unsafe double Value()
         {
-            return Module1.idi(this.m_cptr);
+            return Module1.ON_Color_Value(this.m_cptr);
         }
 
 
@@ -440,7 +440,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnColor", "SetHSV");
             }
-            Module1.idj(cptr, h, s, v);
+            Module1.ON_Color_SetHSV(cptr, h, s, v);
             return;
         }
 
@@ -451,14 +451,14 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public virtual unsafe bool Equals(uint value)
         {
-            uint num = Module1.icq(this.m_cptr);
+            uint num = Module1.ON_Color_op_unsigned(this.m_cptr);
             return num == ((uint) value);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
         public virtual unsafe bool Equals(System.Drawing.Color c)
         {
-            int num = (int)Module1.icq(this.m_cptr);
+            int num = (int)Module1.ON_Color_op_unsigned(this.m_cptr);
             return (num == ColorTranslator.ToWin32(c) ? ((byte)1) : ((byte)0)) != 0;
             
         }
@@ -471,13 +471,13 @@ namespace MIROZO.OpenNURBS
                 return false;
             }
             OnColor refOClr2 = (OnColor) other;
-            uint num = Module1.icq(this.m_cptr);
-            return num == Module1.icq(refOClr2.m_cptr);
+            uint num = Module1.ON_Color_op_unsigned(this.m_cptr);
+            return num == Module1.ON_Color_op_unsigned(refOClr2.m_cptr);
         }
 
         public override unsafe string ToString()
         {
-            System.Drawing.Color c = ColorTranslator.FromWin32((int) Module1.icq(this.m_cptr));
+            System.Drawing.Color c = ColorTranslator.FromWin32((int) Module1.ON_Color_op_unsigned(this.m_cptr));
             return c.ToString();
         }
 
@@ -496,7 +496,7 @@ namespace MIROZO.OpenNURBS
                 return 1;
             }
             OnColor refOClr2 = (OnColor) other;
-            return Module1.icr(this.m_cptr, refOClr2.m_cptr);
+            return Module1.ON_Color_Compare(this.m_cptr, refOClr2.m_cptr);
         }
 
         protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)

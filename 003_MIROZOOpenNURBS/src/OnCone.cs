@@ -42,7 +42,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (zPtr != null)
                 {
-                    zPtr2 = Module1.hhx(zPtr, pPtr, height, radius);
+                    zPtr2 = Module1.ON_Cone_New(zPtr, pPtr, height, radius);
                     flag = true;
                 }
                 else
@@ -76,7 +76,7 @@ namespace MIROZO.OpenNURBS
                 // A failed allocation leaves the wrapper empty and read-only rather than throwing.
                 if (zPtr2 != null)
                 {
-                    zPtr = Module1.hhx(zPtr2);
+                    zPtr = Module1.ON_Cone_New(zPtr2);
                     flag = true;
                 }
                 else
@@ -198,7 +198,7 @@ namespace MIROZO.OpenNURBS
                 if (this.m_bDoDelete && !Module1.g_InShutDown)
                 {
                     ptr2 = ptr;
-                    Module1.fbp(ptr2);
+                    Module1.ON_Cone_Dtor(ptr2);
                     Module1.delete((void*)ptr2);
                 }
             }
@@ -219,7 +219,7 @@ namespace MIROZO.OpenNURBS
                 if (this.m_bDoDelete && !Module1.g_InShutDown)
                 {
                     ptr2 = ptr;
-                    Module1.fbp(ptr2);
+                    Module1.ON_Cone_Dtor(ptr2);
                     Module1.delete((void*)ptr2);
                 }
             }
@@ -368,7 +368,7 @@ namespace MIROZO.OpenNURBS
             }
             ON_Plane* pPtr = ((OnPlane)plane).m_cptr;
             // The native call returns an integer status, and only exactly 1 counts as success.
-            return 1 == Module1.hhy(ptr, pPtr, height, radius);
+            return 1 == Module1.ON_Cone_Create(ptr, pPtr, height, radius);
         }
 
         /// <summary>
@@ -377,7 +377,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public unsafe Boolean IsValid()
         {
-            return 1 == Module1.hhz(this.m_cptr);
+            return 1 == Module1.ON_Cone_IsValid(this.m_cptr);
         }
 
         ///<summary>
@@ -385,7 +385,7 @@ namespace MIROZO.OpenNURBS
         ///</summary>
         public unsafe IOn3dPoint ApexPoint()
         {
-            return new On3dPoint(Module1.hib(this.m_cptr), this);
+            return new On3dPoint(Module1.ON_Cone_ApexPoint(this.m_cptr), this);
         }
 
         ///<summary>
@@ -393,19 +393,19 @@ namespace MIROZO.OpenNURBS
         ///</summary>
         public unsafe IOn3dVector Axis()
         {
-            return new On3dVector(Module1.hic(this.m_cptr), this);
+            return new On3dVector(Module1.ON_Cone_Axis(this.m_cptr), this);
         }
 
         ///
         public unsafe double AngleInRadians()
         {
-            return Module1.hid(this.m_cptr);
+            return Module1.ON_Cone_AngleInRadians(this.m_cptr);
         }
 
         ///
         public unsafe double AngleInDegrees()
         {
-            return Module1.hie(this.m_cptr);
+            return Module1.ON_Cone_AngleInDegrees(this.m_cptr);
         }
 
         /// <summary>
@@ -421,7 +421,7 @@ namespace MIROZO.OpenNURBS
             }
             ON_Xform* cPtr = ((OnXform)arg1).m_cptr;
             // The matrix must be a concrete OnXform, or an InvalidCastException is thrown.
-            return 1 == Module1.hik(ptr, cPtr);
+            return 1 == Module1.ON_Cone_Transform(ptr, cPtr);
         }
 
         ///
@@ -438,7 +438,7 @@ namespace MIROZO.OpenNURBS
             // The centre point is passed through its const pointer, so a read-only point works
             // here.
             ptr2 = ((On3dPoint)center_of_rotation).constPointer;
-            return 1 == Module1.hil(ptr, angle_in_radians, cPtr, ptr2);
+            return 1 == Module1.ON_Cone_Rotate(ptr, angle_in_radians, cPtr, ptr2);
         }
 
         ///
@@ -453,7 +453,7 @@ namespace MIROZO.OpenNURBS
             ON_3dPoint* ptr2;
             ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
             ptr2 = ((On3dPoint)center_of_rotation).constPointer;
-            return 1 == Module1.hil(ptr, sin_angle, cos_angle, cPtr, ptr2);
+            return 1 == Module1.ON_Cone_Rotate(ptr, sin_angle, cos_angle, cPtr, ptr2);
         }
 
         ///
@@ -466,7 +466,7 @@ namespace MIROZO.OpenNURBS
                 throw new ConstException("OnCone", "Rotate");
             }
             ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
-            return 1 == Module1.hil(ptr, angle_in_radians, cPtr);
+            return 1 == Module1.ON_Cone_Rotate(ptr, angle_in_radians, cPtr);
         }
 
         ///
@@ -479,7 +479,7 @@ namespace MIROZO.OpenNURBS
                 throw new ConstException("OnCone", "Rotate");
             }
             ON_3dVector* cPtr = ((On3dVector)axis_of_rotation).m_cptr;
-            return 1 == Module1.hil(ptr, sin_angle, cos_angle, cPtr);
+            return 1 == Module1.ON_Cone_Rotate(ptr, sin_angle, cos_angle, cPtr);
         }
 
         /// <summary>
@@ -494,7 +494,7 @@ namespace MIROZO.OpenNURBS
                 throw new ConstException("OnCone", "Translate");
             }
             ON_3dVector* cPtr = ((On3dVector)delta).m_cptr;
-            return 1 == Module1.him(ptr, cPtr);
+            return 1 == Module1.ON_Cone_Translate(ptr, cPtr);
         }
 
         /// <summary>
@@ -507,7 +507,7 @@ namespace MIROZO.OpenNURBS
             // A read-only or null-pointer surface sends a null target to native code, and the
             // result is true only when native code returns 1.
             ON_NurbsSurface* ptr = arg1.m_ptr;
-            return 1 == Module1.hin(this.m_cptr, ptr);
+            return 1 == Module1.ON_Cone_GetNurbForm(this.m_cptr, ptr);
         }
 
         /// <summary>Get the revolve (OnRevSurface) form of the cone.</summary>
@@ -517,7 +517,7 @@ namespace MIROZO.OpenNURBS
         {
             // With null passed, native code allocates the surface. It is wrapped as owned, so the
             // caller disposes it.
-            ON_RevSurface* ptr = Module1.hio(this.m_cptr, null);
+            ON_RevSurface* ptr = Module1.ON_Cone_RevSurfaceForm(this.m_cptr, null);
             if (ptr != null)
             {
                 return new OnRevSurface(ptr, true, null);
@@ -538,7 +538,7 @@ namespace MIROZO.OpenNURBS
             {
                 ptr2 = srf.m_ptr;
             }
-            ptr = Module1.hio(this.m_cptr, ptr2);
+            ptr = Module1.ON_Cone_RevSurfaceForm(this.m_cptr, ptr2);
             if (ptr != null)
             {
                 // The same wrapper is returned when native code filled the caller's surface, which

@@ -40,7 +40,7 @@ namespace MIROZO.OpenNURBS
             // throws InvalidCastException here, before any native memory is allocated.
             ON_Circle* cPtr = ((OnCircle)arg1).m_cptr;
             this.m_bDoDelete = true;
-            // Allocates raw native storage of 0x98 bytes for one ON_Cylinder. Module1.gcl then
+            // Allocates raw native storage of 0x98 bytes for one ON_Cylinder. Module1.ON_Cylinder_New then
             // constructs the object in place.
             zPtr = ((ON_Cylinder*)Module1.@new(0x98u));
             bool flag = false;
@@ -50,7 +50,7 @@ namespace MIROZO.OpenNURBS
                 // comes out empty and read-only.
                 if (zPtr != null)
                 {
-                    zPtr2 = Module1.gcl(zPtr, cPtr, height);
+                    zPtr2 = Module1.ON_Cylinder_New(zPtr, cPtr, height);
                     flag = true;
                 }
                 else
@@ -88,7 +88,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (zPtr != null)
                 {
-                    zPtr2 = Module1.gcl(zPtr, cPtr);
+                    zPtr2 = Module1.ON_Cylinder_New(zPtr, cPtr);
                     flag = true;
                 }
                 else
@@ -120,7 +120,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (z2 != null)
                 {
-                    z = Module1.gcl(z2);
+                    z = Module1.ON_Cylinder_New(z2);
                     success = true;
                 }
                 else
@@ -260,7 +260,7 @@ namespace MIROZO.OpenNURBS
                     ptr2 = ptr;
                     // Runs the native destructor before the raw delete, mirroring the in-place
                     // construction.
-                    Module1.evm(ptr2);
+                    Module1.ON_Cylinder_Dtor(ptr2);
                     Module1.delete((void*)ptr2);
                 }
             }
@@ -282,7 +282,7 @@ namespace MIROZO.OpenNURBS
                 if (this.m_bDoDelete && !Module1.g_InShutDown)
                 {
                     ptr2 = ptr;
-                    Module1.evm(ptr2);
+                    Module1.ON_Cylinder_Dtor(ptr2);
                     Module1.delete((void*)ptr2);
                 }
             }
@@ -430,7 +430,7 @@ namespace MIROZO.OpenNURBS
             // InvalidCastException.
             ON_Circle* cPtr = ((OnCircle)arg1).m_cptr;
             
-            return Module1.gcm(ptr, cPtr, height);
+            return Module1.ON_Cylinder_Create(ptr, cPtr, height);
         }
 
         /// <summary>
@@ -446,7 +446,7 @@ namespace MIROZO.OpenNURBS
                 throw new ConstException("OnCylinder", "Create");
             }
             ON_Circle* cPtr = ((OnCircle)arg1).m_cptr;
-            return Module1.gcm(ptr, cPtr);
+            return Module1.ON_Cylinder_Create(ptr, cPtr);
         }
 
         /// <summary>
@@ -456,14 +456,14 @@ namespace MIROZO.OpenNURBS
         public unsafe Boolean IsValid()
         {
             // Calls through m_cptr, so after Dispose this passes a null pointer to native code.
-            return Module1.gcn(this.m_cptr);
+            return Module1.ON_Cylinder_IsValid(this.m_cptr);
         }
 
         ///
         [return: MarshalAs(UnmanagedType.U1)]
         public unsafe Boolean IsFinite()
         {
-            return Module1.gco(this.m_cptr);
+            return Module1.ON_Cylinder_IsFinite(this.m_cptr);
         }
 
         /// <summary>
@@ -473,7 +473,7 @@ namespace MIROZO.OpenNURBS
         {
             // The returned vector keeps this cylinder as its owner, so the cylinder stays
             // reachable while the vector is used.
-            return new On3dVector(Module1.gcp(this.m_cptr), this);
+            return new On3dVector(Module1.ON_Cylinder_Axis(this.m_cptr), this);
         }
 
         ///<summary>
@@ -481,7 +481,7 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public unsafe IOn3dPoint Center()
         {
-            return new On3dPoint(Module1.gcq(this.m_cptr), this);
+            return new On3dPoint(Module1.ON_Cylinder_Center(this.m_cptr), this);
         }
 
         ///<summary>
@@ -489,7 +489,7 @@ namespace MIROZO.OpenNURBS
         ///</summary>
         public unsafe double GetHeight()
         {
-            return Module1.gcr(this.m_cptr);
+            return Module1.ON_Cylinder_GetHeight(this.m_cptr);
         }
 
         /// <summary>
@@ -509,7 +509,7 @@ namespace MIROZO.OpenNURBS
             // accepted here. The axis must be a concrete On3dVector.
             ptr2 = ((On3dPoint)rotation_center).constPointer;
 
-            return Module1.gcx(ptr, radians, cPtr, ptr2);
+            return Module1.ON_Cylinder_Rotate(ptr, radians, cPtr, ptr2);
                 
         }
 
@@ -528,7 +528,7 @@ namespace MIROZO.OpenNURBS
             ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
             ptr2 = ((On3dPoint)rotation_center).constPointer;
 
-            return Module1.gcx(ptr, sin_angle, cos_angle, cPtr, ptr2);
+            return Module1.ON_Cylinder_Rotate(ptr, sin_angle, cos_angle, cPtr, ptr2);
         }
 
         /// <summary>
@@ -544,7 +544,7 @@ namespace MIROZO.OpenNURBS
             }
             ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
 
-            return Module1.gcx(ptr, radians, cPtr);
+            return Module1.ON_Cylinder_Rotate(ptr, radians, cPtr);
         }
 
         /// <summary>
@@ -560,7 +560,7 @@ namespace MIROZO.OpenNURBS
             }
             ON_3dVector* cPtr = ((On3dVector)rotation_axis).m_cptr;
 
-            return Module1.gcx(ptr, sin_angle, cos_angle, cPtr);
+            return Module1.ON_Cylinder_Rotate(ptr, sin_angle, cos_angle, cPtr);
         }
 
         /// <summary>
@@ -576,7 +576,7 @@ namespace MIROZO.OpenNURBS
                 throw new ConstException("OnCylinder", "Translate");
             }
             ON_3dVector* cPtr = ((On3dVector)arg1).m_cptr;
-            return Module1.gcy(ptr, cPtr);
+            return Module1.ON_Cylinder_Translate(ptr, cPtr);
         }
 
         /// <summary>Get the NURBS form of the cylinder.</summary>
@@ -590,7 +590,7 @@ namespace MIROZO.OpenNURBS
             // ref is not needed, since the surface is only read. A null or read-only
             // OnNurbsSurface passes a null target pointer to native code.
             ON_NurbsSurface* ptr = arg1.m_ptr;
-            return Module1.gcz(this.m_cptr, ptr);
+            return Module1.ON_Cylinder_GetNurbForm(this.m_cptr, ptr);
         }
 
         /// <summary>Get the revolve (OnRevSurface) form of the cylinder.</summary>
@@ -600,7 +600,7 @@ namespace MIROZO.OpenNURBS
         {
             // Passing null asks native code to allocate. The new surface is wrapped with
             // ownership, so the caller must dispose it.
-            ON_RevSurface* ptr = Module1.gda(this.m_cptr, null);
+            ON_RevSurface* ptr = Module1.ON_Cylinder_RevSurfaceForm(this.m_cptr, null);
             if (ptr != null)
             {
                 return new OnRevSurface(ptr, true, null);
@@ -623,7 +623,7 @@ namespace MIROZO.OpenNURBS
                 // instead of filling srf.
                 ptr2 = srf.m_ptr;
             }
-            ptr = Module1.gda(this.m_cptr, ptr2);
+            ptr = Module1.ON_Cylinder_RevSurfaceForm(this.m_cptr, ptr2);
             if (ptr != null)
             {
                 // If native code filled the given surface, the caller's own wrapper is returned

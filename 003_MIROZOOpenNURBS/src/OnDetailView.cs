@@ -177,7 +177,7 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnDetailView", "property_m_view");
 				}
-				Module1.drw((ON_3dmView*)((long)ptr + (long)24), value.m_cptr);
+				Module1.ON_3dmView_set_m_view((ON_3dmView*)((long)ptr + (long)24), value.m_cptr);
 			}
 		}
 		unsafe IOnNurbsCurve IOnDetailView.m_boundary
@@ -214,7 +214,7 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnDetailView", "property_m_boundary");
 				}
-				Module1.gpq((ON_NurbsCurve*)((long)ptr + (long)1088), value.m_cptr);
+				Module1.ON_NurbsCurve_set_m_boundary((ON_NurbsCurve*)((long)ptr + (long)1088), value.m_cptr);
 			}
 		}
 		/// <summary>
@@ -222,7 +222,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe OnDetailView Duplicate()
 		{
-			ON_DetailView* ptr = Module1.iqs(this.m_cptr);
+			ON_DetailView* ptr = Module1.ON_DetailView_Duplicate(this.m_cptr);
 			OnDetailView result;
 			if (ptr == null)
 			{
@@ -236,7 +236,7 @@ namespace MIROZO.OpenNURBS
 		}
 		public static unsafe OnDetailView Cast(OnObject from)
 		{
-			ON_DetailView* ptr = Module1.ktf(from.m_ptr);
+			ON_DetailView* ptr = Module1.ON_DetailView_Cast(from.m_ptr);
 			OnDetailView result;
 			if (ptr == null)
 			{
@@ -250,7 +250,7 @@ namespace MIROZO.OpenNURBS
 		}
 		public static unsafe IOnDetailView ConstCast(IOnObject from)
 		{
-			ON_DetailView* ptr = Module1.iqr(((OnObject)from).m_cptr);
+			ON_DetailView* ptr = Module1.ON_DetailView_ConstCast(((OnObject)from).m_cptr);
 			IOnDetailView result;
 			if (ptr == null)
 			{

@@ -125,7 +125,7 @@ namespace MIROZO.OpenNURBS
 			// properties has to change together if the layout changes.
 			get
 			{
-				return (new string(Module1.ftv((ON_wString*)((IntPtr)m_cptr+12))));
+				return (new string(Module1.ON_wString_Array((ON_wString*)((IntPtr)m_cptr+12))));
 			}
 		}
 		
@@ -574,7 +574,7 @@ namespace MIROZO.OpenNURBS
 				// Prefix, suffix and the alternate forms are 4-byte string handles at 160, 164,
 				// 168 and 172. They have no setters here, so they can only be read through these
 				// fields.
-				return (new string(Module1.ftv((ON_wString*)((IntPtr)m_cptr+160))));
+				return (new string(Module1.ON_wString_Array((ON_wString*)((IntPtr)m_cptr+160))));
 			}
 		}
 		
@@ -585,7 +585,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				return (new string(Module1.ftv((ON_wString*)((IntPtr)m_cptr+164))));
+				return (new string(Module1.ON_wString_Array((ON_wString*)((IntPtr)m_cptr+164))));
 			}
 		}
 		
@@ -596,7 +596,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				return (new string(Module1.ftv((ON_wString*)((IntPtr)m_cptr+168))));
+				return (new string(Module1.ON_wString_Array((ON_wString*)((IntPtr)m_cptr+168))));
 			}
 		}
 		
@@ -607,7 +607,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				return (new string(Module1.ftv((ON_wString*)((IntPtr)m_cptr+172))));
+				return (new string(Module1.ON_wString_Array((ON_wString*)((IntPtr)m_cptr+172))));
 			}
 		}
 		
@@ -739,7 +739,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "EmergencyDestroy");
 
-			Module1.iny(pThis);
+			Module1.ON_DimStyle_EmergencyDestroy(pThis);
         }
 
 		/// <summary>
@@ -749,7 +749,7 @@ namespace MIROZO.OpenNURBS
 		{
 			// The method form reads through native accessors instead of raw offsets. Each getter
 			// below pairs with the field of the same name above it.
-			return(new string(Module1.iob(m_cptr)));
+			return(new string(Module1.ON_DimStyle_Name(m_cptr)));
 		}
 		
 		/// <summary>
@@ -762,7 +762,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetIndex");
 
-			Module1.ioc(pThis, arg1);
+			Module1.ON_DimStyle_SetIndex(pThis, arg1);
         }
 		
 		/// <summary>
@@ -770,7 +770,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int Index()
 		{
-			return Module1.iod(m_cptr);
+			return Module1.ON_DimStyle_Index(m_cptr);
 		}
 		
 		/// <summary>
@@ -783,7 +783,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetDefaults");
 
-			Module1.ioe(pThis);
+			Module1.ON_DimStyle_SetDefaults(pThis);
         }
 
 		/// <summary>
@@ -792,7 +792,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double ExtExtension()
 		{
-			return Module1.iof(m_cptr);
+			return Module1.ON_DimStyle_ExtExtension(m_cptr);
 		}
 		
 		/// <summary>
@@ -806,7 +806,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetExtExtension");
 
-			Module1.iog(pThis, arg1);
+			Module1.ON_DimStyle_SetExtExtension(pThis, arg1);
         }
 		
 		/// <summary>
@@ -815,7 +815,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double ExtOffset()
 		{
-			return Module1.ioh(m_cptr);
+			return Module1.ON_DimStyle_ExtOffset(m_cptr);
 		}
 		
 		/// <summary>
@@ -829,7 +829,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetExtOffset");
 
-			Module1.ioi(pThis, arg1);
+			Module1.ON_DimStyle_SetExtOffset(pThis, arg1);
         }
 		
 		/// <summary>
@@ -838,7 +838,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double ArrowSize()
 		{
-			return Module1.ioj(m_cptr);
+			return Module1.ON_DimStyle_ArrowSize(m_cptr);
 		}
 		
 		/// <summary>
@@ -852,7 +852,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetArrowSize");
 
-			Module1.iok(pThis, arg1);
+			Module1.ON_DimStyle_SetArrowSize(pThis, arg1);
         }
 		
 		/// <summary>
@@ -860,7 +860,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double LeaderArrowSize()
 		{
-			return Module1.iol(m_cptr);
+			return Module1.ON_DimStyle_LeaderArrowSize(m_cptr);
 		}
 		
 		/// <summary>
@@ -873,7 +873,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLeaderArrowSize");
 
-			Module1.iom(pThis, arg1);
+			Module1.ON_DimStyle_SetLeaderArrowSize(pThis, arg1);
         }
 		
 		/// <summary>
@@ -883,7 +883,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double CenterMark()
 		{
-			return Module1.ion(m_cptr);
+			return Module1.ON_DimStyle_CenterMark(m_cptr);
 		}
 		
 		/// <summary>
@@ -898,7 +898,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetCenterMark");
 
-			Module1.ioo(pThis, arg1);
+			Module1.ON_DimStyle_SetCenterMark(pThis, arg1);
         }
 		
 		/// <summary>
@@ -907,7 +907,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int TextAlignment()
 		{
-			return Module1.iop(m_cptr);
+			return Module1.ON_DimStyle_TextAlignment(m_cptr);
 		}
 		
 		/// <summary>
@@ -923,7 +923,7 @@ namespace MIROZO.OpenNURBS
 
 			// The managed enum is cast by numeric value, so the managed and native enums must keep
 			// the same numbering.
-			Module1.ioq(pThis, (ON.eTextDisplayMode)arg1);
+			Module1.ON_DimStyle_SetTextAlignment(pThis, (ON.eTextDisplayMode)arg1);
         }
 		
 		/// <summary>
@@ -932,7 +932,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int ArrowType()
 		{
-			return Module1.ior(m_cptr);
+			return Module1.ON_DimStyle_ArrowType(m_cptr);
 		}
 		
 		/// <summary>
@@ -948,7 +948,7 @@ namespace MIROZO.OpenNURBS
 
 			// The arrow type is cast by numeric value into the native enum, so both must keep
 			// matching values.
-			Module1.ios(pThis, (ON_DimStyle.eArrowType)arg1);
+			Module1.ON_DimStyle_SetArrowType(pThis, (ON_DimStyle.eArrowType)arg1);
         }
 		
 		/// <summary>
@@ -956,7 +956,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int LeaderArrowType()
 		{
-			return Module1.iot(m_cptr);
+			return Module1.ON_DimStyle_LeaderArrowType(m_cptr);
 		}
 		
 		/// <summary>
@@ -969,7 +969,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLeaderArrowType");
 
-			Module1.iou(pThis, (ON_DimStyle.eArrowType)arg1);
+			Module1.ON_DimStyle_SetLeaderArrowType(pThis, (ON_DimStyle.eArrowType)arg1);
         }
 		
 		/// <summary>
@@ -977,7 +977,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int AngularUnits()
 		{
-			return Module1.iov(m_cptr);
+			return Module1.ON_DimStyle_AngularUnits(m_cptr);
 		}
 		
 		/// <summary>
@@ -990,7 +990,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAngularUnits");
 
-			Module1.iow(pThis, arg1);
+			Module1.ON_DimStyle_SetAngularUnits(pThis, arg1);
         }
 		
 		/// <summary>
@@ -998,7 +998,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int LengthFormat()
 		{
-			return Module1.iox(m_cptr);
+			return Module1.ON_DimStyle_LengthFormat(m_cptr);
 		}
 		
 		/// <summary>
@@ -1011,7 +1011,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLengthFormat");
 
-			Module1.ioy(pThis, arg1);
+			Module1.ON_DimStyle_SetLengthFormat(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1019,7 +1019,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int AngleFormat()
 		{
-			return Module1.ioz(m_cptr);
+			return Module1.ON_DimStyle_AngleFormat(m_cptr);
 		}
 		
 		/// <summary>
@@ -1032,7 +1032,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAngleFormat");
 
-			Module1.ipa(pThis, arg1);
+			Module1.ON_DimStyle_SetAngleFormat(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1040,7 +1040,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int LengthResolution()
 		{
-			return Module1.ipb(m_cptr);
+			return Module1.ON_DimStyle_LengthResolution(m_cptr);
 		}
 		
 		/// <summary>
@@ -1053,7 +1053,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLengthResolution");
 
-			Module1.ipc(pThis, arg1);
+			Module1.ON_DimStyle_SetLengthResolution(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1061,7 +1061,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int AngleResolution()
 		{
-			return Module1.ipd(m_cptr);
+			return Module1.ON_DimStyle_AngleResolution(m_cptr);
 		}
 		
 		/// <summary>
@@ -1074,7 +1074,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAngleResolution");
 
-			Module1.ipe(pThis, arg1);
+			Module1.ON_DimStyle_SetAngleResolution(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1083,7 +1083,7 @@ namespace MIROZO.OpenNURBS
 		public unsafe int FontIndex()
 		{
 			// FontIndex has no setter method. Writes go only through the m_fontindex field.
-			return Module1.ipf(m_cptr);
+			return Module1.ON_DimStyle_FontIndex(m_cptr);
 		}
 		
 		/// <summary>
@@ -1091,7 +1091,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double TextGap()
 		{
-			return Module1.ipg(m_cptr);
+			return Module1.ON_DimStyle_TextGap(m_cptr);
 		}
 		
 		/// <summary>
@@ -1104,7 +1104,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetTextGap");
 
-			Module1.iph(pThis, gap);
+			Module1.ON_DimStyle_SetTextGap(pThis, gap);
         }
 		
 		/// <summary>
@@ -1112,7 +1112,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double TextHeight()
 		{
-			return Module1.ipi(m_cptr);
+			return Module1.ON_DimStyle_TextHeight(m_cptr);
 		}
 		
 		/// <summary>
@@ -1125,7 +1125,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetTextHeight");
 
-			Module1.ipj(pThis, height);
+			Module1.ON_DimStyle_SetTextHeight(pThis, height);
         }
 		
 		/// <summary>
@@ -1134,7 +1134,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double LengthFactor()
 		{
-			return Module1.ipk(m_cptr);
+			return Module1.ON_DimStyle_LengthFactor(m_cptr);
 		}
 		
 		/// <summary>
@@ -1148,7 +1148,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetLengthactor");
 
-			Module1.ipl(pThis, arg1);
+			Module1.ON_DimStyle_SetLengthactor(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1158,7 +1158,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool Alternate()
 		{
-			return Module1.ipm(m_cptr);
+			return Module1.ON_DimStyle_Alternate(m_cptr);
 		}
 		
 		/// <summary>
@@ -1172,7 +1172,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternate");
 
-			Module1.ipn(pThis, arg1);
+			Module1.ON_DimStyle_SetAlternate(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1182,7 +1182,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double AlternateLengthFactor()
 		{
-			return Module1.ipo(m_cptr);
+			return Module1.ON_DimStyle_AlternateLengthFactor(m_cptr);
 		}
 		
 		/// <summary>
@@ -1197,7 +1197,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateLengthactor");
 
-			Module1.ipp(pThis, arg1);
+			Module1.ON_DimStyle_SetAlternateLengthactor(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1205,7 +1205,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int AlternateLengthFormat()
 		{
-			return Module1.ipq(m_cptr);
+			return Module1.ON_DimStyle_AlternateLengthFormat(m_cptr);
 		}
 		
 		/// <summary>
@@ -1218,7 +1218,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateLengthFormat");
 
-			Module1.ipr(pThis, arg1);
+			Module1.ON_DimStyle_SetAlternateLengthFormat(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1226,7 +1226,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int AlternateLengthResolution()
 		{
-			return Module1.ips(m_cptr);
+			return Module1.ON_DimStyle_AlternateLengthResolution(m_cptr);
 		}
 		
 		/// <summary>
@@ -1239,7 +1239,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateLengthResolution");
 
-			Module1.ipt(pThis, arg1);
+			Module1.ON_DimStyle_SetAlternateLengthResolution(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1247,7 +1247,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int AlternateAngleFormat()
 		{
-			return Module1.ipu(m_cptr);
+			return Module1.ON_DimStyle_AlternateAngleFormat(m_cptr);
 		}
 		
 		/// <summary>
@@ -1260,7 +1260,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateAngleFormat");
 
-			Module1.ipv(pThis, arg1);
+			Module1.ON_DimStyle_SetAlternateAngleFormat(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1268,7 +1268,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe int AlternateAngleResolution()
 		{
-			return Module1.ipw(m_cptr);
+			return Module1.ON_DimStyle_AlternateAngleResolution(m_cptr);
 		}
 		
 		/// <summary>
@@ -1281,7 +1281,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetAlternateAngleResolution");
 
-			Module1.ipx(pThis, arg1);
+			Module1.ON_DimStyle_SetAlternateAngleResolution(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1289,7 +1289,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe string Prefix()
 		{
-			return(new string(Module1.ipz(m_cptr)));
+			return(new string(Module1.ON_DimStyle_Prefix(m_cptr)));
 		}
 		
 		/// <summary>
@@ -1297,7 +1297,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe string Suffix()
 		{
-			return(new string(Module1.iqb(m_cptr)));
+			return(new string(Module1.ON_DimStyle_Suffix(m_cptr)));
 		}
 		
 		/// <summary>
@@ -1305,7 +1305,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe string AlternatePrefix()
 		{
-			return(new string(Module1.iqd(m_cptr)));
+			return(new string(Module1.ON_DimStyle_AlternatePrefix(m_cptr)));
 		}
 		
 		/// <summary>
@@ -1313,7 +1313,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe string AlternateSuffix()
 		{
-			return(new string(Module1.iqf(m_cptr)));
+			return(new string(Module1.ON_DimStyle_AlternateSuffix(m_cptr)));
 		}
 		
 		/// <summary>
@@ -1322,7 +1322,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool SuppressExtension1()
 		{
-			return Module1.iqg(m_cptr);
+			return Module1.ON_DimStyle_SuppressExtension1(m_cptr);
 		}
 		
 		/// <summary>
@@ -1335,7 +1335,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetSuppressExtension1");
 
-			Module1.iqh(pThis, arg1);
+			Module1.ON_DimStyle_SetSuppressExtension1(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1344,7 +1344,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool SuppressExtension2()
 		{
-			return Module1.iqi(m_cptr);
+			return Module1.ON_DimStyle_SuppressExtension2(m_cptr);
 		}
 		
 		/// <summary>
@@ -1357,7 +1357,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetSuppressExtension2");
 
-			Module1.iqj(pThis, arg1);
+			Module1.ON_DimStyle_SetSuppressExtension2(pThis, arg1);
         }
 		
 		/// <summary>
@@ -1378,7 +1378,7 @@ namespace MIROZO.OpenNURBS
 
 			// The source is read only through its const pointer, so a read-only wrapper works as
 			// the source.
-			Module1.iqk(pThis, _arg1.m_cptr);
+			Module1.ON_DimStyle_Composite(pThis, _arg1.m_cptr);
         }
 		
 		/// <summary>
@@ -1393,7 +1393,7 @@ namespace MIROZO.OpenNURBS
 
 			// The field enum is mapped to the native enum by value, so both must share the same
 			// numbering.
-			Module1.iql(pThis, (ON_DimStyle.eField)field);
+			Module1.ON_DimStyle_InvalidateField(pThis, (ON_DimStyle.eField)field);
         }
 		
 		/// <summary>
@@ -1406,7 +1406,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "InvalidateAllFields");
 
-			Module1.iqm(pThis);
+			Module1.ON_DimStyle_InvalidateAllFields(pThis);
         }
 		
 		/// <summary>
@@ -1419,7 +1419,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "ValidateField");
 
-			Module1.iqn(pThis, (ON_DimStyle.eField)field);
+			Module1.ON_DimStyle_ValidateField(pThis, (ON_DimStyle.eField)field);
         }
 		
 		/// <summary>
@@ -1428,7 +1428,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsFieldValid(IOnDimStyle.eField arg1)
 		{
-			return Module1.iqo(m_cptr, (ON_DimStyle.eField)arg1);
+			return Module1.ON_DimStyle_IsFieldValid(m_cptr, (ON_DimStyle.eField)arg1);
 		}
 		
 		/// <summary>
@@ -1436,7 +1436,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe double DimExtension()
 		{
-			return Module1.iqp(m_cptr);
+			return Module1.ON_DimStyle_DimExtension(m_cptr);
 		}
 		
 		/// <summary>
@@ -1449,7 +1449,7 @@ namespace MIROZO.OpenNURBS
 			if( null == pThis)
 				throw new ConstException("OnDimStyle", "SetDimExtension");
 
-			Module1.iqq(pThis, arg1);
+			Module1.ON_DimStyle_SetDimExtension(pThis, arg1);
         }
 		
 		public unsafe OnDimStyle Duplicate()
@@ -1457,7 +1457,7 @@ namespace MIROZO.OpenNURBS
 			// The copy is a new native object, so the wrapper is created with delete enabled and
 			// no owner, and it takes responsibility for freeing the copy. A null result returns
 			// null.
-			ON_DimStyle* rc = Module1.inx(m_cptr);
+			ON_DimStyle* rc = Module1.ON_DimStyle_Duplicate(m_cptr);
 			if(null == rc)
 				return null;
 			return new OnDimStyle(rc, true, null);
@@ -1471,7 +1471,7 @@ namespace MIROZO.OpenNURBS
 			// Uses the writable pointer, so a const source yields null. The result wraps the same
 			// native object without taking ownership and keeps from as the owner so it stays
 			// alive.
-			ON_DimStyle* rc = Module1.kte(from.m_ptr);
+			ON_DimStyle* rc = Module1.ON_DimStyle_Cast(from.m_ptr);
 			if(null == rc)
 				return null;
 			return new OnDimStyle(rc, false, from);
@@ -1485,7 +1485,7 @@ namespace MIROZO.OpenNURBS
 			// Uses the const pointer, so this works for read-only sources. The returned wrapper is
 			// read-only and refers to from's object. The hard cast throws if from is not an
 			// OnObject.
-			ON_DimStyle* rc = Module1.inw(((OnObject)from).m_cptr);
+			ON_DimStyle* rc = Module1.ON_DimStyle_ConstCast(((OnObject)from).m_cptr);
 			if(null == rc)
 				return null;
 			return new OnDimStyle(rc, (object)from);

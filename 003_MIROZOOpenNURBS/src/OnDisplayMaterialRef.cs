@@ -26,7 +26,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    PTR = Module1.ibz(mem);
+                    PTR = Module1.ON_DisplayMaterialRef_New(mem);
                 }
                 constructed = true;
             }
@@ -190,7 +190,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) other;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ica(this.m_cptr, refODMRef2);
+            return Module1.ON_DisplayMaterialRef_Compare(this.m_cptr, refODMRef2);
         }
 
         /// <summary>
@@ -212,7 +212,7 @@ namespace MIROZO.OpenNURBS
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
             // The left side is read through m_cptr, so a const wrapper on the left is compared
             // correctly by the native call.
-            return Module1.icb(arg1.m_cptr, refODMRef2);
+            return Module1.ON_DisplayMaterialRef_op_Eq(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -230,7 +230,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.icc(arg1.m_cptr, refODMRef2);
+            return Module1.ON_DisplayMaterialRef_op_Lt(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -238,7 +238,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.icd(arg1.m_cptr, refODMRef2);
+            return Module1.ON_DisplayMaterialRef_op_Le(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -246,7 +246,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ice(arg1.m_cptr, refODMRef2);
+            return Module1.ON_DisplayMaterialRef_op_Gt(arg1.m_cptr, refODMRef2);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -254,7 +254,7 @@ namespace MIROZO.OpenNURBS
         {
             OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
             ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.icf(arg1.m_cptr, refODMRef2);
+            return Module1.ON_DisplayMaterialRef_op_Ge(arg1.m_cptr, refODMRef2);
         }
 
         protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)

@@ -133,7 +133,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void EmergencyDestroy()
     {
       ON_EmbeddedBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnEmbeddedBitmap", "EmergencyDestroy");
-      Module1.iuk(ptr);
+      Module1.ON_EmbeddedBitmap_EmergencyDestroy(ptr);
     }
 #endregion
 
@@ -142,7 +142,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Destroy()
     {
       ON_EmbeddedBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnEmbeddedBitmap", "Destroy");
-      Module1.iul(ptr);
+      Module1.ON_EmbeddedBitmap_Destroy(ptr);
     }
 #endregion
 
@@ -153,7 +153,7 @@ namespace MIROZO.OpenNURBS
       ON_EmbeddedBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnEmbeddedBitmap", "Create");
       // sizeof_buffer is passed straight through with no range check here. A negative value
       // reaches native code unchanged.
-      Module1.ium(ptr, sizeof_buffer);
+      Module1.ON_EmbeddedBitmap_Create(ptr, sizeof_buffer);
     }
 #endregion
 
@@ -161,7 +161,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnEmbeddedBitmap Duplicate()
     {
-      ON_EmbeddedBitmap* rc_ptr = Module1.iuj(ConstNativePointer);
+      ON_EmbeddedBitmap* rc_ptr = Module1.ON_EmbeddedBitmap_Duplicate(ConstNativePointer);
       if( null==rc_ptr ) return null;
       // The duplicate is owned and deleted by the new wrapper.
       return new OnEmbeddedBitmap(rc_ptr, true, null);
@@ -172,7 +172,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe new static OnEmbeddedBitmap Cast( OnObject from )
     {
-      ON_EmbeddedBitmap* rc_ptr = Module1.kth(from.m_ptr);
+      ON_EmbeddedBitmap* rc_ptr = Module1.ON_EmbeddedBitmap_Cast(from.m_ptr);
       if( null==rc_ptr ) return null;
       // The result borrows from's native object and never deletes it.
       return new OnEmbeddedBitmap(rc_ptr, false, from);
@@ -183,7 +183,7 @@ namespace MIROZO.OpenNURBS
 
     public new static unsafe IOnEmbeddedBitmap ConstCast( IOnObject from )
     {
-      ON_EmbeddedBitmap* rc_ptr = Module1.iui(((OnObject)@from).m_cptr);
+      ON_EmbeddedBitmap* rc_ptr = Module1.ON_EmbeddedBitmap_ConstCast(((OnObject)@from).m_cptr);
       if( null==rc_ptr ) return null;
       return new OnEmbeddedBitmap(rc_ptr, from);
     }

@@ -7,7 +7,7 @@ namespace MIROZO.OpenNURBS
 	{
 		#region members
 		/// <summary>
-		/// The wrapper owns the handle; disposing it closes the handle through jde.
+		/// The wrapper owns the handle; disposing it closes the handle through Module1.ON_CloseFile.
 		/// </summary>
 		internal unsafe _iobuf* m_ptr;
 		#endregion
@@ -22,7 +22,7 @@ namespace MIROZO.OpenNURBS
 			_iobuf* ptr = this.m_ptr;
 			if (null != ptr)
 			{
-				Module1.jde(ptr);
+				Module1.ON_CloseFile(ptr);
 				// Nulling the pointer after closing makes a repeated Dispose, or a later finalizer
 				// run, a no-op.
 				this.m_ptr = null;
@@ -35,7 +35,7 @@ namespace MIROZO.OpenNURBS
 			_iobuf* ptr = this.m_ptr;
 			if (null != ptr)
 			{
-				Module1.jde(ptr);
+				Module1.ON_CloseFile(ptr);
 				this.m_ptr = null;
 			}
 		}
@@ -48,7 +48,7 @@ namespace MIROZO.OpenNURBS
 				_iobuf* ptr = this.m_ptr;
 				if (null != ptr)
 				{
-					Module1.jde(ptr);
+					Module1.ON_CloseFile(ptr);
 					this.m_ptr = null;
 					System.GC.SuppressFinalize(this);
 				}

@@ -76,7 +76,7 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// The name is read-only here.
     /// </summary>
-    public string m_group_name{ get {return new string(Module1.ftv(&m_cptr->m_name));} }
+    public string m_group_name{ get {return new string(Module1.ON_wString_Array(&m_cptr->m_name));} }
 
     public int m_group_index{
       get{ return m_cptr->m_index;}
@@ -96,7 +96,7 @@ namespace MIROZO.OpenNURBS
 
     public string GroupName()
     {
-      return new string(Module1.jnx(m_cptr));
+      return new string(Module1.ON_Group_GroupName(m_cptr));
     }
 
     public void SetGroupIndex(int arg1)
@@ -104,18 +104,18 @@ namespace MIROZO.OpenNURBS
       ON_Group* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnGroup", "SetGroupIndex");
-      Module1.jny(ptr,arg1);
+      Module1.ON_Group_SetGroupIndex(ptr,arg1);
     }
 
     public int GroupIndex()
     {
-      return Module1.jnz(m_cptr);
+      return Module1.ON_Group_GroupIndex(m_cptr);
     }
 
     public OnGroup Duplicate()
     {
       // The copy is owned by the new wrapper; null when the native copy fails.
-      ON_Group* rc=Module1.jnu(m_cptr);
+      ON_Group* rc=Module1.ON_Group_Duplicate(m_cptr);
       if( IntPtr.Zero==(IntPtr)rc )
         return null;
       return new OnGroup(rc, true, null);
@@ -124,7 +124,7 @@ namespace MIROZO.OpenNURBS
     public static OnGroup Cast(OnObject from)
     {
       // A read-only source gives null, and the result keeps from as owner.
-      ON_Group* pRH=Module1.ktx(from.m_ptr);
+      ON_Group* pRH=Module1.ON_Group_Cast(from.m_ptr);
       if( IntPtr.Zero==(IntPtr)pRH)
         return null;
       return new OnGroup(pRH, false, from);
@@ -133,7 +133,7 @@ namespace MIROZO.OpenNURBS
     public static IOnGroup ConstCast(IOnObject from)
     {
       // Returns a read-only wrapper owned by from.
-      ON_Group* cpRH=Module1.jnt(((OnObject)from).m_cptr);
+      ON_Group* cpRH=Module1.ON_Group_ConstCast(((OnObject)from).m_cptr);
       if( IntPtr.Zero==(IntPtr)cpRH)
         return null;
       return new OnGroup(cpRH, from);

@@ -106,7 +106,7 @@ namespace MIROZO.OpenNURBS
 				bool flag=false;
 				try{
 					if (tmp20!=null){
-						_rv=Module1.ffg(tmp20,cpy);
+						_rv=Module1.ON_Hatch_op_Implicit(tmp20,cpy);
 						flag=true;
 					}else{
 						_rv=null;//NULL
@@ -124,7 +124,7 @@ namespace MIROZO.OpenNURBS
 		virtual unsafe public MIROZO.OpenNURBS.OnHatch DuplicateHatch() 
 		{
 			MIROZO.OpenNURBS.OnHatch rc;
-			ON_Hatch* _tmp21 = Module1.htd(m_cptr);
+			ON_Hatch* _tmp21 = Module1.ON_Hatch_DuplicateHatch(m_cptr);
 			if (_tmp21==null){
 				rc = null;
 			}
@@ -137,7 +137,7 @@ namespace MIROZO.OpenNURBS
 		{
 			MIROZO.OpenNURBS.IOnPlane rc;
 			// The plane is a read-only view into this hatch's memory. It is not a copy.
-			rc = new OnPlane(Module1.htf(m_cptr), this);
+			rc = new OnPlane(Module1.ON_Hatch_Plane(m_cptr), this);
 			return rc;
 		}
 		unsafe public void SetPlane(MIROZO.OpenNURBS.IOnPlane plane) 
@@ -145,36 +145,36 @@ namespace MIROZO.OpenNURBS
 			ON_Hatch* tmp22 = m_ptr;
 			if (tmp22==null) throw new ConstException("OnHatch", "SetPlane");
 			OnPlane argcast = (OnPlane)plane;
-			Module1.htg(tmp22, argcast.m_cptr);
+			Module1.ON_Hatch_SetPlane(tmp22, argcast.m_cptr);
 		}
 		unsafe public double PatternRotation() 
 		{
 			double rc;
-			rc = Module1.hth(m_cptr);
+			rc = Module1.ON_Hatch_PatternRotation(m_cptr);
 			return rc;
 		}
 		unsafe public void SetPatternRotation(double rotation) 
 		{
 			ON_Hatch* tmp23 = m_ptr;
 			if (tmp23==null) throw new ConstException("OnHatch", "SetPatternRotation");
-			Module1.hti(tmp23, rotation);
+			Module1.ON_Hatch_SetPatternRotation(tmp23, rotation);
 		}
 		unsafe public double PatternScale() 
 		{
 			double rc;
-			rc = Module1.htj(m_cptr);
+			rc = Module1.ON_Hatch_PatternScale(m_cptr);
 			return rc;
 		}
 		unsafe public void SetPatternScale(double scale) 
 		{
 			ON_Hatch* tmp24 = m_ptr;
 			if (tmp24==null) throw new ConstException("OnHatch", "SetPatternScale");
-			Module1.htk(tmp24, scale);
+			Module1.ON_Hatch_SetPatternScale(tmp24, scale);
 		}
 		unsafe public int LoopCount() 
 		{
 			int rc;
-			rc = Module1.htl(m_cptr);
+			rc = Module1.ON_Hatch_LoopCount(m_cptr);
 			return rc;
 		}
 		/// <summary>
@@ -186,7 +186,7 @@ namespace MIROZO.OpenNURBS
 		{
 			if (m_ptr==null) throw new ConstException("OnHatch", "AddLoop");
 			loop.m_bDoDelete = false;
-			Module1.htm(m_ptr, loop.m_ptr);
+			Module1.ON_Hatch_AddLoop(m_ptr, loop.m_ptr);
 		}
 		unsafe public bool InsertLoop(int index, MIROZO.OpenNURBS.OnHatchLoop loop) 
 		{
@@ -198,7 +198,7 @@ namespace MIROZO.OpenNURBS
 			// so the caller still frees a loop that was not taken.
 			released = loop.m_bDoDelete;
 			loop.m_bDoDelete = false;
-			rc = (bool)(Module1.htn(m_ptr, index, quick));
+			rc = (bool)(Module1.ON_Hatch_InsertLoop(m_ptr, index, quick));
 			if (!rc){
 				loop.m_bDoDelete = released;
 			}
@@ -209,13 +209,13 @@ namespace MIROZO.OpenNURBS
 			bool rc;
 			ON_Hatch* tmp25 = m_ptr;
 			if (tmp25==null) throw new ConstException("OnHatch", "RemoveLoop");
-			rc = (bool)(Module1.hto(tmp25, index));
+			rc = (bool)(Module1.ON_Hatch_RemoveLoop(tmp25, index));
 			return rc;
 		}
 		unsafe public MIROZO.OpenNURBS.IOnHatchLoop Loop(int index) 
 		{
 			MIROZO.OpenNURBS.OnHatchLoop rc;
-			ON_HatchLoop* _tmp26 = Module1.htp(m_cptr, index);
+			ON_HatchLoop* _tmp26 = Module1.ON_Hatch_Loop(m_cptr, index);
 			if (_tmp26==null){
 				rc = null;
 			}
@@ -229,7 +229,7 @@ namespace MIROZO.OpenNURBS
 		unsafe public MIROZO.OpenNURBS.OnCurve LoopCurve3d(int index) 
 		{
 			MIROZO.OpenNURBS.OnCurve rc;
-			ON_Curve* _tmp27 = Module1.htq(m_cptr, index);
+			ON_Curve* _tmp27 = Module1.ON_Hatch_LoopCurve3d(m_cptr, index);
 			if (_tmp27==null){
 				rc = null;
 			}
@@ -243,19 +243,19 @@ namespace MIROZO.OpenNURBS
 		unsafe public int PatternIndex() 
 		{
 			int rc;
-			rc = Module1.htr(m_cptr);
+			rc = Module1.ON_Hatch_PatternIndex(m_cptr);
 			return rc;
 		}
 		unsafe public void SetPatternIndex(int index) 
 		{
 			ON_Hatch* tmp28 = m_ptr;
 			if (tmp28==null) throw new ConstException("OnHatch", "SetPatternIndex");
-			Module1.hts(tmp28, index);
+			Module1.ON_Hatch_SetPatternIndex(tmp28, index);
 		}
 		unsafe public MIROZO.OpenNURBS.OnHatch Duplicate() 
 		{
 			MIROZO.OpenNURBS.OnHatch rc;
-			ON_Hatch* _tmp29 = Module1.htd(m_cptr);
+			ON_Hatch* _tmp29 = Module1.ON_Hatch_DuplicateHatch(m_cptr);
 			if (_tmp29==null){
 				rc = null;
 			}
@@ -271,7 +271,7 @@ namespace MIROZO.OpenNURBS
 			MIROZO.OpenNURBS.OnHatch rc;
 			// Casts through the writable pointer, so a read-only source gives null. The result
 			// does not own the memory.
-			ON_Hatch* _tmp30 = Module1.kst(from.m_ptr);
+			ON_Hatch* _tmp30 = Module1.ON_Hatch_Cast(from.m_ptr);
 			if (_tmp30==null){
 				rc = null;
 			}
@@ -283,7 +283,7 @@ namespace MIROZO.OpenNURBS
 		unsafe static public IOnHatch ConstCast(IOnObject from) 
 		{
 			IOnHatch rc;
-			ON_Hatch* _tmp31 = Module1.htc(((OnObject)from).m_cptr);
+			ON_Hatch* _tmp31 = Module1.ON_Hatch_ConstCast(((OnObject)from).m_cptr);
 			if (_tmp31==null){
 				rc = null;
 			}

@@ -28,7 +28,7 @@ namespace MIROZO.OpenNURBS
 			bool flag=false;
 			try{
 				if (tmp1!=null){
-					ptr=Module1.bjs(tmp1);
+					ptr=Module1.ON_HatchLine_New(tmp1);
 					flag=true;
 				}else{
 					ptr=null;//NULL
@@ -57,7 +57,7 @@ namespace MIROZO.OpenNURBS
 			bool flag=false;
 			try{
 				if (tmp3!=null){
-					ptr=Module1.bjs(tmp3,cpy);
+					ptr=Module1.ON_HatchLine_New(tmp3,cpy);
 					flag=true;
 				}else{
 					ptr=null;//NULL
@@ -159,7 +159,7 @@ namespace MIROZO.OpenNURBS
 			ON_HatchLine* ptr = m_ptr;
 			if (ptr!=null && m_bDoDelete==true && Module1.g_InShutDown==false){
 				ON_HatchLine* tmp4 = ptr;
-				Module1.bjt(tmp4);
+				Module1.ON_HatchLine_Dtor(tmp4);
 				Module1.delete((void*)tmp4);
 			}
 			m_bDoDelete = false;
@@ -178,7 +178,7 @@ namespace MIROZO.OpenNURBS
 			ON_HatchLine* ptr = m_ptr;
 			if (ptr!=null && m_bDoDelete==true && Module1.g_InShutDown==false){
 				ON_HatchLine* tmp5 = ptr;
-				Module1.bjt(tmp5);
+				Module1.ON_HatchLine_Dtor(tmp5);
 				Module1.delete((void*)tmp5);
 			}
 			m_bDoDelete = false;
@@ -332,7 +332,7 @@ namespace MIROZO.OpenNURBS
 			}
 			if (arg2!=null){
 				ON_HatchLine* test = ((OnHatchLine)arg2).m_cptr;
-				return (bool)(Module1.jpl(arg1.m_cptr, test));
+				return (bool)(Module1.ON_HatchLine_op_Eq(arg1.m_cptr, test));
 			}
 			else{
 				return false;
@@ -346,7 +346,7 @@ namespace MIROZO.OpenNURBS
 		{
 			bool rc;
 			// The native call's result counts as valid only when it is exactly 1.
-			rc = (bool)(1 == Module1.jpm(m_cptr, null));
+			rc = (bool)(1 == Module1.ON_HatchLine_IsValid(m_cptr, null));
 			return rc;
 		}
 		unsafe public bool IsValid(OnTextLog text_log) 
@@ -357,19 +357,19 @@ namespace MIROZO.OpenNURBS
 			if (text_log!=null){
 				tmp10 = text_log.m_ptr;
 			}
-			rc = (bool)(1 == Module1.jpm(m_cptr, tmp10));
+			rc = (bool)(1 == Module1.ON_HatchLine_IsValid(m_cptr, tmp10));
 			return rc;
 		}
 		unsafe public void Dump(ref OnTextLog arg1) 
 		{
-			Module1.jpn(m_cptr, arg1.m_ptr);
+			Module1.ON_HatchLine_Dump(m_cptr, arg1.m_ptr);
 		}
 
 		unsafe public bool Write(ref OnBinaryArchive arg1) 
 		{
 			bool rc;
 			ON_BinaryArchive* argcast = arg1.m_ptr;
-			rc = (bool)(1 == Module1.jpo(m_cptr, argcast));
+			rc = (bool)(1 == Module1.ON_HatchLine_Write(m_cptr, argcast));
 			return rc;
 		}
 		unsafe public bool Read(ref OnBinaryArchive arg1) 
@@ -378,20 +378,20 @@ namespace MIROZO.OpenNURBS
 			ON_HatchLine* tmp11 = m_ptr;
 			if (tmp11==null) throw new ConstException("OnHatchLine", "Read");
 			ON_BinaryArchive* argcast = arg1.m_ptr;
-			rc = (bool)(1 == Module1.jpp(tmp11, argcast));
+			rc = (bool)(1 == Module1.ON_HatchLine_Read(tmp11, argcast));
 			return rc;
 		}
 		unsafe public double Angle() 
 		{
 			double rc;
-			rc = Module1.jpq(m_cptr);
+			rc = Module1.ON_HatchLine_Angle(m_cptr);
 			return rc;
 		}
 		unsafe public void SetAngle(double angle) 
 		{
 			ON_HatchLine* tmp12 = m_ptr;
 			if (tmp12==null) throw new ConstException("OnHatchLine", "SetAngle");
-			Module1.jpr(tmp12, angle);
+			Module1.ON_HatchLine_SetAngle(tmp12, angle);
 		}
 		unsafe public void SetBase(IOn2dPoint @base) 
 		{
@@ -399,7 +399,7 @@ namespace MIROZO.OpenNURBS
 			if (tmp13==null) throw new ConstException("OnHatchLine", "SetBase");
 			On2dPoint argcast;
 			argcast = (On2dPoint)@base;
-			Module1.jpt(tmp13, argcast.m_cptr);
+			Module1.ON_HatchLine_SetBase(tmp13, argcast.m_cptr);
 		}
 		unsafe public void SetOffset(IOn2dVector offset) 
 		{
@@ -407,25 +407,25 @@ namespace MIROZO.OpenNURBS
 			if (tmp14==null) throw new ConstException("OnHatchLine", "SetOffset");
 			On2dVector argcast;
 			argcast = (On2dVector)offset;
-			Module1.jpv(tmp14, argcast.m_cptr);
+			Module1.ON_HatchLine_SetOffset(tmp14, argcast.m_cptr);
 		}
 		unsafe public int DashCount() 
 		{
 			int rc;
-			rc = Module1.jpw(m_cptr);
+			rc = Module1.ON_HatchLine_DashCount(m_cptr);
 			return rc;
 		}
 		unsafe public double Dash(int index) 
 		{
 			double rc;
-			rc = Module1.jpx(m_cptr, index);
+			rc = Module1.ON_HatchLine_Dash(m_cptr, index);
 			return rc;
 		}
 		unsafe public void AppendDash(double dash) 
 		{
 			ON_HatchLine* tmp15 = m_ptr;
 			if (tmp15==null) throw new ConstException("OnHatchLine", "AppendDash");
-			Module1.jpy(tmp15, dash);
+			Module1.ON_HatchLine_AppendDash(tmp15, dash);
 		}
 		/// <summary>
 		/// The cast needs an Arraydouble. The native call reads the array through its const
@@ -437,12 +437,12 @@ namespace MIROZO.OpenNURBS
 			if (tmp16==null) throw new ConstException("OnHatchLine", "SetPattern");
 			Arraydouble argcast;
 			argcast = (Arraydouble)dashes;
-			Module1.jpz(tmp16, argcast.m_cptr);
+			Module1.ON_HatchLine_SetPattern(tmp16, argcast.m_cptr);
 		}
 		unsafe public double GetPatternLength() 
 		{
 			double rc;
-			rc = Module1.jqb(m_cptr);
+			rc = Module1.ON_HatchLine_GetPatternLength(m_cptr);
 			return rc;
 		}
 

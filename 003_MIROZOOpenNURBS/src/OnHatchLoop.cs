@@ -37,7 +37,7 @@ namespace MIROZO.OpenNURBS
       {
         if( null!=raw_ptr )
         {
-          tmpM_ptr = Module1.fgk(raw_ptr, native_pCurve2d, 0);
+          tmpM_ptr = Module1.ON_HatchLoop_New(raw_ptr, native_pCurve2d, 0);
         } else {
           tmpM_ptr = null;
         }
@@ -70,7 +70,7 @@ namespace MIROZO.OpenNURBS
       {
         if( null!=raw_ptr )
         {
-          tmpM_ptr = Module1.fgk(raw_ptr, native_pCurve2d, (ON_HatchLoop.eLoopType)((int)type));
+          tmpM_ptr = Module1.ON_HatchLoop_New(raw_ptr, native_pCurve2d, (ON_HatchLoop.eLoopType)((int)type));
         } else {
           tmpM_ptr = null;
         }
@@ -98,7 +98,7 @@ namespace MIROZO.OpenNURBS
       {
         if( null!=raw_ptr )
         {
-          tmpM_ptr = Module1.fgk(raw_ptr);
+          tmpM_ptr = Module1.ON_HatchLoop_New(raw_ptr);
         } else {
           tmpM_ptr = null;
         }
@@ -130,7 +130,7 @@ namespace MIROZO.OpenNURBS
       {
         if( null!=raw_ptr )
         {
-          tmpM_ptr = Module1.fgk(raw_ptr, native_other_ptr);
+          tmpM_ptr = Module1.ON_HatchLoop_New(raw_ptr, native_other_ptr);
         } else {
           tmpM_ptr = null;
         }
@@ -253,7 +253,7 @@ namespace MIROZO.OpenNURBS
     if( null != this_ptr && m_bDoDelete && !Module1.g_InShutDown )
     {
       ON_HatchLoop* ptr = this_ptr;
-      Module1.fgl(ptr);
+      Module1.ON_HatchLoop_Dtor(ptr);
       Module1.delete(ptr);
     }
     m_bDoDelete = false;
@@ -270,7 +270,7 @@ namespace MIROZO.OpenNURBS
     if( null != this_ptr && m_bDoDelete && !Module1.g_InShutDown )
     {
       ON_HatchLoop* ptr = this_ptr;
-      Module1.fgl(ptr);
+      Module1.ON_HatchLoop_Dtor(ptr);
       Module1.delete(ptr);
     }
     m_bDoDelete = false;
@@ -312,7 +312,7 @@ namespace MIROZO.OpenNURBS
       {
         if( null!=raw_ptr )
         {
-          tmpthis = Module1.fgk(raw_ptr, native_arg1_ptr);
+          tmpthis = Module1.ON_HatchLoop_New(raw_ptr, native_arg1_ptr);
         } else {
           tmpthis = null;
         }
@@ -330,7 +330,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool IsValid()
     {
       // The native call returns an int, and only the value 1 counts as valid.
-      return Module1.iac(this.m_cptr, null)== 1;
+      return Module1.ON_HatchLoop_IsValid(this.m_cptr, null)== 1;
     }
 
     public unsafe bool IsValid(OnTextLog text_log)
@@ -338,18 +338,18 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* native_text_log = null;
       // A null log is allowed and is passed on as a native null.
       if (text_log != null) native_text_log = text_log.m_ptr;
-      return Module1.iac(this.m_cptr, native_text_log)== 1;
+      return Module1.ON_HatchLoop_IsValid(this.m_cptr, native_text_log)== 1;
     }
 
     public unsafe void Dump(ref OnTextLog arg1)
     {
-      Module1.iad(this.m_cptr, arg1.m_ptr);
+      Module1.ON_HatchLoop_Dump(this.m_cptr, arg1.m_ptr);
     }
 
     public unsafe bool Write(ref OnBinaryArchive arg1)
     {
       ON_BinaryArchive* native_arg1 = arg1.m_ptr;
-      return Module1.iae(this.m_cptr, native_arg1)== 1;
+      return Module1.ON_HatchLoop_Write(this.m_cptr, native_arg1)== 1;
     }
 
     /// <summary>
@@ -363,12 +363,12 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnHatchLoop", "Read");
       }
       ON_BinaryArchive* native_arg1 = arg1.m_ptr;
-      return Module1.iaf(ptr, native_arg1)== 1;
+      return Module1.ON_HatchLoop_Read(ptr, native_arg1)== 1;
     }
 
     public unsafe IOnCurve Curve()
     {
-      ON_Curve* wrapperRet = Module1.iag(this.m_cptr);
+      ON_Curve* wrapperRet = Module1.ON_HatchLoop_Curve(this.m_cptr);
       if( 0==(nint)wrapperRet ) return null;
       // The curve belongs to this loop and is held with this as owner. It is not deleted by its
       // wrapper.
@@ -385,12 +385,12 @@ namespace MIROZO.OpenNURBS
       // The curve is passed by its const pointer. The native call decides whether it is copied or
       // taken over.
       ON_Curve* native_curve = ((OnCurve)curve).m_cptr;
-      return Module1.iah(ptr, native_curve);
+      return Module1.ON_HatchLoop_SetCurve(ptr, native_curve);
     }
 
     public unsafe IOnHatchLoop.eLoopType Type()
     {
-      return (IOnHatchLoop.eLoopType)Module1.iai(this.m_cptr);
+      return (IOnHatchLoop.eLoopType)Module1.ON_HatchLoop_Type(this.m_cptr);
     }
 
     public unsafe void SetType(IOnHatchLoop.eLoopType type)
@@ -400,7 +400,7 @@ namespace MIROZO.OpenNURBS
       {
         throw new ConstException("OnHatchLoop", "SetType");
       }
-      Module1.iaj(ptr, (ON_HatchLoop.eLoopType)((int)type));
+      Module1.ON_HatchLoop_SetType(ptr, (ON_HatchLoop.eLoopType)((int)type));
     }
   #endregion /* PublicSection */
 

@@ -112,7 +112,7 @@ namespace MIROZO.OpenNURBS
 				ON_HatchPattern* _this = m_cptr;
 				// The name comes back as a new managed string copy, so later changes to the
 				// pattern do not show up in a string already read.
-				rc = new String(Module1.ftv((ON_wString*)((Byte*)_this + 16)));
+				rc = new String(Module1.ON_wString_Array((ON_wString*)((Byte*)_this + 16)));
 				return rc;
 			}
 		}
@@ -150,7 +150,7 @@ namespace MIROZO.OpenNURBS
 			{
 				string rc;
 				ON_HatchPattern* _this = m_cptr;
-				rc = new String(Module1.ftv((ON_wString*)((Byte*)_this + 40)));
+				rc = new String(Module1.ON_wString_Array((ON_wString*)((Byte*)_this + 40)));
 				return rc;
 			}
 		}
@@ -184,49 +184,49 @@ namespace MIROZO.OpenNURBS
 				if (tmp10==null) throw new ConstException("OnHatchPattern", "property_m_lines");
 				// The whole native line array is assigned from the given array's const pointer.
 				// Passing a null value throws before any native call is made.
-				Module1.dpa((NativeHatchLineArray*)((Byte*)tmp10 + 44), value.m_cptr);
+				Module1.NativeHatchLineArray_set_m_lines((NativeHatchLineArray*)((Byte*)tmp10 + 44), value.m_cptr);
 			}
 		}
 		unsafe public MIROZO.OpenNURBS.IOnHatchPattern.eFillType FillType() 
 		{
 			MIROZO.OpenNURBS.IOnHatchPattern.eFillType rc;
-			rc = (MIROZO.OpenNURBS.IOnHatchPattern.eFillType)Module1.gew(m_cptr);
+			rc = (MIROZO.OpenNURBS.IOnHatchPattern.eFillType)Module1.ON_HatchPattern_FillType(m_cptr);
 			return rc;
 		}
 		unsafe public void SetFillType(MIROZO.OpenNURBS.IOnHatchPattern.eFillType type) 
 		{
 			ON_HatchPattern* tmp11 = m_ptr;
 			if (tmp11==null) throw new ConstException("OnHatchPattern", "SetFillType");
-			Module1.gex(tmp11, (ON_HatchPattern.eFillType)type);
+			Module1.ON_HatchPattern_SetFillType(tmp11, (ON_HatchPattern.eFillType)type);
 		}
 		unsafe public string Name() 
 		{
 			string rc;
-			rc = new String(Module1.gfa(m_cptr));
+			rc = new String(Module1.ON_HatchPattern_Name(m_cptr));
 			return rc;
 		}
 		unsafe public string Description() 
 		{
 			string rc;
-			rc = new String(Module1.gfd(m_cptr));
+			rc = new String(Module1.ON_HatchPattern_Description(m_cptr));
 			return rc;
 		}
 		unsafe public void SetIndex(int index) 
 		{
 			ON_HatchPattern* tmp12 = m_ptr;
 			if (tmp12==null) throw new ConstException("OnHatchPattern", "SetIndex");
-			Module1.gfe(tmp12, index);
+			Module1.ON_HatchPattern_SetIndex(tmp12, index);
 		}
 		virtual unsafe public int Index() 
 		{
 			int rc;
-			rc = Module1.gff(m_cptr);
+			rc = Module1.ON_HatchPattern_Index(m_cptr);
 			return rc;
 		}
 		unsafe public int HatchLineCount() 
 		{
 			int rc;
-			rc = Module1.gfg(m_cptr);
+			rc = Module1.ON_HatchPattern_HatchLineCount(m_cptr);
 			return rc;
 		}
 		unsafe public int AddHatchLine(IOnHatchLine line) 
@@ -237,13 +237,13 @@ namespace MIROZO.OpenNURBS
 			// The line must be an OnHatchLine. The native call reads it through m_cptr, and the
 			// returned int is passed back unchanged.
 			ON_HatchLine* argcast = ((OnHatchLine)line).m_cptr;
-			rc = Module1.gfh(tmp13, argcast);
+			rc = Module1.ON_HatchPattern_AddHatchLine(tmp13, argcast);
 			return rc;
 		}
 		unsafe public IOnHatchLine HatchLine(int index) 
 		{
 			OnHatchLine rc;
-			ON_HatchLine* _tmp14 = Module1.gfi(m_cptr, index);
+			ON_HatchLine* _tmp14 = Module1.ON_HatchPattern_HatchLine(m_cptr, index);
 			if (_tmp14==null){
 				rc = null;
 			}
@@ -259,19 +259,19 @@ namespace MIROZO.OpenNURBS
 			bool rc;
 			ON_HatchPattern* tmp15 = m_ptr;
 			if (tmp15==null) throw new ConstException("OnHatchPattern", "RemoveHatchLine");
-			rc = (bool)(Module1.gfj(tmp15, index));
+			rc = (bool)(Module1.ON_HatchPattern_RemoveHatchLine(tmp15, index));
 			return rc;
 		}
 		unsafe public void RemoveAllHatchLines() 
 		{
 			ON_HatchPattern* tmp16 = m_ptr;
 			if (tmp16==null) throw new ConstException("OnHatchPattern", "RemoveAllHatchLines");
-			Module1.gfk(tmp16);
+			Module1.ON_HatchPattern_RemoveAllHatchLines(tmp16);
 		}
 		unsafe public MIROZO.OpenNURBS.OnHatchPattern Duplicate() 
 		{
 			MIROZO.OpenNURBS.OnHatchPattern rc;
-			ON_HatchPattern* _tmp17 = Module1.gev(m_cptr);
+			ON_HatchPattern* _tmp17 = Module1.ON_HatchPattern_Duplicate(m_cptr);
 			if (_tmp17==null){
 				rc = null;
 			}
@@ -289,7 +289,7 @@ namespace MIROZO.OpenNURBS
 			MIROZO.OpenNURBS.OnHatchPattern rc;
 			// Casts through the writable pointer, so a read-only source gives null. The result
 			// does not own the memory and keeps the source alive as its owner.
-			ON_HatchPattern* _tmp18 = Module1.kro(from.m_ptr);
+			ON_HatchPattern* _tmp18 = Module1.ON_HatchPattern_Cast(from.m_ptr);
 			if (_tmp18==null){
 				rc = null;
 			}
@@ -303,7 +303,7 @@ namespace MIROZO.OpenNURBS
 			IOnHatchPattern rc;
 			// Casts through the const pointer and gives a read-only view, even when the source is
 			// writable.
-			ON_HatchPattern* _tmp19 = Module1.geu(((OnObject)from).m_cptr);
+			ON_HatchPattern* _tmp19 = Module1.ON_HatchPattern_ConstCast(((OnObject)from).m_cptr);
 			if (_tmp19==null){
 				rc = null;
 			}

@@ -100,37 +100,37 @@ namespace MIROZO.OpenNURBS
     public unsafe bool GetPointValue(int value_id, ref On3dPoint point)
     {
       ON_3dPoint * tmp3 = point.m_ptr;
-      return Module1.hgy(m_cptr, value_id, tmp3);
+      return Module1.ON_HistoryRecord_GetPointValue(m_cptr, value_id, tmp3);
     }
 
     public unsafe bool GetVectorValue(int value_id, ref On3dVector vector)
     {
       ON_3dVector * tmp3 = vector.m_ptr;
-      return Module1.hgz(m_cptr, value_id, tmp3);
+      return Module1.ON_HistoryRecord_GetVectorValue(m_cptr, value_id, tmp3);
     }
 
     public unsafe bool GetXformValue(int value_id, ref OnXform xform)
     {
       ON_Xform * tmp3 = xform.m_ptr;
-      return Module1.hha(m_cptr, value_id, tmp3);
+      return Module1.ON_HistoryRecord_GetXformValue(m_cptr, value_id, tmp3);
     }
 
     public unsafe bool GetColorValue(int value_id, ref OnColor color)
     {
       ON_Color * tmp3 = color.m_ptr;
-      return Module1.hhb(m_cptr, value_id, tmp3);
+      return Module1.ON_HistoryRecord_GetColorValue(m_cptr, value_id, tmp3);
     }
 
     public unsafe bool GetObjRefValue(int value_id, ref OnObjRef oref)
     {
       ON_ObjRef * tmp3 = oref.m_ptr;
-      return Module1.hhc(m_cptr, value_id, tmp3);
+      return Module1.ON_HistoryRecord_GetObjRefValue(m_cptr, value_id, tmp3);
     }
 
     public unsafe bool GetPointOnObjectValue(int value_id, ref OnObjRef oref)
     {
       ON_ObjRef * tmp3 = oref.m_ptr;
-      return Module1.hhd(m_cptr, value_id, tmp3);
+      return Module1.ON_HistoryRecord_GetPointOnObjectValue(m_cptr, value_id, tmp3);
     }
 
     /// <summary>
@@ -140,7 +140,7 @@ namespace MIROZO.OpenNURBS
     public unsafe ArrayOn3dPoint GetPointValues(int value_id)
     {
       ArrayOn3dPoint tmp1 = new ArrayOn3dPoint();
-      if (Module1.hho(m_cptr, value_id, tmp1.m_ptr) == 0)
+      if (Module1.ON_HistoryRecord_GetPointValues(m_cptr, value_id, tmp1.m_ptr) == 0)
         return null;
       return tmp1;
     }
@@ -148,7 +148,7 @@ namespace MIROZO.OpenNURBS
     public unsafe ArrayOn3dVector GetVectorValues(int value_id)
     {
       ArrayOn3dVector tmp1 = new ArrayOn3dVector();
-      if (Module1.hhp(m_cptr, value_id, tmp1.m_ptr) == 0)
+      if (Module1.ON_HistoryRecord_GetVectorValues(m_cptr, value_id, tmp1.m_ptr) == 0)
         return null;
       return tmp1;
     }
@@ -156,7 +156,7 @@ namespace MIROZO.OpenNURBS
     public unsafe ArrayOnXform GetXformValues(int value_id)
     {
       ArrayOnXform tmp1 = new ArrayOnXform();
-      if (Module1.hhq(m_cptr, value_id,tmp1.m_ptr) == 0)
+      if (Module1.ON_HistoryRecord_GetXformValues(m_cptr, value_id,tmp1.m_ptr) == 0)
         return null;
       return tmp1;
     }
@@ -164,7 +164,7 @@ namespace MIROZO.OpenNURBS
     public unsafe ArrayOnColor GetColorValues(int value_id)
     {
       ArrayOnColor tmp1 = new ArrayOnColor();
-      if (Module1.hhr(m_cptr, value_id,tmp1.m_ptr) == 0)
+      if (Module1.ON_HistoryRecord_GetColorValues(m_cptr, value_id,tmp1.m_ptr) == 0)
         return null;
       return tmp1;
     }
@@ -172,7 +172,7 @@ namespace MIROZO.OpenNURBS
     public unsafe ArrayOnObjRef GetObjRefValues(int value_id)
     {
       ArrayOnObjRef tmp1 = new ArrayOnObjRef();
-      if (Module1.hhs(m_cptr, value_id,tmp1.m_ptr) == 0)
+      if (Module1.ON_HistoryRecord_GetObjRefValues(m_cptr, value_id,tmp1.m_ptr) == 0)
         return null;
       return tmp1;
     }
@@ -184,7 +184,7 @@ namespace MIROZO.OpenNURBS
     {
       if (text_log != null) {
         ON_TextLog * tmp3 = text_log.m_ptr;
-        return Module1.hhw(m_cptr, tmp3);
+        return Module1.ON_HistoryRecord_ValueReport(m_cptr, tmp3);
       }
       return 0;
     }
@@ -224,7 +224,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe OnHistoryRecord Duplicate()
     {
-      ON_HistoryRecord * tmp = Module1.hgt(m_cptr);
+      ON_HistoryRecord * tmp = Module1.ON_HistoryRecord_Duplicate(m_cptr);
       if(tmp == null) return null;
       return new OnHistoryRecord(tmp, true, null);
     }
@@ -235,14 +235,14 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static unsafe OnHistoryRecord Cast(OnObject from)
     {
-      ON_HistoryRecord * tmp = Module1.ksg(from.m_ptr);
+      ON_HistoryRecord * tmp = Module1.ON_HistoryRecord_Cast(from.m_ptr);
       if(tmp == null) return null;
       return new OnHistoryRecord(tmp, false, from);
     }
 
     public static unsafe IOnHistoryRecord ConstCast(IOnObject from)
     {
-      ON_HistoryRecord * tmp = Module1.hgs(((OnObject)from).m_cptr);
+      ON_HistoryRecord * tmp = Module1.ON_HistoryRecord_ConstCast(((OnObject)from).m_cptr);
       if(tmp == null) return null;
       return new OnHistoryRecord(tmp, from);
     }

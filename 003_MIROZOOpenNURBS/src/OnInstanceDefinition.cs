@@ -33,8 +33,8 @@ namespace MIROZO.OpenNURBS
       get
       {
         ON_UuidList* list = &m_cptr->m_object_uuid;
-        Guid[] rc = new Guid[Module1.hsk(list)];
-        _GUID* uuid = Module1.hsl(list);
+        Guid[] rc = new Guid[Module1.ON_UuidList_Count(list)];
+        _GUID* uuid = Module1.ON_UuidList_get_m_viewport_ids(list);
         for (int i = 0; i < rc.Length; i++)
           rc[i] = Module1.CopyFromON_UUID(uuid + i);
         return rc;
@@ -43,13 +43,13 @@ namespace MIROZO.OpenNURBS
 
     public Guid m_uuid { get { return Module1.CopyFromON_UUID(&m_cptr->m_uuid); } }
 
-    public string m_name { get { return new string(Module1.ftv(&m_cptr->m_name)); } }
+    public string m_name { get { return new string(Module1.ON_wString_Array(&m_cptr->m_name)); } }
 
-    public string m_description { get { return new string(Module1.ftv(&m_cptr->m_description)); } }
+    public string m_description { get { return new string(Module1.ON_wString_Array(&m_cptr->m_description)); } }
 
-    public string m_url { get { return new string(Module1.ftv(&m_cptr->m_url)); } }
+    public string m_url { get { return new string(Module1.ON_wString_Array(&m_cptr->m_url)); } }
 
-    public string m_url_tag { get { return new string(Module1.ftv(&m_cptr->m_url_tag)); } }
+    public string m_url_tag { get { return new string(Module1.ON_wString_Array(&m_cptr->m_url_tag)); } }
 
     public IOnBoundingBox m_bbox { get { return new OnBoundingBox(&m_cptr->m_bbox, (object)this); } }
 
@@ -62,7 +62,7 @@ namespace MIROZO.OpenNURBS
 
     public int m_idef_update_depth { get { return m_cptr->m_idef_update_depth; } }
 
-    public string m_source_archive { get { return new string(Module1.ftv(&m_cptr->m_source_archive)); } }
+    public string m_source_archive { get { return new string(Module1.ON_wString_Array(&m_cptr->m_source_archive)); } }
 
     public bool m_source_bRelativePath { [return: MarshalAs(UnmanagedType.U1)] get { return m_cptr->m_source_bRelativePath; } }
 

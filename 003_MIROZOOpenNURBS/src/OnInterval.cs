@@ -27,7 +27,7 @@ namespace MIROZO.OpenNURBS
         // The allocation is passed to the native call only when it is non-null, and that call's
         // result becomes m_ptr. If the call throws or yields null, m_ptr stays null and the
         // finally block frees the raw block, so a failed construction never leaks it.
-        m_ptr = ( null != ptr ) ? Module1.eyg( ptr, arg1.T0, arg1.T1 ) : null;
+        m_ptr = ( null != ptr ) ? Module1.ON_Interval_New( ptr, arg1.T0, arg1.T1 ) : null;
 		  }
 		  finally
 		  {
@@ -56,7 +56,7 @@ namespace MIROZO.OpenNURBS
         // This follows the same allocate, construct, free-on-failure pattern as the Interval
         // constructor, using the two ends in the order given. For example, (3, 1) is passed as 3
         // then 1.
-        m_ptr = ( null != ptr ) ? Module1.eyg( ptr, t0, t1 ) : null;
+        m_ptr = ( null != ptr ) ? Module1.ON_Interval_New( ptr, t0, t1 ) : null;
 		  }
 		  finally
 		  {
@@ -77,7 +77,7 @@ namespace MIROZO.OpenNURBS
 		  {
         // This overload passes only the pointer, so the starting end values come from the native
         // call, not from this code.
-        m_ptr = ( null != ptr ) ? Module1.eyg( ptr ) : null;
+        m_ptr = ( null != ptr ) ? Module1.ON_Interval_New( ptr ) : null;
 		  }
 		  finally
 		  {
@@ -224,7 +224,7 @@ namespace MIROZO.OpenNURBS
 			if ( tthis != null && m_bDoDelete && !Module1.g_InShutDown )
 			{
 				tthis = m_ptr;
-				Module1.eyh ( tthis );
+				Module1.ON_Interval_Initialize ( tthis );
 				Module1.delete ( tthis );
 			}
 			// The flag and both pointers are cleared even when nothing was freed. A second Dispose
@@ -244,7 +244,7 @@ namespace MIROZO.OpenNURBS
 			if ( tthis != null && m_bDoDelete && !Module1.g_InShutDown )
 			{
 				tthis = m_ptr;
-				Module1.eyh ( tthis );
+				Module1.ON_Interval_Initialize ( tthis );
 				Module1.delete ( tthis );
 			}
 			m_bDoDelete = false;
@@ -263,7 +263,7 @@ namespace MIROZO.OpenNURBS
     public unsafe double get_Item( int index1 )
     {
       // Unlike the m_t indexer, this path passes the index on without a range check.
-      return Module1.gkj( m_cptr, index1 );
+      return Module1.ON_Interval_get_Item( m_cptr, index1 );
     }
     /// <summary>
     /// Default property write
@@ -275,7 +275,7 @@ namespace MIROZO.OpenNURBS
       ON_Interval* tthis = m_ptr;
       if ( null == tthis )
         throw new ConstException( "OnInterval", "property_default" );
-      *Module1.krt( tthis, index1 ) = arg;
+      *Module1.ON_Interval_set_Item( tthis, index1 ) = arg;
     }
     /// <summary>
     /// Interval end access, m_t[0] and m_t[1]
@@ -329,7 +329,7 @@ namespace MIROZO.OpenNURBS
         // This cast throws InvalidCastException when arg2 is an IOnInterval that is not an
         // OnInterval.
         ON_Interval* ptrarg2 = ((OnInterval)arg2).m_cptr;
-        rc = Module1.gke( arg1.m_cptr, ptrarg2 );
+        rc = Module1.ON_Interval_op_Eq( arg1.m_cptr, ptrarg2 );
       }
       return rc;
 		}
@@ -347,7 +347,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_ptr;
 			if ( null == tthis )
 				throw new ConstException( "OnInterval", "Destroy" );
-			Module1.gkf( tthis );
+			Module1.ON_Interval_Destroy( tthis );
 		} // Destroy
 
 		/// <summary>
@@ -363,7 +363,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_ptr;
 			if ( null == tthis )
 				throw new ConstException( "OnInterval", "Set" );
-			Module1.gkg( tthis, t0, t1 );
+			Module1.ON_Interval_Set( tthis, t0, t1 );
 		} // Set
 
 		/// <summary>
@@ -377,7 +377,7 @@ namespace MIROZO.OpenNURBS
 			// Read-only queries use m_cptr, so they work on const views as well.
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkh( tthis, normalized_parameter );
+			return Module1.ON_Interval_ParameterAt( tthis, normalized_parameter );
 
 		} // ParameterAt
 
@@ -391,7 +391,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gki( tthis, interval_parameter );
+			return Module1.ON_Interval_NormalizedParameterAt( tthis, interval_parameter );
 
 		} // NormalizedParameterAt
 
@@ -404,7 +404,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkk( tthis );
+			return Module1.ON_Interval_Min( tthis );
 
 		} // Min
 
@@ -417,7 +417,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkl( tthis );
+			return Module1.ON_Interval_Max( tthis );
 
 		} // Max
 
@@ -430,7 +430,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkm( tthis );
+			return Module1.ON_Interval_Mid( tthis );
 
 		} // Mid
 
@@ -443,7 +443,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkn( tthis );
+			return Module1.ON_Interval_Length( tthis );
 
 		} // Length
 
@@ -456,7 +456,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gko( tthis );
+			return Module1.ON_Interval_IsIncreasing( tthis );
 
 		} // IsIncreasing
 
@@ -469,7 +469,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkp( tthis );
+			return Module1.ON_Interval_IsDecreasing( tthis );
 
 		} // IsDecreasing
 
@@ -482,7 +482,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkq( tthis );
+			return Module1.ON_Interval_IsInterval( tthis );
 
 		} // IsInterval
 
@@ -495,7 +495,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkr( tthis );
+			return Module1.ON_Interval_IsSingleton( tthis );
 
 		} // IsSingleton
 
@@ -508,7 +508,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkt( tthis );
+			return Module1.ON_Interval_IsEmptySet( tthis );
 
 		} // IsEmptySet
 
@@ -521,7 +521,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gks( tthis );
+			return Module1.ON_Interval_IsValid( tthis );
 
 		} // IsValid
 
@@ -536,7 +536,7 @@ namespace MIROZO.OpenNURBS
 			if ( null == tthis )
 				throw new ConstException( "OnInterval", "MakeIncreasing" );
 
-			return Module1.gku( tthis );
+			return Module1.ON_Interval_MakeIncreasing( tthis );
 
 		} // MakeIncreasing
 
@@ -553,7 +553,7 @@ namespace MIROZO.OpenNURBS
 			// implementation throws at this cast.
 			ON_Interval* pother = ( (OnInterval)other ).m_cptr;
 
-			return Module1.gkv( tthis, pother );
+			return Module1.ON_Interval_Compare( tthis, pother );
 
 		} // Compare
 
@@ -568,7 +568,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_cptr;
 			ON_Interval* pother = ( (OnInterval)other ).m_cptr;
 
-			return Module1.gkw( tthis, pother, false );
+			return Module1.ON_Interval_Includes( tthis, pother, false );
 
 		} // Includes
 
@@ -585,7 +585,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_cptr;
 			ON_Interval* pother = ( (OnInterval)other ).m_cptr;
 
-			return Module1.gkw( tthis, pother, bProperSubSet );
+			return Module1.ON_Interval_Includes( tthis, pother, bProperSubSet );
 
 		} // Includes
 
@@ -599,7 +599,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkw( tthis, t, false );
+			return Module1.ON_Interval_Includes( tthis, t, false );
 
 		} // Includes
 
@@ -615,7 +615,7 @@ namespace MIROZO.OpenNURBS
 		{
 			ON_Interval* tthis = m_cptr;
 
-			return Module1.gkw( tthis, t, bTestOpenInterval );
+			return Module1.ON_Interval_Includes( tthis, t, bTestOpenInterval );
 
 		} // Includes
 
@@ -629,7 +629,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_ptr;
 			if ( null == tthis )
 				throw new ConstException( "OnInterval", "Reverse" );
-			Module1.gkx( tthis );
+			Module1.ON_Interval_Reverse( tthis );
 		} // Reverse
 
 		/// <summary>
@@ -642,7 +642,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_ptr;
 			if ( null == tthis )
 				throw new ConstException( "OnInterval", "Swap" );
-			Module1.gky( tthis );
+			Module1.ON_Interval_Swap( tthis );
 		} // Swap
 
 		/// <summary>
@@ -663,7 +663,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* pa1 = ( (OnInterval)arg1 ).m_cptr;
 			ON_Interval* pa2 = ( (OnInterval)arg2 ).m_cptr;
 
-			return Module1.gkz( tthis, pa1, pa2 );
+			return Module1.ON_Interval_Intersection( tthis, pa1, pa2 );
 
 		} // Intersection
 
@@ -680,7 +680,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException( "OnInterval", "Intersection" );
 			ON_Interval* pa1 = ( (OnInterval)arg1 ).m_cptr;
 
-			return Module1.gkz( tthis, pa1 );
+			return Module1.ON_Interval_Intersection( tthis, pa1 );
 
 		} // Intersection
 
@@ -700,7 +700,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* pa1 = ( (OnInterval)arg1 ).m_cptr;
 			ON_Interval* pa2 = ( (OnInterval)arg2 ).m_cptr;
 
-			return Module1.gla( tthis, pa1, pa2 );
+			return Module1.ON_Interval_Union( tthis, pa1, pa2 );
 
 		} // Union
 
@@ -717,7 +717,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException( "OnInterval", "Union" );
 			ON_Interval* pa1 = ( (OnInterval)arg1 ).m_cptr;
 
-			return Module1.gla( tthis, pa1 );
+			return Module1.ON_Interval_Union( tthis, pa1 );
 
 		} // Union
 
@@ -735,7 +735,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_cptr;
 			ON_Interval* pother = t.m_cptr;
 
-			return Module1.gke( tthis, pother );
+			return Module1.ON_Interval_op_Eq( tthis, pother );
 		}
 		// interface Object methods
 		/// <summary>
@@ -775,7 +775,7 @@ namespace MIROZO.OpenNURBS
 			ON_Interval* tthis = m_cptr;
 			ON_Interval* pother = t.m_cptr;
 
-			return Module1.gkv( tthis, pother );
+			return Module1.ON_Interval_Compare( tthis, pother );
 		}
 		
 		/// <summary>Releases the native object</summary>

@@ -186,7 +186,7 @@ namespace MIROZO.OpenNURBS
           throw new ConstException("OnLayer", "property_m_rendering_attributes");
         // Copies the given attributes into the layer's own storage; value must be non-null,
         // because its m_cptr is read directly.
-        Module1.dmd((MaterialRefNative*)&ptr->m_rendering_attributes, (MaterialRefNative*)value.m_cptr);
+        Module1.MaterialRefNative_set_m_rendering_attributes((MaterialRefNative*)&ptr->m_rendering_attributes, (MaterialRefNative*)value.m_cptr);
       }
     }
     /// <summary>
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// As it appears in Rhino's layer table.
     /// </summary>
-    public string m_name{ get {return new string(Module1.ftv(&m_cptr->m_name));} }
+    public string m_name{ get {return new string(Module1.ON_wString_Array(&m_cptr->m_name));} }
 
     /// <summary>
     /// True to display objects on this layer.  The layer manager
@@ -321,12 +321,12 @@ namespace MIROZO.OpenNURBS
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "Default");
       // Resets the whole native layer in place; a read-only wrapper throws instead.
-      Module1.fnz(ptr);
+      Module1.ON_Layer_Default(ptr);
     }
 
     public string LayerName()
     {
-      return new string(Module1.ftv(Module1.fob(m_cptr)));
+      return new string(Module1.ON_wString_Array(Module1.ON_Layer_LayerName(m_cptr)));
     }
 
     /// <summary>
@@ -340,7 +340,7 @@ namespace MIROZO.OpenNURBS
       // The cast throws InvalidCastException for an IOnColor that is not an OnColor, and a null
       // argument fails when m_cptr is dereferenced.
       OnColor op_arg1=(OnColor)arg1;
-      Module1.foc(ptr,*op_arg1.m_cptr);
+      Module1.ON_Layer_SetColor(ptr,*op_arg1.m_cptr);
     }
 
     /// <summary>
@@ -353,7 +353,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnLayer", "SetPlotColor");
       // Same cast and null rule as SetColor.
       OnColor op_arg1=(OnColor)arg1;
-      Module1.foe(ptr,*op_arg1.m_cptr);
+      Module1.ON_Layer_SetPlotColor(ptr,*op_arg1.m_cptr);
     }
 
     /// <summary>
@@ -367,49 +367,49 @@ namespace MIROZO.OpenNURBS
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "SetLinetypeIndex");
       // The bool result comes from the native call and is passed back unchanged.
-      return Module1.fog(ptr,arg1);
+      return Module1.ON_Layer_SetLinetypeIndex(ptr,arg1);
     }
 
     public int LinetypeIndex()
     {
-      return Module1.foh(m_cptr);
+      return Module1.ON_Layer_LinetypeIndex(m_cptr);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public bool IsVisible()
     {
-      return Module1.foi(m_cptr);
+      return Module1.ON_Layer_IsVisible(m_cptr);
     }
     public void SetVisible([MarshalAs(UnmanagedType.U1)] bool bVisible)
     {
       ON_Layer* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "SetVisible");
-      Module1.foj(ptr,bVisible);
+      Module1.ON_Layer_SetVisible(ptr,bVisible);
     }
     [return: MarshalAs(UnmanagedType.U1)]
     public bool IsLocked()
     {
-      return Module1.fok(m_cptr);
+      return Module1.ON_Layer_IsLocked(m_cptr);
     }
     public void SetLocked([MarshalAs(UnmanagedType.U1)] bool bLocked)
     {
       ON_Layer* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "SetLocked");
-      Module1.fol(ptr,bLocked);
+      Module1.ON_Layer_SetLocked(ptr,bLocked);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public bool IsVisibleAndNotLocked()
     {
-      return Module1.fom(m_cptr);
+      return Module1.ON_Layer_IsVisibleAndNotLocked(m_cptr);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public bool IsVisibleAndLocked()
     {
-      return Module1.fon(m_cptr);
+      return Module1.ON_Layer_IsVisibleAndLocked(m_cptr);
     }
 
     /// <summary>
@@ -424,12 +424,12 @@ namespace MIROZO.OpenNURBS
       ON_Layer* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "SetRenderMaterialIndex");
-      return Module1.foo(ptr,arg1);
+      return Module1.ON_Layer_SetRenderMaterialIndex(ptr,arg1);
     }
 
     public int RenderMaterialIndex()
     {
-      return Module1.fop(m_cptr);
+      return Module1.ON_Layer_RenderMaterialIndex(m_cptr);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -438,7 +438,7 @@ namespace MIROZO.OpenNURBS
       ON_Layer* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "SetLayerIndex");
-      return Module1.foq(ptr,arg1);
+      return Module1.ON_Layer_SetLayerIndex(ptr,arg1);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -452,7 +452,7 @@ namespace MIROZO.OpenNURBS
 
     public int LayerIndex()
     {
-      return Module1.fos(m_cptr);
+      return Module1.ON_Layer_LayerIndex(m_cptr);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -461,12 +461,12 @@ namespace MIROZO.OpenNURBS
       ON_Layer* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "SetIgesLevel");
-      return Module1.fot(ptr,arg1);
+      return Module1.ON_Layer_SetIgesLevel(ptr,arg1);
     }
 
     public int IgesLevel()
     {
-      return Module1.fou(m_cptr);
+      return Module1.ON_Layer_IgesLevel(m_cptr);
     }
 
     /// <summary>
@@ -475,7 +475,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public double PlotWeight()
     {
-      return Module1.fov(m_cptr);
+      return Module1.ON_Layer_PlotWeight(m_cptr);
     }
 
     /// <summary>
@@ -487,7 +487,7 @@ namespace MIROZO.OpenNURBS
       ON_Layer* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLayer", "SetPlotWeight");
-      Module1.fow(ptr,plot_weight_mm);
+      Module1.ON_Layer_SetPlotWeight(ptr,plot_weight_mm);
     }
 
     /// <summary>
@@ -496,7 +496,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public OnLayer Duplicate()
     {
-      ON_Layer* rc=Module1.fny(m_cptr);
+      ON_Layer* rc=Module1.ON_Layer_Duplicate(m_cptr);
       if( IntPtr.Zero==(IntPtr)rc )
         return null;
       return new OnLayer(rc, true, null);
@@ -506,7 +506,7 @@ namespace MIROZO.OpenNURBS
     {
       // Uses the writable pointer of from, so casting a read-only object yields null; the result
       // keeps from as owner, so from must outlive it.
-      ON_Layer* pRH=Module1.kqy(from.m_ptr);
+      ON_Layer* pRH=Module1.ON_Layer_Cast(from.m_ptr);
       if( IntPtr.Zero==(IntPtr)pRH)
         return null;
       return new OnLayer(pRH, false, from);
@@ -516,7 +516,7 @@ namespace MIROZO.OpenNURBS
     {
       // Works from the read-only pointer and returns a read-only wrapper that keeps from as owner.
       // A from that is not an OnObject throws InvalidCastException.
-      ON_Layer* cpRH=Module1.fnx(((OnObject)from).m_cptr);
+      ON_Layer* cpRH=Module1.ON_Layer_ConstCast(((OnObject)from).m_cptr);
       if( IntPtr.Zero==(IntPtr)cpRH)
         return null;
       return new OnLayer(cpRH, from);

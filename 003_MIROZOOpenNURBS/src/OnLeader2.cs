@@ -126,7 +126,7 @@ namespace MIROZO.OpenNURBS
   // The point is passed by its const pointer, so an IOn2dPoint that is not really an On2dPoint
   // makes this cast throw InvalidCastException.
   On2dPoint ref_point = (On2dPoint)point;
-  Module1.fra(ptr, ref_point.m_cptr);
+  Module1.ON_Leader2_AddPoint(ptr, ref_point.m_cptr);
 }
 // from public ON_Leader2::RemovePoint
     /// <summary>
@@ -141,7 +141,7 @@ namespace MIROZO.OpenNURBS
   }
   // An index of -1 asks the native call to remove the last point. The result reports whether a
   // point was removed.
-  return Module1.frb(ptr, -1);
+  return Module1.ON_Leader2_RemovePoint(ptr, -1);
 }
 
     /// <summary>
@@ -154,7 +154,7 @@ namespace MIROZO.OpenNURBS
   {
     throw new ConstException("OnLeader2", "RemovePoint");
   }
-  return Module1.frb(ptr, index);
+  return Module1.ON_Leader2_RemovePoint(ptr, index);
 }
 // from public ON_Leader2::GetV2Form
     public unsafe void GetV2Form( ref MIROZO.OpenNURBS.OnLeader leader)
@@ -165,7 +165,7 @@ namespace MIROZO.OpenNURBS
     throw new ConstException("OnLeader2", "GetV2Form");
   }
   // Writes into leader's native object, so leader must be a writable wrapper.
-  Module1.frc(ptr, leader.m_ptr);
+  Module1.ON_Leader2_GetV2Form(ptr, leader.m_ptr);
 }
 // from public ON_Leader2::CreateFromV2
     /// <summary>
@@ -196,7 +196,7 @@ namespace MIROZO.OpenNURBS
   {
     native_settings = ((On3dmAnnotationSettings)settings).m_cptr;
   }
-  return Module1.frd(ptr, native_v2_ann, native_settings, dimstyle_index);
+  return Module1.ON_Leader2_CreateFromV2(ptr, native_v2_ann, native_settings, dimstyle_index);
 }
 // from public ON_Leader2::GetArrowHeadDirection
     /// <summary>
@@ -209,7 +209,7 @@ namespace MIROZO.OpenNURBS
   // Even though this reads from a const leader, the output vector must be writable because its
   // m_ptr receives the result.
   ON_2dVector* ref_arrowhead_dir = arrowhead_dir.m_ptr;
-  return Module1.fre(this.m_cptr, ref_arrowhead_dir);
+  return Module1.ON_Leader2_GetArrowHeadDirection(this.m_cptr, ref_arrowhead_dir);
 }
 // from public ON_Leader2::GetArrowHeadTip
     /// <summary>
@@ -220,7 +220,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool GetArrowHeadTip( ref On2dPoint arrowhead_tip)
 {
   ON_2dPoint* ref_arrowhead_tip = arrowhead_tip.m_ptr;
-  return Module1.frf(this.m_cptr, ref_arrowhead_tip);
+  return Module1.ON_Leader2_GetArrowHeadTip(this.m_cptr, ref_arrowhead_tip);
 }
 // from public ON_Leader2::Duplicate
     /// <summary>
@@ -231,7 +231,7 @@ namespace MIROZO.OpenNURBS
 {
   // The duplicate belongs to the new wrapper, which deletes it on dispose. A null result comes
   // back as null.
-  ON_Leader2* wrapperRet = Module1.fqx(this.m_cptr);
+  ON_Leader2* wrapperRet = Module1.ON_Leader2_Duplicate(this.m_cptr);
   if( 0==(nint)wrapperRet ) return null;
   return new OnLeader2(wrapperRet, true, null);
 }
@@ -243,7 +243,7 @@ namespace MIROZO.OpenNURBS
     {
       // The result shares from's native object, does not delete it, and keeps from alive as its
       // owner.
-      ON_Leader2* wrapperRet = Module1.kqz(from.m_ptr);
+      ON_Leader2* wrapperRet = Module1.ON_Leader2_Cast(from.m_ptr);
       if( 0==(nint)wrapperRet ) return null;
       return new OnLeader2(wrapperRet, false, from);
     }
@@ -254,7 +254,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe IOnLeader2 ConstCast(IOnObject from)
     {
       // Built from the const pointer, so the result never allows edits.
-      ON_Leader2* wrapperRet = Module1.fqw(((OnObject)from).m_cptr);
+      ON_Leader2* wrapperRet = Module1.ON_Leader2_ConstCast(((OnObject)from).m_cptr);
       if( 0==(nint)wrapperRet ) return null;
       return new OnLeader2(wrapperRet, from);
     }

@@ -109,21 +109,21 @@ namespace MIROZO.OpenNURBS
 
         public override double NumericValue()
         {
-            return Module1.jkb(m_cptr);
+            return Module1.ON_LinearDimension_NumericValue(m_cptr);
         }
 
         public void EmergencyDestroy()
         {
             ON_LinearDimension* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnLinearDimension", "EmergencyDestroy");
-            Module1.jkc(pThis);
+            Module1.ON_LinearDimension_EmergencyDestroy(pThis);
         }
 
 
         public OnLinearDimension Duplicate()
         {
             // The copy is owned and deleted by its new wrapper.
-            ON_LinearDimension* ptr_rc = Module1.jjy(m_cptr);
+            ON_LinearDimension* ptr_rc = Module1.ON_LinearDimension_Duplicate(m_cptr);
             if (ptr_rc == null) return null;
             return new OnLinearDimension(ptr_rc, true, null);
         }
@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
         {
             // Needs the writable pointer of the source; the result shares the object without
             // deleting it.
-            ON_LinearDimension* ptr = Module1.ktv(from.m_ptr);
+            ON_LinearDimension* ptr = Module1.ON_LinearDimension_Cast(from.m_ptr);
             if (ptr == null) return null;
             return new OnLinearDimension(ptr, false, from);
         }
@@ -142,7 +142,7 @@ namespace MIROZO.OpenNURBS
         public static IOnLinearDimension ConstCast(IOnObject from)
         {
             // Result is read-only and owned by from.
-            ON_LinearDimension* ptr = Module1.jjx(((OnObject)from).m_cptr);
+            ON_LinearDimension* ptr = Module1.ON_LinearDimension_ConstCast(((OnObject)from).m_cptr);
             if (ptr == null) return null;
             return new OnLinearDimension(ptr, from);
         }

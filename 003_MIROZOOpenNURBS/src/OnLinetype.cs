@@ -102,19 +102,19 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// Like "DASHDOT", "Pen1", ...
     /// </summary>
-    public string m_linetype_name{ get {return new string(Module1.ftv(&m_cptr->m_linetype_name));} }
+    public string m_linetype_name{ get {return new string(Module1.ON_wString_Array(&m_cptr->m_linetype_name));} }
 
     public void Default()
     {
       ON_Linetype* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLinetype", "Default");
-      Module1.iwb(ptr);
+      Module1.ON_Linetype_Default(ptr);
     }
 
     public string LinetypeName()
     {
-      return new string(Module1.iwd(m_cptr));
+      return new string(Module1.ON_Linetype_LinetypeName(m_cptr));
     }
 
     /// <summary>
@@ -127,12 +127,12 @@ namespace MIROZO.OpenNURBS
       ON_Linetype* ptr = m_ptr;
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLinetype", "SetLinetypeIndex");
-      return Module1.iwe(ptr,arg1);
+      return Module1.ON_Linetype_SetLinetypeIndex(ptr,arg1);
     }
 
     public int LinetypeIndex()
     {
-      return Module1.iwf(m_cptr);
+      return Module1.ON_Linetype_LinetypeIndex(m_cptr);
     }
 
     /// <summary>
@@ -140,13 +140,13 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public double PatternLength()
     {
-      return Module1.iwg(m_cptr);
+      return Module1.ON_Linetype_PatternLength(m_cptr);
     }
 
 
     public int SegmentCount()
     {
-      return Module1.iwh(m_cptr);
+      return Module1.ON_Linetype_SegmentCount(m_cptr);
     }
 
     /// <summary>
@@ -159,7 +159,7 @@ namespace MIROZO.OpenNURBS
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLinetype", "AppendSegment");
       ON_LinetypeSegment* cpsegment = ((OnLinetypeSegment)segment).m_cptr;
-      return Module1.iwi(ptr,cpsegment);
+      return Module1.ON_Linetype_AppendSegment(ptr,cpsegment);
     }
     [return: MarshalAs(UnmanagedType.U1)]
     public bool RemoveSegment(int index)
@@ -168,7 +168,7 @@ namespace MIROZO.OpenNURBS
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLinetype", "RemoveSegment");
       // index is passed through unchecked; the native result says whether a segment was removed.
-      return Module1.iwj(ptr,index);
+      return Module1.ON_Linetype_RemoveSegment(ptr,index);
     }
     [return: MarshalAs(UnmanagedType.U1)]
     public bool SetSegment(int index, double length, IOnLinetypeSegment.eSegType type)
@@ -178,7 +178,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnLinetype", "SetSegment");
       // The managed enum is converted by its integer value, so both enums must keep the same
       // numbering.
-      return Module1.iwk(ptr,index,length,(ON_LinetypeSegment.eSegType)(int)type);
+      return Module1.ON_Linetype_SetSegment(ptr,index,length,(ON_LinetypeSegment.eSegType)(int)type);
     }
     [return: MarshalAs(UnmanagedType.U1)]
     public bool SetSegment(int index, IOnLinetypeSegment segment)
@@ -187,7 +187,7 @@ namespace MIROZO.OpenNURBS
       if( IntPtr.Zero==(IntPtr)ptr )
         throw new ConstException("OnLinetype", "SetSegment");
       ON_LinetypeSegment* cpsegment = ((OnLinetypeSegment)segment).m_cptr;
-      return Module1.iwk(ptr,index,cpsegment);
+      return Module1.ON_Linetype_SetSegment(ptr,index,cpsegment);
     }
 
 
@@ -197,13 +197,13 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public IArrayOnLinetypeSegment Segments()
     {
-      return new ArrayOnLinetypeSegment(Module1.iwm(m_cptr), this);
+      return new ArrayOnLinetypeSegment(Module1.ON_Linetype_Segments(m_cptr), this);
     } 
 
     public OnLinetype Duplicate()
     {
       // The copy is owned by the new wrapper; null when the native copy fails.
-      ON_Linetype* rc=Module1.iwa(m_cptr);
+      ON_Linetype* rc=Module1.ON_Linetype_Duplicate(m_cptr);
       if( IntPtr.Zero==(IntPtr)rc )
         return null;
       return new OnLinetype(rc, true, null);
@@ -213,7 +213,7 @@ namespace MIROZO.OpenNURBS
     {
       // Uses the writable pointer, so a read-only source gives null. The result keeps from as
       // owner.
-      ON_Linetype* pRH=Module1.ktl(from.m_ptr);
+      ON_Linetype* pRH=Module1.ON_Linetype_Cast(from.m_ptr);
       if( IntPtr.Zero==(IntPtr)pRH)
         return null;
       return new OnLinetype(pRH, false, from);
@@ -222,7 +222,7 @@ namespace MIROZO.OpenNURBS
     public static IOnLinetype ConstCast(IOnObject from)
     {
       // The read-only cast keeps from as owner and needs from to be an OnObject.
-      ON_Linetype* cpRH=Module1.ivz(((OnObject)from).m_cptr);
+      ON_Linetype* cpRH=Module1.ON_Linetype_ConstCast(((OnObject)from).m_cptr);
       if( IntPtr.Zero==(IntPtr)cpRH)
         return null;
       return new OnLinetype(cpRH, from);

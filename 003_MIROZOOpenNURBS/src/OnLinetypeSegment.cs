@@ -22,7 +22,7 @@ namespace MIROZO.OpenNURBS
       {
         // If the allocation is null or the native call fails, m_ptr stays null and the finally
         // block frees the raw block, so a failed constructor does not leak.
-        m_ptr = ( null != ptr ) ? Module1.etw( ptr ) : null;
+        m_ptr = ( null != ptr ) ? Module1.ON_LinetypeSegment_New( ptr ) : null;
       }
       finally
       {
@@ -258,7 +258,7 @@ namespace MIROZO.OpenNURBS
       {
 	      // arg2 must be an OnLinetypeSegment. Any other IOnLinetypeSegment throws at this cast.
 	      ON_LinetypeSegment* ptrarg2 = ((OnLinetypeSegment)arg2).m_cptr;
-	      rc = Module1.fwo( arg1.m_cptr, ptrarg2 );
+	      rc = Module1.ON_LinetypeSegment_op_Eq( arg1.m_cptr, ptrarg2 );
       }
       return rc;
     }
@@ -275,7 +275,7 @@ namespace MIROZO.OpenNURBS
       ON_LinetypeSegment* tthis = m_cptr;
       // arg1 is dereferenced directly, so a null OnTextLog throws before the native call. The
       // segment is read through m_cptr, so read-only views can be dumped.
-      Module1.fwp( tthis, arg1.m_ptr );
+      Module1.ON_LinetypeSegment_Dump( tthis, arg1.m_ptr );
     } // Dump
     /// <summary>Releases the native object</summary>
     /// <param name="bDisposing">(bool)</param>

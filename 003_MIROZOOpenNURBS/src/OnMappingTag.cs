@@ -28,7 +28,7 @@ public class OnMappingTag: IOnMappingTag, IDisposable
             { ON_MappingTag* _tmp = ((ON_MappingTag*) Module1.@new( 152 )); try {
             // If construction of the native object throws, the finally block frees the raw
             // allocation, since the flag only turns 1 after assignment succeeds.
-            m_ptr = (_tmp != null ? (m_cptr = Module1.fxk(_tmp)) : null); _OnCleanUp_result = 1; } finally { if ( _OnCleanUp_result == 0 ) Module1.delete(_tmp); } } }
+            m_ptr = (_tmp != null ? (m_cptr = Module1.ON_MappingTag_New(_tmp)) : null); _OnCleanUp_result = 1; } finally { if ( _OnCleanUp_result == 0 ) Module1.delete(_tmp); } } }
     }
 
     /// <summary>
@@ -207,7 +207,7 @@ public class OnMappingTag: IOnMappingTag, IDisposable
     unsafe void Default() {
         ON_MappingTag* tmp = m_ptr;
         if(tmp == null) throw new ConstException("OnMappingTag", "Default");
-        Module1.fxl(tmp);
+        Module1.ON_MappingTag_Default(tmp);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -215,7 +215,7 @@ public class OnMappingTag: IOnMappingTag, IDisposable
     unsafe bool Write(ref OnBinaryArchive arg1) {
         ON_BinaryArchive* _a1 = arg1.m_ptr;
         // Writing only needs read access, so it works on read-only wrappers too.
-        bool rc = Module1.fxm(m_cptr, _a1);
+        bool rc = Module1.ON_MappingTag_Write(m_cptr, _a1);
         return rc;
     }
 
@@ -225,12 +225,12 @@ public class OnMappingTag: IOnMappingTag, IDisposable
         ON_MappingTag* tmp = m_ptr;
         if(tmp == null) throw new ConstException("OnMappingTag", "Read");
         ON_BinaryArchive* _a1 = arg1.m_ptr;
-        bool rc = Module1.fxn(tmp, _a1);
+        bool rc = Module1.ON_MappingTag_Read(tmp, _a1);
         return rc;
     }
 
     public
-    unsafe void Dump(ref OnTextLog arg1) { Module1.fxo(m_cptr, arg1.m_ptr); }
+    unsafe void Dump(ref OnTextLog arg1) { Module1.ON_MappingTag_Dump(m_cptr, arg1.m_ptr); }
 
     public
     unsafe void Transform(IOnXform xform) {
@@ -238,7 +238,7 @@ public class OnMappingTag: IOnMappingTag, IDisposable
         if(tmp == null) throw new ConstException("OnMappingTag", "Transform");
         // Throws InvalidCastException if xform is not an OnXform.
         OnXform cast = (OnXform) xform;
-        Module1.fxp(tmp, cast.m_cptr);
+        Module1.ON_MappingTag_Transform(tmp, cast.m_cptr);
     }
 
     public
@@ -247,14 +247,14 @@ public class OnMappingTag: IOnMappingTag, IDisposable
         if(tmp == null) throw new ConstException("OnMappingTag", "Set");
         // Only OnTextureMapping instances are accepted; other implementations fail the cast.
         OnTextureMapping cast = (OnTextureMapping) mapping;
-        Module1.fxq(tmp, cast.m_cptr);
+        Module1.ON_MappingTag_Set(tmp, cast.m_cptr);
     }
 
     public
     unsafe void SetDefaultSurfaceParameterMappingTag() {
         ON_MappingTag* tmp = m_ptr;
         if(tmp == null) throw new ConstException("OnMappingTag", "SetDefaultSurfaceParameterMappingTag");
-        Module1.fxr(tmp);
+        Module1.ON_MappingTag_SetDefaultSurfaceParameterMappingTag(tmp);
     }
 
     /// <summary>
@@ -264,38 +264,38 @@ public class OnMappingTag: IOnMappingTag, IDisposable
     unsafe Int32 Compare(IOnMappingTag other) {
         // other must be an OnMappingTag; a null other throws when its pointer is read.
         OnMappingTag cast1 = (OnMappingTag) other;
-        Int32 rc = Module1.fxs(m_cptr, cast1.m_cptr, true, true, true);
+        Int32 rc = Module1.ON_MappingTag_Compare(m_cptr, cast1.m_cptr, true, true, true);
         return rc;
     }
 
     public
     unsafe Int32 Compare(IOnMappingTag other, [MarshalAs(UnmanagedType.U1)] bool bCompareId) {
         OnMappingTag cast1 = (OnMappingTag) other;
-        Int32 rc = Module1.fxs(m_cptr, cast1.m_cptr, bCompareId, true, true);
+        Int32 rc = Module1.ON_MappingTag_Compare(m_cptr, cast1.m_cptr, bCompareId, true, true);
         return rc;
     }
 
     public
     unsafe Int32 Compare(IOnMappingTag other, [MarshalAs(UnmanagedType.U1)] bool bCompareId, [MarshalAs(UnmanagedType.U1)] bool bCompareCRC) {
         OnMappingTag cast1 = (OnMappingTag) other;
-        Int32 rc = Module1.fxs(m_cptr, cast1.m_cptr, bCompareId, bCompareCRC, true);
+        Int32 rc = Module1.ON_MappingTag_Compare(m_cptr, cast1.m_cptr, bCompareId, bCompareCRC, true);
         return rc;
     }
 
     public
     unsafe Int32 Compare(IOnMappingTag other, [MarshalAs(UnmanagedType.U1)] bool bCompareId, [MarshalAs(UnmanagedType.U1)] bool bCompareCRC, [MarshalAs(UnmanagedType.U1)] bool bCompareXform) {
         OnMappingTag cast1 = (OnMappingTag) other;
-        Int32 rc = Module1.fxs(m_cptr, cast1.m_cptr, bCompareId, bCompareCRC, bCompareXform);
+        Int32 rc = Module1.ON_MappingTag_Compare(m_cptr, cast1.m_cptr, bCompareId, bCompareCRC, bCompareXform);
         return rc;
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public
-    unsafe bool IsSet() { bool rc = Module1.fxt(m_cptr); return rc; }
+    unsafe bool IsSet() { bool rc = Module1.ON_MappingTag_IsSet(m_cptr); return rc; }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public
-    unsafe bool IsDefaultSurfaceParameterMapping() { bool rc = Module1.fxu(m_cptr); return rc; }
+    unsafe bool IsDefaultSurfaceParameterMapping() { bool rc = Module1.ON_MappingTag_IsDefaultSurfaceParameterMapping(m_cptr); return rc; }
     #endregion Methods
 
     //IDisposable implementation...

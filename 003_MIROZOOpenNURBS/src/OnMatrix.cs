@@ -30,7 +30,7 @@ namespace MIROZO.OpenNURBS
       {
         if (pLtPtr != null)
         {
-          ptr = OpenNURBS.Module1.esk(pLtPtr, pXform);
+          ptr = OpenNURBS.Module1.ON_Matrix_New(pLtPtr, pXform);
           ok = true;
         }
         else
@@ -74,7 +74,7 @@ namespace MIROZO.OpenNURBS
       {
         if (pLtPtr != null)
         {
-          ptr = OpenNURBS.Module1.esk(pLtPtr, row_index0, row_index1, col_index0, col_index1);
+          ptr = OpenNURBS.Module1.ON_Matrix_New(pLtPtr, row_index0, row_index1, col_index0, col_index1);
           ok = true;
         }
         else
@@ -110,7 +110,7 @@ namespace MIROZO.OpenNURBS
       {
         if (pLtPtr != null)
         {
-          ptr = OpenNURBS.Module1.esk(pLtPtr, rows, columns);
+          ptr = OpenNURBS.Module1.ON_Matrix_New(pLtPtr, rows, columns);
           ok = true;
         }
         else
@@ -143,7 +143,7 @@ namespace MIROZO.OpenNURBS
       {
         if (pLtPtr != null)
         {
-          ptr = OpenNURBS.Module1.esk(pLtPtr);
+          ptr = OpenNURBS.Module1.ON_Matrix_New(pLtPtr);
           ok = true;
         }
         else
@@ -180,7 +180,7 @@ namespace MIROZO.OpenNURBS
       {
         if (pLtPtr != null)
         {
-          ptr = OpenNURBS.Module1.esk(pLtPtr, pOther);
+          ptr = OpenNURBS.Module1.ON_Matrix_New(pLtPtr, pOther);
           ok = true;
         }
         else
@@ -362,43 +362,43 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "EmergencyDestroy");
-      OpenNURBS.Module1.frh((ON_Matrix*)p);
+      OpenNURBS.Module1.ON_Matrix_EmergencyDestroy((ON_Matrix*)p);
     }
 
     unsafe public bool IsValid()
     {
       // Read-only queries use m_cptr, so they work on const wrappers as well as writable ones.
-      bool rc = OpenNURBS.Module1.frj(m_cptr);
+      bool rc = OpenNURBS.Module1.ON_Matrix_IsValid(m_cptr);
       return rc;
     }
 
     unsafe public int IsSquare()
     {
-      int rc = OpenNURBS.Module1.frk(m_cptr);
+      int rc = OpenNURBS.Module1.ON_Matrix_IsSquare(m_cptr);
       return rc;
     }
 
     unsafe public int RowCount()
     {
-      int rc = OpenNURBS.Module1.frl(m_cptr);
+      int rc = OpenNURBS.Module1.ON_Matrix_RowCount(m_cptr);
       return rc;
     }
 
     unsafe public int ColCount()
     {
-      int rc = OpenNURBS.Module1.frm(m_cptr);
+      int rc = OpenNURBS.Module1.ON_Matrix_ColCount(m_cptr);
       return rc;
     }
 
     unsafe public int MinCount()
     {
-      int rc = OpenNURBS.Module1.frn(m_cptr);
+      int rc = OpenNURBS.Module1.ON_Matrix_MinCount(m_cptr);
       return rc;
     }
 
     unsafe public int MaxCount()
     {
-      int rc = OpenNURBS.Module1.fro(m_cptr);
+      int rc = OpenNURBS.Module1.ON_Matrix_MaxCount(m_cptr);
       return rc;
     }
 
@@ -407,7 +407,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "RowScale");
-      OpenNURBS.Module1.frp((ON_Matrix*)p, dest_row, s);
+      OpenNURBS.Module1.ON_Matrix_RowScale((ON_Matrix*)p, dest_row, s);
     }
 
     unsafe public void ColScale(int dest_col, double s)
@@ -415,7 +415,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "ColScale");
-      OpenNURBS.Module1.frq((ON_Matrix*)p, dest_col, s);
+      OpenNURBS.Module1.ON_Matrix_ColScale((ON_Matrix*)p, dest_col, s);
     }
 
     unsafe public void RowOp(
@@ -427,7 +427,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "RowOp");
-      OpenNURBS.Module1.frr((ON_Matrix*)p, dest_row, s, src_row);
+      OpenNURBS.Module1.ON_Matrix_RowOp((ON_Matrix*)p, dest_row, s, src_row);
     }
 
     unsafe public void ColOp(
@@ -439,7 +439,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "ColOp");
-      OpenNURBS.Module1.frs((ON_Matrix*)p, dest_col, s, src_col);
+      OpenNURBS.Module1.ON_Matrix_ColOp((ON_Matrix*)p, dest_col, s, src_col);
     }
 
     unsafe public bool Create(
@@ -452,7 +452,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Create");
-      bool rc = OpenNURBS.Module1.frt((ON_Matrix*)p, row_index0, row_index1, col_index0, col_index1);
+      bool rc = OpenNURBS.Module1.ON_Matrix_Create((ON_Matrix*)p, row_index0, row_index1, col_index0, col_index1);
     
       return rc;
     }
@@ -465,7 +465,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Create");
-      bool rc = OpenNURBS.Module1.frt((ON_Matrix*)p, rows, columns);
+      bool rc = OpenNURBS.Module1.ON_Matrix_Create((ON_Matrix*)p, rows, columns);
     
       return rc;
     }
@@ -475,7 +475,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Destroy");
-      OpenNURBS.Module1.fru((ON_Matrix*)p);
+      OpenNURBS.Module1.ON_Matrix_Destroy((ON_Matrix*)p);
     }
 
     unsafe public void Zero()
@@ -483,7 +483,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Zero");
-      OpenNURBS.Module1.frv((ON_Matrix*)p);
+      OpenNURBS.Module1.ON_Matrix_Zero((ON_Matrix*)p);
     }
 
     unsafe public void SetDiagonal(IArraydouble arg1)
@@ -492,7 +492,7 @@ namespace MIROZO.OpenNURBS
       if( null == p )
         throw new ConstException("OnMatrix", "SetDiagonal");
       Arraydouble pTemp1 = (Arraydouble)arg1;
-      OpenNURBS.Module1.frw((ON_Matrix*)p, pTemp1.m_cptr);
+      OpenNURBS.Module1.ON_Matrix_SetDiagonal((ON_Matrix*)p, pTemp1.m_cptr);
     }
 
     unsafe public void SetDiagonal(double d)
@@ -500,7 +500,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "SetDiagonal");
-      OpenNURBS.Module1.frw((ON_Matrix*)p, d);
+      OpenNURBS.Module1.ON_Matrix_SetDiagonal((ON_Matrix*)p, d);
     }
 
     unsafe public bool Transpose()
@@ -508,7 +508,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Transpose");
-      bool rc = OpenNURBS.Module1.frx((ON_Matrix*)p);
+      bool rc = OpenNURBS.Module1.ON_Matrix_Transpose((ON_Matrix*)p);
     
       return rc;
     }
@@ -521,7 +521,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "SwapRows");
-      bool rc = OpenNURBS.Module1.fry((ON_Matrix*)p, row0, row1);
+      bool rc = OpenNURBS.Module1.ON_Matrix_SwapRows((ON_Matrix*)p, row0, row1);
     
       return rc;
     }
@@ -534,7 +534,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "SwapCols");
-      bool rc = OpenNURBS.Module1.frz((ON_Matrix*)p, col0, col1);
+      bool rc = OpenNURBS.Module1.ON_Matrix_SwapCols((ON_Matrix*)p, col0, col1);
     
       return rc;
     }
@@ -544,7 +544,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Invert");
-      bool rc = OpenNURBS.Module1.fsa((ON_Matrix*)p, zero_tolerance);
+      bool rc = OpenNURBS.Module1.ON_Matrix_Invert((ON_Matrix*)p, zero_tolerance);
     
       return rc;
     }
@@ -561,7 +561,7 @@ namespace MIROZO.OpenNURBS
       // OnMatrix, or the cast throws.
       ON_Matrix* pA = ((OnMatrix) arg1).m_cptr;
       ON_Matrix* pB = ((OnMatrix) arg2).m_cptr;
-      bool rc = OpenNURBS.Module1.fsb((ON_Matrix*)p, pA, pB);
+      bool rc = OpenNURBS.Module1.ON_Matrix_Multiply((ON_Matrix*)p, pA, pB);
     
       return rc;
     }
@@ -576,7 +576,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnMatrix", "Add");
       ON_Matrix* pA = ((OnMatrix) arg1).m_cptr;
       ON_Matrix* pB = ((OnMatrix) arg2).m_cptr;
-      bool rc = OpenNURBS.Module1.fsc((ON_Matrix*)p, pA, pB);
+      bool rc = OpenNURBS.Module1.ON_Matrix_Add((ON_Matrix*)p, pA, pB);
     
       return rc;
     }
@@ -586,7 +586,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* p = m_ptr;
       if( null == p )
         throw new ConstException("OnMatrix", "Scale");
-      bool rc = OpenNURBS.Module1.fsd((ON_Matrix*)p, arg1);
+      bool rc = OpenNURBS.Module1.ON_Matrix_Scale((ON_Matrix*)p, arg1);
     
       return rc;
     }
@@ -617,7 +617,7 @@ namespace MIROZO.OpenNURBS
       X1 = X.m_ptr;
 
       // The column count of this matrix sets how many solution points X must hold.
-      int count = OpenNURBS.Module1.frm(m_cptr);
+      int count = OpenNURBS.Module1.ON_Matrix_ColCount(m_cptr);
       // A new output array with no native storage cannot receive results, so the method throws
       // instead of passing a null buffer on.
       if (X1 == null)
@@ -625,35 +625,35 @@ namespace MIROZO.OpenNURBS
 
       // Sizes the output array to the matrix column count before the native solve writes into it,
       // so the solver has room for one point per column.
-      OpenNURBS.Module1.bnr(X1, count);
+      OpenNURBS.Module1.NativeArrayOn3dPoint_BackSolve(X1, count);
       // Same 4-byte offset as for B. It is read only after the capacity call, because setting the
       // capacity can reallocate the element buffer and leave an earlier pointer stale.
       ON_3dPoint* Xptr = Handles.Ptr<ON_3dPoint>(*(int*)((byte*)X1 + 4));
-      bool rc = OpenNURBS.Module1.fsf(m_cptr, zero_tolerance, Bsize, Bptr, Xptr);
+      bool rc = OpenNURBS.Module1.ON_Matrix_BackSolve(m_cptr, zero_tolerance, Bsize, Bptr, Xptr);
       return rc;
     }
 
     unsafe public bool IsRowOrthoganal()
     {
-      bool rc = OpenNURBS.Module1.fsg(m_cptr);
+      bool rc = OpenNURBS.Module1.ON_Matrix_IsRowOrthoganal(m_cptr);
       return rc;
     }
 
     unsafe public bool IsRowOrthoNormal()
     {
-      bool rc = OpenNURBS.Module1.fsh(m_cptr);
+      bool rc = OpenNURBS.Module1.ON_Matrix_IsRowOrthoNormal(m_cptr);
       return rc;
     }
 
     unsafe public bool IsColOrthoganal()
     {
-      bool rc = OpenNURBS.Module1.fsj(m_cptr);
+      bool rc = OpenNURBS.Module1.ON_Matrix_IsColOrthoganal(m_cptr);
       return rc;
     }
 
     unsafe public bool IsColOrthoNormal()
     {
-      bool rc = OpenNURBS.Module1.fsk(m_cptr);
+      bool rc = OpenNURBS.Module1.ON_Matrix_IsColOrthoNormal(m_cptr);
       return rc;
     }
     #endregion
@@ -670,7 +670,7 @@ namespace MIROZO.OpenNURBS
       ON_Matrix* ptr = m_ptr;
       if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
       {
-        Module1.fru(ptr);
+        Module1.ON_Matrix_Destroy(ptr);
         Module1.delete(ptr);
       }
       m_bDoDelete = false;

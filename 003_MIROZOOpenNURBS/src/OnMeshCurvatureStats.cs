@@ -49,7 +49,7 @@ namespace MIROZO.OpenNURBS
         // A null allocation leaves m_ptr null, so the instance is read-only and setters throw
         // ConstException.
         if(newptr_5 != null)
-          m_ptr = Module1.eui(newptr_5);
+          m_ptr = Module1.ON_MeshCurvatureStats_New(newptr_5);
         success_9 = true;
       }
       finally
@@ -80,7 +80,7 @@ namespace MIROZO.OpenNURBS
       try
       {
         if(newptr_7 != null)
-          m_ptr = Module1.eui(newptr_7, newptr_6);
+          m_ptr = Module1.ON_MeshCurvatureStats_New(newptr_7, newptr_6);
         success_11 = true;
       }
       finally
@@ -209,7 +209,7 @@ namespace MIROZO.OpenNURBS
         ON_MeshCurvatureStats* tmp = ptr;
         // Runs the native destructor, then frees the raw block, mirroring the two-step
         // construction.
-        Module1.euj(tmp);
+        Module1.ON_MeshCurvatureStats_Dtor(tmp);
         Module1.delete(tmp);
       }
       // Clearing the flag and pointers makes repeated Dispose calls no-ops.
@@ -230,7 +230,7 @@ namespace MIROZO.OpenNURBS
         // Avoid Opennurbs function calls after a program's
         // DLL_PROCESS_DETACH.
         ON_MeshCurvatureStats* tmp = ptr;
-        Module1.euj(tmp);
+        Module1.ON_MeshCurvatureStats_Dtor(tmp);
         Module1.delete(tmp);
       }
       m_bDoDelete = false;
@@ -438,7 +438,7 @@ namespace MIROZO.OpenNURBS
       if (m_p == null)
         throw new ConstException("OnMeshCurvatureStats", "Destroy");
       // Resets the values in place. The native object itself stays allocated and owned as before.
-      Module1.fxg(m_p);
+      Module1.ON_MeshCurvatureStats_Destroy(m_p);
     }
 
     /// <summary>
@@ -450,7 +450,7 @@ namespace MIROZO.OpenNURBS
       ON_MeshCurvatureStats* m_p = m_ptr;
       if (m_p == null)
         throw new ConstException("OnMeshCurvatureStats", "EmergencyDestroy");
-      Module1.fxh(m_p);
+      Module1.ON_MeshCurvatureStats_EmergencyDestroy(m_p);
     }
 
     /// <summary>
@@ -462,7 +462,7 @@ namespace MIROZO.OpenNURBS
       ON_BinaryArchive* m_p2 = arg1.m_ptr;
 
       // Writing only reads, so const wrappers can be saved.
-      bool rc = Module1.fxi(m_cptr, m_p2);
+      bool rc = Module1.ON_MeshCurvatureStats_Write(m_cptr, m_p2);
       return rc;
     }
 
@@ -478,7 +478,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnMeshCurvatureStats", "Read");
       ON_BinaryArchive* m_p2 = arg1.m_ptr;
 
-      bool rc = Module1.fxj(m_p, m_p2);
+      bool rc = Module1.ON_MeshCurvatureStats_Read(m_p, m_p2);
       return rc;
     }
 

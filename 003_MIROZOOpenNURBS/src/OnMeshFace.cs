@@ -178,20 +178,20 @@ namespace MIROZO.OpenNURBS
     bool IsTriangle(
       )
     {
-      return Module1.hah((ON_MeshFace*)m_cptr);
+      return Module1.ON_MeshFace_IsTriangle((ON_MeshFace*)m_cptr);
     }
     [return: MarshalAs(UnmanagedType.U1)] 
     public unsafe 
     bool IsQuad(
       )
     {
-      return Module1.hai((ON_MeshFace*)m_cptr);
+      return Module1.ON_MeshFace_IsQuad((ON_MeshFace*)m_cptr);
     }
     [return: MarshalAs(UnmanagedType.U1)] 
     public unsafe 
     bool IsValid(int arg1)
     {
-      return Module1.haj((ON_MeshFace*)m_cptr, arg1);
+      return Module1.ON_MeshFace_IsValid((ON_MeshFace*)m_cptr, arg1);
     }
     public unsafe void Flip(
       )
@@ -199,7 +199,7 @@ namespace MIROZO.OpenNURBS
       var ptr = m_ptr;
       // Flip changes the face, so it needs the writable pointer.
       if (ptr == (ON_MeshFace*)0) throw new ConstException("OnMeshFace", "Flip");
-      Module1.hak((ON_MeshFace*)ptr);
+      Module1.ON_MeshFace_Flip((ON_MeshFace*)ptr);
     }
     /// <summary>
     /// Both branches clear the pointers. The true branch also suppresses finalization.

@@ -48,7 +48,7 @@ namespace MIROZO.OpenNURBS
         // A null from allocation leaves m_ptr null. The instance then behaves as read-only and
         // every setter throws ConstException.
         if(newptr_0 != null)
-          m_ptr = Module1.hrj(newptr_0);
+          m_ptr = Module1.ON_MeshParameters_New(newptr_0);
         success_4 = true;
       }
       finally
@@ -190,7 +190,7 @@ namespace MIROZO.OpenNURBS
         ON_MeshParameters* tmp = ptr;
         // Runs the native destructor before freeing the raw block, mirroring the separate
         // allocation and construction in the constructor.
-        Module1.fex(tmp);
+        Module1.ON_MeshParameters_Dtor(tmp);
         Module1.delete(tmp);
       }
       // Clearing the flag and both pointers makes a second Dispose a no-op rather than a double
@@ -213,7 +213,7 @@ namespace MIROZO.OpenNURBS
         // Avoid Opennurbs function calls after a program's
         // DLL_PROCESS_DETACH.
         ON_MeshParameters* tmp = ptr;
-        Module1.fex(tmp);
+        Module1.ON_MeshParameters_Dtor(tmp);
         Module1.delete(tmp);
       }
       m_bDoDelete = false;
@@ -666,7 +666,7 @@ namespace MIROZO.OpenNURBS
     {
 
       // Static and independent of any instance, so it works with no native parameters object.
-      double rc = Module1.hri(relative_tolerance, actual_size);
+      double rc = Module1.ON_MeshParameters_Tolerance(relative_tolerance, actual_size);
       return rc;
     }
 
@@ -702,7 +702,7 @@ namespace MIROZO.OpenNURBS
         ON_Mesh* rhs = ((OnMesh)arg2).m_cptr;
 
         // Passes arg1.m_cptr, which is set for const-wrapped and owned instances alike.
-        bool rc = Module1.hrk(arg1.m_cptr, rhs);
+        bool rc = Module1.ON_MeshParameters_op_Eq(arg1.m_cptr, rhs);
         return rc;
       }
       else if( arg2 == null )
@@ -731,7 +731,7 @@ namespace MIROZO.OpenNURBS
 
       // Both sides pass m_cptr, so a const-wrapped operand reaches the native call with its
       // readable pointer.
-      bool rc = Module1.hrk(arg1.m_cptr, rhs);
+      bool rc = Module1.ON_MeshParameters_op_Eq(arg1.m_cptr, rhs);
       return rc;
     }
 
@@ -741,7 +741,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Dump(ref OnTextLog test_log)
     {
       // Reads only, through m_cptr, so it also works on const wrappers.
-      Module1.hrl(m_cptr, test_log.m_ptr);
+      Module1.ON_MeshParameters_Dump(m_cptr, test_log.m_ptr);
     }
 
     /// <summary>
@@ -753,7 +753,7 @@ namespace MIROZO.OpenNURBS
       if (m_p == null)
         throw new ConstException("OnMeshParameters", "Default");
       // Overwrites every field with the native default preset.
-      Module1.hrm(m_p);
+      Module1.ON_MeshParameters_Default(m_p);
     }
 
     /// <summary>
@@ -767,7 +767,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnMeshParameters", "Set");
       // Fixes the minimum edge length at 0.0001. Use the two-argument overload to choose another
       // value.
-      Module1.hrn(m_p, density, 0.0001);
+      Module1.ON_MeshParameters_Set(m_p, density, 0.0001);
     }
 
     /// <summary>
@@ -779,7 +779,7 @@ namespace MIROZO.OpenNURBS
       ON_MeshParameters* m_p = m_ptr;
       if (m_p == null)
         throw new ConstException("OnMeshParameters", "Set");
-      Module1.hrn(m_p, density, min_edge_length);
+      Module1.ON_MeshParameters_Set(m_p, density, min_edge_length);
     }
 
     /// <summary>
@@ -790,7 +790,7 @@ namespace MIROZO.OpenNURBS
       ON_MeshParameters* m_p = m_ptr;
       if (m_p == null)
         throw new ConstException("OnMeshParameters", "JaggedAndFasterMeshParameters");
-      Module1.hro(m_p);
+      Module1.ON_MeshParameters_JaggedAndFasterMeshParameters(m_p);
     }
 
     /// <summary>
@@ -801,7 +801,7 @@ namespace MIROZO.OpenNURBS
       ON_MeshParameters* m_p = m_ptr;
       if (m_p == null)
         throw new ConstException("OnMeshParameters", "SmoothAndSlowerMeshParameters");
-      Module1.hrp(m_p);
+      Module1.ON_MeshParameters_SmoothAndSlowerMeshParameters(m_p);
     }
 
     /// <summary>
@@ -812,7 +812,7 @@ namespace MIROZO.OpenNURBS
       ON_MeshParameters* m_p = m_ptr;
       if (m_p == null)
         throw new ConstException("OnMeshParameters", "DefaultAnalysisMeshParameters");
-      Module1.hrq(m_p);
+      Module1.ON_MeshParameters_DefaultAnalysisMeshParameters(m_p);
     }
 
     /// <summary>
@@ -827,7 +827,7 @@ namespace MIROZO.OpenNURBS
       // null arg1 throws NullReferenceException on the field access.
       ON_MeshParameters* rhs = ((OnMeshParameters)arg1).m_cptr;
 
-      int rc = Module1.hrr(m_cptr, rhs);
+      int rc = Module1.ON_MeshParameters_Compare(m_cptr, rhs);
       return rc;
     }
 
@@ -840,7 +840,7 @@ namespace MIROZO.OpenNURBS
       ON_BinaryArchive* m_p2 = arg1.m_ptr;
 
       // Writing only reads this object, so const wrappers can be saved.
-      bool rc = Module1.hrs(m_cptr, m_p2);
+      bool rc = Module1.ON_MeshParameters_Write(m_cptr, m_p2);
       return rc;
     }
 
@@ -856,7 +856,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnMeshParameters", "Read");
       ON_BinaryArchive* m_p2 = arg1.m_ptr;
 
-      bool rc = Module1.hrt(m_p, m_p2);
+      bool rc = Module1.ON_MeshParameters_Read(m_p, m_p2);
       return rc;
     }
 

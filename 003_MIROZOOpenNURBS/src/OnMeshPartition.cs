@@ -24,7 +24,7 @@ namespace MIROZO.OpenNURBS
       {ON_MeshPartition* _p0; var _p1 = (ON_MeshPartition*)Module1.@new(24u); try
       {
         if (_p1 != (ON_MeshPartition*)0)
-        {_p0 = Module1.bgg(_p1); }
+        {_p0 = Module1.ON_MeshPartition_New(_p1); }
         else
         _p0 = (ON_MeshPartition*) 0 ;
         
@@ -40,7 +40,7 @@ namespace MIROZO.OpenNURBS
       {var _pOther = pOther.m_cptr; ON_MeshPartition* _p1; var _p2 = (ON_MeshPartition*)Module1.@new(24u); try
       {
         if (_p2 != (ON_MeshPartition*)0)
-        {_p1 = Module1.bgg(_p2, _pOther); }
+        {_p1 = Module1.ON_MeshPartition_New(_p2, _pOther); }
         else
         _p1 = (ON_MeshPartition*) 0 ;
         
@@ -127,7 +127,7 @@ namespace MIROZO.OpenNURBS
       if (p != (ON_MeshPartition*)0 && m_bDoDelete && !Module1.g_InShutDown)
       {
         nativeVal = p;
-        Module1.etv(nativeVal);
+        Module1.ON_MeshPartition_Dtor(nativeVal);
         Module1.delete ( p );
       }
       m_bDoDelete = false;
@@ -142,7 +142,7 @@ namespace MIROZO.OpenNURBS
       if (p != (ON_MeshPartition*)0 && m_bDoDelete && !Module1.g_InShutDown)
       {
         nativeVal = p;
-        Module1.etv(nativeVal);
+        Module1.ON_MeshPartition_Dtor(nativeVal);
         Module1.delete ( p );
       }
       m_bDoDelete = false;

@@ -24,7 +24,7 @@ namespace MIROZO.OpenNURBS
       {ON_MeshTopology* _p0; var _p1 = (ON_MeshTopology*)Module1.@new(76u); try
       {
         if (_p1 != (ON_MeshTopology*)0)
-        {_p0 = Module1.fxv(_p1); }
+        {_p0 = Module1.ON_MeshTopology_New(_p1); }
         else
         _p0 = (ON_MeshTopology*) 0 ;
         
@@ -111,7 +111,7 @@ namespace MIROZO.OpenNURBS
       if (p != (ON_MeshTopology*)0 && m_bDoDelete && !Module1.g_InShutDown)
       {
         nativeVal = p;
-        Module1.euk(nativeVal);
+        Module1.ON_MeshTopology_Dtor(nativeVal);
         Module1.delete ( p );
       }
       m_bDoDelete = false;
@@ -126,7 +126,7 @@ namespace MIROZO.OpenNURBS
       if (p != (ON_MeshTopology*)0 && m_bDoDelete && !Module1.g_InShutDown)
       {
         nativeVal = p;
-        Module1.euk(nativeVal);
+        Module1.ON_MeshTopology_Dtor(nativeVal);
         Module1.delete ( p );
       }
       m_bDoDelete = false;
@@ -257,40 +257,40 @@ namespace MIROZO.OpenNURBS
     bool IsValid(
       )
     {
-      return Module1.fxw((ON_MeshTopology*)m_cptr);
+      return Module1.ON_MeshTopology_IsValid((ON_MeshTopology*)m_cptr);
     }
     /// <summary>
     /// arg1 is dereferenced, so it must not be null.
     /// </summary>
     public unsafe void Dump(ref OnTextLog arg1)
     {
-      Module1.fxx((ON_MeshTopology*)m_cptr, arg1.m_ptr);
+      Module1.ON_MeshTopology_Dump((ON_MeshTopology*)m_cptr, arg1.m_ptr);
     }
     public unsafe int TopVertexCount(
       )
     {
-      return Module1.fxy((ON_MeshTopology*)m_cptr);
+      return Module1.ON_MeshTopology_TopVertexCount((ON_MeshTopology*)m_cptr);
     }
     public unsafe int TopEdgeCount(
       )
     {
-      return Module1.fxz((ON_MeshTopology*)m_cptr);
+      return Module1.ON_MeshTopology_TopEdgeCount((ON_MeshTopology*)m_cptr);
     }
     public unsafe int TopFaceCount(
       )
     {
-      return Module1.fya((ON_MeshTopology*)m_cptr);
+      return Module1.ON_MeshTopology_TopFaceCount((ON_MeshTopology*)m_cptr);
     }
     public unsafe int TopEdge(int arg1, int arg2)
     {
-      return Module1.fyg((ON_MeshTopology*)m_cptr, arg1, arg2);
+      return Module1.ON_MeshTopology_TopEdge((ON_MeshTopology*)m_cptr, arg1, arg2);
     }
     [return: MarshalAs(UnmanagedType.U1)] 
     public unsafe 
     bool SortVertexEdges(
       )
     {
-      return Module1.fyi((ON_MeshTopology*)m_cptr);
+      return Module1.ON_MeshTopology_SortVertexEdges((ON_MeshTopology*)m_cptr);
     }
     /// <summary>
     /// This overload passes one top vertex index; the overload without a parameter calls the same
@@ -300,7 +300,7 @@ namespace MIROZO.OpenNURBS
     public unsafe 
     bool SortVertexEdges(int topvi)
     {
-      return Module1.fyi((ON_MeshTopology*)m_cptr, topvi);
+      return Module1.ON_MeshTopology_SortVertexEdges((ON_MeshTopology*)m_cptr, topvi);
     }
     /// <summary>
     /// The index is passed unchecked to native code, and so are the indexes of the two methods
@@ -310,19 +310,19 @@ namespace MIROZO.OpenNURBS
     public unsafe 
     bool TopVertexIsHidden(int topvi)
     {
-      return Module1.fyj((ON_MeshTopology*)m_cptr, topvi);
+      return Module1.ON_MeshTopology_TopVertexIsHidden((ON_MeshTopology*)m_cptr, topvi);
     }
     [return: MarshalAs(UnmanagedType.U1)] 
     public unsafe 
     bool TopEdgeIsHidden(int topei)
     {
-      return Module1.fyk((ON_MeshTopology*)m_cptr, topei);
+      return Module1.ON_MeshTopology_TopEdgeIsHidden((ON_MeshTopology*)m_cptr, topei);
     }
     [return: MarshalAs(UnmanagedType.U1)] 
     public unsafe 
     bool TopFaceIsHidden(int topfi)
     {
-      return Module1.fyl((ON_MeshTopology*)m_cptr, topfi);
+      return Module1.ON_MeshTopology_TopFaceIsHidden((ON_MeshTopology*)m_cptr, topfi);
     }
     /// <summary>
     /// Both branches clear the pointers. The true branch also suppresses finalization.

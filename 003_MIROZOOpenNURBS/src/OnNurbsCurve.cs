@@ -243,34 +243,34 @@ public static unsafe OnNurbsCurve New (int dimension, [MarshalAs(UnmanagedType.U
     flag0 = true;
   }
   // The bool is passed to native code as the int 1 or 0.
-  return new OnNurbsCurve(Module1.gpi(dimension, (int)(flag0 ? (sbyte)1 : (sbyte)0), order, cv_count), true, null);
+  return new OnNurbsCurve(Module1.ON_NurbsCurve_New(dimension, (int)(flag0 ? (sbyte)1 : (sbyte)0), order, cv_count), true, null);
 }
 public static unsafe OnNurbsCurve New (IOnBezierCurve bezier_curve)
 {
   // The source is only read through its const pointer; the result is a new native curve that this
   // wrapper will delete.
-  return new OnNurbsCurve(Module1.gpi(((OnBezierCurve)bezier_curve).m_cptr), true, null);
+  return new OnNurbsCurve(Module1.ON_NurbsCurve_New(((OnBezierCurve)bezier_curve).m_cptr), true, null);
 }
 public static unsafe OnNurbsCurve New (IOnNurbsCurve nurbs_curve)
 {
-  return new OnNurbsCurve(Module1.gpi(((OnNurbsCurve)nurbs_curve).m_cptr), true, null);
+  return new OnNurbsCurve(Module1.ON_NurbsCurve_New(((OnNurbsCurve)nurbs_curve).m_cptr), true, null);
 }
 public static unsafe OnNurbsCurve New ()
 {
-  return new OnNurbsCurve(Module1.gpi(), true, null);
+  return new OnNurbsCurve(Module1.ON_NurbsCurve_New(), true, null);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool IsDuplicate (IOnNurbsCurve other, [MarshalAs(UnmanagedType.U1)] bool bIgnoreParameterization)
 {
   ON_NurbsCurve* ptr0 = ((OnNurbsCurve)other).m_cptr;
   // The overload without a tolerance compares with 1E-12.
-  return Module1.gpj(this.m_cptr, ptr0, bIgnoreParameterization, 1E-12);
+  return Module1.ON_NurbsCurve_IsDuplicate(this.m_cptr, ptr0, bIgnoreParameterization, 1E-12);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool IsDuplicate (IOnNurbsCurve other, [MarshalAs(UnmanagedType.U1)] bool bIgnoreParameterization, double tolerance)
 {
   ON_NurbsCurve* ptr0 = ((OnNurbsCurve)other).m_cptr;
-  return Module1.gpj(this.m_cptr, ptr0, bIgnoreParameterization, tolerance);
+  return Module1.ON_NurbsCurve_IsDuplicate(this.m_cptr, ptr0, bIgnoreParameterization, tolerance);
 }
 public unsafe void Initialize ()
 {
@@ -279,7 +279,7 @@ public unsafe void Initialize ()
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "Initialize");
   }
   else {
-    Module1.gpk(ptr0);
+    Module1.ON_NurbsCurve_Initialize(ptr0);
     return ;
   }
 }
@@ -298,7 +298,7 @@ public unsafe bool Create (int dimension, [MarshalAs(UnmanagedType.U1)] bool bIs
     else {
       flag0 = true;
     }
-    return Module1.gpl(ptr0, dimension, (int)(flag0 ? (sbyte)1 : (sbyte)0), order, cv_count);
+    return Module1.ON_NurbsCurve_Create(ptr0, dimension, (int)(flag0 ? (sbyte)1 : (sbyte)0), order, cv_count);
   }
 }
 public unsafe void Destroy ()
@@ -308,7 +308,7 @@ public unsafe void Destroy ()
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "Destroy");
   }
   else {
-    Module1.gpo(ptr0);
+    Module1.ON_NurbsCurve_Destroy(ptr0);
     return ;
   }
 }
@@ -319,7 +319,7 @@ public unsafe void EmergencyDestroy ()
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "EmergencyDestroy");
   }
   else {
-    Module1.gpp(ptr0);
+    Module1.ON_NurbsCurve_EmergencyDestroy(ptr0);
     return ;
   }
 }
@@ -332,8 +332,8 @@ public static unsafe MIROZO.OpenNURBS.OnNurbsCurve op_Implicit(MIROZO.OpenNURBS.
   if (arg1 != null) {
     ON_NurbsCurve* ptr0;
     ON_BezierCurve* ptr1 = ((OnBezierCurve)arg1).m_cptr;
-    ON_NurbsCurve* ptr2 = ptr0 = Module1.gpi();
-    Module1.gpq(ptr2, ptr1);
+    ON_NurbsCurve* ptr2 = ptr0 = Module1.ON_NurbsCurve_New();
+    Module1.ON_NurbsCurve_set_m_boundary(ptr2, ptr1);
     // true gives the new wrapper ownership of the native copy.
     return new OnNurbsCurve(ptr2, true, null);
   }
@@ -346,8 +346,8 @@ public static unsafe MIROZO.OpenNURBS.OnNurbsCurve op_Implicit(MIROZO.OpenNURBS.
   if (arg1 != null) {
     ON_NurbsCurve* ptr0;
     ON_NurbsCurve* ptr1 = ((OnNurbsCurve)arg1).m_cptr;
-    ON_NurbsCurve* ptr2 = ptr0 = Module1.gpi();
-    Module1.gpq(ptr2, ptr1);
+    ON_NurbsCurve* ptr2 = ptr0 = Module1.ON_NurbsCurve_New();
+    Module1.ON_NurbsCurve_set_m_boundary(ptr2, ptr1);
     return new OnNurbsCurve(ptr2, true, null);
   }
   else {
@@ -363,7 +363,7 @@ public unsafe bool RemoveShortSegments (double tolerance)
   }
   else {
     // The one-argument overload always passes true for the second flag.
-    return Module1.gpr(ptr0, tolerance, true);
+    return Module1.ON_NurbsCurve_RemoveShortSegments(ptr0, tolerance, true);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -374,7 +374,7 @@ public unsafe bool RemoveShortSegments (double tolerance, [MarshalAs(UnmanagedTy
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "RemoveShortSegments");
   }
   else {
-    return Module1.gpr(ptr0, tolerance, bRemoveShortSegments);
+    return Module1.ON_NurbsCurve_RemoveShortSegments(ptr0, tolerance, bRemoveShortSegments);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -386,7 +386,7 @@ public unsafe bool RepairBadKnots ()
   }
   else {
     // Without a tolerance, zero is passed and repair is turned on.
-    return Module1.gps(ptr0, 0, true);
+    return Module1.ON_NurbsCurve_RepairBadKnots(ptr0, 0, true);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -397,7 +397,7 @@ public unsafe bool RepairBadKnots (double knot_tolerance)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "RepairBadKnots");
   }
   else {
-    return Module1.gps(ptr0, knot_tolerance, true);
+    return Module1.ON_NurbsCurve_RepairBadKnots(ptr0, knot_tolerance, true);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -408,37 +408,37 @@ public unsafe bool RepairBadKnots (double knot_tolerance, [MarshalAs(UnmanagedTy
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "RepairBadKnots");
   }
   else {
-    return Module1.gps(ptr0, knot_tolerance, bRepair);
+    return Module1.ON_NurbsCurve_RepairBadKnots(ptr0, knot_tolerance, bRepair);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool IsRational ()
 {
-  return Module1.gpt(this.m_cptr);
+  return Module1.ON_NurbsCurve_IsRational(this.m_cptr);
 }
 public unsafe int CVSize ()
 {
-  return Module1.gpu(this.m_cptr);
+  return Module1.ON_NurbsCurve_CVSize(this.m_cptr);
 }
 public unsafe int Order ()
 {
-  return Module1.gpv(this.m_cptr);
+  return Module1.ON_NurbsCurve_Order(this.m_cptr);
 }
 public unsafe int CVCount ()
 {
-  return Module1.gpw(this.m_cptr);
+  return Module1.ON_NurbsCurve_CVCount(this.m_cptr);
 }
 public unsafe int KnotCount ()
 {
-  return Module1.gpx(this.m_cptr);
+  return Module1.ON_NurbsCurve_KnotCount(this.m_cptr);
 }
 public unsafe OnEnumerations.point_style CVStyle ()
 {
-  return (MIROZO.OpenNURBS.OnEnumerations.point_style)Module1.gpy(this.m_cptr);
+  return (MIROZO.OpenNURBS.OnEnumerations.point_style)Module1.ON_NurbsCurve_CVStyle(this.m_cptr);
 }
 public unsafe double Weight (int cv_index)
 {
-  return Module1.gpz(this.m_cptr, cv_index);
+  return Module1.ON_NurbsCurve_Weight(this.m_cptr, cv_index);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool SetWeight (int cv_index, double weight)
@@ -449,7 +449,7 @@ public unsafe bool SetWeight (int cv_index, double weight)
   }
   else {
     // The native result is treated as success only when it equals exactly 1.
-    return 1 == Module1.gqa(ptr0, cv_index, weight);
+    return 1 == Module1.ON_NurbsCurve_SetWeight(ptr0, cv_index, weight);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -461,7 +461,7 @@ public unsafe bool SetCV (int cv_index, IOn4dPoint vertex_value)
   }
   else {
     ON_4dPoint* ptr1 = ((On4dPoint)vertex_value).m_cptr;
-    return 1 == Module1.gqb(ptr0, cv_index, ptr1);
+    return 1 == Module1.ON_NurbsCurve_SetCV(ptr0, cv_index, ptr1);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -474,7 +474,7 @@ public unsafe bool SetCV (int cv_index, IOn3dPoint vertex_value)
   else {
     // A 3D point is read through constPointer, while the 4D overload uses m_cptr.
     ON_3dPoint* ptr1 = ((On3dPoint)vertex_value).constPointer;
-    return 1 == Module1.gqb(ptr0, cv_index, ptr1);
+    return 1 == Module1.ON_NurbsCurve_SetCV(ptr0, cv_index, ptr1);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -483,13 +483,13 @@ public unsafe bool GetCV (int cv_index, ref On4dPoint vertex_value)
   // The result is written through vertex_value.m_ptr, so a read-only point wrapper passes a zero
   // destination.
   ON_4dPoint* ptr0 = vertex_value.m_ptr;
-  return 1 == Module1.gqc(this.m_cptr, cv_index, ptr0);
+  return 1 == Module1.ON_NurbsCurve_GetCV(this.m_cptr, cv_index, ptr0);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool GetCV (int cv_index, ref On3dPoint vertex_value)
 {
   ON_3dPoint* ptr0 = vertex_value.m_ptr;
-  return 1 == Module1.gqc(this.m_cptr, cv_index, ptr0);
+  return 1 == Module1.ON_NurbsCurve_GetCV(this.m_cptr, cv_index, ptr0);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool SetKnot (int knot_index, double knot_value)
@@ -499,16 +499,16 @@ public unsafe bool SetKnot (int knot_index, double knot_value)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "SetKnot");
   }
   else {
-    return Module1.gqd(ptr0, knot_index, knot_value);
+    return Module1.ON_NurbsCurve_SetKnot(ptr0, knot_index, knot_value);
   }
 }
 public unsafe double Knot (int knot_index)
 {
-  return Module1.gqe(this.m_cptr, knot_index);
+  return Module1.ON_NurbsCurve_Knot(this.m_cptr, knot_index);
 }
 public unsafe int KnotMultiplicity (int knot_index)
 {
-  return Module1.gqf(this.m_cptr, knot_index);
+  return Module1.ON_NurbsCurve_KnotMultiplicity(this.m_cptr, knot_index);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool MakeClampedUniformKnotVector ()
@@ -519,7 +519,7 @@ public unsafe bool MakeClampedUniformKnotVector ()
   }
   else {
     // The overloads without a delta use a knot spacing of 1.
-    return Module1.gqg(ptr0, 1);
+    return Module1.ON_NurbsCurve_MakeClampedUniformKnotVector(ptr0, 1);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -530,7 +530,7 @@ public unsafe bool MakeClampedUniformKnotVector (double delta)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "MakeClampedUniformKnotVector");
   }
   else {
-    return Module1.gqg(ptr0, delta);
+    return Module1.ON_NurbsCurve_MakeClampedUniformKnotVector(ptr0, delta);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -541,7 +541,7 @@ public unsafe bool MakePeriodicUniformKnotVector ()
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "MakePeriodicUniformKnotVector");
   }
   else {
-    return Module1.gqh(ptr0, 1);
+    return Module1.ON_NurbsCurve_MakePeriodicUniformKnotVector(ptr0, 1);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -552,27 +552,27 @@ public unsafe bool MakePeriodicUniformKnotVector (double delta)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "MakePeriodicUniformKnotVector");
   }
   else {
-    return Module1.gqh(ptr0, delta);
+    return Module1.ON_NurbsCurve_MakePeriodicUniformKnotVector(ptr0, delta);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool IsClamped ()
 {
   // Passing 2 as the end asks about both ends; 0 and 1 select one end.
-  return Module1.gqi(this.m_cptr, 2);
+  return Module1.ON_NurbsCurve_IsClamped(this.m_cptr, 2);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool IsClamped (int end)
 {
-  return Module1.gqi(this.m_cptr, end);
+  return Module1.ON_NurbsCurve_IsClamped(this.m_cptr, end);
 }
 public unsafe double SuperfluousKnot (int end)
 {
-  return Module1.gqj(this.m_cptr, end);
+  return Module1.ON_NurbsCurve_SuperfluousKnot(this.m_cptr, end);
 }
 public unsafe double GrevilleAbcissa (int index)
 {
-  return Module1.gqk(this.m_cptr, index);
+  return Module1.ON_NurbsCurve_GrevilleAbcissa(this.m_cptr, index);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool ZeroCVs ()
@@ -582,7 +582,7 @@ public unsafe bool ZeroCVs ()
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "ZeroCVs");
   }
   else {
-    return Module1.gqm(ptr0);
+    return Module1.ON_NurbsCurve_ZeroCVs(ptr0);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -593,7 +593,7 @@ public unsafe bool ClampEnd (int end)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "ClampEnd");
   }
   else {
-    return Module1.gqn(ptr0, end);
+    return Module1.ON_NurbsCurve_ClampEnd(ptr0, end);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -604,7 +604,7 @@ public unsafe bool InsertKnot (double knot_value, int knot_multiplicity)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "InsertKnot");
   }
   else {
-    return Module1.gqo(ptr0, knot_value, knot_multiplicity);
+    return Module1.ON_NurbsCurve_InsertKnot(ptr0, knot_value, knot_multiplicity);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -615,7 +615,7 @@ public unsafe bool MakeRational ()
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "MakeRational");
   }
   else {
-    return Module1.gqp(ptr0);
+    return Module1.ON_NurbsCurve_MakeRational(ptr0);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -626,7 +626,7 @@ public unsafe bool MakeNonRational ()
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "MakeNonRational");
   }
   else {
-    return Module1.gqq(ptr0);
+    return Module1.ON_NurbsCurve_MakeNonRational(ptr0);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -637,7 +637,7 @@ public unsafe bool IncreaseDegree (int desired_degree)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "IncreaseDegree");
   }
   else {
-    return Module1.gqr(ptr0, desired_degree);
+    return Module1.ON_NurbsCurve_IncreaseDegree(ptr0, desired_degree);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -649,7 +649,7 @@ public unsafe bool Append (IOnNurbsCurve arg1)
   }
   else {
     ON_NurbsCurve* ptr1 = ((OnNurbsCurve)arg1).m_cptr;
-    return Module1.gqs(ptr0, ptr1);
+    return Module1.ON_NurbsCurve_Append(ptr0, ptr1);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -660,7 +660,7 @@ public unsafe bool ReserveCVCapacity (int arg1)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "ReserveCVCapacity");
   }
   else {
-    return Module1.gqt(ptr0, arg1);
+    return Module1.ON_NurbsCurve_ReserveCVCapacity(ptr0, arg1);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -671,12 +671,12 @@ public unsafe bool ReserveKnotCapacity (int arg1)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "ReserveKnotCapacity");
   }
   else {
-    return Module1.gqu(ptr0, arg1);
+    return Module1.ON_NurbsCurve_ReserveKnotCapacity(ptr0, arg1);
   }
 }
 public unsafe double ControlPolygonLength ()
 {
-  return Module1.gqv(this.m_cptr);
+  return Module1.ON_NurbsCurve_ControlPolygonLength(this.m_cptr);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool ConvertSpanToBezier (int span_index, ref OnBezierCurve bezier)
@@ -684,12 +684,12 @@ public unsafe bool ConvertSpanToBezier (int span_index, ref OnBezierCurve bezier
   // The span is written into bezier through its m_ptr, so the Bezier wrapper must be writable;
   // this curve is only read.
   ON_BezierCurve* ptr0 = bezier.m_ptr;
-  return Module1.gqw(this.m_cptr, span_index, ptr0);
+  return Module1.ON_NurbsCurve_ConvertSpanToBezier(this.m_cptr, span_index, ptr0);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool HasBezierSpans ()
 {
-  return Module1.gqx(this.m_cptr);
+  return Module1.ON_NurbsCurve_HasBezierSpans(this.m_cptr);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool MakePiecewiseBezier ()
@@ -700,7 +700,7 @@ public unsafe bool MakePiecewiseBezier ()
   }
   else {
     // The end weights are left unchanged unless the overload taking bSetEndWeightsToOne is used.
-    return Module1.gqy(ptr0, false);
+    return Module1.ON_NurbsCurve_MakePiecewiseBezier(ptr0, false);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -711,7 +711,7 @@ public unsafe bool MakePiecewiseBezier ([MarshalAs(UnmanagedType.U1)] bool bSetE
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "MakePiecewiseBezier");
   }
   else {
-    return Module1.gqy(ptr0, bSetEndWeightsToOne);
+    return Module1.ON_NurbsCurve_MakePiecewiseBezier(ptr0, bSetEndWeightsToOne);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -722,7 +722,7 @@ public unsafe bool ChangeEndWeights (double w0, double w1)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "ChangeEndWeights");
   }
   else {
-    return Module1.gqz(ptr0, w0, w1);
+    return Module1.ON_NurbsCurve_ChangeEndWeights(ptr0, w0, w1);
   }
 }
 [return: MarshalAs(UnmanagedType.U1)]
@@ -733,14 +733,14 @@ public unsafe bool Reparameterize (double c)
     throw new MIROZO.OpenNURBS.ConstException("OnNurbsCurve", "Reparameterize");
   }
   else {
-    return Module1.gra(ptr0, c);
+    return Module1.ON_NurbsCurve_Reparameterize(ptr0, c);
   }
 }
 public unsafe OnNurbsCurve Duplicate ()
 {
   // Duplicate returns null when the native copy is zero. The copy is owned by the new wrapper and
   // does not depend on this one.
-  ON_NurbsCurve* ptr0 = Module1.gph(this.m_cptr);
+  ON_NurbsCurve* ptr0 = Module1.ON_NurbsCurve_Duplicate(this.m_cptr);
   if (!(0 != (nint)ptr0)) {
     return null;
   }
@@ -753,7 +753,7 @@ public static unsafe OnNurbsCurve Cast (OnObject from)
   // The cast uses from.m_ptr, so a read-only source gives a zero pointer and null. The result does
   // not own the curve (false) and keeps from as its owner, sharing the native object, so from must
   // outlive it.
-  ON_NurbsCurve* ptr0 = Module1.kry(from.m_ptr);
+  ON_NurbsCurve* ptr0 = Module1.ON_NurbsCurve_Cast(from.m_ptr);
   if (!(0 != (nint)ptr0)) {
     return null;
   }
@@ -765,7 +765,7 @@ public static unsafe IOnNurbsCurve ConstCast (IOnObject from)
 {
   // The const cast uses the read pointer and returns a read-only view tied to from; it shares the
   // native object and owns nothing.
-  ON_NurbsCurve* ptr0 = Module1.gpg(((OnObject)from).m_cptr);
+  ON_NurbsCurve* ptr0 = Module1.ON_NurbsCurve_ConstCast(((OnObject)from).m_cptr);
   if (!(0 != (nint)ptr0)) {
     return null;
   }

@@ -143,7 +143,7 @@ namespace MIROZO.OpenNURBS
 				{
 					if (tmp_ != null)
 					{
-						ptr = Module1.feg(tmp_, cptr);
+						ptr = Module1.ON_OffsetSurface_op_Implicit(tmp_, cptr);
 					}
 					else
 					{
@@ -176,7 +176,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurface", "SetBaseSurface");
 			}
-			bool flag = Module1.hpi(ptr, base_surface.m_ptr, bManage);
+			bool flag = Module1.ON_OffsetSurface_SetBaseSurface(ptr, base_surface.m_ptr, bManage);
 			bool result;
 			if (flag)
 			{
@@ -201,11 +201,11 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnOffsetSurface", "SetBaseSurface");
 			}
 			OnSurface onSurface = (OnSurface)base_surface;
-			return Module1.hpi(ptr, onSurface.m_cptr);
+			return Module1.ON_OffsetSurface_SetBaseSurface(ptr, onSurface.m_cptr);
 		}
 		public unsafe IOnSurface BaseSurface()
 		{
-			ON_Surface* ptr = Module1.hpj(this.m_cptr);
+			ON_Surface* ptr = Module1.ON_OffsetSurface_BaseSurface(this.m_cptr);
 			IOnSurface result;
 			if (ptr == null)
 			{
@@ -228,14 +228,14 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurface", "OffsetFunction");
 			}
-			return new OnOffsetSurfaceFunction(Module1.ksn(ptr), false, this);
+			return new OnOffsetSurfaceFunction(Module1.ON_OffsetSurface_OffsetFunction(ptr), false, this);
 		}
 		/// <summary>
 		/// The interface form returns a read-only view and works on const instances too.
 		/// </summary>
 		internal virtual unsafe IOnOffsetSurfaceFunction iOffsetFunction()
 		{
-			return new OnOffsetSurfaceFunction(Module1.hpk(this.m_cptr), this);
+			return new OnOffsetSurfaceFunction(Module1.ON_OffsetSurface_iOffsetFunction(this.m_cptr), this);
 		}
 		IOnOffsetSurfaceFunction IOnOffsetSurface.OffsetFunction()
 		{
@@ -243,7 +243,7 @@ namespace MIROZO.OpenNURBS
 		}
 		public unsafe OnOffsetSurface Duplicate()
 		{
-			ON_OffsetSurface* ptr = Module1.hph(this.m_cptr);
+			ON_OffsetSurface* ptr = Module1.ON_OffsetSurface_Duplicate(this.m_cptr);
 			OnOffsetSurface result;
 			if (ptr == null)
 			{
@@ -261,7 +261,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public static unsafe OnOffsetSurface Cast(OnObject from)
 		{
-			ON_OffsetSurface* ptr = Module1.ksm(from.m_ptr);
+			ON_OffsetSurface* ptr = Module1.ON_OffsetSurface_Cast(from.m_ptr);
 			OnOffsetSurface result;
 			if (ptr == null)
 			{
@@ -275,7 +275,7 @@ namespace MIROZO.OpenNURBS
 		}
 		public static unsafe IOnOffsetSurface ConstCast(IOnObject from)
 		{
-			ON_OffsetSurface* ptr = Module1.hpg(((OnObject)from).m_cptr);
+			ON_OffsetSurface* ptr = Module1.ON_OffsetSurface_ConstCast(((OnObject)from).m_cptr);
 			IOnOffsetSurface result;
 			if (ptr == null)
 			{

@@ -27,7 +27,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (tmp_ != null)
 				{
-					ptr = Module1.bkc(tmp_);
+					ptr = Module1.ON_OffsetSurfaceFunction_New(tmp_);
 				}
 				else
 				{
@@ -58,7 +58,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (tmp_ != null)
 				{
-					ptr = Module1.bkc(tmp_, cptr);
+					ptr = Module1.ON_OffsetSurfaceFunction_New(tmp_, cptr);
 				}
 				else
 				{
@@ -150,7 +150,7 @@ namespace MIROZO.OpenNURBS
 			}
 		}
 		/// <summary>
-		/// Owned objects get erx before delete, in that order; the shared clear of both pointers
+		/// Owned objects get ON_OffsetSurfaceFunction_Dtor before delete, in that order; the shared clear of both pointers
 		/// makes a repeat Dispose harmless.
 		/// </summary>
 		private unsafe void DestroyNative()
@@ -159,7 +159,7 @@ namespace MIROZO.OpenNURBS
 			if (ptr != null && this.m_bDoDelete && !Module1.g_InShutDown)
 			{
 				ON_OffsetSurfaceFunction* ptr2 = ptr;
-				Module1.erx(ptr2);
+				Module1.ON_OffsetSurfaceFunction_Dtor(ptr2);
 				Module1.delete((void*)ptr2);
 			}
 			this.m_bDoDelete = false;
@@ -173,7 +173,7 @@ namespace MIROZO.OpenNURBS
 			if (ptr != null && this.m_bDoDelete && !Module1.g_InShutDown)
 			{
 				ON_OffsetSurfaceFunction* ptr2 = ptr;
-				Module1.erx(ptr2);
+				Module1.ON_OffsetSurfaceFunction_Dtor(ptr2);
 				Module1.delete((void*)ptr2);
 			}
 			this.m_bDoDelete = false;
@@ -226,7 +226,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnOffsetSurfaceFunction", "SetBaseSurface");
 			}
 			OnSurface onSurface = (OnSurface)srf;
-			return Module1.fpy(ptr, onSurface.m_cptr);
+			return Module1.ON_OffsetSurfaceFunction_SetBaseSurface(ptr, onSurface.m_cptr);
 		}
 		/// <summary>
 		/// The returned surface is a read-only view holding this instance as owner, so it must not
@@ -234,7 +234,7 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		public unsafe IOnSurface BaseSurface()
 		{
-			ON_Surface* ptr = Module1.fpz(this.m_cptr);
+			ON_Surface* ptr = Module1.ON_OffsetSurfaceFunction_BaseSurface(this.m_cptr);
 			IOnSurface result;
 			if (ptr == null)
 			{
@@ -254,12 +254,12 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurfaceFunction", "SetSideTangency");
 			}
-			return Module1.fqa(ptr, side, bEnable);
+			return Module1.ON_OffsetSurfaceFunction_SetSideTangency(ptr, side, bEnable);
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool SideTangency(int side)
 		{
-			return Module1.fqb(this.m_cptr, side);
+			return Module1.ON_OffsetSurfaceFunction_SideTangency(this.m_cptr, side);
 		}
 		/// <summary>
 		/// Passes a radius of 0.0.
@@ -272,7 +272,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurfaceFunction", "SetOffsetPoint");
 			}
-			return Module1.fqc(ptr, s, t, distance, 0.0);
+			return Module1.ON_OffsetSurfaceFunction_SetOffsetPoint(ptr, s, t, distance, 0.0);
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool SetOffsetPoint(double s, double t, double distance, double radius)
@@ -282,7 +282,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurfaceFunction", "SetOffsetPoint");
 			}
-			return Module1.fqc(ptr, s, t, distance, radius);
+			return Module1.ON_OffsetSurfaceFunction_SetOffsetPoint(ptr, s, t, distance, radius);
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool SetPoint(int index, double s, double t)
@@ -292,7 +292,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurfaceFunction", "SetPoint");
 			}
-			return Module1.fqd(ptr, index, s, t);
+			return Module1.ON_OffsetSurfaceFunction_SetPoint(ptr, index, s, t);
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool SetDistance(int index, double distance)
@@ -302,19 +302,19 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurfaceFunction", "SetDistance");
 			}
-			return Module1.fqe(ptr, index, distance);
+			return Module1.ON_OffsetSurfaceFunction_SetDistance(ptr, index, distance);
 		}
 		public unsafe int OffsetPointCount()
 		{
-			return Module1.fqf(this.m_cptr);
+			return Module1.ON_OffsetSurfaceFunction_OffsetPointCount(this.m_cptr);
 		}
 		public unsafe double OffsetDistance(int i)
 		{
-			return Module1.fqh(this.m_cptr, i);
+			return Module1.ON_OffsetSurfaceFunction_OffsetDistance(this.m_cptr, i);
 		}
 		public unsafe double DistanceAt(double s, double t)
 		{
-			return Module1.fqi(this.m_cptr, s, t);
+			return Module1.ON_OffsetSurfaceFunction_DistanceAt(this.m_cptr, s, t);
 		}
 		/// <summary>
 		/// Calls into the native object without freeing it; the wrapper keeps its pointers and
@@ -327,7 +327,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnOffsetSurfaceFunction", "Destroy");
 			}
-			Module1.fql(ptr);
+			Module1.ON_OffsetSurfaceFunction_Destroy(ptr);
 		}
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
 		{

@@ -112,7 +112,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe override bool IsValid()
     {
-      return Module1.gju(m_cptr);
+      return Module1.ON_PlaneEquation_IsValid(m_cptr);
     }
 
     /// <summary>
@@ -130,12 +130,12 @@ namespace MIROZO.OpenNURBS
       On3dVector _N = (On3dVector)N;
       ON_3dVector* _N0 = _N.m_cptr;
 
-      return Module1.gjv(raw, *_P0, *_N0);
+      return Module1.ON_PlaneEquation_Create(raw, *_P0, *_N0);
     }
 
     public unsafe double ValueAt(double x, double y, double z)
     {
-      return Module1.gjw(m_cptr, x, y, z);
+      return Module1.ON_PlaneEquation_ValueAt(m_cptr, x, y, z);
     }
 
     public unsafe double ValueAt(IOn3dVector P)
@@ -143,7 +143,7 @@ namespace MIROZO.OpenNURBS
       On3dVector _P = (On3dVector)P;
       ON_3dVector* _P0 = _P.m_cptr;
 
-      return Module1.gjw(m_cptr, *_P0);
+      return Module1.ON_PlaneEquation_ValueAt(m_cptr, *_P0);
     }
 
     public unsafe double ValueAt(IOn4dPoint P)
@@ -151,7 +151,7 @@ namespace MIROZO.OpenNURBS
       On4dPoint _P = (On4dPoint)P;
       ON_4dPoint* _P0 = _P.m_cptr;
 
-      return Module1.gjw(m_cptr, *_P0);
+      return Module1.ON_PlaneEquation_ValueAt(m_cptr, *_P0);
     }
 
     public unsafe double ValueAt(IOn3dPoint P)
@@ -159,7 +159,7 @@ namespace MIROZO.OpenNURBS
       On3dPoint _P = (On3dPoint)P;
       ON_3dPoint* _P0 = _P.constPointer;
 
-      return Module1.gjw(m_cptr, *_P0);
+      return Module1.ON_PlaneEquation_ValueAt(m_cptr, *_P0);
     }
 
     public unsafe bool Transform(IOnXform xform)
@@ -171,7 +171,7 @@ namespace MIROZO.OpenNURBS
       OnXform _xform = (OnXform)xform;
       ON_Xform* _xform0 = _xform.m_cptr;
 
-      return Module1.gjx(raw, _xform0);
+      return Module1.ON_PlaneEquation_Transform(raw, _xform0);
     }
 
     /// <summary>
@@ -182,7 +182,7 @@ namespace MIROZO.OpenNURBS
       OnBoundingBox _bbox = (OnBoundingBox)bbox;
       ON_BoundingBox* _bbox0 = _bbox.m_cptr;
 
-      return Module1.gjz(m_cptr, _bbox0);
+      return Module1.ON_PlaneEquation_MinimumValueAt(m_cptr, _bbox0);
     }
 
     public unsafe double MaximumValueAt(IOnBoundingBox bbox)
@@ -190,7 +190,7 @@ namespace MIROZO.OpenNURBS
       OnBoundingBox _bbox = (OnBoundingBox)bbox;
       ON_BoundingBox* _bbox0 = _bbox.m_cptr;
 
-      return Module1.gka(m_cptr, _bbox0);
+      return Module1.ON_PlaneEquation_MaximumValueAt(m_cptr, _bbox0);
     }
 
     /// <summary>

@@ -27,7 +27,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
 		ON_PlugInRef* mem = (ON_PlugInRef*) Module1.@new((UInt32) 76);
 		bool success = false;
 		try {
-			if (mem != null) ptr = Module1.bdz(mem);
+			if (mem != null) ptr = Module1.ON_PlugInRef_New(mem);
 			success = true;
 		}
 		finally {
@@ -54,7 +54,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
 		ON_PlugInRef* mem = (ON_PlugInRef*) Module1.@new((UInt32) 76);
 		bool success = false;
 		try {
-			if (mem != null) ptr = Module1.bdz(mem, src);
+			if (mem != null) ptr = Module1.ON_PlugInRef_New(mem, src);
 			success = true;
 		}
 		finally {
@@ -166,7 +166,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
 	    {
 
 	      ON_PlugInRef* _ths2 = _ths;
-		Module1.bea(_ths2);
+		Module1.ON_PlugInRef_ReallyDestroyInstance(_ths2);
 	      Module1.delete(_ths2);
 	    }
 	}
@@ -187,7 +187,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
 	    {
 
 	      ON_PlugInRef* _ths2 = _ths;
-		Module1.bea(_ths2);
+		Module1.ON_PlugInRef_ReallyDestroyInstance(_ths2);
 	      Module1.delete(_ths2);
 	    }
 	}
@@ -288,7 +288,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
         char * __cs_return_value;
   	   // Each string getter copies the native wide string into a new managed string, so later
   	   // native edits are not reflected in a string already returned.
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 32));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 32));
   	    return new string (__cs_return_value);
       }
   }
@@ -296,7 +296,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_plugin_version {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 36));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 36));
   	    return new string (__cs_return_value);
       }
   }
@@ -304,7 +304,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_plugin_filename {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 40));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 40));
   	    return new string (__cs_return_value);
       }
   }
@@ -312,7 +312,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_organization {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 44));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 44));
   	    return new string (__cs_return_value);
       }
   }
@@ -320,7 +320,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_address {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 48));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 48));
   	    return new string (__cs_return_value);
       }
   }
@@ -328,7 +328,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_country {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 52));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 52));
   	    return new string (__cs_return_value);
       }
   }
@@ -336,7 +336,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_phone {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 56));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 56));
   	    return new string (__cs_return_value);
       }
   }
@@ -344,7 +344,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_email {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 60));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 60));
   	    return new string (__cs_return_value);
       }
   }
@@ -352,7 +352,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_website {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 64));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 64));
   	    return new string (__cs_return_value);
       }
   }
@@ -360,7 +360,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_updateurl {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 68));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 68));
   	    return new string (__cs_return_value);
       }
   }
@@ -368,7 +368,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe string m_developer_fax {
     get{
         char * __cs_return_value;
-  	   __cs_return_value = Module1.ftv((ON_wString*) ((byte*)m_cptr + 72));
+  	   __cs_return_value = Module1.ON_wString_Array((ON_wString*) ((byte*)m_cptr + 72));
   	    return new string (__cs_return_value);
       }
   }
@@ -382,7 +382,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   {
 	ON_PlugInRef* _ths = (ON_PlugInRef*)m_ptr;
 	if( _ths == null ) throw new ConstException("OnPlugInRef", "Default");
-	Module1.ixg(_ths);
+	Module1.ON_PlugInRef_Default(_ths);
   }
 
   /// <summary>
@@ -392,7 +392,7 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
   public unsafe bool Write(ref OnBinaryArchive file)
   {
 	ON_BinaryArchive* _p0 = file.m_ptr;
-	return Module1.ixh((ON_PlugInRef*)m_cptr, _p0);
+	return Module1.ON_PlugInRef_Write((ON_PlugInRef*)m_cptr, _p0);
   }
 
   /// <summary>
@@ -403,12 +403,12 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
 	ON_PlugInRef* _ths = (ON_PlugInRef*)m_ptr;
 		if( _ths == null ) throw new ConstException("OnPlugInRef", "Read");
 	ON_BinaryArchive* _p0 = file.m_ptr;
-	return Module1.ixi(_ths, _p0);
+	return Module1.ON_PlugInRef_Read(_ths, _p0);
   }
 
   public unsafe void Dump(ref OnTextLog text_log)
   {
-    Module1.ixj((ON_PlugInRef*)m_cptr, (ON_TextLog*)text_log.m_ptr);
+    Module1.ON_PlugInRef_Dump((ON_PlugInRef*)m_cptr, (ON_TextLog*)text_log.m_ptr);
   }
 
 #endregion

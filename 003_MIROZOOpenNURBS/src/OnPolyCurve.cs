@@ -99,7 +99,7 @@ namespace MIROZO.OpenNURBS
         ON_PolyCurve* pThis = m_ptr;
         if (null == pThis)
           throw new ConstException("OnPolyCurve", "indexer");
-        ON_Curve* rc0 = Module1.hnr(pThis, index);
+        ON_Curve* rc0 = Module1.ON_PolyCurve_get_this(pThis, index);
         if (null == rc0)
           return null;
         // The segment belongs to this polycurve, so the wrapper never deletes it and holds this as
@@ -137,14 +137,14 @@ namespace MIROZO.OpenNURBS
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "Destroy");
-      Module1.hnl(pThis);
+      Module1.ON_PolyCurve_Destroy(pThis);
     }
     public unsafe void EmergencyDestroy()
     {
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "EmergencyDestroy");
-      Module1.hnn(pThis);
+      Module1.ON_PolyCurve_EmergencyDestroy(pThis);
     }
     /// <summary>
     /// Convenience overload that passes true for the flag argument.
@@ -154,19 +154,19 @@ namespace MIROZO.OpenNURBS
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "RemoveShortSegments");
-      return Module1.hnp(pThis, tolerance, true);
+      return Module1.ON_PolyCurve_RemoveShortSegments(pThis, tolerance, true);
     }
     public unsafe bool RemoveShortSegments(double tolerance, bool bRemoveShortSegments)
     {
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "RemoveShortSegments");
-      return Module1.hnp(pThis, tolerance, bRemoveShortSegments);
+      return Module1.ON_PolyCurve_RemoveShortSegments(pThis, tolerance, bRemoveShortSegments);
     }
     public unsafe int Count()
     {
       // Query methods use the read pointer, so they also work on const wrappers.
-      return Module1.hnq(m_cptr);
+      return Module1.ON_PolyCurve_Count(m_cptr);
     }
     public unsafe IOnCurve[] SegmentCurves()
     {
@@ -181,47 +181,47 @@ namespace MIROZO.OpenNURBS
     {
       // A null native result gives a null wrapper. The returned segment is borrowed from this
       // polycurve.
-      ON_Curve* rc0 = Module1.hns(m_cptr, segment_index);
+      ON_Curve* rc0 = Module1.ON_PolyCurve_SegmentCurve(m_cptr, segment_index);
       if (null == rc0)
         return null;
       return new OnCurve(rc0, false, this);
     }
     public unsafe double SegmentCurveParameter(double polycurve_parameter)
     {
-      return Module1.hnt(m_cptr, polycurve_parameter);
+      return Module1.ON_PolyCurve_SegmentCurveParameter(m_cptr, polycurve_parameter);
     }
     public unsafe double PolyCurveParameter(int segment_index, double segmentcurve_parameter)
     {
-      return Module1.hnu(m_cptr, segment_index, segmentcurve_parameter);
+      return Module1.ON_PolyCurve_PolyCurveParameter(m_cptr, segment_index, segmentcurve_parameter);
     }
     public unsafe int SegmentIndex(double polycurve_parameter)
     {
-      return Module1.hnw(m_cptr, polycurve_parameter);
+      return Module1.ON_PolyCurve_SegmentIndex(m_cptr, polycurve_parameter);
     }
     public unsafe OnCurve FirstSegmentCurve()
     {
-      ON_Curve* rc0 = Module1.hnx(m_cptr);
+      ON_Curve* rc0 = Module1.ON_PolyCurve_FirstSegmentCurve(m_cptr);
       if (null == rc0)
         return null;
       return new OnCurve(rc0, false, this);
     }
     public unsafe OnCurve LastSegmentCurve()
     {
-      ON_Curve* rc0 = Module1.hny(m_cptr);
+      ON_Curve* rc0 = Module1.ON_PolyCurve_LastSegmentCurve(m_cptr);
       if (null == rc0)
         return null;
       return new OnCurve(rc0, false, this);
     }
     public unsafe int HasGap()
     {
-      return Module1.hnz(m_cptr);
+      return Module1.ON_PolyCurve_HasGap(m_cptr);
     }
     public unsafe void Reserve(System.Int32 arg1)
     {
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "Reserve");
-      Module1.hoa(pThis, arg1);
+      Module1.ON_PolyCurve_Reserve(pThis, arg1);
     }
     public unsafe bool Prepend(OnCurve curve)
     {
@@ -232,7 +232,7 @@ namespace MIROZO.OpenNURBS
       ON_Curve* ptr0 = curve.m_ptr;
       // Passes the curve's writable pointer, so the curve must not be a const wrapper. On a
       // nonzero result the polycurve takes over the native curve.
-      if (0 != Module1.hob(pThis, ptr0))
+      if (0 != Module1.ON_PolyCurve_Prepend(pThis, ptr0))
       {
         // The managed curve gives up deletion because the polycurve now owns the native curve.
         // Without this line the segment would be freed twice.
@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "Append");
       ON_Curve* ptr0 = curve.m_ptr;
-      if (0 != Module1.hoc(pThis, ptr0))
+      if (0 != Module1.ON_PolyCurve_Append(pThis, ptr0))
       {
         // Ownership moves to the polycurve once the append succeeds.
         curve.m_bDoDelete = false;
@@ -271,7 +271,7 @@ namespace MIROZO.OpenNURBS
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "Insert");
       ON_Curve* ptr0 = curve.m_ptr;
-      if (0 != Module1.hod(pThis, index, ptr0))
+      if (0 != Module1.ON_PolyCurve_Insert(pThis, index, ptr0))
       {
         // Ownership moves to the polycurve once the insert succeeds.
         curve.m_bDoDelete = false;
@@ -290,7 +290,7 @@ namespace MIROZO.OpenNURBS
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "PrependAndMatch");
       ON_Curve* ptr0 = curve.m_ptr;
-      if (0 != Module1.hoe(pThis, ptr0))
+      if (0 != Module1.ON_PolyCurve_PrependAndMatch(pThis, ptr0))
       {
         // Ownership moves to the polycurve once the prepend succeeds.
         curve.m_bDoDelete = false;
@@ -309,7 +309,7 @@ namespace MIROZO.OpenNURBS
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "AppendAndMatch");
       ON_Curve* ptr0 = curve.m_ptr;
-      if (0 != Module1.hof(pThis, ptr0))
+      if (0 != Module1.ON_PolyCurve_AppendAndMatch(pThis, ptr0))
       {
         // Ownership moves to the polycurve once the append succeeds.
         curve.m_bDoDelete = false;
@@ -327,14 +327,14 @@ namespace MIROZO.OpenNURBS
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "Remove");
       // Only a native result of exactly 1 counts as success.
-      return (1 == Module1.hog(pThis, index)) ? true : false;
+      return (1 == Module1.ON_PolyCurve_Remove(pThis, index)) ? true : false;
     }
     public unsafe bool Remove()
     {
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "Remove");
-      return (1 == Module1.hog(pThis)) ? true : false;
+      return (1 == Module1.ON_PolyCurve_Remove(pThis)) ? true : false;
     }
     public unsafe OnCurve HarvestSegment(int index)
     {
@@ -343,33 +343,33 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnPolyCurve", "HarvestSegment");
       // The harvested segment is detached from this polycurve, so the caller's wrapper takes
       // delete ownership and has no owner.
-      ON_Curve* rc0 = Module1.hoh(pThis, index);
+      ON_Curve* rc0 = Module1.ON_PolyCurve_HarvestSegment(pThis, index);
       if (null == rc0)
         return null;
       return new OnCurve(rc0, true, null);
     }
     public unsafe bool IsNested()
     {
-      return Module1.hoi(m_cptr);
+      return Module1.ON_PolyCurve_IsNested(m_cptr);
     }
     public unsafe void RemoveNesting()
     {
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "RemoveNesting");
-      Module1.hoj(pThis);
+      Module1.ON_PolyCurve_RemoveNesting(pThis);
     }
     public unsafe bool RemoveNestingEx()
     {
       ON_PolyCurve* pThis = m_ptr;
       if (null == pThis)
         throw new ConstException("OnPolyCurve", "RemoveNestingEx");
-      return Module1.hok(pThis);
+      return Module1.ON_PolyCurve_RemoveNestingEx(pThis);
     }
     public unsafe IArraydouble SegmentParameters()
     {
       // The array is tied to this polycurve as its owner.
-      return new Arraydouble(Module1.hon(m_cptr), this);
+      return new Arraydouble(Module1.ON_PolyCurve_SegmentParameters(m_cptr), this);
     }
     #endregion methods
 
@@ -386,7 +386,7 @@ namespace MIROZO.OpenNURBS
     public unsafe OnPolyCurve Duplicate()
     {
       // The duplicate is a new native object, so the wrapper owns it and deletes it.
-      ON_PolyCurve* rc = Module1.hnk(m_cptr);
+      ON_PolyCurve* rc = Module1.ON_PolyCurve_Duplicate(m_cptr);
       if (rc == null)
         return null;
       return new OnPolyCurve(rc, true, null);
@@ -395,7 +395,7 @@ namespace MIROZO.OpenNURBS
     {
       // Shares the source object's native memory without taking ownership and keeps the source
       // alive as owner.
-      ON_PolyCurve* rc = Module1.ksj(from.m_ptr);
+      ON_PolyCurve* rc = Module1.ON_PolyCurve_Cast(from.m_ptr);
       if (rc == null)
         return null;
 
@@ -403,7 +403,7 @@ namespace MIROZO.OpenNURBS
     }
     public static unsafe IOnPolyCurve ConstCast(IOnObject from)
     {
-      ON_PolyCurve* rc = Module1.hnj(((OnObject)from).m_cptr);
+      ON_PolyCurve* rc = Module1.ON_PolyCurve_ConstCast(((OnObject)from).m_cptr);
       if (rc == null)
         return null;
 

@@ -109,21 +109,21 @@ namespace MIROZO.OpenNURBS
 
         public override double NumericValue()
         {
-            return Module1.jib(m_cptr);
+            return Module1.ON_RadialDimension_NumericValue(m_cptr);
         }
 
         public void EmergencyDestroy()
         {
             ON_RadialDimension* pThis = m_ptr;
             if (pThis == null) throw new ConstException("OnRadialDimension", "EmergencyDestroy");
-            Module1.jic(pThis);
+            Module1.ON_RadialDimension_EmergencyDestroy(pThis);
         }
 
 
         public OnRadialDimension Duplicate()
         {
             // The copy is owned and deleted by its new wrapper.
-            ON_RadialDimension* ptr_rc = Module1.jhy(m_cptr);
+            ON_RadialDimension* ptr_rc = Module1.ON_RadialDimension_Duplicate(m_cptr);
             if (ptr_rc == null) return null;
             return new OnRadialDimension(ptr_rc, true, null);
         }
@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
         {
             // Needs the writable pointer of the source; the result shares the object without
             // deleting it.
-            ON_RadialDimension* ptr = Module1.ktt(from.m_ptr);
+            ON_RadialDimension* ptr = Module1.ON_RadialDimension_Cast(from.m_ptr);
             if (ptr == null) return null;
             return new OnRadialDimension(ptr, false, from);
         }
@@ -142,7 +142,7 @@ namespace MIROZO.OpenNURBS
         public static IOnRadialDimension ConstCast(IOnObject from)
         {
             // Result is read-only and owned by from.
-            ON_RadialDimension* ptr = Module1.jhx(((OnObject)from).m_cptr);
+            ON_RadialDimension* ptr = Module1.ON_RadialDimension_ConstCast(((OnObject)from).m_cptr);
             if (ptr == null) return null;
             return new OnRadialDimension(ptr, from);
         }

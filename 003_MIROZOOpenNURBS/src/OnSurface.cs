@@ -152,7 +152,7 @@ namespace MIROZO.OpenNURBS
       // The interface argument is cast to OnInterval, so any other IOnInterval implementation
       // throws InvalidCastException here; a null domain fails on the dereference below.
       ON_Interval* pDomain = ((OnInterval)domain).m_cptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hwb(lhs, dir, *pDomain);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_SetDomain(lhs, dir, *pDomain);
     }
 
     #region delegated method OnSurface.IsSphere;
@@ -218,18 +218,18 @@ namespace MIROZO.OpenNURBS
     public unsafe bool IsAtSingularity(double s, double t)
     {
       // This overload always passes true for bExact.
-      return (bool)MIROZO.OpenNURBS.Module1.hwg(this.m_cptr, s, t, true);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_IsAtSingularity(this.m_cptr, s, t, true);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool IsAtSingularity(double s, double t, [MarshalAs(UnmanagedType.U1)] bool bExact)
     {
-      return (bool)MIROZO.OpenNURBS.Module1.hwg(this.m_cptr, s, t, bExact);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_IsAtSingularity(this.m_cptr, s, t, bExact);
     }
 
     public unsafe int IsAtSeam(double s, double t)
     {
-      return MIROZO.OpenNURBS.Module1.hwh(this.m_cptr, s, t);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_IsAtSeam(this.m_cptr, s, t);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -238,7 +238,7 @@ namespace MIROZO.OpenNURBS
       ON_Plane* pPlane = frame.m_ptr;
       // The native call counts as success only when it returns exactly 1; any other value gives
       // false.
-      return (1 == MIROZO.OpenNURBS.Module1.hwk(this.m_cptr, u, v, pPlane));
+      return (1 == MIROZO.OpenNURBS.Module1.ON_Surface_FrameAt(this.m_cptr, u, v, pPlane));
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -249,7 +249,7 @@ namespace MIROZO.OpenNURBS
       {
         // A zero native result gives false and any non-zero result gives true; the 0 passed as
         // quadrant evaluates with the default side.
-        if (0 == MIROZO.OpenNURBS.Module1.hwl(this.m_cptr, u, v, pPoint, 0, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvPoint(this.m_cptr, u, v, pPoint, 0, 0))
         {
           returnValue = 0;
         }
@@ -267,7 +267,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* pPoint = point.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwl(this.m_cptr, u, v, pPoint, quadrant, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvPoint(this.m_cptr, u, v, pPoint, quadrant, 0))
         {
           returnValue = 0;
         }
@@ -288,7 +288,7 @@ namespace MIROZO.OpenNURBS
       pdv = dv.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwm(this.m_cptr, u, v, pPoint, pdu, pdv, 0, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_Ev1Der(this.m_cptr, u, v, pPoint, pdu, pdv, 0, 0))
         {
           returnValue = 0;
         }
@@ -309,7 +309,7 @@ namespace MIROZO.OpenNURBS
       pdv = dv.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwm(this.m_cptr, u, v, pPoint, pdu, pdv, quadrant, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_Ev1Der(this.m_cptr, u, v, pPoint, pdu, pdv, quadrant, 0))
         {
           returnValue = 0;
         }
@@ -333,7 +333,7 @@ namespace MIROZO.OpenNURBS
       pdvv = dvv.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwn(this.m_cptr, u, v, pPoint, pdu, pdv, pduu, pduv, pdvv, 0, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_Ev2Der(this.m_cptr, u, v, pPoint, pdu, pdv, pduu, pduv, pdvv, 0, 0))
         {
           returnValue = 0;
         }
@@ -357,7 +357,7 @@ namespace MIROZO.OpenNURBS
       pdvv = dvv.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwn(this.m_cptr, u, v, pPoint, pdu, pdv, pduu, pduv, pdvv, quadrant, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_Ev2Der(this.m_cptr, u, v, pPoint, pdu, pdv, pduu, pduv, pdvv, quadrant, 0))
         {
           returnValue = 0;
         }
@@ -409,7 +409,7 @@ namespace MIROZO.OpenNURBS
       pnormal = normal.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwo(this.m_cptr, u, v, pPoint, pdu, pdv, pnormal, 0, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvNormal(this.m_cptr, u, v, pPoint, pdu, pdv, pnormal, 0, 0))
         {
           returnValue = 0;
         }
@@ -431,7 +431,7 @@ namespace MIROZO.OpenNURBS
       pnormal = normal.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwo(this.m_cptr, u, v, pPoint, pdu, pdv, pnormal, quadrant, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvNormal(this.m_cptr, u, v, pPoint, pdu, pdv, pnormal, quadrant, 0))
         {
           returnValue = 0;
         }
@@ -452,7 +452,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* pNormal = normal.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwo(this.m_cptr, u, v, pNormal, 0, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvNormal(this.m_cptr, u, v, pNormal, 0, 0))
         {
           returnValue = 0;
         }
@@ -470,7 +470,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* pNormal = normal.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwo(this.m_cptr, u, v, pNormal, quadrant, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvNormal(this.m_cptr, u, v, pNormal, quadrant, 0))
         {
           returnValue = 0;
         }
@@ -490,7 +490,7 @@ namespace MIROZO.OpenNURBS
       pNormal = normal.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwo(this.m_cptr, u, v, pPoint, pNormal, 0, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvNormal(this.m_cptr, u, v, pPoint, pNormal, 0, 0))
         {
           returnValue = 0;
         }
@@ -510,7 +510,7 @@ namespace MIROZO.OpenNURBS
       pNormal = normal.m_ptr;
       int returnValue;
       {
-        if (0 == MIROZO.OpenNURBS.Module1.hwo(this.m_cptr, u, v, pPoint, pNormal, quadrant, 0))
+        if (0 == MIROZO.OpenNURBS.Module1.ON_Surface_EvNormal(this.m_cptr, u, v, pPoint, pNormal, quadrant, 0))
         {
           returnValue = 0;
         }
@@ -526,7 +526,7 @@ namespace MIROZO.OpenNURBS
     {
       // Null target asks the native side to allocate a new NURBS surface; a tolerance of 0.0 and
       // null subdomains convert over the whole domain.
-      ON_NurbsSurface* ret = MIROZO.OpenNURBS.Module1.hwp(this.m_cptr, null, 0.0, null, null);
+      ON_NurbsSurface* ret = MIROZO.OpenNURBS.Module1.ON_Surface_NurbsSurface(this.m_cptr, null, 0.0, null, null);
       if (0 == (nint)ret)
       {
         return null;
@@ -547,7 +547,7 @@ namespace MIROZO.OpenNURBS
       {
         target = pNurbsSurface.m_ptr;
       }
-      ret = MIROZO.OpenNURBS.Module1.hwp(this.m_cptr, target, 0.0, null, null);
+      ret = MIROZO.OpenNURBS.Module1.ON_Surface_NurbsSurface(this.m_cptr, target, 0.0, null, null);
       if (0 == (nint)ret)
       {
         return null;
@@ -574,7 +574,7 @@ namespace MIROZO.OpenNURBS
       {
         target = pNurbsSurface.m_ptr;
       }
-      ret = MIROZO.OpenNURBS.Module1.hwp(this.m_cptr, target, tolerance, null, null);
+      ret = MIROZO.OpenNURBS.Module1.ON_Surface_NurbsSurface(this.m_cptr, target, tolerance, null, null);
       if (0 == (nint)ret)
       {
         return null;
@@ -607,7 +607,7 @@ namespace MIROZO.OpenNURBS
       {
         pSDomain = sInterval.m_cptr;
       }
-      ret = MIROZO.OpenNURBS.Module1.hwp(this.m_cptr, target, tolerance, pSDomain, null);
+      ret = MIROZO.OpenNURBS.Module1.ON_Surface_NurbsSurface(this.m_cptr, target, tolerance, pSDomain, null);
       if (0 == (nint)ret)
       {
         return null;
@@ -644,7 +644,7 @@ namespace MIROZO.OpenNURBS
       {
         pTDomain = tInterval.m_cptr;
       }
-      ret = MIROZO.OpenNURBS.Module1.hwp(this.m_cptr, target, tolerance, pSDomain, pTDomain);
+      ret = MIROZO.OpenNURBS.Module1.ON_Surface_NurbsSurface(this.m_cptr, target, tolerance, pSDomain, pTDomain);
       if (0 == (nint)ret)
       {
         return null;
@@ -666,7 +666,7 @@ namespace MIROZO.OpenNURBS
       ON_Surface* lhs = this.m_ptr;
       // Destroying the tree modifies the native object, so a const wrapper is refused.
       if (0 == (nint)lhs) throw new ConstException("OnSurface", "DestroySurfaceTree");
-      MIROZO.OpenNURBS.Module1.hwq(lhs);
+      MIROZO.OpenNURBS.Module1.ON_Surface_DestroySurfaceTree(lhs);
     }
 
     #region delegated method OnSurface.AreaMassProperties;
@@ -676,7 +676,7 @@ namespace MIROZO.OpenNURBS
       ON_MassProperties* pMP = mp.m_ptr;
       // Defaults for the shorter overloads: every moment kind is computed and both tolerances are
       // 1E-06.
-      return (bool)MIROZO.OpenNURBS.Module1.hwr(this.m_cptr, pMP, true, true, true, true, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, true, true, true, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -686,7 +686,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hwr(this.m_cptr, pMP, bArea, true, true, true, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, true, true, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -696,7 +696,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hwr(this.m_cptr, pMP, bArea, bFirstMoments, true, true, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, true, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -706,7 +706,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hwr(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, true, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -716,7 +716,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hwr(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, 1E-06, 1E-06);
     }
 
     #endregion
@@ -725,7 +725,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments, double rel_tol)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hwr(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1E-06);
     }
 
     #region delegated method OnSurface.AreaMassProperties;
@@ -733,7 +733,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments, double rel_tol, double abs_tol)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hwr(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
     }
 
     #endregion
@@ -744,7 +744,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_MassProperties* pMP = mp.m_ptr;
       // ON_UNSET_POINT is passed as the base point when the caller gives none.
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, true, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, true, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     #endregion
@@ -754,7 +754,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, bVolume, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     #endregion
@@ -764,7 +764,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, bVolume, bFirstMoments, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     #endregion
@@ -773,14 +773,14 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -791,7 +791,7 @@ namespace MIROZO.OpenNURBS
       // The base point is dereferenced and copied to the native call; a null or non-On3dPoint
       // argument throws before the call.
       pbase_point = ((On3dPoint)base_point).constPointer;
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, 1E-06, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, 1E-06, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -800,7 +800,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* pbase_point;
       ON_MassProperties* pMP = mp.m_ptr;
       pbase_point = ((On3dPoint)base_point).constPointer;
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, 1E-06);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -809,7 +809,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* pbase_point;
       ON_MassProperties* pMP = mp.m_ptr;
       pbase_point = ((On3dPoint)base_point).constPointer;
-      return (bool)MIROZO.OpenNURBS.Module1.hws(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, abs_tol);
+      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, abs_tol);
     }
 
     #endregion
@@ -817,7 +817,7 @@ namespace MIROZO.OpenNURBS
     public unsafe OnSurface Duplicate()
     {
       // The duplicate is a new native object, so the wrapper below owns and deletes it.
-      ON_Surface* ret = MIROZO.OpenNURBS.Module1.hvz(this.m_cptr);
+      ON_Surface* ret = MIROZO.OpenNURBS.Module1.ON_Surface_Duplicate(this.m_cptr);
       if (0 == (nint)ret)
       {
         return null;
@@ -831,7 +831,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe OnSurface Cast(OnObject from)
     {
       // A writable cast uses from.m_ptr; for a const source that pointer is null.
-      ON_Surface* ret = MIROZO.OpenNURBS.Module1.ksu(from.m_ptr);
+      ON_Surface* ret = MIROZO.OpenNURBS.Module1.ON_Surface_Cast(from.m_ptr);
       if (0 == (nint)ret)
       {
         return null;
@@ -848,7 +848,7 @@ namespace MIROZO.OpenNURBS
     {
       // The const cast reads m_cptr, so it also works on read-only sources; the result is
       // read-only as well.
-      ON_Surface* ret = MIROZO.OpenNURBS.Module1.hvy(((OnObject)from).m_cptr);
+      ON_Surface* ret = MIROZO.OpenNURBS.Module1.ON_Surface_ConstCast(((OnObject)from).m_cptr);
       if (0 == (nint)ret)
       {
         return null;

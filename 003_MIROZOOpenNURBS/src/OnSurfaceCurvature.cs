@@ -194,22 +194,22 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe double GaussianCurvature()
     {
-      return Module1.hsa(m_cptr);
+      return Module1.ON_SurfaceCurvature_GaussianCurvature(m_cptr);
     }
 
     public unsafe double MeanCurvature()
     {
-      return Module1.hsb(m_cptr);
+      return Module1.ON_SurfaceCurvature_MeanCurvature(m_cptr);
     }
 
     public unsafe double MinimumRadius()
     {
-      return Module1.hsc(m_cptr);
+      return Module1.ON_SurfaceCurvature_MinimumRadius(m_cptr);
     }
 
     public unsafe double MaximumRadius()
     {
-      return Module1.hsd(m_cptr);
+      return Module1.ON_SurfaceCurvature_MaximumRadius(m_cptr);
     }
 
     protected virtual void Dispose(bool disposing)

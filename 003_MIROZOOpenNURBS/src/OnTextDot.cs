@@ -158,12 +158,12 @@ namespace MIROZO.OpenNURBS
     get {
       // The string is copied into a managed string, so later edits to the dot do not change the
       // returned value.
-      return new string( Module1.ftv((ON_wString*)((nint)this.m_cptr + 44)) );
+      return new string( Module1.ON_wString_Array((ON_wString*)((nint)this.m_cptr + 44)) );
     }
   }
   public unsafe string m_fontface {
     get {
-      return new string( Module1.ftv((ON_wString*)((nint)this.m_cptr + 48)) );
+      return new string( Module1.ON_wString_Array((ON_wString*)((nint)this.m_cptr + 48)) );
     }
   }
   public unsafe int m_display {
@@ -189,7 +189,7 @@ namespace MIROZO.OpenNURBS
     throw new ConstException("OnTextDot", "EmergencyDestroy");
   }
   // Writable wrappers only. After this the native object should not be used through this wrapper.
-  Module1.hks(ptr);
+  Module1.ON_TextDot_EmergencyDestroy(ptr);
 }
 
     /// <summary>
@@ -204,7 +204,7 @@ namespace MIROZO.OpenNURBS
   {
     throw new ConstException("OnTextDot", "Point");
   }
-  ON_3dPoint* wrapperRet = Module1.hkt(ptr);
+  ON_3dPoint* wrapperRet = Module1.ON_TextDot_Point(ptr);
   return new On3dPoint(wrapperRet, this);
 }
 
@@ -221,7 +221,7 @@ namespace MIROZO.OpenNURBS
   }
   On3dPoint ref_point = (On3dPoint)point;
   // The point must be the concrete On3dPoint type, or the cast throws.
-  Module1.hku(ptr, ref_point.constPointer);
+  Module1.ON_TextDot_SetPoint(ptr, ref_point.constPointer);
 }
 
     /// <summary>
@@ -236,7 +236,7 @@ namespace MIROZO.OpenNURBS
   {
     throw new ConstException("OnTextDot", "Height");
   }
-  return Module1.hkv(ptr);
+  return Module1.ON_TextDot_Height(ptr);
 }
 
     /// <summary>
@@ -250,7 +250,7 @@ namespace MIROZO.OpenNURBS
   {
     throw new ConstException("OnTextDot", "SetHeight");
   }
-  Module1.hkw(ptr, arg1);
+  Module1.ON_TextDot_SetHeight(ptr, arg1);
 }
 
     /// <summary>
@@ -260,7 +260,7 @@ namespace MIROZO.OpenNURBS
     public unsafe string TextString( )
 {
   // Reads through m_cptr, so this works for const dots as well.
-  return new string(Module1.hkx(this.m_cptr));
+  return new string(Module1.ON_TextDot_TextString(this.m_cptr));
 }
 
     /// <summary>
@@ -269,7 +269,7 @@ namespace MIROZO.OpenNURBS
     /// <returns>Font name or face.</returns>
     public unsafe string FontFace( )
 {
-  return new string(Module1.hkz(this.m_cptr));
+  return new string(Module1.ON_TextDot_FontFace(this.m_cptr));
 }
 
     /// <summary>
@@ -279,7 +279,7 @@ namespace MIROZO.OpenNURBS
     public unsafe OnTextDot Duplicate( )
 {
   // The copy is owned by the new wrapper. A native null gives null.
-  ON_TextDot* wrapperRet = Module1.hkr(this.m_cptr);
+  ON_TextDot* wrapperRet = Module1.ON_TextDot_Duplicate(this.m_cptr);
   if( 0==(nint)wrapperRet ) return null;
   return new OnTextDot(wrapperRet, true, null);
 }
@@ -290,7 +290,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe OnTextDot Cast(OnObject from)
     {
       // The result shares from's object, does not delete it, and holds from as owner.
-      ON_TextDot* wrapperRet = Module1.ksh(from.m_ptr);
+      ON_TextDot* wrapperRet = Module1.ON_TextDot_Cast(from.m_ptr);
       if( 0==(nint)wrapperRet ) return null;
       return new OnTextDot(wrapperRet, false, from);
     }
@@ -301,7 +301,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe IOnTextDot ConstCast(IOnObject from)
     {
       // The result is a read-only view built from from's const pointer.
-      ON_TextDot* wrapperRet = Module1.hkq(((OnObject)from).m_cptr);
+      ON_TextDot* wrapperRet = Module1.ON_TextDot_ConstCast(((OnObject)from).m_cptr);
       if( 0==(nint)wrapperRet ) return null;
       return new OnTextDot(wrapperRet, from);
     }

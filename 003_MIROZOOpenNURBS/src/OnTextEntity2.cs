@@ -124,7 +124,7 @@ namespace MIROZO.OpenNURBS
     public unsafe int FontIndex()
 {
   // Reads through m_cptr, so this works on read-only wrappers as well.
-  return Module1.fux(this.m_cptr);
+  return Module1.ON_TextEntity2_FontIndex(this.m_cptr);
 }
 // from public ON_TextEntity2::SetFontIndex
     /// <summary>
@@ -137,7 +137,7 @@ namespace MIROZO.OpenNURBS
   {
     throw new ConstException("OnTextEntity2", "SetFontIndex");
   }
-  Module1.fuy(ptr, arg1);
+  Module1.ON_TextEntity2_SetFontIndex(ptr, arg1);
 }
 // from public ON_TextEntity2::GetV2Form
     /// <summary>
@@ -150,7 +150,7 @@ namespace MIROZO.OpenNURBS
   {
     throw new ConstException("OnTextEntity2", "GetV2Form");
   }
-  Module1.fuz(ptr, text.m_ptr);
+  Module1.ON_TextEntity2_GetV2Form(ptr, text.m_ptr);
 }
 // from public ON_TextEntity2::Duplicate
     /// <summary>
@@ -161,7 +161,7 @@ namespace MIROZO.OpenNURBS
 {
   // The copy is owned by the new wrapper (handleDelete true) and has no owner. A null native
   // result is passed on as null.
-  ON_TextEntity2* wrapperRet = Module1.fuw(this.m_cptr);
+  ON_TextEntity2* wrapperRet = Module1.ON_TextEntity2_Duplicate(this.m_cptr);
   if( 0==(nint)wrapperRet ) return null;
   return new OnTextEntity2(wrapperRet, true, null);
 }
@@ -173,7 +173,7 @@ namespace MIROZO.OpenNURBS
     {
       // The wrapper shares the native object of from and does not delete it. Holding from as owner
       // keeps it alive while the cast result is in use.
-      ON_TextEntity2* wrapperRet = Module1.krd(from.m_ptr);
+      ON_TextEntity2* wrapperRet = Module1.ON_TextEntity2_Cast(from.m_ptr);
       if( 0==(nint)wrapperRet ) return null;
       return new OnTextEntity2(wrapperRet, false, from);
     }
@@ -184,7 +184,7 @@ namespace MIROZO.OpenNURBS
     public static unsafe IOnTextEntity2 ConstCast(IOnObject from)
     {
       // Uses from's const pointer, so the result is read-only even if from was writable.
-      ON_TextEntity2* wrapperRet = Module1.fuv(((OnObject)from).m_cptr);
+      ON_TextEntity2* wrapperRet = Module1.ON_TextEntity2_ConstCast(((OnObject)from).m_cptr);
       if( 0==(nint)wrapperRet ) return null;
       return new OnTextEntity2(wrapperRet, from);
     }

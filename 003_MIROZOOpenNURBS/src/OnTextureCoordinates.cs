@@ -24,7 +24,7 @@ public class OnTextureCoordinates: IOnTextureCoordinates, IDisposable
             { ON_TextureCoordinates* _tmp = ((ON_TextureCoordinates*) Module1.@new( 176 )); try {
             // The raw allocation is released if the native constructor throws before the flag is
             // set.
-            m_ptr = (_tmp != null ? (m_cptr = Module1.bgi(_tmp)) : null); _OnCleanUp_result = 1; } finally { if ( _OnCleanUp_result == 0 ) Module1.delete(_tmp); } } }
+            m_ptr = (_tmp != null ? (m_cptr = Module1.ON_TextureCoordinates_New(_tmp)) : null); _OnCleanUp_result = 1; } finally { if ( _OnCleanUp_result == 0 ) Module1.delete(_tmp); } } }
     }
 
     /// <summary>
@@ -38,7 +38,7 @@ public class OnTextureCoordinates: IOnTextureCoordinates, IDisposable
         { ON_TextureCoordinates* _mc2 = cast1.m_cptr;
         { int _OnCleanUp_result = 0;
             { ON_TextureCoordinates* _tmp = ((ON_TextureCoordinates*) Module1.@new( 176 )); try {
-            m_ptr = (_tmp != null ? (m_cptr = Module1.bgi(_tmp, _mc2)) : null); _OnCleanUp_result = 1; } finally { if ( _OnCleanUp_result == 0 ) Module1.delete(_tmp); } } } }
+            m_ptr = (_tmp != null ? (m_cptr = Module1.ON_TextureCoordinates_New(_tmp, _mc2)) : null); _OnCleanUp_result = 1; } finally { if ( _OnCleanUp_result == 0 ) Module1.delete(_tmp); } } } }
     }
 
     protected
@@ -99,7 +99,7 @@ public class OnTextureCoordinates: IOnTextureCoordinates, IDisposable
             // is released too.
             if(Module1.g_InShutDown == false) {
                 ON_TextureCoordinates* _vdtor_param0 = ptr;
-                Module1.bgj(_vdtor_param0);
+                Module1.ON_TextureCoordinates_OnCleanUp(_vdtor_param0);
                 Module1.delete(ptr);
             }
         }
@@ -115,7 +115,7 @@ public class OnTextureCoordinates: IOnTextureCoordinates, IDisposable
         if(ptr != null && m_bDoDelete) {
             if(Module1.g_InShutDown == false) {
                 ON_TextureCoordinates* _vdtor_param0 = ptr;
-                Module1.bgj(_vdtor_param0);
+                Module1.ON_TextureCoordinates_OnCleanUp(_vdtor_param0);
                 Module1.delete(ptr);
             }
         }

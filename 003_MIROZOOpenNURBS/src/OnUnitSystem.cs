@@ -29,7 +29,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    PTR = Module1.bds(mem, ((ON.unit_system)arg1));
+                    PTR = Module1.ON_UnitSystem_New(mem, ((ON.unit_system)arg1));
                 }
                 // This flag is set only after construction returns, so the finally block frees the
                 // memory only when the native constructor threw.
@@ -57,7 +57,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (null != mem)
                 {
-                    PTR = Module1.bds(mem);
+                    PTR = Module1.ON_UnitSystem_New(mem);
                 }
                 constructed = true;
             }
@@ -93,7 +93,7 @@ namespace MIROZO.OpenNURBS
                     *((double*)((byte*)cptr + 8)) = *((double*)((byte*)That + 8));
                     // The name string is copied by a native call rather than a raw byte copy, so
                     // the two objects do not share string storage.
-                    Module1.eta((ON_wString*)((byte*)cptr + 0x10), (ON_wString*)((byte*)That + 0x10));
+                    Module1.ON_wString_Assign((ON_wString*)((byte*)cptr + 0x10), (ON_wString*)((byte*)That + 0x10));
                 }
                 copied = true;
             }
@@ -207,7 +207,7 @@ namespace MIROZO.OpenNURBS
                 ptr = hThisOpaque;
                 // Runs the native destructor first so the name string releases its buffer, and
                 // only then frees the block.
-                Module1.fhq(ptr);
+                Module1.ON_UnitSystem_Dtor(ptr);
                 Module1.delete((void*) ptr);
             }
             this.m_bDoDelete=false;
@@ -223,7 +223,7 @@ namespace MIROZO.OpenNURBS
             if (((null != hThisOpaque) && this.m_bDoDelete) && !Module1.g_InShutDown)
             {
                 ptr = hThisOpaque;
-                Module1.fhq(ptr);
+                Module1.ON_UnitSystem_Dtor(ptr);
                 Module1.delete((void*) ptr);
             }
             this.m_bDoDelete=false;
@@ -305,7 +305,7 @@ namespace MIROZO.OpenNURBS
             {
                 // Copies the native wide string into a managed string. Later changes on the native
                 // side do not show in the returned value.
-                string str = new string(Module1.ftv((ON_wString*)((byte*)this.m_cptr + 0x10)));
+                string str = new string(Module1.ON_wString_Array((ON_wString*)((byte*)this.m_cptr + 0x10)));
                 return str;
             }
         }
@@ -313,7 +313,7 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public unsafe bool IsValid()
         {
-            return Module1.iiy(this.m_cptr);
+            return Module1.ON_UnitSystem_IsValid(this.m_cptr);
         }
 
         public unsafe void Default()
@@ -323,7 +323,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnUnitSystem", "Default");
             }
-            Module1.iiz(cptr);
+            Module1.ON_UnitSystem_Default(cptr);
             return;
         }
 
@@ -338,19 +338,19 @@ namespace MIROZO.OpenNURBS
             // The archive's writable pointer is passed in, because reading from an archive changes
             // its state.
             ON_BinaryArchive* refOBA1 = arg1.m_ptr;
-            return Module1.ija(cptr, refOBA1);
+            return Module1.ON_UnitSystem_Read(cptr, refOBA1);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
         public unsafe bool Write(ref OnBinaryArchive arg1)
         {
             ON_BinaryArchive* refOBA1 = arg1.m_ptr;
-            return Module1.ijb(this.m_cptr, refOBA1);
+            return Module1.ON_UnitSystem_Write(this.m_cptr, refOBA1);
         }
 
         public unsafe void Dump(ref OnTextLog arg1)
         {
-            Module1.ijc(this.m_cptr, arg1.m_ptr);
+            Module1.ON_UnitSystem_Dump(this.m_cptr, arg1.m_ptr);
         }
 
         /// <summary>

@@ -181,17 +181,17 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static void Begin()
     {
-      Module1.jda();
+      Module1.ON_Begin();
     }
 
     public static void End()
     {
-      Module1.jdb();
+      Module1.ON_End();
     }
 
     public static int Version()
     {
-      return Module1.jdc();
+      return Module1.ON_Version();
     }
 
     public unsafe static OnFileHandle OpenFile(string filename, string filemode)
@@ -206,36 +206,36 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe static int CloseFile(OnFileHandle file)
     {
-      int result = Module1.jde(file.m_ptr);
+      int result = Module1.ON_CloseFile(file.m_ptr);
       file.m_ptr = null;
       return result;
     }
 
     public static int CloseAllFiles()
     {
-      return Module1.jdf();
+      return Module1.ON_CloseAllFiles();
     }
 
     public static OnEnumerations.eAnnotationType AnnotationType(int arg1)
     {
       // Each int-to-enum converter passes the raw int to native code and casts the result, so the
       // managed enum values must match the native ones.
-      return (OnEnumerations.eAnnotationType)Module1.jdg(arg1);
+      return (OnEnumerations.eAnnotationType)Module1.ON_AnnotationType(arg1);
     }
 
     public static OnEnumerations.eTextDisplayMode TextDisplayMode(int arg1)
     {
-      return (OnEnumerations.eTextDisplayMode)Module1.jdh(arg1);
+      return (OnEnumerations.eTextDisplayMode)Module1.ON_TextDisplayMode(arg1);
     }
 
     public static OnEnumerations.active_space ActiveSpace(int arg1)
     {
-      return (OnEnumerations.active_space)Module1.jdi(arg1);
+      return (OnEnumerations.active_space)Module1.ON_ActiveSpace(arg1);
     }
 
     public static OnEnumerations.unit_system UnitSystem(int arg1)
     {
-      return (OnEnumerations.unit_system)Module1.jdj(arg1);
+      return (OnEnumerations.unit_system)Module1.ON_UnitSystem(arg1);
     }
 
     public unsafe static double UnitScale(IOn3dmUnitsAndTolerances us_from, IOn3dmUnitsAndTolerances us_to)
@@ -244,177 +244,177 @@ namespace MIROZO.OpenNURBS
       // interface makes the cast throw.
       ON_3dmUnitsAndTolerances* cptr = ((On3dmUnitsAndTolerances)us_from).m_cptr;
       ON_3dmUnitsAndTolerances* cptr2 = ((On3dmUnitsAndTolerances)us_to).m_cptr;
-      return Module1.jdk(cptr, cptr2);
+      return Module1.ON_3dmUnitsAndTolerances_UnitScale(cptr, cptr2);
     }
 
     public unsafe static double UnitScale(IOnUnitSystem us_from, OnEnumerations.unit_system us_to)
     {
       // The managed enum is cast straight to the native one, so both must use the same numbering.
-      return Module1.jdk(((OnUnitSystem)us_from).m_cptr, (ON.unit_system)us_to);
+      return Module1.ON_3dmUnitsAndTolerances_UnitScale(((OnUnitSystem)us_from).m_cptr, (ON.unit_system)us_to);
     }
 
     public unsafe static double UnitScale(OnEnumerations.unit_system us_from, IOnUnitSystem us_to)
     {
       ON_UnitSystem* cptr = ((OnUnitSystem)us_to).m_cptr;
-      return Module1.jdk((ON.unit_system)us_from, cptr);
+      return Module1.ON_3dmUnitsAndTolerances_UnitScale((ON.unit_system)us_from, cptr);
     }
 
     public unsafe static double UnitScale(IOnUnitSystem us_from, IOnUnitSystem us_to)
     {
       ON_UnitSystem* cptr = ((OnUnitSystem)us_from).m_cptr;
       ON_UnitSystem* cptr2 = ((OnUnitSystem)us_to).m_cptr;
-      return Module1.jdk(cptr, cptr2);
+      return Module1.ON_3dmUnitsAndTolerances_UnitScale(cptr, cptr2);
     }
 
     public static double UnitScale(OnEnumerations.unit_system us_from, OnEnumerations.unit_system us_to)
     {
-      return Module1.jdk((ON.unit_system)us_from, (ON.unit_system)us_to);
+      return Module1.ON_3dmUnitsAndTolerances_UnitScale((ON.unit_system)us_from, (ON.unit_system)us_to);
     }
 
     public static OnEnumerations.distance_display_mode DistanceDisplayMode(int arg1)
     {
-      return (OnEnumerations.distance_display_mode)Module1.jdl(arg1);
+      return (OnEnumerations.distance_display_mode)Module1.ON_DistanceDisplayMode(arg1);
     }
 
     public static OnEnumerations.point_style PointStyle(int arg1)
     {
-      return (OnEnumerations.point_style)Module1.jdm(arg1);
+      return (OnEnumerations.point_style)Module1.ON_PointStyle(arg1);
     }
 
     public static OnEnumerations.knot_style KnotStyle(int arg1)
     {
-      return (OnEnumerations.knot_style)Module1.jdn(arg1);
+      return (OnEnumerations.knot_style)Module1.ON_KnotStyle(arg1);
     }
 
     public static OnEnumerations.continuity Continuity(int arg1)
     {
-      return (OnEnumerations.continuity)Module1.jdo(arg1);
+      return (OnEnumerations.continuity)Module1.ON_Continuity(arg1);
     }
 
     public static OnEnumerations.continuity ParametricContinuity(int arg1)
     {
-      return (OnEnumerations.continuity)Module1.jdp(arg1);
+      return (OnEnumerations.continuity)Module1.ON_ParametricContinuity(arg1);
     }
 
     public static OnEnumerations.curve_style CurveStyle(int arg1)
     {
-      return (OnEnumerations.curve_style)Module1.jdq(arg1);
+      return (OnEnumerations.curve_style)Module1.ON_CurveStyle(arg1);
     }
 
     public static OnEnumerations.surface_style SurfaceStyle(int arg1)
     {
-      return (OnEnumerations.surface_style)Module1.jdr(arg1);
+      return (OnEnumerations.surface_style)Module1.ON_SurfaceStyle(arg1);
     }
 
     public static OnEnumerations.sort_algorithm SortAlgorithm(int arg1)
     {
-      return (OnEnumerations.sort_algorithm)Module1.jds(arg1);
+      return (OnEnumerations.sort_algorithm)Module1.ON_SortAlgorithm(arg1);
     }
 
     public static OnEnumerations.endian Endian()
     {
       // With no argument this gives the byte order of the running machine.
-      return (OnEnumerations.endian)Module1.jdt();
+      return (OnEnumerations.endian)Module1.ON_Endian();
     }
 
     public static OnEnumerations.endian Endian(int arg1)
     {
-      return (OnEnumerations.endian)Module1.jdt(arg1);
+      return (OnEnumerations.endian)Module1.ON_Endian(arg1);
     }
 
     public static OnEnumerations.archive_mode ArchiveMode(int arg1)
     {
-      return (OnEnumerations.archive_mode)Module1.jdu(arg1);
+      return (OnEnumerations.archive_mode)Module1.ON_ArchiveMode(arg1);
     }
 
     public static OnEnumerations.view_projection ViewProjection(int arg1)
     {
-      return (OnEnumerations.view_projection)Module1.jdv(arg1);
+      return (OnEnumerations.view_projection)Module1.ON_ViewProjection(arg1);
     }
 
     public static OnEnumerations.coordinate_system CoordinateSystem(int arg1)
     {
-      return (OnEnumerations.coordinate_system)Module1.jdw(arg1);
+      return (OnEnumerations.coordinate_system)Module1.ON_CoordinateSystem(arg1);
     }
 
     public static OnEnumerations.exception_type ExceptionType(int arg1)
     {
-      return (OnEnumerations.exception_type)Module1.jdx(arg1);
+      return (OnEnumerations.exception_type)Module1.ON_ExceptionType(arg1);
     }
 
     public static OnEnumerations.object_mode ObjectMode(int arg1)
     {
-      return (OnEnumerations.object_mode)Module1.jdy(arg1);
+      return (OnEnumerations.object_mode)Module1.ON_ObjectMode(arg1);
     }
 
     public static OnEnumerations.object_color_source ObjectColorSource(int arg1)
     {
-      return (OnEnumerations.object_color_source)Module1.jdz(arg1);
+      return (OnEnumerations.object_color_source)Module1.ON_ObjectColorSource(arg1);
     }
 
     public static OnEnumerations.plot_color_source PlotColorSource(int arg1)
     {
-      return (OnEnumerations.plot_color_source)Module1.jea(arg1);
+      return (OnEnumerations.plot_color_source)Module1.ON_PlotColorSource(arg1);
     }
 
     public static OnEnumerations.plot_weight_source PlotWeightSource(int arg1)
     {
-      return (OnEnumerations.plot_weight_source)Module1.jeb(arg1);
+      return (OnEnumerations.plot_weight_source)Module1.ON_PlotWeightSource(arg1);
     }
 
     public static OnEnumerations.object_linetype_source ObjectLinetypeSource(int arg1)
     {
-      return (OnEnumerations.object_linetype_source)Module1.jec(arg1);
+      return (OnEnumerations.object_linetype_source)Module1.ON_ObjectLinetypeSource(arg1);
     }
 
     public static OnEnumerations.object_material_source ObjectMaterialSource(int arg1)
     {
-      return (OnEnumerations.object_material_source)Module1.jed(arg1);
+      return (OnEnumerations.object_material_source)Module1.ON_ObjectMaterialSource(arg1);
     }
 
     public static OnEnumerations.light_style LightStyle(int arg1)
     {
-      return (OnEnumerations.light_style)Module1.jee(arg1);
+      return (OnEnumerations.light_style)Module1.ON_LightStyle(arg1);
     }
 
     public static OnEnumerations.curvature_style CurvatureStyle(int arg1)
     {
-      return (OnEnumerations.curvature_style)Module1.jef(arg1);
+      return (OnEnumerations.curvature_style)Module1.ON_CurvatureStyle(arg1);
     }
 
     public static OnEnumerations.display_mode DisplayMode(int arg1)
     {
-      return (OnEnumerations.display_mode)Module1.jeg(arg1);
+      return (OnEnumerations.display_mode)Module1.ON_DisplayMode(arg1);
     }
 
     public static OnEnumerations.view_type ViewType(int arg1)
     {
-      return (OnEnumerations.view_type)Module1.jeh(arg1);
+      return (OnEnumerations.view_type)Module1.ON_ViewType(arg1);
     }
 
     public static OnEnumerations.object_type ObjectType(int arg1)
     {
-      return (OnEnumerations.object_type)Module1.jei(arg1);
+      return (OnEnumerations.object_type)Module1.ON_ObjectType(arg1);
     }
 
     public static OnEnumerations.bitmap_type BitmapType(int arg1)
     {
-      return (OnEnumerations.bitmap_type)Module1.jej(arg1);
+      return (OnEnumerations.bitmap_type)Module1.ON_BitmapType(arg1);
     }
 
     public static OnEnumerations.object_decoration ObjectDecoration(int arg1)
     {
-      return (OnEnumerations.object_decoration)Module1.jek(arg1);
+      return (OnEnumerations.object_decoration)Module1.ON_ObjectDecoration(arg1);
     }
 
     public static OnEnumerations.mesh_type MeshType(int arg1)
     {
-      return (OnEnumerations.mesh_type)Module1.jel(arg1);
+      return (OnEnumerations.mesh_type)Module1.ON_MeshType(arg1);
     }
 
     public static OnEnumerations.osnap_mode OSnapMode(int arg1)
     {
-      return (OnEnumerations.osnap_mode)Module1.jem(arg1);
+      return (OnEnumerations.osnap_mode)Module1.ON_OSnapMode(arg1);
     }
 
     public unsafe static int ON_DebugWriteObject(IOnObject pObject)
@@ -469,7 +469,7 @@ namespace MIROZO.OpenNURBS
       // the branch below runs only when pBrep is not null.
       if (pBrep != null)
       {
-        onBrep = new OnBrep(Module1.idm(pBrep.constNativePtr), true, null);
+        onBrep = new OnBrep(Module1.ON_Brep_New_Copy(pBrep.constNativePtr), true, null);
       }
       else
       {
@@ -513,7 +513,7 @@ namespace MIROZO.OpenNURBS
       OnBrep onBrep;
       if (pBrep != null)
       {
-        onBrep = new OnBrep(Module1.idm(pBrep.constNativePtr), true, null);
+        onBrep = new OnBrep(Module1.ON_Brep_New_Copy(pBrep.constNativePtr), true, null);
       }
       else
       {
@@ -555,7 +555,7 @@ namespace MIROZO.OpenNURBS
       OnBrep onBrep;
       if (pBrep != null)
       {
-        onBrep = new OnBrep(Module1.idm(pBrep.constNativePtr), true, null);
+        onBrep = new OnBrep(Module1.ON_Brep_New_Copy(pBrep.constNativePtr), true, null);
       }
       else
       {
@@ -638,7 +638,7 @@ namespace MIROZO.OpenNURBS
       OnBrep onBrep;
       if (pBrep != null)
       {
-        onBrep = new OnBrep(Module1.idm(pBrep.constNativePtr), true, null);
+        onBrep = new OnBrep(Module1.ON_Brep_New_Copy(pBrep.constNativePtr), true, null);
       }
       else
       {
@@ -700,7 +700,7 @@ namespace MIROZO.OpenNURBS
       OnBrep onBrep;
       if (pBrep != null)
       {
-        onBrep = new OnBrep(Module1.idm(pBrep.constNativePtr), true, null);
+        onBrep = new OnBrep(Module1.ON_Brep_New_Copy(pBrep.constNativePtr), true, null);
       }
       else
       {
@@ -744,7 +744,7 @@ namespace MIROZO.OpenNURBS
       OnBrep onBrep;
       if (pBrep != null)
       {
-        onBrep = new OnBrep(Module1.idm(pBrep.constNativePtr), true, null);
+        onBrep = new OnBrep(Module1.ON_Brep_New_Copy(pBrep.constNativePtr), true, null);
       }
       else
       {

@@ -26,7 +26,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (memory != null)
                 {
-                    list = Module1.etu(memory, capacity);
+                    list = Module1.ON_UuidIndexList_New(memory, capacity);
                 }
                 else
                 {
@@ -55,7 +55,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (memory != null)
                 {
-                    list = Module1.etu(memory);
+                    list = Module1.ON_UuidIndexList_New(memory);
                 }
                 else
                 {
@@ -90,7 +90,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (memory != null)
                 {
-                    list = Module1.etu(memory, cptr);
+                    list = Module1.ON_UuidIndexList_New(memory, cptr);
                 }
                 else
                 {
@@ -221,7 +221,7 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public unsafe int Count()
         {
-            return Module1.fwh(this.m_cptr);
+            return Module1.ON_UuidIndexList_Count(this.m_cptr);
         }
 
         /// <summary>
@@ -234,7 +234,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnUuidIndexList", "Empty");
             }
-            Module1.fwi(list);
+            Module1.ON_UuidIndexList_Empty(list);
         }
 
 

@@ -26,7 +26,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (memory != null)
                 {
-                    list = Module1.ffa(memory, capacity);
+                    list = Module1.ON_UuidList_New(memory, capacity);
                 }
                 else
                 {
@@ -55,7 +55,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (memory != null)
                 {
-                    list = Module1.ffa(memory);
+                    list = Module1.ON_UuidList_New(memory);
                 }
                 else
                 {
@@ -90,7 +90,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (memory != null)
                 {
-                    list = Module1.ffa(memory, cptr);
+                    list = Module1.ON_UuidList_New(memory, cptr);
                 }
                 else
                 {
@@ -216,7 +216,7 @@ namespace MIROZO.OpenNURBS
 
         public unsafe int Count()
         {
-            return Module1.hsk(this.m_cptr);
+            return Module1.ON_UuidList_Count(this.m_cptr);
         }
 
         /// <summary>
@@ -224,7 +224,7 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public unsafe Guid[] Array()
         {
-            int count = Module1.hsk(this.m_cptr);
+            int count = Module1.ON_UuidList_Count(this.m_cptr);
             if (count < 1)
             {
                 return null;
@@ -232,7 +232,7 @@ namespace MIROZO.OpenNURBS
             Guid[] guids = new Guid[count];
             // Ids are read one after another as 16-byte entries starting at the list's first
             // element; count is read once before the loop.
-            _GUID *uuid = Module1.hsl(this.m_cptr);
+            _GUID *uuid = Module1.ON_UuidList_get_m_viewport_ids(this.m_cptr);
             for (int i = 0; i < count; i++)
             {
                 guids[i] = Module1.CopyFromON_UUID(uuid);
@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnUuidList", "Empty");
             }
-            Module1.hsm(list);
+            Module1.ON_UuidList_Empty(list);
         }
 
         public unsafe void Destroy()
@@ -262,7 +262,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnUuidList", "Destroy");
             }
-            Module1.hsn(list);
+            Module1.ON_UuidList_Destroy(list);
         }
 
         public unsafe void Reserve(int capacity)
@@ -272,7 +272,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnUuidList", "Reserve");
             }
-            Module1.hso(list, capacity);
+            Module1.ON_UuidList_Reserve(list, capacity);
         }
 
         public unsafe void Compact()
@@ -282,7 +282,7 @@ namespace MIROZO.OpenNURBS
             {
                 throw new ConstException("OnUuidList", "Compact");
             }
-            Module1.hsp(list);
+            Module1.ON_UuidList_Compact(list);
         }
 
         /// <summary>
@@ -293,7 +293,7 @@ namespace MIROZO.OpenNURBS
         unsafe public bool Write(ref OnBinaryArchive archive)
         {
             ON_BinaryArchive *nativeArchive = archive.m_ptr;
-            return Module1.hst(this.m_cptr, nativeArchive);
+            return Module1.ON_UuidList_Write(this.m_cptr, nativeArchive);
         }
         /// <summary>
         /// Reading replaces list contents, so it requires the writable pointer.
@@ -307,7 +307,7 @@ namespace MIROZO.OpenNURBS
                 throw new ConstException("OnUuidList", "Read");
             }
             ON_BinaryArchive *nativeArchive = archive.m_ptr;
-            return Module1.hsu(list, nativeArchive);
+            return Module1.ON_UuidList_Read(list, nativeArchive);
         }
 
         private void jzo()

@@ -27,7 +27,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (memory != null)
                 {
-                    pair = Module1.hqv(memory);
+                    pair = Module1.ON_UuidPair_New(memory);
                 }
                 else
                 {

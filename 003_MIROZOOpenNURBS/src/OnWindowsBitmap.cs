@@ -112,7 +112,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void EmergencyDestroy()
     {
       ON_WindowsBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnWindowsBitmap", "EmergencyDestroy");
-      Module1.hyz(ptr);
+      Module1.ON_WindowsBitmap_EmergencyDestroy(ptr);
     }
 #endregion
 
@@ -121,7 +121,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Destroy()
     {
       ON_WindowsBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnWindowsBitmap", "Destroy");
-      Module1.hza(ptr);
+      Module1.ON_WindowsBitmap_Destroy(ptr);
     }
 #endregion
 
@@ -133,7 +133,7 @@ namespace MIROZO.OpenNURBS
       ON_WindowsBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnWindowsBitmap", "Create");
       // Reallocates the native image, so it needs a writable wrapper. Success is reported by the
       // returned bool, not by an exception.
-      return Module1.hzb(ptr, width, height, bpp);
+      return Module1.ON_WindowsBitmap_Create(ptr, width, height, bpp);
     }
 #endregion
 
@@ -145,7 +145,7 @@ namespace MIROZO.OpenNURBS
       // Writing only reads the bitmap, so it uses the const pointer and works on a const wrapper.
       // The archive's writable pointer is passed, and a null arg1 throws.
       ON_BinaryArchive* r_ptr1 = arg1.m_ptr; 
-      return Module1.hzc(ConstNativePointer, r_ptr1);
+      return Module1.ON_WindowsBitmap_WriteCompressed(ConstNativePointer, r_ptr1);
     }
 #endregion
 
@@ -157,7 +157,7 @@ namespace MIROZO.OpenNURBS
       // Reading replaces the image data, so it needs a writable wrapper.
       ON_WindowsBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnWindowsBitmap", "ReadCompressed");
       ON_BinaryArchive* r_ptr1 = arg1.m_ptr; 
-      return Module1.hzd(ptr, r_ptr1);
+      return Module1.ON_WindowsBitmap_ReadCompressed(ptr, r_ptr1);
     }
 #endregion
 
@@ -167,7 +167,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool WriteUncompressed(ref OnBinaryArchive arg1)
     {
       ON_BinaryArchive* r_ptr1 = arg1.m_ptr; 
-      return Module1.hze(ConstNativePointer, r_ptr1);
+      return Module1.ON_WindowsBitmap_WriteUncompressed(ConstNativePointer, r_ptr1);
     }
 #endregion
 
@@ -178,7 +178,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_WindowsBitmap* ptr = m_ptr; if( null==ptr ) throw new ConstException("OnWindowsBitmap", "ReadUncompressed");
       ON_BinaryArchive* r_ptr1 = arg1.m_ptr; 
-      return Module1.hzf(ptr, r_ptr1);
+      return Module1.ON_WindowsBitmap_ReadUncompressed(ptr, r_ptr1);
     }
 #endregion
 
@@ -187,7 +187,7 @@ namespace MIROZO.OpenNURBS
     public unsafe int PaletteColorCount()
     {
       // Read-only queries use ConstNativePointer and work on const and writable wrappers alike.
-      return Module1.hzg(ConstNativePointer);
+      return Module1.ON_WindowsBitmap_PaletteColorCount(ConstNativePointer);
     }
 #endregion
 
@@ -195,7 +195,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe int SizeofPalette()
     {
-      return Module1.hzh(ConstNativePointer);
+      return Module1.ON_WindowsBitmap_SizeofPalette(ConstNativePointer);
     }
 #endregion
 
@@ -204,7 +204,7 @@ namespace MIROZO.OpenNURBS
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool IsContiguous()
     {
-      return Module1.hzj(ConstNativePointer);
+      return Module1.ON_WindowsBitmap_IsContiguous(ConstNativePointer);
     }
 #endregion
 
@@ -212,7 +212,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnWindowsBitmap Duplicate()
     {
-      ON_WindowsBitmap* rc_ptr = Module1.hyx(ConstNativePointer);
+      ON_WindowsBitmap* rc_ptr = Module1.ON_WindowsBitmap_Duplicate(ConstNativePointer);
       if( null==rc_ptr ) return null;
       // The duplicate is owned and deleted by its new wrapper.
       return new OnWindowsBitmap(rc_ptr, true, null);
@@ -223,7 +223,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe static OnWindowsBitmap Cast( OnObject from )
     {
-      ON_WindowsBitmap* rc_ptr = Module1.ksx(from.m_ptr);
+      ON_WindowsBitmap* rc_ptr = Module1.ON_WindowsBitmap_Cast(from.m_ptr);
       if( null==rc_ptr ) return null;
       // The result shares from's native object and keeps from as owner, so from must outlive it. A
       // failed native cast gives null.
@@ -235,7 +235,7 @@ namespace MIROZO.OpenNURBS
 
     public static unsafe IOnWindowsBitmap ConstCast( IOnObject from )
     {
-      ON_WindowsBitmap* rc_ptr = Module1.hyw(((OnObject)@from).m_cptr);
+      ON_WindowsBitmap* rc_ptr = Module1.ON_WindowsBitmap_ConstCast(((OnObject)@from).m_cptr);
       if( null==rc_ptr ) return null;
       return new OnWindowsBitmap(rc_ptr, from);
     }

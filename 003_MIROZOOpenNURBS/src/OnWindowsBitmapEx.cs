@@ -102,7 +102,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe OnWindowsBitmapEx Duplicate()
     {
-      ON_WindowsBitmapEx* rc_ptr = Module1.gdc(ConstNativePointer);
+      ON_WindowsBitmapEx* rc_ptr = Module1.ON_WindowsBitmapEx_Duplicate(ConstNativePointer);
       if( null==rc_ptr ) return null;
       return new OnWindowsBitmapEx(rc_ptr, true, null);
     }
@@ -116,7 +116,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe new static OnWindowsBitmapEx Cast( OnObject from )
     {
-      ON_WindowsBitmapEx* rc_ptr = Module1.kri(from.m_ptr);
+      ON_WindowsBitmapEx* rc_ptr = Module1.ON_WindowsBitmapEx_Cast(from.m_ptr);
       if( null==rc_ptr ) return null;
       return new OnWindowsBitmapEx(rc_ptr, false, from);
     }
@@ -126,7 +126,7 @@ namespace MIROZO.OpenNURBS
 
     public new static unsafe IOnWindowsBitmapEx ConstCast( IOnObject from )
     {
-      ON_WindowsBitmapEx* rc_ptr = Module1.gdb(((OnObject)@from).m_cptr);
+      ON_WindowsBitmapEx* rc_ptr = Module1.ON_WindowsBitmapEx_ConstCast(((OnObject)@from).m_cptr);
       if( null==rc_ptr ) return null;
       return new OnWindowsBitmapEx(rc_ptr, from);
     }

@@ -36,7 +36,7 @@ namespace MIROZO.OpenNURBS
       bool constructed = false;
       try {
         if(tmp2 != null)
-          tmp1 = Module1.fbk(tmp2);
+          tmp1 = Module1.ONX_Model_Object_New(tmp2);
         else
           tmp1 = null;
         constructed = true;
@@ -59,7 +59,7 @@ namespace MIROZO.OpenNURBS
       bool constructed = false;
       try {
         if(tmp3 != null)
-          tmp2 = Module1.fbk(tmp3, tmp1);
+          tmp2 = Module1.ONX_Model_Object_New(tmp3, tmp1);
         else
           tmp2 = null;
         constructed = true;
@@ -151,7 +151,7 @@ namespace MIROZO.OpenNURBS
         if(this.m_bDoDelete) {
           if(!Module1.g_InShutDown) {
             tmp2a = tmp1;
-            Module1.fbl(tmp2a);
+            Module1.ONX_Model_Object_Dtor(tmp2a);
             Module1.delete((void *)tmp2a);
           }
         }
@@ -168,7 +168,7 @@ namespace MIROZO.OpenNURBS
         if(this.m_bDoDelete) {
           if(!Module1.g_InShutDown) {
             tmp2a = tmp1;
-            Module1.fbl(tmp2a);
+            Module1.ONX_Model_Object_Dtor(tmp2a);
             Module1.delete((void *)tmp2a);
           }
         }
@@ -252,14 +252,14 @@ namespace MIROZO.OpenNURBS
         ONX_Model_Object * tmp = this.m_ptr;
         if(tmp == null) throw new ConstException("OnXModel_Object", "property_m_attributes");
         // Copies value's attributes into the embedded ones; value must be non-null.
-        Module1.duz((ON_3dmObjectAttributes *)((byte *)tmp + 8), value.m_cptr);
+        Module1.ON_3dmObjectAttributes_set_m_attributes((ON_3dmObjectAttributes *)((byte *)tmp + 8), value.m_cptr);
       }
     }
 
     public unsafe void Dump(OnTextLog text_log)
     {
       // text_log must be non-null; unlike ValueReport there is no null check.
-      Module1.hgm(m_cptr, text_log.m_ptr);
+      Module1.ONX_Model_Object_Dump(m_cptr, text_log.m_ptr);
     }
 
     ~OnXModel_Object()

@@ -31,7 +31,7 @@ namespace MIROZO.OpenNURBS
       bool constructed = false;
       try {
         if(tmp2 != null)
-          tmp1 = Module1.fki(tmp2);
+          tmp1 = Module1.ONX_Model_RenderLight_New(tmp2);
         else
           tmp1 = null;
         constructed = true;
@@ -54,7 +54,7 @@ namespace MIROZO.OpenNURBS
       bool constructed = false;
       try {
         if(tmp3 != null)
-          tmp2 = Module1.fki(tmp3, tmp1);
+          tmp2 = Module1.ONX_Model_RenderLight_New(tmp3, tmp1);
         else
           tmp2 = null;
         constructed = true;
@@ -149,7 +149,7 @@ namespace MIROZO.OpenNURBS
         if(this.m_bDoDelete) {
           if(!Module1.g_InShutDown) {
             tmp2a = tmp1;
-            Module1.fkj(tmp2a);
+            Module1.ONX_Model_RenderLight_Dtor(tmp2a);
             Module1.delete((void *)tmp2a);
           }
         }
@@ -166,7 +166,7 @@ namespace MIROZO.OpenNURBS
         if(this.m_bDoDelete) {
           if(!Module1.g_InShutDown) {
             tmp2a = tmp1;
-            Module1.fkj(tmp2a);
+            Module1.ONX_Model_RenderLight_Dtor(tmp2a);
             Module1.delete((void *)tmp2a);
           }
         }
@@ -213,7 +213,7 @@ namespace MIROZO.OpenNURBS
         ONX_Model_RenderLight * tmp = this.m_ptr;
         if(tmp == null) throw new ConstException("OnXModel_RenderLight", "property_m_light");
         // Copies value's light into the embedded one; const wraps throw before any write.
-        Module1.dti((ON_Light *)tmp, value.m_cptr);
+        Module1.ON_Light_set_m_light((ON_Light *)tmp, value.m_cptr);
       }
     }
 
@@ -237,7 +237,7 @@ namespace MIROZO.OpenNURBS
         ONX_Model_RenderLight * tmp = this.m_ptr;
         if(tmp == null) throw new ConstException("OnXModel_RenderLight", "property_m_attributes");
         // Copies value's attributes into this light's embedded attributes; value must be non-null.
-        Module1.duz((ON_3dmObjectAttributes *)((byte *)tmp + 224), value.m_cptr);
+        Module1.ON_3dmObjectAttributes_set_m_attributes((ON_3dmObjectAttributes *)((byte *)tmp + 224), value.m_cptr);
       }
     }
 

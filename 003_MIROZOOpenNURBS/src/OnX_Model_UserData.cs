@@ -39,7 +39,7 @@ namespace MIROZO.OpenNURBS
       bool constructed = false;
       try {
         if(tmp2 != null)
-          tmp1 = Module1.ffe(tmp2);
+          tmp1 = Module1.ONX_Model_UserData_New(tmp2);
         else
           tmp1 = null;
         constructed = true;
@@ -63,7 +63,7 @@ namespace MIROZO.OpenNURBS
       bool constructed = false;
       try {
         if(tmp3 != null)
-          tmp2 = Module1.ffe(tmp3, tmp1);
+          tmp2 = Module1.ONX_Model_UserData_New(tmp3, tmp1);
         else
           tmp2 = null;
         constructed = true;
@@ -162,7 +162,7 @@ namespace MIROZO.OpenNURBS
           // are still cleared.
           if(!Module1.g_InShutDown) {
             tmp2a = tmp1;
-            Module1.fff(tmp2a);
+            Module1.ONX_Model_UserData_Dtor(tmp2a);
             Module1.delete((void *)tmp2a);
           }
         }
@@ -182,7 +182,7 @@ namespace MIROZO.OpenNURBS
         if(this.m_bDoDelete) {
           if(!Module1.g_InShutDown) {
             tmp2a = tmp1;
-            Module1.fff(tmp2a);
+            Module1.ONX_Model_UserData_Dtor(tmp2a);
             Module1.delete((void *)tmp2a);
           }
         }
@@ -238,7 +238,7 @@ namespace MIROZO.OpenNURBS
         ONX_Model_UserData * tmp = this.m_ptr;
         // Writing needs the writable pointer; const wraps throw here.
         if(tmp == null) throw new ConstException("OnX_Model_UserData", "property_m_goo");
-        Module1.fzf((ON_3dmGoo *)((byte *)tmp + 16), value.m_cptr);
+        Module1.ON_3dmGoo_set_m_goo((ON_3dmGoo *)((byte *)tmp + 16), value.m_cptr);
       }
     }
 

@@ -41,7 +41,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (pThis != null)
 				{
-					pRet = Module1.fbe(pThis, pP, pX, pY, pZ);
+					pRet = Module1.ON_Xform_New(pThis, pP, pX, pY, pZ);
 					DidCreate = true;
 				}
 				else
@@ -76,7 +76,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (pThis != null)
 				{
-					pRet = Module1.fbe(pThis, pMat);
+					pRet = Module1.ON_Xform_New(pThis, pMat);
 					DidCreate = true;
 				}
 				else
@@ -107,7 +107,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (pThis != null)
 				{
-					pRet = Module1.fbe(pThis, d);
+					pRet = Module1.ON_Xform_New(pThis, d);
 					DidCreate = true;
 				}
 				else
@@ -138,7 +138,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (pThis != null)
 				{
-					pRet = Module1.fbe(pThis, d);
+					pRet = Module1.ON_Xform_New(pThis, d);
 					DidCreate = true;
 				}
 				else
@@ -168,7 +168,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if (pThis != null)
 				{
-					pRet = Module1.fbe(pThis);
+					pRet = Module1.ON_Xform_New(pThis);
 					DidCreate = true;
 				}
 				else
@@ -460,7 +460,7 @@ namespace MIROZO.OpenNURBS
 		public unsafe bool IsValid()
 		{
 			// Reads use m_cptr, so query methods work on read-only wrappers too.
-			bool ret = Module1.hcr(m_cptr);
+			bool ret = Module1.ON_Xform_IsValid(m_cptr);
 			return ret;
 		}	//	IsValid()
 
@@ -479,13 +479,13 @@ namespace MIROZO.OpenNURBS
 		public unsafe bool IsIdentity()
 		{
 			// A tolerance of 0 selects exact floating point equality.
-			bool ret = Module1.hcs(m_cptr, 0);
+			bool ret = Module1.ON_Xform_IsIdentity(m_cptr, 0);
 			return ret;
 		}
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsIdentity(double zero_tolerance)
 		{
-			bool ret = Module1.hcs(m_cptr, zero_tolerance);
+			bool ret = Module1.ON_Xform_IsIdentity(m_cptr, zero_tolerance);
 			return ret;
 		}	//	IsIdentity()
 
@@ -503,7 +503,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsTranslation(double zero_tolerance)
 		{
-			bool ret = Module1.hct(m_cptr, zero_tolerance);
+			bool ret = Module1.ON_Xform_IsTranslation(m_cptr, zero_tolerance);
 			return ret;
 		}	//	IsTranslation(zero_tolerance)
 
@@ -514,7 +514,7 @@ namespace MIROZO.OpenNURBS
 		[return: MarshalAs(UnmanagedType.U1)]
 		public unsafe bool IsZero()
 		{
-			bool ret = Module1.hcu(m_cptr);
+			bool ret = Module1.ON_Xform_IsZero(m_cptr);
 			return ret;
 		}	//	IsZero()
 
@@ -530,7 +530,7 @@ namespace MIROZO.OpenNURBS
 		//
 		public unsafe int IsSimilarity()
 		{
-			int ret = Module1.hcv(m_cptr);
+			int ret = Module1.ON_Xform_IsSimilarity(m_cptr);
 			return ret;
 		}	//	IsSimilarity()
 
@@ -546,7 +546,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnXform", "Transpose");
 			}
 			// Transposes in place. A read-only wrapper throws above before this call is reached.
-			Module1.hcw(ptr);
+			Module1.ON_Xform_Transpose(ptr);
 		}	//	Transpose()
 
 		//
@@ -557,7 +557,7 @@ namespace MIROZO.OpenNURBS
 		{
 			// The second argument is 0 here; no other value is passed to this call from this
 			// wrapper.
-			int ret = Module1.hcx(m_cptr, 0);
+			int ret = Module1.ON_Xform_Rank(m_cptr, 0);
 			return ret;
 		}	//	Rank()
 
@@ -570,7 +570,7 @@ namespace MIROZO.OpenNURBS
 		{
 			// The second argument is 0 here; no other value is passed to this call from this
 			// wrapper.
-			double ret = Module1.hcy(m_cptr, 0);
+			double ret = Module1.ON_Xform_Determinant(m_cptr, 0);
 			return ret;
 		}	//	Determinant()
 
@@ -600,7 +600,7 @@ namespace MIROZO.OpenNURBS
 			}
 			// The matrix is inverted in place through the writable pointer. The returned flag
 			// reports whether inversion succeeded.
-			bool ret = Module1.hcz(ptr, 0);
+			bool ret = Module1.ON_Xform_Invert(ptr, 0);
 			return ret;
 		}	//	Invert()
 
@@ -616,7 +616,7 @@ namespace MIROZO.OpenNURBS
 			// here has a null m_ptr at this point.
 			ON_Xform* temp_N_xform = N_xform.m_ptr;
 
-			double ret = (Module1.hdb(m_cptr, temp_N_xform));
+			double ret = (Module1.ON_Xform_GetSurfaceNormalXform(m_cptr, temp_N_xform));
 
 			return (ret);
 		}	//	GetSurfaceNormalXform(N_xform)
@@ -644,7 +644,7 @@ namespace MIROZO.OpenNURBS
 			ON_Xform* temp_N_xform = N_xform.m_ptr;
 
 
-			double ret = (Module1.hdc(m_cptr, temp_P_xform, temp_N_xform));
+			double ret = (Module1.ON_Xform_GetMappingXforms(m_cptr, temp_P_xform, temp_N_xform));
 
 			return (ret);
 		}	//	GetMappingXforms(P_xform,N_xform)
@@ -667,7 +667,7 @@ namespace MIROZO.OpenNURBS
 		public unsafe void ActOnLeft(double x, double y, double z, double w, ref On4dPoint ans)
 		{
 			// The result goes into ans through its writable pointer.
-			Module1.hdd(m_cptr, x, y, z, w, Module1.iyc(ans.m_ptr));
+			Module1.ON_Xform_ActOnLeft(m_cptr, x, y, z, w, Module1.ON_4dPoint_ActOnLeft(ans.m_ptr));
 		}	//	ActOnLeft(x,y,z,w,ans)
 
 		//
@@ -687,7 +687,7 @@ namespace MIROZO.OpenNURBS
 		/// Receives the result</param>
 		public unsafe void ActOnRight(double x, double y, double z, double w, ref On4dPoint ans)
 		{
-			Module1.hde(m_cptr, x, y, z, w, Module1.iyc(ans.m_ptr));
+			Module1.ON_Xform_ActOnRight(m_cptr, x, y, z, w, Module1.ON_4dPoint_ActOnLeft(ans.m_ptr));
 		}	//	ActOnRight(x,y,z,w,ans)
 
 		//
@@ -701,7 +701,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnXform", "Zero");
 			}
-			Module1.hdf(ptr);
+			Module1.ON_Xform_Zero(ptr);
 		}	//	Zero()
 
 		//
@@ -716,7 +716,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnXform", "Identity");
 			}
-			Module1.hdg(ptr);
+			Module1.ON_Xform_Identity(ptr);
 		}	//	Identity()
 
 		//
@@ -733,7 +733,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnXform", "Diagonal");
 			}
-			Module1.hdh(ptr, arg1);
+			Module1.ON_Xform_Diagonal(ptr, arg1);
 		}	//	Diagonal(d)
 
 		//
@@ -763,7 +763,7 @@ namespace MIROZO.OpenNURBS
 			// InvalidCastException. A null argument gets past the cast and then fails when its
 			// pointer field is read.
 			OnPlane sharp_plane = (OnPlane)plane;
-			Module1.hdi(ptr, sharp_plane.m_cptr, x_scale_factor, y_scale_factor, z_scale_factor);
+			Module1.ON_Xform_Scale(ptr, sharp_plane.m_cptr, x_scale_factor, y_scale_factor, z_scale_factor);
 		}	//	Scale(plane,x_scale_factor,y_scale_factor,z_scale_factor)
 
 		//
@@ -783,7 +783,7 @@ namespace MIROZO.OpenNURBS
 			}
 			On3dPoint sharp_fixed_point = (On3dPoint)fixed_point;
 			// The point is passed by value, so the native call receives a copy of the fixed point.
-			Module1.hdi(ptr, *(sharp_fixed_point.constPointer), scale_factor);
+			Module1.ON_Xform_Scale(ptr, *(sharp_fixed_point.constPointer), scale_factor);
 		}	//	Scale(fixed_point,scale_factor)
 
 		//
@@ -801,7 +801,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnXform", "Scale");
 			}
 			On3dVector sharp_scale_vector = (On3dVector)scale_vector;
-			Module1.hdi(ptr, sharp_scale_vector.m_cptr);
+			Module1.ON_Xform_Scale(ptr, sharp_scale_vector.m_cptr);
 		}	//	Scale(scale_vector)
 
 		//
@@ -822,7 +822,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnXform", "Scale");
 			}
-			Module1.hdi(ptr, x_scale_factor, y_scale_factor, z_scale_factor);
+			Module1.ON_Xform_Scale(ptr, x_scale_factor, y_scale_factor, z_scale_factor);
 		}	//	Scale(x_scale_factor,y_scale_factor,z_scale_factor)
 
 		//
@@ -850,7 +850,7 @@ namespace MIROZO.OpenNURBS
 			On3dVector sharp_x1 = (On3dVector)x1;
 			On3dVector sharp_y1 = (On3dVector)y1;
 			On3dVector sharp_z1 = (On3dVector)z1;
-			Module1.hdj(ptr, sharp_plane.m_cptr, sharp_x1.m_cptr, sharp_y1.m_cptr, sharp_z1.m_cptr);
+			Module1.ON_Xform_Shear(ptr, sharp_plane.m_cptr, sharp_x1.m_cptr, sharp_y1.m_cptr, sharp_z1.m_cptr);
 		}	//	Shear(plane,x1,y1,z1)
 
 		//
@@ -870,7 +870,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnXform", "Translation");
 			}
-			Module1.hdk(ptr, dx, dy, dz);
+			Module1.ON_Xform_Translation(ptr, dx, dy, dz);
 		}	//	Translation(dx,dy,dz)
 
 		//
@@ -887,7 +887,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnXform", "Translation");
 			}
 			On3dVector sharp_d = (On3dVector)d;
-			Module1.hdk(ptr, sharp_d.m_cptr);
+			Module1.ON_Xform_Translation(ptr, sharp_d.m_cptr);
 		}	//	Translation(d)
 
 		//
@@ -904,7 +904,7 @@ namespace MIROZO.OpenNURBS
 				throw new ConstException("OnXform", "PlanarProjection");
 			}
 			OnPlane sharp_plane = (OnPlane)plane;
-			Module1.hdl(ptr, sharp_plane.m_cptr);
+			Module1.ON_Xform_PlanarProjection(ptr, sharp_plane.m_cptr);
 		}	//	PlanarProjection(plane)
 
 		//
@@ -924,7 +924,7 @@ namespace MIROZO.OpenNURBS
 			}
 			OnPlane sharp_plane0 = (OnPlane)plane0;
 			OnPlane sharp_plane1 = (OnPlane)plane1;
-			Module1.hdm(ptr, sharp_plane0.m_cptr, sharp_plane1.m_cptr);
+			Module1.ON_Xform_Rotation(ptr, sharp_plane0.m_cptr, sharp_plane1.m_cptr);
 		}	//	Rotation(plane0,plane1)
 
 		//
@@ -965,7 +965,7 @@ namespace MIROZO.OpenNURBS
 			On3dVector sharp_X1 = (On3dVector)X1;
 			On3dVector sharp_Y1 = (On3dVector)Y1;
 			On3dVector sharp_Z1 = (On3dVector)Z1;
-			Module1.hdm(ptr, sharp_P0.constPointer, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_P1.constPointer, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr);
+			Module1.ON_Xform_Rotation(ptr, sharp_P0.constPointer, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_P1.constPointer, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr);
 		}	//	Rotation(P0,X0,Y0,Z0,P1,X1,Y1,Z1)
 
 		//
@@ -998,7 +998,7 @@ namespace MIROZO.OpenNURBS
 			On3dVector sharp_X1 = (On3dVector)X1;
 			On3dVector sharp_Y1 = (On3dVector)Y1;
 			On3dVector sharp_Z1 = (On3dVector)Z1;
-			Module1.hdm(ptr, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr);
+			Module1.ON_Xform_Rotation(ptr, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr);
 		}	//	Rotation(X0,Y0,Z0,X1,Y1,Z1)
 
 		//
@@ -1027,7 +1027,7 @@ namespace MIROZO.OpenNURBS
 			On3dPoint sharp_rotation_center = (On3dPoint)rotation_center;
 			// These arguments are dereferenced, so a wrapper whose pointer is null here cannot be
 			// used.
-			Module1.hdm(ptr, *(sharp_start_dir.m_cptr), *(sharp_end_dir.m_cptr), *(sharp_rotation_center.constPointer));
+			Module1.ON_Xform_Rotation(ptr, *(sharp_start_dir.m_cptr), *(sharp_end_dir.m_cptr), *(sharp_rotation_center.constPointer));
 		}	//	Rotation(start_dir,end_dir,rotation_center)
 
 		//
@@ -1051,7 +1051,7 @@ namespace MIROZO.OpenNURBS
 			}
 			On3dVector sharp_rotation_axis = (On3dVector)rotation_axis;
 			On3dPoint sharp_rotation_center = (On3dPoint)rotation_center;
-			Module1.hdm(ptr, angle_radians, *(sharp_rotation_axis.m_cptr), *(sharp_rotation_center.constPointer));
+			Module1.ON_Xform_Rotation(ptr, angle_radians, *(sharp_rotation_axis.m_cptr), *(sharp_rotation_center.constPointer));
 		}	//	Rotation(angle_radians,rotation_axis,rotation_center)
 
 		//
@@ -1077,7 +1077,7 @@ namespace MIROZO.OpenNURBS
 			}
 			On3dVector sharp_rotation_axis = (On3dVector)rotation_axis;
 			On3dPoint sharp_rotation_center = (On3dPoint)rotation_center;
-			Module1.hdm(ptr, sin_angle, cos_angle, *(sharp_rotation_axis.m_cptr), *(sharp_rotation_center.constPointer));
+			Module1.ON_Xform_Rotation(ptr, sin_angle, cos_angle, *(sharp_rotation_axis.m_cptr), *(sharp_rotation_center.constPointer));
 		}	//	Rotation(sin_angle,cos_angle,rotation_axis,rotation_center)
 
 		//
@@ -1098,7 +1098,7 @@ namespace MIROZO.OpenNURBS
 			}
 			On3dPoint sharp_point_on_mirror_plane = (On3dPoint)point_on_mirror_plane;
 			On3dVector sharp_normal_to_mirror_plane = (On3dVector)normal_to_mirror_plane;
-			Module1.hdn(ptr, *(sharp_point_on_mirror_plane.constPointer), *(sharp_normal_to_mirror_plane.m_cptr));
+			Module1.ON_Xform_Mirror(ptr, *(sharp_point_on_mirror_plane.constPointer), *(sharp_normal_to_mirror_plane.m_cptr));
 		}	//	Mirror(point_on_mirror_plane,normal_to_mirror_plane)
 
 		//
@@ -1143,7 +1143,7 @@ namespace MIROZO.OpenNURBS
 			On3dVector sharp_Y1 = (On3dVector)Y1;
 			On3dVector sharp_Z1 = (On3dVector)Z1;
 			// The boolean result is passed back to the caller unchanged.
-			bool ret = Module1.hdo(ptr, sharp_P0.constPointer, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_P1.constPointer, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr);
+			bool ret = Module1.ON_Xform_ChangeBasis(ptr, sharp_P0.constPointer, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_P1.constPointer, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr);
 			return ret;
 		}	//	ChangeBasis(P0,X0,Y0,Z0,P1,X1,Y1,Z1)
 
@@ -1180,7 +1180,7 @@ namespace MIROZO.OpenNURBS
 			On3dVector sharp_X1 = (On3dVector)X1;
 			On3dVector sharp_Y1 = (On3dVector)Y1;
 			On3dVector sharp_Z1 = (On3dVector)Z1;
-			bool ret = (Module1.hdo(ptr, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr));
+			bool ret = (Module1.ON_Xform_ChangeBasis(ptr, sharp_X0.m_cptr, sharp_Y0.m_cptr, sharp_Z0.m_cptr, sharp_X1.m_cptr, sharp_Y1.m_cptr, sharp_Z1.m_cptr));
 			return ret;
 		}	//	ChangeBasis(X0,Y0,Z0,X1,Y1,Z1)
 
@@ -1204,7 +1204,7 @@ namespace MIROZO.OpenNURBS
 			}
 			OnPlane sharp_plane0 = (OnPlane)plane0;
 			OnPlane sharp_plane1 = (OnPlane)plane1;
-			bool ret = Module1.hdo(ptr, sharp_plane0.m_cptr, sharp_plane1.m_cptr);
+			bool ret = Module1.ON_Xform_ChangeBasis(ptr, sharp_plane0.m_cptr, sharp_plane1.m_cptr);
 			return ret;
 		}	//	ChangeBasis(plane0,plane1)
 
@@ -1234,7 +1234,7 @@ namespace MIROZO.OpenNURBS
 			On3dVector sharp_cam_x = (On3dVector)cam_x;
 			On3dVector sharp_cam_y = (On3dVector)cam_y;
 			On3dVector sharp_cam_z = (On3dVector)cam_z;
-			Module1.hdp(ptr, sharp_CameraLocation.constPointer, sharp_cam_x.m_cptr, sharp_cam_y.m_cptr, sharp_cam_z.m_cptr);
+			Module1.ON_Xform_WorldToCamera(ptr, sharp_CameraLocation.constPointer, sharp_cam_x.m_cptr, sharp_cam_y.m_cptr, sharp_cam_z.m_cptr);
 		}	//	WorldToCamera(CameraLocation,cam_x,cam_y,cam_z)
 
 		//
@@ -1263,7 +1263,7 @@ namespace MIROZO.OpenNURBS
 			On3dVector sharp_cam_x = (On3dVector)cam_x;
 			On3dVector sharp_cam_y = (On3dVector)cam_y;
 			On3dVector sharp_cam_z = (On3dVector)cam_z;
-			Module1.hdq(ptr, sharp_CameraLocation.constPointer, sharp_cam_x.m_cptr, sharp_cam_y.m_cptr, sharp_cam_z.m_cptr);
+			Module1.ON_Xform_CameraToWorld(ptr, sharp_CameraLocation.constPointer, sharp_cam_x.m_cptr, sharp_cam_y.m_cptr, sharp_cam_z.m_cptr);
 		}	//	CameraToWorld(CameraLocation,cam_x,cam_y,cam_z)
 
 		//
@@ -1307,7 +1307,7 @@ namespace MIROZO.OpenNURBS
 			}
 			// __unnamed005 and __unnamed006 are the near and far clipping distances, passed in
 			// that order.
-			bool ret = Module1.hdr(ptr, temp_perspective, left, right, bottom, top, __unnamed005, __unnamed006);
+			bool ret = Module1.ON_Xform_CameraToClip(ptr, temp_perspective, left, right, bottom, top, __unnamed005, __unnamed006);
 			return ret;
 		}	//	CameraToClip(perspective,left,right,bottom,top,near_z,far_z)
 
@@ -1352,7 +1352,7 @@ namespace MIROZO.OpenNURBS
 			}
 			// __unnamed005 and __unnamed006 are the near and far clipping distances, passed in
 			// that order.
-			bool ret = Module1.hds(ptr, temp_perspective, left, right, bottom, top, __unnamed005, __unnamed006);
+			bool ret = Module1.ON_Xform_ClipToCamera(ptr, temp_perspective, left, right, bottom, top, __unnamed005, __unnamed006);
 			return ret;
 		}	//	ClipToCamera(perspective,left,right,bottom,top,near_z,far_z)
 
@@ -1370,7 +1370,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnXform", "ClipToScreen");
 			}
-			bool ret = Module1.hdt(ptr, left, right, bottom, top, near_z, far_z);
+			bool ret = Module1.ON_Xform_ClipToScreen(ptr, left, right, bottom, top, near_z, far_z);
 			return ret;
 		}	//	ClipToScreen(left,right,bottom,top,near_z,far_z)
 
@@ -1388,7 +1388,7 @@ namespace MIROZO.OpenNURBS
 			{
 				throw new ConstException("OnXform", "ScreenToClip");
 			}
-			bool ret = Module1.hdu(ptr, left, right, bottom, top, near_z, far_z);
+			bool ret = Module1.ON_Xform_ScreenToClip(ptr, left, right, bottom, top, near_z, far_z);
 			return ret;
 		}	//	ScreenToClip(left,right,bottom,top,near_z,far_z)
 
@@ -1415,7 +1415,7 @@ namespace MIROZO.OpenNURBS
 			OnInterval sharp_new_interval = (OnInterval)new_interval;
 			// Both intervals are dereferenced and passed by value. dir is forwarded without a
 			// range check.
-			bool ret = (Module1.hdv(ptr, dir, *(sharp_old_interval.m_cptr), *(sharp_new_interval.m_cptr)));
+			bool ret = (Module1.ON_Xform_IntervalChange(ptr, dir, *(sharp_old_interval.m_cptr), *(sharp_new_interval.m_cptr)));
 			return ret;
 		}	//	IntervalChange(dir,old_interval,new_interval)
 

@@ -12,7 +12,7 @@ internal unsafe partial struct ON_Interval
 	[SpecialName]
 	public unsafe static void Initialize(ON_Interval* interval)
 	{
-		Module1.eyh(interval);
+		Module1.ON_Interval_Initialize(interval);
 		return;
 	}
 }
@@ -22,13 +22,13 @@ internal unsafe partial struct ON_wString
 	[SpecialName]
 	public unsafe static void Assign(ON_wString* target, ON_wString* source)
 	{
-		Module1.eta(target, source);
+		Module1.ON_wString_Assign(target, source);
 		return;
 	}
 	[SpecialName]
 	public unsafe static void Release(ON_wString* text)
 	{
-		Module1.etb(text);
+		Module1.ON_wString_Release(text);
 		return;
 	}
 }

@@ -653,17 +653,17 @@ private unsafe void DestroyOnFinalize()
 			/// </summary>
 			public unsafe bool IsTriangle()
 			{
-				bool b = Module1.jid(ConstNativePointer);
+				bool b = Module1.ON_MeshTopologyFace_IsTriangle(ConstNativePointer);
 				return (b);
 			}
 			public unsafe bool IsQuad()
 			{
-				bool b = Module1.jie(ConstNativePointer);
+				bool b = Module1.ON_MeshTopologyFace_IsQuad(ConstNativePointer);
 				return (b);
 			}
 			public unsafe bool IsValid()
 			{
-				bool b = Module1.jif(ConstNativePointer);
+				bool b = Module1.ON_MeshTopologyFace_IsValid(ConstNativePointer);
 				return (b);
 			}
 			protected virtual void Dispose(bool disposing)
