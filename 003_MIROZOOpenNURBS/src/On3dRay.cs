@@ -79,7 +79,7 @@ namespace MIROZO.OpenNURBS
       {
         if (ptrHeap!=null)
         {
-	        ptr_i = OpenNurbsPINVOKE.gnv(ptrHeap);
+	        ptr_i = OpenNurbsPINVOKE.ON_3dRay_New(ptrHeap);
           success = true;
         }
         else
@@ -116,7 +116,7 @@ namespace MIROZO.OpenNURBS
       // during shutdown and for rays this wrapper does not own.
       if (null != tmp && m_bDoDelete && !OpenNurbsPINVOKE.g_InShutDown)
       {
-        { OpenNurbsPINVOKE.ezp(tmp); }
+        { OpenNurbsPINVOKE.ON_3dRay_Dtor(tmp); }
         OpenNurbsPINVOKE.delete(tmp);
       }
       m_bDoDelete = false;
@@ -132,7 +132,7 @@ namespace MIROZO.OpenNURBS
       ON_3dRay* tmp = this.m_ptr;
       if (null != tmp && m_bDoDelete && !OpenNurbsPINVOKE.g_InShutDown)
       {
-        { OpenNurbsPINVOKE.ezp(tmp); }
+        { OpenNurbsPINVOKE.ON_3dRay_Dtor(tmp); }
         OpenNurbsPINVOKE.delete(tmp);
       }
       m_bDoDelete = false;

@@ -101,7 +101,7 @@ namespace MIROZO.OpenNURBS
         // dereferences null.
         if (ptrHeap!=null)
         {
-	        ptr_i = OpenNurbsPINVOKE.fno(ptrHeap, arg1.X, arg1.Y, arg1.Z);
+	        ptr_i = OpenNurbsPINVOKE.ON_3dVector_New(ptrHeap, arg1.X, arg1.Y, arg1.Z);
           success = true;
         }
         else
@@ -129,7 +129,7 @@ namespace MIROZO.OpenNURBS
       {
         if (ptrHeap!=null)
         {
-	        ptr_i = OpenNurbsPINVOKE.fno(ptrHeap, ptr_arg1);
+	        ptr_i = OpenNurbsPINVOKE.ON_3dVector_New(ptrHeap, ptr_arg1);
           success = true;
         }
         else
@@ -156,7 +156,7 @@ namespace MIROZO.OpenNURBS
       {
         if (ptrHeap!=null)
         {
-	        ptr_i = OpenNurbsPINVOKE.fno(ptrHeap, ptr_arg1);
+	        ptr_i = OpenNurbsPINVOKE.ON_3dVector_New(ptrHeap, ptr_arg1);
           success = true;
         }
         else
@@ -181,7 +181,7 @@ namespace MIROZO.OpenNURBS
       {
         if (ptrHeap!=null)
         {
-	        ptr_i = OpenNurbsPINVOKE.fno(ptrHeap, x, y, z);
+	        ptr_i = OpenNurbsPINVOKE.ON_3dVector_New(ptrHeap, x, y, z);
           success = true;
         }
         else
@@ -209,7 +209,7 @@ namespace MIROZO.OpenNURBS
       {
         if (ptrHeap!=null)
         {
-	        ptr_i = OpenNurbsPINVOKE.fno(ptrHeap, 0.0, 0.0, 0.0);
+	        ptr_i = OpenNurbsPINVOKE.ON_3dVector_New(ptrHeap, 0.0, 0.0, 0.0);
           success = true;
         }
         else
@@ -343,7 +343,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static unsafe IOn3dVector UnitVector(int arg1)
     {
-      ON_3dVector* ptr_result = OpenNurbsPINVOKE.joa(arg1);
+      ON_3dVector* ptr_result = OpenNurbsPINVOKE.ON_3dVector_UnitVector(arg1);
       On3dVector ret = null;
       ret = new On3dVector(ptr_result, (object)null);
       return ret;
@@ -357,7 +357,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
       if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_MultiplicationAssignment");
-      OpenNurbsPINVOKE.joe(ptr_arg1, arg2);
+      OpenNurbsPINVOKE.ON_3dVector_op_MulAssign(ptr_arg1, arg2);
       return arg1;
     }
     [System.Runtime.CompilerServices.SpecialName]
@@ -365,7 +365,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
       if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_DivisionAssignment");
-      OpenNurbsPINVOKE.jof(ptr_arg1, arg2);
+      OpenNurbsPINVOKE.ON_3dVector_op_DivAssign(ptr_arg1, arg2);
       return arg1;
     }
     /// <summary>
@@ -378,7 +378,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
       if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_AdditionAssignment");
       ON_3dVector* ptr_arg2 = real_arg2.m_cptr;
-      OpenNurbsPINVOKE.jog(ptr_arg1, ptr_arg2);
+      OpenNurbsPINVOKE.ON_3dVector_op_AddAssign(ptr_arg1, ptr_arg2);
       return arg1;
     }
     [System.Runtime.CompilerServices.SpecialName]
@@ -388,7 +388,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* ptr_arg1 = arg1.m_ptr;
       if (ptr_arg1==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "op_SubtractionAssignment");
       ON_3dVector* ptr_arg2 = real_arg2.m_cptr;
-      OpenNurbsPINVOKE.joh(ptr_arg1, ptr_arg2);
+      OpenNurbsPINVOKE.ON_3dVector_op_SubAssign(ptr_arg1, ptr_arg2);
       return arg1;
     }
     public static unsafe double operator *(On3dVector arg1, IOn4dPoint arg2)
@@ -396,28 +396,28 @@ namespace MIROZO.OpenNURBS
       ON_4dPoint* ptr_arg2 = ((On4dPoint)arg2).m_cptr;
       // Dot product with the other operand; the 0.0F starting value is always overwritten.
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Mul(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe double operator *(On3dVector arg1, IOn3fVector arg2)
     {
       ON_3fVector* ptr_arg2 = ((On3fVector)arg2).m_cptr;
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Mul(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe double operator *(On3dVector arg1, IOn3dPoint arg2)
     {
       ON_3dPoint* ptr_arg2 = ((On3dPoint)arg2).constPointer;
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Mul(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe double operator *(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.joi(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Mul(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     /// <summary>
@@ -431,7 +431,7 @@ namespace MIROZO.OpenNURBS
       {
         ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
         bool ret = false;
-        ret = OpenNurbsPINVOKE.jol(arg1.m_cptr, ptr_arg2);
+        ret = OpenNurbsPINVOKE.ON_3dVector_op_Eq(arg1.m_cptr, ptr_arg2);
         return ret;
       }
       return false;
@@ -450,76 +450,76 @@ namespace MIROZO.OpenNURBS
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jom(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Le(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe bool operator >=(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jon(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Ge(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe bool operator <(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.joo(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Lt(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public static unsafe bool operator >(On3dVector arg1, IOn3dVector arg2)
     {
       ON_3dVector* ptr_arg2 = ((On3dVector)arg2).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jop(arg1.m_cptr, ptr_arg2);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Gt(arg1.m_cptr, ptr_arg2);
       return ret;
     }
     public virtual unsafe bool IsValid()
     {
       bool ret = false;
-      ret = OpenNurbsPINVOKE.joq(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsValid(m_cptr);
       return ret;
     }
     public unsafe void Set(double x, double y, double z)
     {
       ON_3dVector* ptr_i  = m_ptr;
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "Set");
-      OpenNurbsPINVOKE.jor(ptr_i, x, y, z);
+      OpenNurbsPINVOKE.ON_3dVector_Set(ptr_i, x, y, z);
     }
     public unsafe int MaximumCoordinateIndex()
     {
       int ret = 0;
-      ret = OpenNurbsPINVOKE.jos(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_MaximumCoordinateIndex(m_cptr);
       return ret;
     }
     public unsafe double MaximumCoordinate()
     {
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.jot(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_MaximumCoordinate(m_cptr);
       return ret;
     }
     public unsafe int MinimumCoordinateIndex()
     {
       int ret = 0;
-      ret = OpenNurbsPINVOKE.jou(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_MinimumCoordinateIndex(m_cptr);
       return ret;
     }
     public unsafe double MinimumCoordinate()
     {
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.jov(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_MinimumCoordinate(m_cptr);
       return ret;
     }
     public unsafe double LengthSquared()
     {
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.jow(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_LengthSquared(m_cptr);
       return ret;
     }
     public unsafe double Length()
     {
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.jox(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_Length(m_cptr);
       return ret;
     }
     public unsafe int IsParallelTo(IOn3dVector other)
@@ -527,54 +527,54 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
       int ret = 0;
       // Default tolerance is one degree in radians (pi / 180 = 0.0174533).
-      ret = OpenNurbsPINVOKE.joy(m_cptr, ptr_other, 0.017453292519943295);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsParallelTo(m_cptr, ptr_other, 0.017453292519943295);
       return ret;
     }
     public unsafe int IsParallelTo(IOn3dVector other, double angle_tolerance)
     {
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
       int ret = 0;
-      ret = OpenNurbsPINVOKE.joy(m_cptr, ptr_other, angle_tolerance);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsParallelTo(m_cptr, ptr_other, angle_tolerance);
       return ret;
     }
     public unsafe bool IsPerpendicularTo(IOn3dVector other)
     {
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.joz(m_cptr, ptr_other, 0.017453292519943295);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsPerpendicularTo(m_cptr, ptr_other, 0.017453292519943295);
       return ret;
     }
     public unsafe bool IsPerpendicularTo(IOn3dVector other, double angle_tolerance)
     {
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.joz(m_cptr, ptr_other, angle_tolerance);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsPerpendicularTo(m_cptr, ptr_other, angle_tolerance);
       return ret;
     }
     public unsafe double Fuzz()
     {
       double ret = 0.0F;
       // Default tolerance is 1e-12.
-      ret = OpenNurbsPINVOKE.jpa(m_cptr, 1e-12);
+      ret = OpenNurbsPINVOKE.ON_3dVector_Fuzz(m_cptr, 1e-12);
       return ret;
     }
     public unsafe double Fuzz(double tolerance)
     {
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.jpa(m_cptr, tolerance);
+      ret = OpenNurbsPINVOKE.ON_3dVector_Fuzz(m_cptr, tolerance);
       return ret;
     }
     public unsafe void Zero()
     {
       ON_3dVector* ptr_i  = m_ptr;
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "Zero");
-      OpenNurbsPINVOKE.jpb(ptr_i);
+      OpenNurbsPINVOKE.ON_3dVector_Zero(ptr_i);
     }
     public unsafe void Reverse()
     {
       ON_3dVector* ptr_i  = m_ptr;
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "Reverse");
-      OpenNurbsPINVOKE.jpc(ptr_i);
+      OpenNurbsPINVOKE.ON_3dVector_Reverse(ptr_i);
     }
     /// <summary>
     /// Changes the vector in place, so a read-only wrapper throws ConstException.
@@ -584,7 +584,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* ptr_i  = m_ptr;
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "Unitize");
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jpd(ptr_i);
+      ret = OpenNurbsPINVOKE.ON_3dVector_Unitize(ptr_i);
       return ret;
     }
     public unsafe double LengthAndUnitize()
@@ -592,25 +592,25 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* ptr_i  = m_ptr;
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "LengthAndUnitize");
       double ret = 0.0F;
-      ret = OpenNurbsPINVOKE.jpe(ptr_i);
+      ret = OpenNurbsPINVOKE.ON_3dVector_LengthAndUnitize(ptr_i);
       return ret;
     }
     public unsafe bool IsTiny()
     {
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jpf(m_cptr, 1e-12);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsTiny(m_cptr, 1e-12);
       return ret;
     }
     public unsafe bool IsTiny(double tiny_tol)
     {
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jpf(m_cptr, tiny_tol);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsTiny(m_cptr, tiny_tol);
       return ret;
     }
     public unsafe bool IsZero()
     {
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jpg(m_cptr);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsZero(m_cptr);
       return ret;
     }
     /// <summary>
@@ -625,7 +625,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* ptr_arg3 = ((On3dPoint)arg3).constPointer;
       ON_3dPoint* ptr_arg1 = ((On3dPoint)arg1).constPointer;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jpi(this_ptr, ptr_arg1, ptr_arg2, ptr_arg3);
+      ret = OpenNurbsPINVOKE.ON_3dVector_PerpendicularTo(this_ptr, ptr_arg1, ptr_arg2, ptr_arg3);
       return ret;
     }
     public unsafe bool PerpendicularTo(IOn3dVector arg1)
@@ -634,7 +634,7 @@ namespace MIROZO.OpenNURBS
       if (this_ptr==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "PerpendicularTo");
       ON_3dVector* ptr_arg1 = ((On3dVector)arg1).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jpi(this_ptr, ptr_arg1);
+      ret = OpenNurbsPINVOKE.ON_3dVector_PerpendicularTo(this_ptr, ptr_arg1);
       return ret;
     }
     public unsafe void Transform(IOnXform arg1)
@@ -643,7 +643,7 @@ namespace MIROZO.OpenNURBS
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "Transform");
       OnXform real_arg1 = ((OnXform) arg1);
       ON_Xform*  ptr_arg1 = real_arg1.m_cptr;
-      OpenNurbsPINVOKE.jpj(ptr_i, ptr_arg1);
+      OpenNurbsPINVOKE.ON_3dVector_Transform(ptr_i, ptr_arg1);
     }
     public unsafe void Rotate(double sin_angle, double cos_angle, IOn3dVector axis)
     {
@@ -651,7 +651,7 @@ namespace MIROZO.OpenNURBS
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "Rotate");
       On3dVector real_axis = ((On3dVector) axis);
       ON_3dVector* ptr_axis = real_axis.m_cptr;
-      OpenNurbsPINVOKE.jpk(ptr_i, sin_angle, cos_angle, ptr_axis);
+      OpenNurbsPINVOKE.ON_3dVector_Rotate(ptr_i, sin_angle, cos_angle, ptr_axis);
     }
     public unsafe void Rotate(double angle, IOn3dVector axis)
     {
@@ -659,7 +659,7 @@ namespace MIROZO.OpenNURBS
       if (ptr_i==(ON_3dVector*)0) throw new MIROZO.OpenNURBS.ConstException("On3dVector", "Rotate");
       On3dVector real_axis = ((On3dVector) axis);
       ON_3dVector* ptr_axis = real_axis.m_cptr;
-      OpenNurbsPINVOKE.jpk(ptr_i, angle, ptr_axis);
+      OpenNurbsPINVOKE.ON_3dVector_Rotate(ptr_i, angle, ptr_axis);
     }
     /// <summary>
     /// A null argument returns false; a non-null one must be an On3dVector.
@@ -670,7 +670,7 @@ namespace MIROZO.OpenNURBS
         return false;
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.jol(m_cptr, ptr_other);
+      ret = OpenNurbsPINVOKE.ON_3dVector_op_Eq(m_cptr, ptr_other);
       return ret;
     }
     /// <summary>
@@ -702,9 +702,9 @@ namespace MIROZO.OpenNURBS
       if (null==other)
         return 1;
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
-      if( OpenNurbsPINVOKE.joo(m_cptr, ptr_other) )
+      if( OpenNurbsPINVOKE.ON_3dVector_op_Lt(m_cptr, ptr_other) )
         return -1;
-      if( OpenNurbsPINVOKE.jop(m_cptr, ptr_other) )
+      if( OpenNurbsPINVOKE.ON_3dVector_op_Gt(m_cptr, ptr_other) )
         return 1;
       return 0;
     }
