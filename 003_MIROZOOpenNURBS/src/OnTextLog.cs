@@ -25,21 +25,21 @@ namespace MIROZO.OpenNURBS
     public unsafe OnTextLog(OnFileHandle fp) {
       m_bDoDelete = true;
       // The native log writes to the file of fp; fp must stay open while this log is in use.
-      ON_TextLog* rc = L1(fp.m_ptr);
+      ON_TextLog* rc = ON_TextLog_New(fp.m_ptr);
       m_ptr = rc;
       m_cptr = rc;
     }
     public unsafe OnTextLog(TextWriter log_destination) {
       m_bDoDelete = true;
       // The native log sends output to log_destination, so the writer must outlive this log.
-      Native_ON_TextLog* rc = L2(log_destination);
+      Native_ON_TextLog* rc = ON_TextLog_New(log_destination);
       m_ptr = (ON_TextLog*)rc;
       m_cptr = (ON_TextLog*)rc;
     }
     public unsafe OnTextLog() {
       m_bDoDelete = true;
       // The parameterless log writes to Console.Out.
-      Native_ON_TextLog* rc = L2(Console.Out);
+      Native_ON_TextLog* rc = ON_TextLog_New(Console.Out);
       m_ptr = (ON_TextLog*)rc;
       m_cptr = (ON_TextLog*)rc;
     }
@@ -129,7 +129,7 @@ namespace MIROZO.OpenNURBS
       if (null == p) { throw new ConstException("OnTextLog", "PushIndent"); }
       // Indent changes need m_ptr and apply to lines printed afterwards; each PushIndent should be
       // matched by a PopIndent.
-      I5(p);
+      ON_TextLog_PushIndent(p);
     }
 
     /// <summary>
@@ -139,7 +139,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void PopIndent() {
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "PopIndent"); }
-      I6(p);
+      ON_TextLog_PopIndent(p);
     }
 
     /// <summary>
@@ -148,7 +148,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe int IndentSize() {
       // Reads through m_cptr, so a const wrapper can query the indent size.
-      return I7(m_cptr);
+      return ON_TextLog_IndentSize(m_cptr);
     }
 
     /// <summary>
@@ -158,7 +158,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void SetIndentSize(int arg1) {
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "SetIndentSize"); }
-      I8(p, arg1);
+      ON_TextLog_SetIndentSize(p, arg1);
     }
 
     /// <summary>
@@ -172,7 +172,7 @@ namespace MIROZO.OpenNURBS
       // OnMatrix; the Print overloads below follow the same rule.
       OnMatrix arg_arg1 = (OnMatrix)arg1;
       // Passes only the matrix; the trailing null and 0 fill the remaining native arguments.
-      I9(p, arg_arg1.m_cptr, null, 0);
+      ON_TextLog_Print(p, arg_arg1.m_cptr, null, 0);
     }
 
     /// <summary>
@@ -185,7 +185,7 @@ namespace MIROZO.OpenNURBS
       On3dPointArray arg_arg1 = (On3dPointArray)arg1;
       // The trailing 0 fills the last native argument; only the array itself comes from the
       // caller.
-      I9(p, arg_arg1.m_cptr, 0);
+      ON_TextLog_Print(p, arg_arg1.m_cptr, 0);
     }
 
     /// <summary>
@@ -196,7 +196,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
       OnCOMPONENT_INDEX arg_arg1 = (OnCOMPONENT_INDEX)arg1;
-      I9(p, arg_arg1.m_cptr);
+      ON_TextLog_Print(p, arg_arg1.m_cptr);
     }
 
     /// <summary>
@@ -207,7 +207,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
       OnXform arg_arg1 = (OnXform)arg1;
-      I9(p, arg_arg1.m_cptr);
+      ON_TextLog_Print(p, arg_arg1.m_cptr);
     }
 
     /// <summary>
@@ -218,7 +218,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
       On3dVector arg_arg1 = (On3dVector)arg1;
-      I9(p, arg_arg1.m_cptr);
+      ON_TextLog_Print(p, arg_arg1.m_cptr);
     }
 
     /// <summary>
@@ -229,7 +229,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
       On2dVector arg_arg1 = (On2dVector)arg1;
-      I9(p, arg_arg1.m_cptr);
+      ON_TextLog_Print(p, arg_arg1.m_cptr);
     }
 
     /// <summary>
@@ -240,7 +240,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
       On4dPoint arg_arg1 = (On4dPoint)arg1;
-      I9(p, arg_arg1.m_cptr);
+      ON_TextLog_Print(p, arg_arg1.m_cptr);
     }
 
     /// <summary>
@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
       On3dPoint arg_arg1 = (On3dPoint)arg1;
       // On3dPoint exposes its native data as constPointer rather than m_cptr.
-      I9(p, arg_arg1.constPointer);
+      ON_TextLog_Print(p, arg_arg1.constPointer);
     }
 
     /// <summary>
@@ -263,7 +263,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
       On2dPoint arg_arg1 = (On2dPoint)arg1;
-      I9(p, arg_arg1.m_cptr);
+      ON_TextLog_Print(p, arg_arg1.m_cptr);
     }
 
     /// <summary>
@@ -273,7 +273,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Print(double arg1) {
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
-      I9(p, arg1);
+      ON_TextLog_Print(p, arg1);
     }
 
     /// <summary>
@@ -283,7 +283,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Print(float arg1) {
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "Print"); }
-      I9(p, arg1);
+      ON_TextLog_Print(p, arg1);
     }
 
     /// <summary>
@@ -294,7 +294,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "PrintRGB"); }
       OnColor arg_arg1 = (OnColor)arg1;
-      I11(p, arg_arg1.m_cptr);
+      ON_TextLog_PrintRGB(p, arg_arg1.m_cptr);
     }
 
     /// <summary>
@@ -319,7 +319,7 @@ namespace MIROZO.OpenNURBS
     unsafe void PrintString(string s) {
       ON_TextLog* p = m_ptr;
       if (null == p) { throw new ConstException("OnTextLog", "PrintString"); }
-      I9(p, s);
+      ON_TextLog_Print(p, s);
     }
 
     public unsafe void GetDoubleFormat(ref string arg1) { arg1 = ON_TextLog_GetDoubleFormat(m_cptr); }
@@ -339,67 +339,67 @@ namespace MIROZO.OpenNURBS
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOnXform arg2 ) { OnXform arg_arg2 = (OnXform)arg2; I13(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOnXform arg2 ) { OnXform arg_arg2 = (OnXform)arg2; ON_TextLog_op_LeftShift(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn3dVector arg2 ) { On3dVector arg_arg2 = (On3dVector)arg2; I13(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn3dVector arg2 ) { On3dVector arg_arg2 = (On3dVector)arg2; ON_TextLog_op_LeftShift(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn2dVector arg2 ) { On2dVector arg_arg2 = (On2dVector)arg2; I13(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn2dVector arg2 ) { On2dVector arg_arg2 = (On2dVector)arg2; ON_TextLog_op_LeftShift(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn4dPoint arg2 ) { On4dPoint arg_arg2 = (On4dPoint)arg2; I13(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn4dPoint arg2 ) { On4dPoint arg_arg2 = (On4dPoint)arg2; ON_TextLog_op_LeftShift(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn3dPoint arg2 ) { On3dPoint arg_arg2 = (On3dPoint)arg2; I13(arg1.m_ptr, arg_arg2.constPointer); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn3dPoint arg2 ) { On3dPoint arg_arg2 = (On3dPoint)arg2; ON_TextLog_op_LeftShift(arg1.m_ptr, arg_arg2.constPointer); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn2dPoint arg2 ) { On2dPoint arg_arg2 = (On2dPoint)arg2; I13(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, IOn2dPoint arg2 ) { On2dPoint arg_arg2 = (On2dPoint)arg2; ON_TextLog_op_LeftShift(arg1.m_ptr, arg_arg2.m_cptr); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, double arg2 ) { I13(arg1.m_ptr, arg2); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, double arg2 ) { ON_TextLog_op_LeftShift(arg1.m_ptr, arg2); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, float arg2 ) { I13(arg1.m_ptr, arg2); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, float arg2 ) { ON_TextLog_op_LeftShift(arg1.m_ptr, arg2); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, int arg2 ) { I13(arg1.m_ptr, arg2); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, int arg2 ) { ON_TextLog_op_LeftShift(arg1.m_ptr, arg2); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, short arg2 ) { I13(arg1.m_ptr, arg2); return arg1; } 
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, short arg2 ) { ON_TextLog_op_LeftShift(arg1.m_ptr, arg2); return arg1; } 
 
     /// <summary>
     /// print text representation of object
     /// </summary>
 
-    public static unsafe OnTextLog operator <<( OnTextLog arg1, sbyte arg2 ) { I13(arg1.m_ptr, arg2); return arg1; }
+    public static unsafe OnTextLog operator <<( OnTextLog arg1, sbyte arg2 ) { ON_TextLog_op_LeftShift(arg1.m_ptr, arg2); return arg1; }
 
     private void kbs()
     {
