@@ -131,7 +131,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool FiniteDomain() {
-      return I1(m_cptr);
+      return ON_Evaluator_FiniteDomain(m_cptr);
     }
 
     /// <returns>
@@ -148,7 +148,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool Periodic(int parameter_index) {
       // parameter_index is passed to native code unchecked; the documented range is 0 to
       // m_parameter_count - 1.
-      return I2(m_cptr, parameter_index);
+      return ON_Evaluator_Periodic(m_cptr, parameter_index);
     }
 
     private void kbq()

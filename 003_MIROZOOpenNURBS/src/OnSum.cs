@@ -23,7 +23,7 @@ namespace MIROZO.OpenNURBS
       m_bDoDelete = true;
       // Both pointers name the same new native object, and m_bDoDelete makes this wrapper free it
       // on dispose or finalization.
-      ON_Sum* rc = L1();
+      ON_Sum* rc = ON_Sum_New();
       m_ptr = rc;
       m_cptr = rc;
     }
@@ -96,7 +96,7 @@ namespace MIROZO.OpenNURBS
     private unsafe void DestroyNative() { // native deleter is called by Dispose(), which no longer needs finalization
       // Only m_ptr is freed, so a const-only wrapper never deletes the object it points at, even
       // with m_bDoDelete set.
-      ON_Sum* p = m_ptr; if ((p != null) && m_bDoDelete && !g_InShutDown) { I1(p); }
+      ON_Sum* p = m_ptr; if ((p != null) && m_bDoDelete && !g_InShutDown) { ON_Sum_Dtor(p); }
       // Clearing the pointers and the flag makes a second Dispose a no-op instead of a double
       // delete.
       m_bDoDelete = false; m_ptr = null; m_cptr = null; GC.SuppressFinalize(this);
@@ -104,7 +104,7 @@ namespace MIROZO.OpenNURBS
     private unsafe void FinalizeNative() { // native deleter is called from the destructor
       // Same rule as DestroyNative but without GC.SuppressFinalize, since this already runs from
       // the finalizer.
-      ON_Sum* p = m_ptr; if ((p != null) && m_bDoDelete && !g_InShutDown) { I1(p); }
+      ON_Sum* p = m_ptr; if ((p != null) && m_bDoDelete && !g_InShutDown) { ON_Sum_Dtor(p); }
       m_bDoDelete = false; m_ptr = null; m_cptr = null;
     }
 
@@ -127,12 +127,12 @@ namespace MIROZO.OpenNURBS
     /// <summary>
     /// Add a value to the sum
     /// </summary>
-    public static unsafe void op_AdditionAssignment( OnSum arg1, double arg2 ) { ON_Sum* p = arg1.m_ptr; if (null == p) { throw new ConstException("OnSum", "op_AdditionAssignment"); } I2(p, arg2); } 
+    public static unsafe void op_AdditionAssignment( OnSum arg1, double arg2 ) { ON_Sum* p = arg1.m_ptr; if (null == p) { throw new ConstException("OnSum", "op_AdditionAssignment"); } ON_Sum_op_AddAssign(p, arg2); } 
 
     /// <summary>
     /// Subtract a value from the sum
     /// </summary>
-    public static unsafe void op_SubtractionAssignment( OnSum arg1, double arg2 ) { ON_Sum* p = arg1.m_ptr; if (null == p) { throw new ConstException("OnSum", "op_SubtractionAssignment"); } I3(p, arg2); } 
+    public static unsafe void op_SubtractionAssignment( OnSum arg1, double arg2 ) { ON_Sum* p = arg1.m_ptr; if (null == p) { throw new ConstException("OnSum", "op_SubtractionAssignment"); } ON_Sum_op_SubAssign(p, arg2); } 
 
     /// <summary>
     /// Start a sum and initialize the running total to zero.
@@ -141,7 +141,7 @@ namespace MIROZO.OpenNURBS
       ON_Sum* p = m_ptr;
       if (null == p) { throw new ConstException("OnSum", "Begin"); }
       // Begin() is Begin(0.0), restarting the running total at zero.
-      I4(p, 0.0);
+      ON_Sum_Begin(p, 0.0);
     }
 
     /// <param name="starting_value">
@@ -153,7 +153,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Begin(double starting_value) {
       ON_Sum* p = m_ptr;
       if (null == p) { throw new ConstException("OnSum", "Begin"); }
-      I4(p, starting_value);
+      ON_Sum_Begin(p, starting_value);
     }
 
     /// <param name="x">
@@ -165,7 +165,7 @@ namespace MIROZO.OpenNURBS
     public unsafe void Plus(double x) {
       ON_Sum* p = m_ptr;
       if (null == p) { throw new ConstException("OnSum", "Plus"); }
-      I5(p, x);
+      ON_Sum_Plus(p, x);
     }
 
     /// <summary>
@@ -175,7 +175,7 @@ namespace MIROZO.OpenNURBS
       ON_Sum* p = m_ptr;
       if (null == p) { throw new ConstException("OnSum", "Total"); }
       // Total needs m_ptr, so a const wrapper throws here even though it only reads.
-      return I6(p, 0);
+      return ON_Sum_Total(p, 0);
     }
 
     /// <summary>
@@ -183,7 +183,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe int SummandCount() {
       // Reads through m_cptr, so this also works on a const wrapper.
-      return I7(m_cptr);
+      return ON_Sum_SummandCount(m_cptr);
     }
 
     protected virtual void Dispose(bool disposing) { if (disposing) { DestroyNative(); } else { FinalizeNative(); } } 

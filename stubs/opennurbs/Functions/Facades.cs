@@ -348,16 +348,16 @@ static unsafe class OnBare
     public static void On2dPoint_Transform(ON_2dPoint* a, ON_Xform* b) => OnNative.ON_2dPoint_Transform(a, b);
     public static void On2dPoint_Rotate_sin_cos_center(ON_2dPoint* a, double b, double c, ON_2dPoint* d) => OnNative.ON_2dPoint_Rotate_sin_cos_center(a, b, c, d);
     public static void On2dPoint_Rotate_angle_center(ON_2dPoint* a, double b, ON_2dPoint* c) => OnNative.ON_2dPoint_Rotate_angle_center(a, b, c);
-    public static bool I1(ON_Evaluator* a) => OnNative.ON_Evaluator_FiniteDomain(a);
-    public static bool I2(ON_Evaluator* a, int b) => OnNative.ON_Evaluator_Periodic(a, b);
-    public static ON_Sum* L1() => OnNative.ON_Sum_New();
-    public static void I1(ON_Sum* a) => OnNative.ON_Sum_Dtor(a);
-    public static void I2(ON_Sum* a, double b) => OnNative.ON_Sum_op_AddAssign(a, b);
-    public static void I3(ON_Sum* a, double b) => OnNative.ON_Sum_op_SubAssign(a, b);
-    public static void I4(ON_Sum* a, double b) => OnNative.ON_Sum_Begin(a, b);
-    public static void I5(ON_Sum* a, double b) => OnNative.ON_Sum_Plus(a, b);
-    public static double I6(ON_Sum* a, int b) => OnNative.ON_Sum_Total(a, b);
-    public static int I7(ON_Sum* a) => OnNative.ON_Sum_SummandCount(a);
+    public static bool ON_Evaluator_FiniteDomain(ON_Evaluator* a) => OnNative.ON_Evaluator_FiniteDomain(a);
+    public static bool ON_Evaluator_Periodic(ON_Evaluator* a, int b) => OnNative.ON_Evaluator_Periodic(a, b);
+    public static ON_Sum* ON_Sum_New() => OnNative.ON_Sum_New();
+    public static void ON_Sum_Dtor(ON_Sum* a) => OnNative.ON_Sum_Dtor(a);
+    public static void ON_Sum_op_AddAssign(ON_Sum* a, double b) => OnNative.ON_Sum_op_AddAssign(a, b);
+    public static void ON_Sum_op_SubAssign(ON_Sum* a, double b) => OnNative.ON_Sum_op_SubAssign(a, b);
+    public static void ON_Sum_Begin(ON_Sum* a, double b) => OnNative.ON_Sum_Begin(a, b);
+    public static void ON_Sum_Plus(ON_Sum* a, double b) => OnNative.ON_Sum_Plus(a, b);
+    public static double ON_Sum_Total(ON_Sum* a, int b) => OnNative.ON_Sum_Total(a, b);
+    public static int ON_Sum_SummandCount(ON_Sum* a) => OnNative.ON_Sum_SummandCount(a);
     public static bool g_InShutDown => Globals.g_InShutDown;
 }
 static unsafe class AS
