@@ -535,26 +535,20 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public static unsafe float operator *(On3fPoint arg1, IOn4fPoint arg2)
     {
-      float _gyq;
       ON_4fPoint* onPtr = ((On4fPoint)arg2).constNativePointer;
-      _gyq = Module1.ON_3fPoint_op_Mul(arg1.constPointer, onPtr);
-      return _gyq;
+      return Module1.ON_3fPoint_op_Mul(arg1.constPointer, onPtr);
     }
 
     public static unsafe float operator *(On3fPoint arg1, IOn3fVector arg2)
     {
-      float _gyq;
       ON_3fVector* vector = ((On3fVector)arg2).m_cptr;
-      _gyq = Module1.ON_3fPoint_op_Mul(arg1.constPointer, vector);
-      return _gyq;
+      return Module1.ON_3fPoint_op_Mul(arg1.constPointer, vector);
     }
 
     public static unsafe float operator *(On3fPoint arg1, IOn3fPoint arg2)
     {
-      float _gyq;
       ON_3fPoint* onPtr = ((On3fPoint)arg2).constPointer;
-      _gyq = Module1.ON_3fPoint_op_Mul(arg1.constPointer, onPtr);
-      return _gyq;
+      return Module1.ON_3fPoint_op_Mul(arg1.constPointer, onPtr);
     }
 
     /// <summary>
@@ -633,24 +627,18 @@ namespace MIROZO.OpenNURBS
 
     public unsafe double DistanceTo(IOn3fPoint arg1)
     {
-      double _gza;
       ON_3fPoint* mCptr = ((On3fPoint)arg1).constPointer;
-      _gza = Module1.ON_3fPoint_DistanceTo(this.constPointer, mCptr);
-      return _gza;
+      return Module1.ON_3fPoint_DistanceTo(this.constPointer, mCptr);
     }
 
     public unsafe int MaximumCoordinateIndex()
     {
-      int _gzb;
-      _gzb = Module1.ON_3fPoint_MaximumCoordinateIndex(this.constPointer);
-      return _gzb;
+      return Module1.ON_3fPoint_MaximumCoordinateIndex(this.constPointer);
     }
 
     public unsafe double MaximumCoordinate()
     {
-      double _gzc;
-      _gzc = Module1.ON_3fPoint_MaximumCoordinate(this.constPointer);
-      return _gzc;
+      return Module1.ON_3fPoint_MaximumCoordinate(this.constPointer);
     }
 
     /// <summary>
@@ -658,16 +646,12 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe double Fuzz()
     {
-      double _gzd;
-      _gzd = Module1.ON_3fPoint_Fuzz(this.constPointer, 1E-12);
-      return _gzd;
+      return Module1.ON_3fPoint_Fuzz(this.constPointer, 1E-12);
     }
 
     public unsafe double Fuzz(double arg1)
     {
-      double _gzd;
-      _gzd = Module1.ON_3fPoint_Fuzz(this.constPointer, arg1);
-      return _gzd;
+      return Module1.ON_3fPoint_Fuzz(this.constPointer, arg1);
     }
 
     /// <summary>
