@@ -1,6 +1,6 @@
 Public Class DataSetTests
 
-    ' The scene of jobs 1 and 2, built through the typed API; dsF3D and dsProjekat share the schema.
+    ' The scene both round-trip tests use, built through the typed API; dsF3D and dsProjekat share the schema.
     Private Shared Function BuildScene(ds As Object) As Object
         Dim s = ds.scena.NewscenaRow() : s.Name = "S1" : ds.scena.AddscenaRow(s)
         Dim uv = ds.UV.NewUVRow() : uv.XFun = "u*v" : uv.scenaRow = s : ds.UV.AddUVRow(uv)
@@ -31,7 +31,7 @@ Public Class DataSetTests
     End Sub
 
     <Fact>
-    Public Sub Job1_F3DSceneRoundTripsThroughXml()
+    Public Sub F3DSceneRoundTripsThroughXml()
         Dim ds = CType(BuildScene(New dsF3D()), dsF3D)
         ds.FileInfo.AddFileInfoRow("1.0", "first")
         Dim r = CType(RoundTrip(ds), dsF3D)
@@ -40,7 +40,7 @@ Public Class DataSetTests
     End Sub
 
     <Fact>
-    Public Sub Job2_ProjectRoundTripsThroughXml()
+    Public Sub ProjectRoundTripsThroughXml()
         CheckScene(RoundTrip(BuildScene(New dsProjekat())))
     End Sub
 
