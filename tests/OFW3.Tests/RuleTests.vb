@@ -37,9 +37,9 @@ Public Class RuleTests
     Public Sub Open3dsReadsFileEndingInObject()
         Dim faces As Byte() = Shorts(4, 0, 1, 2, 0, 0, 1, 2, 0, 0, 1, 2, 0, 0, 1, 2, 0)
         Dim vertices As Byte() = Shorts(3).Concat(Enumerable.Range(1, 9).SelectMany(Function(i) BitConverter.GetBytes(CSng(i)))).ToArray()
-        Dim mesh As Byte() = Chunk(&H4100, Chunk(&H4110, vertices), Chunk(&H4120, faces, Chunk(&H4130, Text.Encoding.ASCII.GetBytes("mat" & Chr(0)), Shorts(4, 0, 1, 2, 3))))
+        Dim mesh As Byte() = Chunk(OBJ_TRIMESH, Chunk(TRI_VERTEXL, vertices), Chunk(TRI_FACEL1, faces, Chunk(TRIANGULARMATERIALindentifier, Text.Encoding.ASCII.GetBytes("mat" & Chr(0)), Shorts(4, 0, 1, 2, 3))))
         Dim p As String = Path.Combine(Dir, "end.3ds")
-        File.WriteAllBytes(p, Chunk(&H4D4D, Chunk(2, BitConverter.GetBytes(3)), Chunk(&H3D3D, Chunk(&H4000, Text.Encoding.ASCII.GetBytes("box" & Chr(0)), mesh))))
+        File.WriteAllBytes(p, Chunk(&H4D4D, Chunk(2, BitConverter.GetBytes(3)), Chunk(EDIT3DS, Chunk(EDIT_OBJECT, Text.Encoding.ASCII.GetBytes("box" & Chr(0)), mesh))))
         Dismissing(Sub() LireFichier(p))
         Assert.Equal({"box", "Vertex: X,Y,Z: 3"}, {F.TVw.Nodes(0).Nodes(1).Nodes(0).Text, F.TVw.Nodes(0).Nodes(1).Nodes(0).Nodes(0).Text})
     End Sub
