@@ -29,7 +29,6 @@ Module read3dmtoO
 
         in_archive = New OnBinaryFile(OnBinaryFile.archive_mode.read3dm, in_handle)
         in_model.Read(in_archive)
-        in_archive = CType(in_archive, OnBinaryFile)
 
         file_version = in_model.m_3dm_file_version
         file_len = in_model.m_file_length
@@ -118,7 +117,6 @@ Module read3dmtoO
         End If
         in_archive = New OnBinaryFile(OnBinaryFile.archive_mode.read3dm, in_handle)
         in_model.Read(in_archive)
-        in_archive = CType(in_archive, OnBinaryFile)
 
         Dim i_ind As Integer = 0
 

@@ -259,7 +259,7 @@ Module writeOto3dm
 
 
 
-        N = CInt(my_tabx.Count)
+        N = my_tabx.Count
         f = CInt(my_ind01.Count / 2)
 
         corner = New On3dVector()
