@@ -10,20 +10,7 @@ Module writeOto3ds
 
     'Cette façon de faire s'inspire des tuto "how to write .3DS by hand" et "how to write a .3DS model by hand using VB.Net"
 
-    Const Head001 As UShort = &H4000
-    Const Head002 As UShort = &H4100
-    Const Head003 As UShort = &H4110
-    Const Head004 As UShort = &H4140
-    Const Head005 As UShort = &H4160
-    Const Head006 As UShort = &H4165
-    Const Head007 As UShort = &H4120
-    Const Head008 As UShort = &H4130
-    Const Head009 As UShort = &H4150
-    Const Head010 As UShort = &HAFFF
-    Const Head011 As UShort = &HA000
-    Const hHead000 As UShort = &H4D4D
-    Const hHead001 As UShort = &H3D3D
-    Const hHead002 As UShort = &H3D3E
+    Const MAIN3DS As UShort = &H4D4D
 
     Dim my_lenght As UInteger = UInteger.MaxValue
     Dim my_ind01 As New List(Of Int16)() 'indices points
@@ -94,13 +81,13 @@ Module writeOto3ds
         Dim lenDataFace9 As Integer = 54
         Dim lenDataFace10 As Integer = 56
 
-        OutStream.Write(Head001)
+        OutStream.Write(EDIT_OBJECT)
         OutStream.Write(mead01)
         OutStream.Write(toucheObjet)
         OutStream.Write(noRef)
-        OutStream.Write(Head002)
+        OutStream.Write(OBJ_TRIMESH)
         OutStream.Write(mead02)
-        OutStream.Write(Head003)
+        OutStream.Write(TRI_VERTEXL)
         OutStream.Write(lenDataFace10)
         OutStream.Write(lenDataFace2)
         ' Each vertex is written X, Z, Y. Swapping two axes mirrors the mesh, which reverses the
@@ -118,7 +105,7 @@ Module writeOto3ds
         OutStream.Write(monX04)
         OutStream.Write(monZ04)
         OutStream.Write(monY04)
-        OutStream.Write(Head004)
+        OutStream.Write(MAPPING)
         OutStream.Write(lenDataFace8)
         OutStream.Write(lenDataFace1)
         OutStream.Write(monU01)
@@ -129,7 +116,7 @@ Module writeOto3ds
         OutStream.Write(monV03)
         OutStream.Write(monU04)
         OutStream.Write(monV04)
-        OutStream.Write(Head005)
+        OutStream.Write(TRI_LOCALAXE)
         OutStream.Write(lenDataFace9)
         ' Twelve singles, three axis vectors then an origin: 48 bytes plus the 6-byte header gives
         ' lenDataFace9 = 54.
@@ -145,10 +132,10 @@ Module writeOto3ds
         OutStream.Write(UV_bof)
         OutStream.Write(UV_bof)
         OutStream.Write(UV_bof)
-        OutStream.Write(Head006)
+        OutStream.Write(TRI_VISIBLE)
         OutStream.Write(lenDataFace6)
         OutStream.Write(noRef)
-        OutStream.Write(Head007)
+        OutStream.Write(TRI_FACEL1)
         OutStream.Write(mead03)
         ' Face count 2, then for each face three indices and a 16-bit flag word: 6 + 2 + 2 × 8 =
         ' 24 bytes. The remaining 26 + lmateriau of mead03 are the two nested chunks that follow.
@@ -161,7 +148,7 @@ Module writeOto3ds
         OutStream.Write(ind00b2)
         OutStream.Write(ind00b3)
         OutStream.Write(lenDataFace5)
-        OutStream.Write(Head008)
+        OutStream.Write(TRIANGULARMATERIALindentifier)
         OutStream.Write(mead04)
         OutStream.Write(materiau)
         OutStream.Write(noRef)
@@ -170,7 +157,7 @@ Module writeOto3ds
         ' type breaks this face list.
         OutStream.Write(typIndic2)
         OutStream.Write(nbVtextur)
-        OutStream.Write(Head009)
+        OutStream.Write(TRI_SMOOTH)
         OutStream.Write(lenDataFace7)
         ' Smoothing group 1 for both faces, as 4-byte values: 6 + 2 × 4 = 14.
         OutStream.Write(idFace)
@@ -282,9 +269,9 @@ Module writeOto3ds
         Dim dData5() As Byte = {&H5C, &HA3, &HA, &H0, _
           &H0, &H0}
         'construction des entites du fichier
-        OutStream.Write(Head010)
+        OutStream.Write(EDIT_MATERIAL)
         OutStream.Write(head001Length)
-        OutStream.Write(Head011)
+        OutStream.Write(MATERIAL_NAME)
         OutStream.Write(head002Length)
         OutStream.Write(materiau)
         OutStream.Write(bMeshNoRef)
@@ -359,8 +346,8 @@ Module writeOto3ds
         &HA, &HB0, &HD, &H0, &H0, &H0, _
         &H5, &H0, &H0, &H1E, &H0, _
         &H0, &H0}
-        ' 32 = 6 (main header) + 10 (data001) + 6 (hHead001 header) + 2 (hHead002) + 8 (data002).
-        ' The trailing noRef table lies inside the main chunk but after the hHead001 chunk, so it
+        ' 32 = 6 (main header) + 10 (data001) + 6 (EDIT3DS header) + 2 (MESH_VERSION) + 8 (data002).
+        ' The trailing noRef table lies inside the main chunk but after the EDIT3DS chunk, so it
         ' is counted here and not in num_dataFFAF. Example: 283 and 235 bytes give num_dataFFAF =
         ' 534 and num_paraFace = 569.
         num_paraFace = 32 + tpFFAFlength + tp0040length + noRef.Length
@@ -368,14 +355,14 @@ Module writeOto3ds
 
         Dim BaseStream As New FileStream(pathH, FileMode.Append, FileAccess.Write, FileShare.Write)
         Dim OutStream As New BinaryWriter(BaseStream, System.Text.Encoding.ASCII)
-        OutStream.Write(hHead000)
+        OutStream.Write(MAIN3DS)
         OutStream.Write(num_paraFace)
         OutStream.Write(data001)
-        OutStream.Write(hHead001)
+        OutStream.Write(EDIT3DS)
         OutStream.Write(num_dataFFAF)
-        OutStream.Write(hHead002)
+        OutStream.Write(MESH_VERSION)
         OutStream.Write(data002)
-        ' Both copied buffers lie inside the hHead001 chunk, whose length was computed from the
+        ' Both copied buffers lie inside the EDIT3DS chunk, whose length was computed from the
         ' same two counts.
         OutStream.Write(buffer01)
         OutStream.Write(buffer02)
