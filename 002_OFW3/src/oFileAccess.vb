@@ -92,17 +92,17 @@ Module oFileAccess
         Next
         o_FileNameInternal = LireCharsGroup(Adresse, o_RelDataHeader(4, 1) + &H40)
         '**ajout 
-        Dim i7 As Integer
+        Dim extraFsh As Integer
 
         '** fsh
         o_NombreDeFSHName = CalculPfsh(Adresse, o_RelDataHeader(2, 1))
         o_NombreReelFSH = Calculfsh(Adresse, o_RelDataHeader(2, 1))
-        i7 = o_NombreReelFSH - o_NombreDeFSHName
+        extraFsh = o_NombreReelFSH - o_NombreDeFSHName
 
         'aller a block data et lire Nb blocks******
-        Dim nbBlock As Integer
+        Dim blockInfo As Integer
         fs.Seek(o_RelDataHeader(6, 0) + &H40, SeekOrigin.Begin)
-        nbBlock = ff.ReadInt32
+        blockInfo = ff.ReadInt32
         o_NombreDeBlock = ff.ReadInt32
         o_BlockVariations = ff.ReadInt32
 
@@ -136,17 +136,17 @@ Module oFileAccess
 
         Next
 
-        Dim nbFshEntries As Long = CLng(o_NombreDeFSHName) * 2 + i7
+        Dim nbFshEntries As Long = CLng(o_NombreDeFSHName) * 2 + extraFsh
         If nbFshEntries < 0 OrElse nbFshEntries * 8 > fs.Length Then
             MsgBox("Data system error,incompatible file ...")
             ff.Close()
             fs.Close()
             Exit Sub
         End If
-        ReDim o_RelDataFSHArray(o_NombreDeFSHName * 2 + i7 - 1, 1)
+        ReDim o_RelDataFSHArray(o_NombreDeFSHName * 2 + extraFsh - 1, 1)
 
         fs.Seek(o_DataTab(4, 4) + &H38, SeekOrigin.Begin)
-        For pz = 0 To o_NombreDeFSHName * 2 + i7 - 1
+        For pz = 0 To o_NombreDeFSHName * 2 + extraFsh - 1
             Dim temp1 As Integer = ff.ReadInt32
             Dim temp2 As Integer = ff.ReadInt32
             o_RelDataFSHArray(pz, 0) = temp1
@@ -157,24 +157,24 @@ Module oFileAccess
 
         'longeur de data************************************************************************
         '******************************************************************************
-        o_RDFshLengh = ((o_NombreDeFSHName * 4) + (i7 * 2 * o_BlockVariations)) * 4
+        o_RDFshLengh = ((o_NombreDeFSHName * 4) + (extraFsh * 2 * o_BlockVariations)) * 4
         o_RDGroupLengh = o_NombreDeGroup * 2 * 4
         o_RDBlockLengh = (o_NombreDeBlock * 4) * 4
 
         o_RDDepPartsLengh = o_NombreDePart * 2 * 4
         '**
-        HeaderEtFSHvariation = (14 + ((o_NombreDeFSHName * 4) + (i7 * 2))) * 4
+        HeaderEtFSHvariation = (14 + ((o_NombreDeFSHName * 4) + (extraFsh * 2))) * 4
         'Longeur ancienne parties***
         Dim o_part_rd_length As Integer = o_DataTab(4, 5) - ((14 * o_BlockVariations) + _
-                                        ((o_NombreDeFSHName * 4) + (i7 * 2)) * o_BlockVariations + _
+                                        ((o_NombreDeFSHName * 4) + (extraFsh * 2)) * o_BlockVariations + _
                                         (o_NombreDeBlock * 4) + (o_NombreDeGroup * 2) + (o_NombreDePart * 2)) * 4
         '***adresse départ ancienne partie****
         OffDepPartRelData = o_DataTab(4, 4) + ((14 * o_BlockVariations) + _
-                                        ((o_NombreDeFSHName * 4) + (i7 * 2)) * o_BlockVariations + _
+                                        ((o_NombreDeFSHName * 4) + (extraFsh * 2)) * o_BlockVariations + _
                                         (o_NombreDeBlock * 4) + (o_NombreDeGroup * 2)) * 4
         '***adresse départ nouvelle partie***(movable lorsque group***)
         Dim o_NewOffsetDepPart As Integer = o_DataTab(4, 4) + ((14 * o_BlockVariations) + _
-                                        ((o_NombreDeFSHName * 4) + (i7 * 2)) * o_BlockVariations + _
+                                        ((o_NombreDeFSHName * 4) + (extraFsh * 2)) * o_BlockVariations + _
                                         (o_NombreDeBlock * 4) + (o_NombreDeGroup * 2) + (o_NombreDePart * 2)) * 4
         '***************************************************************************************
         o_RDAllPartsLengh = o_part_rd_length
@@ -185,11 +185,11 @@ Module oFileAccess
 
         For u = 0 To o_PartList.Count - 1 'proceed each part one by one 
             fs.Seek(o_PartList(u) + &H40, SeekOrigin.Begin)
-            Dim PartVo As Integer = ff.ReadInt32
-            fs.Seek(PartVo + &H40, SeekOrigin.Begin)
-            Dim depart_rd_havok As Integer = ff.ReadInt32
-            fs.Seek(depart_rd_havok + &H40, SeekOrigin.Begin)
-            While fs.Position < PartVo
+            Dim finPart As Integer = ff.ReadInt32
+            fs.Seek(finPart + &H40, SeekOrigin.Begin)
+            Dim depData As Integer = ff.ReadInt32
+            fs.Seek(depData + &H40, SeekOrigin.Begin)
+            While fs.Position < finPart
                 Try
                     Dim t1 As Integer = ff.ReadInt32
                     If t1 = -1 Then
@@ -206,14 +206,14 @@ Module oFileAccess
                 End Try
             End While
             o_Depart_rd_Part = fs.Position
-            Dim Vo_rd As Integer = o_Depart_rd_Part - &H40
+            Dim cible As Integer = o_Depart_rd_Part - &H40
             '**
             Dim o_calcul_offset2 As Integer = 0
             fs.Seek(o_NewOffsetDepPart, SeekOrigin.Begin)
             For o_calcul_offset2 = 0 To o_part_rd_length / 4 - 1
                 Try
                     Dim tmp As Integer = ff.ReadInt32
-                    If tmp = Vo_rd Then Exit For
+                    If tmp = cible Then Exit For
                 Catch e As Exception
                     MsgBox("Data system error,incompatible file ...")
                     ff.Close()
@@ -265,26 +265,26 @@ Module oFileAccess
     End Sub
 
     Public Sub o_AfterSelected(ByVal Adresse As String, ByVal gp As Integer, ByVal gpp As Integer)
-        Dim Gpsln As Integer = 0
+        Dim indicePart As Integer = 0
         Dim i As Integer
         For i = 0 To gp - 1
-            Dim gpl As Integer
-            gpl = o_GroupList(i)
-            Gpsln += gpl
+            Dim nbParts As Integer
+            nbParts = o_GroupList(i)
+            indicePart += nbParts
         Next
-        Gpsln += gpp
-        o_SelectPart = Gpsln
-        o_SelectIndiceOffset = Pointe(Adresse, o_RdParts(Gpsln)(0)) + &H40
-        o_SelectIndiceNb = Pointe(Adresse, o_RdParts(Gpsln)(0) - 4)
-        o_SelectVerticeOffset = Pointe(Adresse, o_RdParts(Gpsln)(2)) + &H40
-        o_SelectVerticeNb = Pointe(Adresse, o_RdParts(Gpsln)(2) - 4)
-        Dim sx As Integer = Pointe(Adresse, o_PartList(Gpsln))  'Offset d'information communes rendu
-        o_SelectRenderOffset = Pointe(Adresse, sx) + &H40
-        Dim k As Integer = o_RdParts(Gpsln)(0) + 68
-        o_SelectRenderLengh = k - o_SelectRenderOffset
+        indicePart += gpp
+        o_SelectPart = indicePart
+        o_SelectIndiceOffset = Pointe(Adresse, o_RdParts(indicePart)(0)) + &H40
+        o_SelectIndiceNb = Pointe(Adresse, o_RdParts(indicePart)(0) - 4)
+        o_SelectVerticeOffset = Pointe(Adresse, o_RdParts(indicePart)(2)) + &H40
+        o_SelectVerticeNb = Pointe(Adresse, o_RdParts(indicePart)(2) - 4)
+        Dim pointeurRender As Integer = Pointe(Adresse, o_PartList(indicePart))  'Offset d'information communes rendu
+        o_SelectRenderOffset = Pointe(Adresse, pointeurRender) + &H40
+        Dim finRender As Integer = o_RdParts(indicePart)(0) + 68
+        o_SelectRenderLengh = finRender - o_SelectRenderOffset
         o_SelectPartFormat = formatNb(Adresse, o_SelectRenderOffset)
         '**
-        o_SelectFSHname = FshInformation(Adresse, Gpsln)
+        o_SelectFSHname = FshInformation(Adresse, indicePart)
 
     End Sub
 
@@ -863,11 +863,11 @@ Module oFileAccess
 
                     If x = o_RelDataFSHArray(vals, 1) Then
 
-                        Dim oFF As Integer = o_RelDataFSHArray(vals + 1, 0)
-                        Dim oFpV As Integer = Pointe(Adresse, oFF)
-                        If oFpV > &H40 Then
+                        Dim pointeurFsh As Integer = o_RelDataFSHArray(vals + 1, 0)
+                        Dim adresseNom As Integer = Pointe(Adresse, pointeurFsh)
+                        If adresseNom > &H40 Then
 
-                            Dim fshstr As String = LireCharsGroup(Adresse, oFpV + &H40).Substring(0, 4)
+                            Dim fshstr As String = LireCharsGroup(Adresse, adresseNom + &H40).Substring(0, 4)
                             Return fshstr
 
                         End If
