@@ -252,9 +252,9 @@ Public Class OLire
         g_FileNameInternal = LireCharsGroup(Adresse, g_RelDataHeader(4, 1) + 64)
         g_NombreDeFSHName = CalculPfsh(Adresse, g_RelDataHeader(2, 1)) 'calcul le nombre de FSHname 
         g_NombreReelFSH = Calculfsh(Adresse, g_RelDataHeader(2, 1))
-        ' minValue is how many entries the FSH records hold beyond one each. Example: records with
+        ' extraFsh is how many entries the FSH records hold beyond one each. Example: records with
         ' counts 1 and 3 give 4 - 2 = 2.
-        Dim minValue As Integer = g_NombreReelFSH - g_NombreDeFSHName
+        Dim extraFsh As Integer = g_NombreReelFSH - g_NombreDeFSHName
         '----------------------------------------tab Groups----------------------------------
         myFileStream.Seek(g_RelDataHeader(6, 0) + 64, SeekOrigin.Begin)
         ' 05 245
@@ -284,9 +284,9 @@ Public Class OLire
         myFileStream.Seek(g_RelDataHeader(0, 1) + 68, SeekOrigin.Begin) '7412a6-4
         g_NombreDePart = 0
         For d As Integer = 0 To g_NombreDeGroup - 1
-            Dim piInt4 As Integer
-            piInt4 = myBinaryReader.ReadInt32 ' nb parts group
-            If Not VerifierZone(myFileStream, myFileStream.Position, piInt4, 4) Then
+            Dim nbParts As Integer
+            nbParts = myBinaryReader.ReadInt32 ' nb parts group
+            If Not VerifierZone(myFileStream, myFileStream.Position, nbParts, 4) Then
                 MsgBox("Data system error,incompatible file ...")
                 myBinaryReader.Close()
                 myFileStream.Close()
@@ -294,60 +294,60 @@ Public Class OLire
             End If
             ' g_GroupList keeps each group's part count and g_PartList the part offsets flattened
             ' in group order. AfterSelected builds its flat index from exactly this order.
-            g_GroupList.Add(piInt4)
-            g_NombreDePart = g_NombreDePart + piInt4
-            For y As Integer = 0 To piInt4 - 1
-                Dim piInt5 As Integer
-                piInt5 = myBinaryReader.ReadInt32
-                g_PartList.Add(piInt5)
-                g_PartStringList.Add(LireCharsTextures(Adresse, piInt5 + 64))
+            g_GroupList.Add(nbParts)
+            g_NombreDePart = g_NombreDePart + nbParts
+            For y As Integer = 0 To nbParts - 1
+                Dim pointeurPart As Integer
+                pointeurPart = myBinaryReader.ReadInt32
+                g_PartList.Add(pointeurPart)
+                g_PartStringList.Add(LireCharsTextures(Adresse, pointeurPart + 64))
             Next y
         Next d
         '''''''''RelDataHeader 11,bddt,bfsh,bparts'''''''''''''''''' tab des fsh
-        If Not VerifierZone(myFileStream, CLng(g_DataTab(4, 4)) + 56, CLng(g_NombreDeFSHName) * 2 + minValue, 8) Then
+        If Not VerifierZone(myFileStream, CLng(g_DataTab(4, 4)) + 56, CLng(g_NombreDeFSHName) * 2 + extraFsh, 8) Then
             MsgBox("Data system error,incompatible file ...")
             myBinaryReader.Close()
             myFileStream.Close()
             Exit Sub
         End If
-        ReDim g_RelDataFSHArray(g_NombreDeFSHName * 2 + minValue - 1, 1)
+        ReDim g_RelDataFSHArray(g_NombreDeFSHName * 2 + extraFsh - 1, 1)
         myFileStream.Seek(g_DataTab(4, 4) + 56, SeekOrigin.Begin)
-        For m1 As Integer = 0 To (g_NombreDeFSHName * 2) + minValue - 1 '0,110,ofs2,ofs1
+        For m1 As Integer = 0 To (g_NombreDeFSHName * 2) + extraFsh - 1 '0,110,ofs2,ofs1
             Dim varOff1 As Integer = myBinaryReader.ReadInt32
             Dim varOff2 As Integer = myBinaryReader.ReadInt32
             g_RelDataFSHArray(m1, 0) = varOff1
             g_RelDataFSHArray(m1, 1) = varOff2
         Next m1
         ''''''''''''''''' Définition de variables instantiables
-        g_RDFshLengh = (g_NombreDeFSHName * 4 + minValue * 2 * g_BlockVariations) * 4 '12ans x 19088!!
+        g_RDFshLengh = (g_NombreDeFSHName * 4 + extraFsh * 2 * g_BlockVariations) * 4 '12ans x 19088!!
         g_RDGroupLengh = g_NombreDeGroup * 2 * 4
         g_RDBlockLengh = g_NombreDeBlock * 4 * 4
         g_RDDepPartsLengh = g_NombreDePart * 2 * 4
         ' leng is what remains of the RelFile block after its fixed tables, counted in Int32s
         ' times 4: a 14-int header per variation, the FSH table, 4 ints per block, 2 per group and
-        ' 2 per part. Example: 1 variation, 2 names, minValue 2, 3 blocks, 1 group and 4 parts
+        ' 2 per part. Example: 1 variation, 2 names, extraFsh 2, 3 blocks, 1 group and 4 parts
         ' give 14+12+12+2+8 = 48 ints, 192 bytes.
-        leng = g_DataTab(4, 5) - ((14 * g_BlockVariations + ((g_NombreDeFSHName * 4 + minValue * 2) * g_BlockVariations) + (g_NombreDeBlock * 4) + (g_NombreDeGroup * 2) + (g_NombreDePart * 2)) * 4) '7411a6
-        ' migther is the first byte after those tables, 192 bytes past g_DataTab(4, 4) in the
+        leng = g_DataTab(4, 5) - ((14 * g_BlockVariations + ((g_NombreDeFSHName * 4 + extraFsh * 2) * g_BlockVariations) + (g_NombreDeBlock * 4) + (g_NombreDeGroup * 2) + (g_NombreDePart * 2)) * 4) '7411a6
+        ' depTableau is the first byte after those tables, 192 bytes past g_DataTab(4, 4) in the
         ' example; the part-start scan begins here.
-        Dim migther As Integer = g_DataTab(4, 4) + ((14 * g_BlockVariations + ((g_NombreDeFSHName * 4 + minValue * 2) * g_BlockVariations) + (g_NombreDeBlock * 4) + (g_NombreDeGroup * 2) + (g_NombreDePart * 2)) * 4) '745802
+        Dim depTableau As Integer = g_DataTab(4, 4) + ((14 * g_BlockVariations + ((g_NombreDeFSHName * 4 + extraFsh * 2) * g_BlockVariations) + (g_NombreDeBlock * 4) + (g_NombreDeGroup * 2) + (g_NombreDePart * 2)) * 4) '745802
         g_RDAllPartsLengh = leng
-        Dim Item150 As Integer
+        Dim valeur As Integer
         For xx As Integer = 0 To g_PartList.Count - 1
             ' go sur le part
             myFileStream.Seek(g_PartList(xx) + 64, SeekOrigin.Begin)    'on set sur xxxParts
-            Dim maxval As Integer = myBinaryReader.ReadInt32
-            myFileStream.Seek(maxval + 64, SeekOrigin.Begin) ' skip rendr render
-            Dim Item10 As Integer = myBinaryReader.ReadInt32
-            myFileStream.Seek(Item10 + 64, SeekOrigin.Begin)
+            Dim finPart As Integer = myBinaryReader.ReadInt32
+            myFileStream.Seek(finPart + 64, SeekOrigin.Begin) ' skip rendr render
+            Dim depData As Integer = myBinaryReader.ReadInt32
+            myFileStream.Seek(depData + 64, SeekOrigin.Begin)
             ' The scan stops just after two consecutive -1 values or when the position reaches
-            ' maxval; a failed read past the end of the file is caught.
-            While myFileStream.Position < maxval
+            ' finPart; a failed read past the end of the file is caught.
+            While myFileStream.Position < finPart
                 Try
-                    Item150 = myBinaryReader.ReadInt32
-                    If Item150 = -1 Then
-                        Dim Item15 As Integer = myBinaryReader.ReadInt32
-                        If Item15 = -1 Then
+                    valeur = myBinaryReader.ReadInt32
+                    If valeur = -1 Then
+                        Dim valeur2 As Integer = myBinaryReader.ReadInt32
+                        If valeur2 = -1 Then
                             Exit While '32/03/07
                         End If
                     End If
@@ -358,15 +358,15 @@ Public Class OLire
                     Exit Sub
                 End Try
             End While
-            Dim Item7 As Integer = myFileStream.Position
+            Dim position As Integer = myFileStream.Position
             ' Taking 64 off gives the base-relative value that the part-start table holds for this
             ' part.
-            Dim item5 As Integer = Item7 - 64 ' nb de parts depuis le 07
-            myFileStream.Seek(migther, SeekOrigin.Begin) ' premier long de la zone de depart de parts(745901)
+            Dim cible As Integer = position - 64 ' nb de parts depuis le 07
+            myFileStream.Seek(depTableau, SeekOrigin.Begin) ' premier long de la zone de depart de parts(745901)
             For y As Integer = 0 To (leng / 4) - 1
                 Try
                     Dim itemb As Integer = myBinaryReader.ReadInt32
-                    If itemb = item5 Then
+                    If itemb = cible Then
                         Exit For
                     End If
                 Catch
@@ -378,19 +378,19 @@ Public Class OLire
             Next y
             ' The matching entry is followed by one more Int32, so this part's data begins 4 bytes
             ' after the position reached.
-            Dim item8 As Integer = CInt(myFileStream.Position) + 4
-            g_EachPartDepArray.Add(item8) ' item8 donne le depart de chaque parts du même part
+            Dim departPart As Integer = CInt(myFileStream.Position) + 4
+            g_EachPartDepArray.Add(departPart) ' departPart donne le depart de chaque parts du même part
         Next
         ' The table start closes the last part's span in the final pass.
-        g_EachPartDepArray.Add(migther)
+        g_EachPartDepArray.Add(depTableau)
         ' passage final
         Dim zx As Integer = 0
         ' With no parts this makes an empty array, and the final loop does not run.
         ReDim g_RdParts(g_PartList.Count - 1)
         For xx As Integer = 0 To g_PartList.Count - 1
             ' Part data runs downward. Part xx spans from the start recorded for part xx+1 up to
-            ' its own start, so the starts must fall as xx rises, and the appended migther closes
-            ' the last part. Example: starts 1200 and 1160, then migther 1100, give 10 and 15
+            ' its own start, so the starts must fall as xx rises, and the appended depTableau closes
+            ' the last part. Example: starts 1200 and 1160, then depTableau 1100, give 10 and 15
             ' ints.
             Dim l As Integer = g_EachPartDepArray(zx)
             Dim l1 As Integer = g_EachPartDepArray(zx + 1)
@@ -420,32 +420,32 @@ Public Class OLire
         myFileStream.Close()
     End Sub
     Public Sub AfterSelected(ByVal Adresse As String, ByVal gp As Integer, ByVal gpp As Integer)
-        Dim tem3, tem4 As Integer
-        Dim dbt As Integer = 0
+        Dim pointeurRender, finRender As Integer
+        Dim indicePart As Integer = 0
         ' The flat index is the part counts of the groups before gp, plus gpp. Example: counts 3,
         ' 2, 4 with gp = 2 and gpp = 1 give 6. gp must be below the group count and gpp below
         ' g_GroupList(gp), since only the flat index is used.
         For yy As Integer = 0 To gp - 1
-            Dim piint As Integer = g_GroupList(yy)
-            dbt = dbt + piint
+            Dim nbParts As Integer = g_GroupList(yy)
+            indicePart = indicePart + nbParts
         Next yy
-        dbt = dbt + gpp
-        g_SelectPart = dbt
+        indicePart = indicePart + gpp
+        g_SelectPart = indicePart
         'TRANSFERT MEMORY
-        g_SelectIndiceOffset = Me.Pointe(Adresse, g_RdParts(dbt)(0)) + 64
-        g_SelectIndiceNb = Me.Pointe(Adresse, g_RdParts(dbt)(0) - 4)
-        g_SelectVerticeOffset = Me.Pointe(Adresse, g_RdParts(dbt)(2)) + 64
-        g_SelectVerticeNb = Me.Pointe(Adresse, g_RdParts(dbt)(2) - 4)
-        ' tem3 is the same first Int32 of the part record that Oreader reads as maxval. The render
-        ' offset is the value it points to.
-        tem3 = Me.Pointe(Adresse, g_PartList(dbt))
-        g_SelectRenderOffset = Me.Pointe(Adresse, tem3) + 64
-        tem4 = g_RdParts(dbt)(0) + 68
+        g_SelectIndiceOffset = Me.Pointe(Adresse, g_RdParts(indicePart)(0)) + 64
+        g_SelectIndiceNb = Me.Pointe(Adresse, g_RdParts(indicePart)(0) - 4)
+        g_SelectVerticeOffset = Me.Pointe(Adresse, g_RdParts(indicePart)(2)) + 64
+        g_SelectVerticeNb = Me.Pointe(Adresse, g_RdParts(indicePart)(2) - 4)
+        ' pointeurRender is the same first Int32 of the part record that Oreader reads as
+        ' finPart. The render offset is the value it points to.
+        pointeurRender = Me.Pointe(Adresse, g_PartList(indicePart))
+        g_SelectRenderOffset = Me.Pointe(Adresse, pointeurRender) + 64
+        finRender = g_RdParts(indicePart)(0) + 68
         ' The render block runs from the render offset to the first byte after the index offset
         ' field, at entry 0 + 64 + 4.
-        g_SelectRenderLengh = tem4 - g_SelectRenderOffset
+        g_SelectRenderLengh = finRender - g_SelectRenderOffset
         g_SelectPartFormat = formatNb(Adresse, g_SelectRenderOffset)
-        g_SelectFSHname = FshInformation(Adresse, dbt)
+        g_SelectFSHname = FshInformation(Adresse, indicePart)
     End Sub
     ''' <summary>
     ''' Must run before Oreader reads another file, because Oreader appends to the lists and adds
@@ -516,14 +516,14 @@ Public Class OLire
         ' after the match. Returns the first 4 characters, or "????" when no pair yields a pointer
         ' above 64.
         For gg As Integer = 0 To CInt(g_RdParts(ind).Length / 2) - 1
-            Dim fraos As Integer = g_RdParts(ind)(val + 1)
-            If fraos > 258 Then
+            Dim valeur As Integer = g_RdParts(ind)(val + 1)
+            If valeur > 258 Then
                 For x As Integer = 0 To CInt(Me.g_RelDataFSHArray.Length / 2) - 1
-                    If fraos = g_RelDataFSHArray(x, 1) Then
+                    If valeur = g_RelDataFSHArray(x, 1) Then
                         y = g_RelDataFSHArray(x + 1, 0)
-                        Dim Ol As Integer = Pointe(Adresse, y)
-                        If Ol > 64 Then
-                            t = LireCharsGroup(Adresse, Ol + 64)
+                        Dim adresseNom As Integer = Pointe(Adresse, y)
+                        If adresseNom > 64 Then
+                            t = LireCharsGroup(Adresse, adresseNom + 64)
                             t = t.Substring(0, 4)
                             Return t
                         End If
@@ -564,7 +564,7 @@ Public Class OLire
     End Function
     ''' <summary>
     ''' Walks the same records as CalculPfsh but returns the sum of the counts. The two walks must
-    ''' stay identical, since minValue is their difference.
+    ''' stay identical, since extraFsh is their difference.
     ''' </summary>
     Private Function Calculfsh(ByVal ad As String, ByVal departFSH As Integer) As Integer
         Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
