@@ -132,7 +132,7 @@ Module PartOfile
         Dim ch2 As Short
         Dim ch3 As Short
         Dim dummy As Integer
-        Dim dummy2 As Short
+        Dim ch4 As Short
 
         my_Tb_x.Clear()
         my_Tb_y.Clear()
@@ -257,16 +257,16 @@ Module PartOfile
 
             Po1 = CType(FLVERT.Position, Integer)
             If Po1 = readoffset Then Exit While
-            dummy2 = BRVERT.ReadInt16
-            If (dummy2 > -1) Then
-                If dummy2 <= Inb Then
+            ch4 = BRVERT.ReadInt16
+            If (ch4 > -1) Then
+                If ch4 <= Inb Then
 
-                    If (dummy2 <> ch2) Then
+                    If (ch4 <> ch2) Then
                         If (ch2 <> ch3) Then
-                            If (ch3 <> dummy2) Then
+                            If (ch3 <> ch4) Then
                                 my_Ind01.Add(ch2)
                                 my_Ind02.Add(ch3)
-                                my_Ind03.Add(dummy2)
+                                my_Ind03.Add(ch4)
                             End If
                         End If
                     End If

@@ -65,7 +65,7 @@ Public Class TableauxO
     Public Sub InitTab(ByVal Adres As String, ByVal VOf As Integer, ByVal Vnb As Integer, ByVal IOf As Integer, ByVal Inb As Integer, ByVal Fmt As Integer, ByVal RealInd As Integer)
 
         Dim dummy As Integer
-        Dim dummy2 As Short
+        Dim Ch04 As Short
 
         Dim tvy1, tvy2, tvy3, tny1, tny2, tny3, tu1, tu2 As Single
 
@@ -141,13 +141,13 @@ Public Class TableauxO
         ' End of RealInd 2-byte indices. Exit needs an exact match, which holds because reads step
         ' by 2 from IOf.
         readoffset = IOf + (RealInd * 2)
-        Dim dummypos As Integer
+        Dim Pos01 As Integer
         Dim Pos02 As Integer
         ' Each pass reads a window i0..i3 and gives triangles (i2,i1,i0) and (i1,i2,i3).
         Do
 
-            dummypos = CType(FLIND.Position, Integer)
-            If (readoffset = dummypos) Then Exit Do
+            Pos01 = CType(FLIND.Position, Integer)
+            If (readoffset = Pos01) Then Exit Do
             Ch01 = BRIND.ReadInt16
             Pos02 = CType(FLIND.Position, Integer)
             If (readoffset = Pos02) Then Exit Do
@@ -174,16 +174,16 @@ Public Class TableauxO
             Dim Pos03 As Integer
             Pos03 = CType(FLIND.Position, Integer)
             If (readoffset = Pos03) Then Exit Do
-            dummy2 = BRIND.ReadInt16
-            If (dummy2 > -1) Then
-                If dummy2 <= Inb Then
+            Ch04 = BRIND.ReadInt16
+            If (Ch04 > -1) Then
+                If Ch04 <= Inb Then
 
-                    If (dummy2 <> Ch02) Then
+                    If (Ch04 <> Ch02) Then
                         If (Ch02 <> Ch03) Then
-                            If (Ch03 <> dummy2) Then
+                            If (Ch03 <> Ch04) Then
                                 my_ind01.Add(Ch02)
                                 my_ind02.Add(Ch03)
-                                my_ind03.Add(dummy2)
+                                my_ind03.Add(Ch04)
                             End If
                         End If
                     End If
