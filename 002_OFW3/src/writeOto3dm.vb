@@ -222,8 +222,8 @@ Module writeOto3dm
 
     End Sub
     Function WriteMesh(ByVal fp As OnFileHandle, ByVal version As Integer) As Boolean
-        Dim corner As On3dVector
-        Dim tptnt As On3dPoint
+        Dim axis As On3dVector
+        Dim center As On3dPoint
         Dim bsuccess As Boolean = True
         Dim vsucces As Boolean = True
         Dim bOK As Boolean
@@ -262,15 +262,15 @@ Module writeOto3dm
         N = my_tabx.Count
         f = CInt(my_ind01.Count / 2)
 
-        corner = New On3dVector()
-        corner.x = 0.0
-        corner.y = 0.0
-        corner.z = 1.0
+        axis = New On3dVector()
+        axis.x = 0.0
+        axis.y = 0.0
+        axis.z = 1.0
 
-        tptnt = New On3dPoint()
-        tptnt.x = 0.0
-        tptnt.y = 0.0
-        tptnt.z = 0.0
+        center = New On3dPoint()
+        center.x = 0.0
+        center.y = 0.0
+        center.z = 0.0
 
 
         mymesh = New OnMesh(f, N, bsuccess, vsucces)
@@ -328,7 +328,7 @@ Module writeOto3dm
 
         ' This is a half turn about the Z axis through the origin, which negates X and Y. Together
         ' with the earlier X mirror, file point (100, 200, 300) ends at (1, -3, 2).
-        mymesh.Rotate(Math.PI, corner, tptnt)
+        mymesh.Rotate(Math.PI, axis, center)
 
 
         'material
