@@ -305,7 +305,7 @@ Module writeOto3ds
                            ByVal tpFFAF As String, ByVal tpFFAFlength As Integer, _
                            ByVal tp0040 As String, ByVal tp0040length As Integer)
         'provisoire : écrit une entête générique comme étant le squelette nécessaire à la lecture du .3ds dans TOSE02
-        Dim data001, data002, noRef As Byte()
+        Dim data001, data002, keyframer As Byte()
         Dim num_dataFFAF, num_paraFace As Integer
         Dim myData001 As FileStream = New FileStream(tpFFAF, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)        ' Open the file stream for file.
         Dim dataFFAF As BinaryReader = New BinaryReader(myData001)                              ' Create a BinaryReader based on FileStream.
@@ -342,15 +342,15 @@ Module writeOto3ds
 
         data002 = {&HA, &H0, &H0, &H0, &H3, &H0, &H0, &H0}
 
-        noRef = {&H0, &HB0, &H13, &H0, &H0, &H0, _
+        keyframer = {&H0, &HB0, &H13, &H0, &H0, &H0, _
         &HA, &HB0, &HD, &H0, &H0, &H0, _
         &H5, &H0, &H0, &H1E, &H0, _
         &H0, &H0}
         ' 32 = 6 (main header) + 10 (data001) + 6 (EDIT3DS header) + 2 (MESH_VERSION) + 8 (data002).
-        ' The trailing noRef table lies inside the main chunk but after the EDIT3DS chunk, so it
+        ' The trailing keyframer table lies inside the main chunk but after the EDIT3DS chunk, so it
         ' is counted here and not in num_dataFFAF. Example: 283 and 235 bytes give num_dataFFAF =
         ' 534 and num_paraFace = 569.
-        num_paraFace = 32 + tpFFAFlength + tp0040length + noRef.Length
+        num_paraFace = 32 + tpFFAFlength + tp0040length + keyframer.Length
         num_dataFFAF = 16 + tpFFAFlength + tp0040length
 
         Dim BaseStream As New FileStream(pathH, FileMode.Append, FileAccess.Write, FileShare.Write)
@@ -366,7 +366,7 @@ Module writeOto3ds
         ' same two counts.
         OutStream.Write(buffer01)
         OutStream.Write(buffer02)
-        OutStream.Write(noRef)
+        OutStream.Write(keyframer)
         buffer01 = Nothing
         buffer02 = Nothing
         OutStream.Close()
