@@ -310,13 +310,13 @@ namespace MIROZO.OpenNURBS {
 		public virtual IEnumerator GetEnumerator () {
 			return new ArrayOn3dmConstructionPlaneEnumerator(this);
 		}
-		private void jvz()
+		private void ReleaseOnDispose()
 		{
-			jwa();
+			ReleaseOnFinalize();
 			GC.SuppressFinalize(this);
 		}
 
-		private unsafe void jwa()
+		private unsafe void ReleaseOnFinalize()
 		{
 			ConstructionPlaneNative* ptr = m_ptr;
 			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -333,9 +333,9 @@ namespace MIROZO.OpenNURBS {
 			// The managed and finalizer paths call different release routines. On the finalizer
 			// path, other managed objects may already be gone.
 			if (disposing)
-				jvz();
+				ReleaseOnDispose();
 			else
-				jwa();
+				ReleaseOnFinalize();
 		}
 		public void Dispose () {
 			Dispose(true);

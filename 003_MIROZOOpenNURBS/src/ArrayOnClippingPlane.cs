@@ -577,13 +577,13 @@ namespace MIROZO.OpenNURBS
 			return new ClippingPlaneArrayEnumerator( this ); 
 		}
 
-		private void jup()
+		private void ReleaseOnDispose()
 		{
-			juq();
+			ReleaseOnFinalize();
 			GC.SuppressFinalize(this);
 		}
 
-		private unsafe void juq()
+		private unsafe void ReleaseOnFinalize()
 		{
 			ClippingPlaneData* ptr = m_ptr;
 			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -603,9 +603,9 @@ namespace MIROZO.OpenNURBS
 		protected virtual void Dispose( bool disposing )
 		{ 
 			if( disposing )
-				jup();
+				ReleaseOnDispose();
 			else
-				juq();
+				ReleaseOnFinalize();
 		}
 
 		/// <summary>

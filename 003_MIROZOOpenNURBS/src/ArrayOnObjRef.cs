@@ -573,13 +573,13 @@ namespace MIROZO.OpenNURBS
 			return new ObjRefArrayEnumerator( this ); 
 		}
 
-		private void jur()
+		private void ReleaseOnDispose()
 		{
-			jus();
+			ReleaseOnFinalize();
 			GC.SuppressFinalize(this);
 		}
 
-		private unsafe void jus()
+		private unsafe void ReleaseOnFinalize()
 		{
 			NativeObjRefArray* ptr = m_ptr;
 			if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -598,9 +598,9 @@ namespace MIROZO.OpenNURBS
 		protected virtual void Dispose( bool disposing )
 		{ 
 			if( disposing )
-				jur();
+				ReleaseOnDispose();
 			else
-				jus();
+				ReleaseOnFinalize();
 		}
 
 		/// <summary>

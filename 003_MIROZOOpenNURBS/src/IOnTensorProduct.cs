@@ -152,13 +152,13 @@ namespace MIROZO.OpenNURBS
     #endregion methods
 
     #region IDisposable
-    private void kev()
+    private void ReleaseOnDispose()
     {
-      kew();
+      ReleaseOnFinalize();
       GC.SuppressFinalize(this);
     }
 
-    private unsafe void kew()
+    private unsafe void ReleaseOnFinalize()
     {
       ON_TensorProduct* ptr = m_ptr;
       if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -178,11 +178,11 @@ namespace MIROZO.OpenNURBS
     {
       if (bDisposing)
       {
-        kev();
+        ReleaseOnDispose();
       }
       else
       {
-        kew();
+        ReleaseOnFinalize();
       }
     }
     public void Dispose()

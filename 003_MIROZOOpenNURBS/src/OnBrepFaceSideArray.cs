@@ -554,13 +554,13 @@ namespace MIROZO.OpenNURBS
       return Module1.ON_BrepFaceSideArray_SizeOf(m_cptr);
     }
     #endregion
-    private void kfz()
+    private void ReleaseOnDispose()
     {
-      kga();
+      ReleaseOnFinalize();
       GC.SuppressFinalize(this);
     }
 
-    private unsafe void kga()
+    private unsafe void ReleaseOnFinalize()
     {
       ON_BrepFaceSideArray* ptr = m_ptr;
       if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -581,11 +581,11 @@ namespace MIROZO.OpenNURBS
     {
       if (disposing)
       {
-        kfz();
+        ReleaseOnDispose();
       }
       else
       {
-        kga();
+        ReleaseOnFinalize();
       }
     }
 

@@ -546,13 +546,13 @@ namespace MIROZO.OpenNURBS
       return Module1.ON_BrepRegionArray_SizeOf(m_cptr);
     }
     #endregion
-    private void kgb()
+    private void ReleaseOnDispose()
     {
-      kgc();
+      ReleaseOnFinalize();
       GC.SuppressFinalize(this);
     }
 
-    private unsafe void kgc()
+    private unsafe void ReleaseOnFinalize()
     {
       ON_BrepRegionArray* ptr = m_ptr;
       if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -573,11 +573,11 @@ namespace MIROZO.OpenNURBS
     {
       if (disposing)
       {
-        kgb();
+        ReleaseOnDispose();
       }
       else
       {
-        kgc();
+        ReleaseOnFinalize();
       }
     }
 

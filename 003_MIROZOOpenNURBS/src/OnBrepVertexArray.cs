@@ -500,13 +500,13 @@ namespace MIROZO.OpenNURBS
 
     #region constructors and destructors
     #region delete helpers
-    private void kfp()
+    private void ReleaseOnDispose()
     {
-      kfq();
+      ReleaseOnFinalize();
       GC.SuppressFinalize(this);
     }
 
-    private unsafe void kfq()
+    private unsafe void ReleaseOnFinalize()
     {
       ON_BrepVertexArray* ptr = m_ptr;
       if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -523,9 +523,9 @@ namespace MIROZO.OpenNURBS
     {
       // Explicit disposal and finalization take separate release paths, chosen by disposing.
       if(disposing)
-        kfp();
+        ReleaseOnDispose();
       else
-        kfq();
+        ReleaseOnFinalize();
     }
     /// <summary>
     /// Disposable Pattern

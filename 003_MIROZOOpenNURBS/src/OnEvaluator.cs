@@ -151,13 +151,13 @@ namespace MIROZO.OpenNURBS
       return ON_Evaluator_Periodic(m_cptr, parameter_index);
     }
 
-    private void kbq()
+    private void ReleaseOnDispose()
     {
-      kbr();
+      ReleaseOnFinalize();
       GC.SuppressFinalize(this);
     }
 
-    private unsafe void kbr()
+    private unsafe void ReleaseOnFinalize()
     {
       ON_Evaluator* ptr = m_ptr;
       if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -169,7 +169,7 @@ namespace MIROZO.OpenNURBS
       m_cptr = null;
     }
 
-    protected virtual void Dispose(bool disposing) { if (disposing) { kbq(); } else { kbr(); } } 
+    protected virtual void Dispose(bool disposing) { if (disposing) { ReleaseOnDispose(); } else { ReleaseOnFinalize(); } } 
 
     public void Dispose() { Dispose(true); GC.SuppressFinalize(this); }
 

@@ -401,13 +401,13 @@ namespace MIROZO.OpenNURBS
 
     public static unsafe OnTextLog operator <<( OnTextLog arg1, sbyte arg2 ) { ON_TextLog_op_LeftShift(arg1.m_ptr, arg2); return arg1; }
 
-    private void kbs()
+    private void ReleaseOnDispose()
     {
-      kbt();
+      ReleaseOnFinalize();
       GC.SuppressFinalize(this);
     }
 
-    private unsafe void kbt()
+    private unsafe void ReleaseOnFinalize()
     {
       ON_TextLog* ptr = m_ptr;
       if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -423,7 +423,7 @@ namespace MIROZO.OpenNURBS
     /// Both paths release the native log; only the disposing path may also touch other managed
     /// objects.
     /// </summary>
-    protected virtual void Dispose(bool disposing) { if (disposing) { kbs(); } else { kbt(); } } 
+    protected virtual void Dispose(bool disposing) { if (disposing) { ReleaseOnDispose(); } else { ReleaseOnFinalize(); } } 
 
     /// <summary>
     /// Suppressing finalization after an explicit Dispose stops the destructor from releasing the

@@ -238,13 +238,13 @@ namespace MIROZO.OpenNURBS
         }
 
 
-        private void jzq()
+        private void ReleaseOnDispose()
         {
-          jzr();
+          ReleaseOnFinalize();
           GC.SuppressFinalize(this);
         }
 
-        private unsafe void jzr()
+        private unsafe void ReleaseOnFinalize()
         {
           ON_UuidIndexList* ptr = m_ptr;
           if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -266,11 +266,11 @@ namespace MIROZO.OpenNURBS
 
             if (disposing)
             {
-                this.jzq();
+                this.ReleaseOnDispose();
             }
             else
             {
-                this.jzr();
+                this.ReleaseOnFinalize();
             }
         }
 

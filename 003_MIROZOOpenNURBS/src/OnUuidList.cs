@@ -310,13 +310,13 @@ namespace MIROZO.OpenNURBS
             return Module1.ON_UuidList_Read(list, nativeArchive);
         }
 
-        private void jzo()
+        private void ReleaseOnDispose()
         {
-          jzp();
+          ReleaseOnFinalize();
           GC.SuppressFinalize(this);
         }
 
-        private unsafe void jzp()
+        private unsafe void ReleaseOnFinalize()
         {
           ON_UuidList* ptr = m_ptr;
           if (ptr != null && m_bDoDelete && !Module1.g_InShutDown)
@@ -338,11 +338,11 @@ namespace MIROZO.OpenNURBS
 
             if (disposing)
             {
-                this.jzo();
+                this.ReleaseOnDispose();
             }
             else
             {
-                this.jzp();
+                this.ReleaseOnFinalize();
             }
         }
 
