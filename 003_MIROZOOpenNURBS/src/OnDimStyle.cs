@@ -107,7 +107,7 @@ namespace MIROZO.OpenNURBS
         /// Zeroes both typed pointers. Only the base class's pointers are left for the base Dispose
         /// to handle.
         /// </summary>
-        private unsafe void kit()
+        private unsafe void ClearPointers()
         {
 			m_ptr = (ON_DimStyle*)0;
 			m_cptr = (ON_DimStyle*)0;
@@ -1505,7 +1505,7 @@ namespace MIROZO.OpenNURBS
 					// Once cleared, every setter and mutating method on this wrapper throws
 					// ConstException. Getters would dereference a null pointer, so nothing should
 					// be called on the wrapper after Dispose.
-					kit();
+					ClearPointers();
 				}
 				finally
 				{
