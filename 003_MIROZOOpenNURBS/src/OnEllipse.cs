@@ -217,21 +217,21 @@ public class OnEllipse : IOnEllipse, IDisposable {
   public unsafe bool Create(IOnCircle arg1) {
     ON_Ellipse* ptr = m_ptr;
     if (ptr == null) throw new ConstException("OnEllipse", "Create");
-    return (bool)true == OpenNURBSNative.EllipseCreate(ptr, ((OnCircle)arg1).m_cptr);
+    return OpenNURBSNative.EllipseCreate(ptr, ((OnCircle)arg1).m_cptr);
   }
 
   public unsafe bool Create(IOnPlane arg1,double arg2,double arg3) {
     ON_Ellipse* ptr = m_ptr;
     if (ptr == null) throw new ConstException("OnEllipse", "Create");
-    return (bool)true == OpenNURBSNative.EllipseCreate(ptr, ((OnPlane)arg1).m_cptr, arg2, arg3);
+    return OpenNURBSNative.EllipseCreate(ptr, ((OnPlane)arg1).m_cptr, arg2, arg3);
   }
 
   public unsafe bool IsValid() {
-    return (bool)true == OpenNURBSNative.EllipseIsValid(constNativePointer);
+    return OpenNURBSNative.EllipseIsValid(constNativePointer);
   }
 
   public unsafe bool IsCircle() {
-    return (bool)true == OpenNURBSNative.EllipseIsCircle(constNativePointer);
+    return OpenNURBSNative.EllipseIsCircle(constNativePointer);
   }
 
   public unsafe double GetRadius(int axis) {
@@ -268,31 +268,31 @@ public class OnEllipse : IOnEllipse, IDisposable {
   public unsafe bool Rotate(double radians,IOn3dVector rotation_axis,IOn3dPoint rotation_center) {
     ON_Ellipse* ptr = m_ptr;
     if (ptr == null) throw new ConstException("OnEllipse", "Rotate");
-    return (bool)true == OpenNURBSNative.EllipseRotate(ptr, radians, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
+    return OpenNURBSNative.EllipseRotate(ptr, radians, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
   }
 
   public unsafe bool Rotate(double sin_angle,double cos_angle,IOn3dVector rotation_axis,IOn3dPoint rotation_center) {
     ON_Ellipse* ptr = m_ptr;
     if (ptr == null) throw new ConstException("OnEllipse", "Rotate");
-    return (bool)true == OpenNURBSNative.EllipseRotate(ptr, sin_angle, cos_angle, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
+    return OpenNURBSNative.EllipseRotate(ptr, sin_angle, cos_angle, ((On3dVector)rotation_axis).m_cptr, ((On3dPoint)rotation_center).constPointer);
   }
 
   public unsafe bool Rotate(double radians,IOn3dVector rotation_axis) {
     ON_Ellipse* ptr = m_ptr;
     if (ptr == null) throw new ConstException("OnEllipse", "Rotate");
-    return (bool)true == OpenNURBSNative.EllipseRotate(ptr, radians, ((On3dVector)rotation_axis).m_cptr);
+    return OpenNURBSNative.EllipseRotate(ptr, radians, ((On3dVector)rotation_axis).m_cptr);
   }
 
   public unsafe bool Rotate(double sin_angle,double cos_angle,IOn3dVector rotation_axis) {
     ON_Ellipse* ptr = m_ptr;
     if (ptr == null) throw new ConstException("OnEllipse", "Rotate");
-    return (bool)true == OpenNURBSNative.EllipseRotate(ptr, sin_angle, cos_angle, ((On3dVector)rotation_axis).m_cptr);
+    return OpenNURBSNative.EllipseRotate(ptr, sin_angle, cos_angle, ((On3dVector)rotation_axis).m_cptr);
   }
 
   public unsafe bool Translate(IOn3dVector arg1) {
     ON_Ellipse* ptr = m_ptr;
     if (ptr == null) throw new ConstException("OnEllipse", "Translate");
-    return (bool)true == OpenNURBSNative.EllipseTranslate(ptr, ((On3dVector)arg1).m_cptr);
+    return OpenNURBSNative.EllipseTranslate(ptr, ((On3dVector)arg1).m_cptr);
   }
 
 

@@ -324,7 +324,7 @@ public class OnX_EVENT : IOnX_EVENT, IDisposable {
     ON_Interval *p_arg12 = null;
     OnInterval temp_OnInterval12 = (OnInterval)surfaceB_domain1;
     if( (object)temp_OnInterval12 != null ) p_arg12 = temp_OnInterval12.m_cptr;
-    return (bool)true == OpenNURBSNative.XEventIsValid(constNativePointer, p_arg1, intersection_tolerance, overlap_tolerance, p_arg6, p_arg7, p_arg8, p_arg9, p_arg10, p_arg11, p_arg12);
+    return OpenNURBSNative.XEventIsValid(constNativePointer, p_arg1, intersection_tolerance, overlap_tolerance, p_arg6, p_arg7, p_arg8, p_arg9, p_arg10, p_arg11, p_arg12);
   }
   /// <summary>
   /// dst must be writable; a read-only dst has a null m_ptr, and that null reaches the native call.
@@ -340,19 +340,19 @@ public class OnX_EVENT : IOnX_EVENT, IDisposable {
   }
 
   public unsafe bool IsPointEvent() {
-    return (bool)true == OpenNURBSNative.XEventIsPointEvent(constNativePointer);
+    return OpenNURBSNative.XEventIsPointEvent(constNativePointer);
   }
 
   public unsafe bool IsOverlapEvent() {
-    return (bool)true == OpenNURBSNative.XEventIsOverlapEvent(constNativePointer);
+    return OpenNURBSNative.XEventIsOverlapEvent(constNativePointer);
   }
 
   public unsafe bool IsCCXEvent() {
-    return (bool)true == OpenNURBSNative.XEventIsCCXEvent(constNativePointer);
+    return OpenNURBSNative.XEventIsCCXEvent(constNativePointer);
   }
 
   public unsafe bool IsCSXEvent() {
-    return (bool)true == OpenNURBSNative.XEventIsCSXEvent(constNativePointer);
+    return OpenNURBSNative.XEventIsCSXEvent(constNativePointer);
   }
 
   protected virtual void Dispose(bool disposing) {
