@@ -231,9 +231,9 @@ public unsafe class OnBoundingBox : IDisposable, IOnBoundingBox
   
   public int IsDegenerate()
   {
-    // This fixed very large negative constant is forwarded as the tolerance when the caller
+    // The unset value is forwarded as the tolerance when the caller
     // supplies none.
-    int rc = MarshalManaged.BoundingBoxIsDegenerate(m_cptr ,-1.23432101234321e+308);
+    int rc = MarshalManaged.BoundingBoxIsDegenerate(m_cptr ,OnUtil.On_UNSET_VALUE);
     return rc;
   }
   
