@@ -592,7 +592,7 @@ if( null==ptr ) throw new ConstException("On2dVector", "property_y");
 		unsafe public bool IsTiny()
 		{
 		// The default tiny tolerance is 1e-12.
-		bool rc = UnsafeNativeMethods.ON_2dVector_IsTiny1(m_cptr, 1e-12);
+		bool rc = UnsafeNativeMethods.ON_2dVector_IsTiny1(m_cptr, OnUtil.On_ZERO_TOLERANCE);
 		return rc;
 		}
 

@@ -602,7 +602,7 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
       bool rc;
       ON_2fVector* c1_this = constNativePointer;
       // Default tolerance of 1e-12 for the tiny test.
-      rc = ON_2fVector_IsTiny(c1_this, 1e-12);
+      rc = ON_2fVector_IsTiny(c1_this, OnUtil.On_ZERO_TOLERANCE);
       return rc;
     }
 

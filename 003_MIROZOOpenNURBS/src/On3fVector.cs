@@ -480,7 +480,7 @@ namespace MIROZO.OpenNURBS
     public unsafe double Fuzz()
     {
       // The default fuzz tolerance is 1e-12; IsTiny uses the same value.
-      return AS.Fuzz(m_cptr, 1e-12);
+      return AS.Fuzz(m_cptr, OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe double Fuzz(double arg1)
@@ -511,7 +511,7 @@ namespace MIROZO.OpenNURBS
 
     public unsafe bool IsTiny()
     {
-      return AS.IsTiny(m_cptr, 1e-12);
+      return AS.IsTiny(m_cptr, OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe bool IsTiny(double tiny_tol)

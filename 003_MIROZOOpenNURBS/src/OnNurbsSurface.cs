@@ -210,7 +210,7 @@ namespace MIROZO.OpenNURBS {
     public unsafe bool IsDuplicate( IOnNurbsSurface other, bool bIgnoreParameterization ) { // default tolerance
       OnNurbsSurface rhc_1 = (OnNurbsSurface)other;
       ON_NurbsSurface* rhc_2 = rhc_1.m_cptr;
-      return ON_NurbsSurface_IsDuplicate(m_cptr, rhc_2, bIgnoreParameterization, 1e-12);
+      return ON_NurbsSurface_IsDuplicate(m_cptr, rhc_2, bIgnoreParameterization, OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe bool IsDuplicate( IOnNurbsSurface other, bool bIgnoreParameterization, double tolerance ) {

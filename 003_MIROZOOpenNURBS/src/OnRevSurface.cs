@@ -261,7 +261,7 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
     
     // With no tolerance given, 1e-12 is used. A null sphere passes a null native pointer, so only
     // the yes/no answer is returned.
-    return 1 == NativeMethods.ON_RevSurface_IsSpherical(m_cptr, null, 1.0E-12);
+    return 1 == NativeMethods.ON_RevSurface_IsSpherical(m_cptr, null, OnUtil.On_ZERO_TOLERANCE);
   }
 
   [return:MarshalAs(UnmanagedType.U1)]
@@ -271,7 +271,7 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
     // sphere passes null, so nothing is written back.
     ON_Sphere* psphere = null!=sphere ? sphere.m_ptr : (ON_Sphere*)0;
     
-    return 1 == NativeMethods.ON_RevSurface_IsSpherical(m_cptr, psphere, 1.0E-12);
+    return 1 == NativeMethods.ON_RevSurface_IsSpherical(m_cptr, psphere, OnUtil.On_ZERO_TOLERANCE);
   }
 
   [return:MarshalAs(UnmanagedType.U1)]
@@ -287,7 +287,7 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
   {
     
     
-    return 1 == NativeMethods.ON_RevSurface_IsCylindrical(m_cptr, null, 1.0E-12);
+    return 1 == NativeMethods.ON_RevSurface_IsCylindrical(m_cptr, null, OnUtil.On_ZERO_TOLERANCE);
   }
 
   [return:MarshalAs(UnmanagedType.U1)]
@@ -295,7 +295,7 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
   {
     ON_Cylinder* pcylinder = null!=cylinder ? cylinder.m_ptr : (ON_Cylinder*)0;
     
-    return 1 == NativeMethods.ON_RevSurface_IsCylindrical(m_cptr, pcylinder, 1.0E-12);
+    return 1 == NativeMethods.ON_RevSurface_IsCylindrical(m_cptr, pcylinder, OnUtil.On_ZERO_TOLERANCE);
   }
 
   [return:MarshalAs(UnmanagedType.U1)]
@@ -311,7 +311,7 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
   {
     
     
-    return 1 == NativeMethods.ON_RevSurface_IsConical(m_cptr, null, 1.0E-12);
+    return 1 == NativeMethods.ON_RevSurface_IsConical(m_cptr, null, OnUtil.On_ZERO_TOLERANCE);
   }
 
   [return:MarshalAs(UnmanagedType.U1)]
@@ -319,7 +319,7 @@ public partial class OnRevSurface : OnSurface, IOnRevSurface
   {
     ON_Cone* pcone = null!=cone ? cone.m_ptr : (ON_Cone*)0;
     
-    return 1 == NativeMethods.ON_RevSurface_IsConical(m_cptr, pcone, 1.0E-12);
+    return 1 == NativeMethods.ON_RevSurface_IsConical(m_cptr, pcone, OnUtil.On_ZERO_TOLERANCE);
   }
 
   [return:MarshalAs(UnmanagedType.U1)]

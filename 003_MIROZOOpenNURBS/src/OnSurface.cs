@@ -161,7 +161,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public OnSphere IsSphere()
     {
-      return this.IsSphere(1E-12);
+      return this.IsSphere(OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe OnSphere IsSphere(double tolerance)
@@ -175,7 +175,7 @@ namespace MIROZO.OpenNURBS
     #region delegated method OnSurface.IsCylinder;
     public OnCylinder IsCylinder()
     {
-      return this.IsCylinder(1E-12);
+      return this.IsCylinder(OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe OnCylinder IsCylinder(double tolerance)
@@ -189,7 +189,7 @@ namespace MIROZO.OpenNURBS
     #region delegated method OnSurface.IsCone;
     public OnCone IsCone()
     {
-      return this.IsCone(1E-12);
+      return this.IsCone(OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe OnCone IsCone(double tolerance)
@@ -203,7 +203,7 @@ namespace MIROZO.OpenNURBS
     #region delegated method OnSurface.IsTorus;
     public OnTorus IsTorus()
     {
-      return this.IsTorus(1E-12);
+      return this.IsTorus(OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe OnTorus IsTorus(double tolerance)
