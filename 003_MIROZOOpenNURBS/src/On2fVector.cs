@@ -514,7 +514,7 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
       ON_2fVector* c1_this = constNativePointer;
       ON_2fVector* c2_other = ((On2fVector)other).constNativePointer;
       // Default angle tolerance in radians; 0.017453292519943295 is pi/180, one degree.
-      rc = ON_2fVector_IsParallelTo(c1_this, c2_other, 0.017453292519943295);
+      rc = ON_2fVector_IsParallelTo(c1_this, c2_other, OnUtil.On_DEFAULT_ANGLE_TOLERANCE);
       return rc;
     }
 
@@ -541,7 +541,7 @@ protected unsafe bool SetNativePointers(IntPtr ptr, [MarshalAs( UnmanagedType.U1
       ON_2fVector* c1_this = constNativePointer;
       ON_2fVector* c2_other = ((On2fVector)other).constNativePointer;
       // Same one-degree default tolerance as IsParallelTo.
-      rc = ON_2fVector_IsPerpendicularTo(c1_this, c2_other, 0.017453292519943295);
+      rc = ON_2fVector_IsPerpendicularTo(c1_this, c2_other, OnUtil.On_DEFAULT_ANGLE_TOLERANCE);
       return rc;
     }
 

@@ -468,7 +468,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_3fVector* _other = ((On3fVector)other).m_cptr;
       // The default tolerance is one degree in radians, 0.017453292519943295 = pi/180.
-      return AS.IsPerpendicularTo(m_cptr, _other, 0.017453292519943295);
+      return AS.IsPerpendicularTo(m_cptr, _other, OnUtil.On_DEFAULT_ANGLE_TOLERANCE);
     }
 
     public unsafe bool IsPerpendicularTo(IOn3fVector other, double angle_tolerance)

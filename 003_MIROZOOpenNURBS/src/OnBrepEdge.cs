@@ -344,7 +344,7 @@ namespace MIROZO.OpenNURBS
       unsafe
       {
         // The default angle tolerance is one degree in radians (pi/180 ≈ 0.01745).
-        bool ret = NativeMethods.BrepEdgeIsSmoothManifoldEdge(m_cptr, 0.017453292519943295);
+        bool ret = NativeMethods.BrepEdgeIsSmoothManifoldEdge(m_cptr, OnUtil.On_DEFAULT_ANGLE_TOLERANCE);
         return ret;
       }
     }
