@@ -316,7 +316,7 @@ static unsafe partial class OnNative
 internal static unsafe partial class BrepOps
 {
     internal const int C2 = 24, C3 = 40, S = 56, V = 72, E = 88, T = 104, L = 120, F = 136, EB = 104, TB = 184, LB = 88, FB = 164;
-    internal const double Unset = -1.23432101234321E+308;
+    internal const double Unset = Globals.ON_UNSET_VALUE;
 
     public static void Init() { }
     static BrepOps()

@@ -831,7 +831,7 @@ static unsafe partial class OnNative
 /// <summary>Shared math of the value-geometry functions (3d vectors, 4x4 and m x n matrices, planes, circles).</summary>
 internal static unsafe class VG
 {
-    internal const double Unset = -1.23432101234321e+308, ZeroTol = 2.3283064365386962890625e-10, Sqrt_Eps = 1.490116119385e-8, RelTol = 2.27373675443232059478759765625e-13;
+    internal const double Unset = Globals.ON_UNSET_VALUE, ZeroTol = 2.3283064365386962890625e-10, Sqrt_Eps = 1.490116119385e-8, RelTol = 2.27373675443232059478759765625e-13;
     internal struct V
     {
         public double x, y, z;
