@@ -322,7 +322,7 @@ internal unsafe delegate int NurbFormFn(void* p, void* n);
 /// <summary>NURBS work and the curve virtuals of the curve classes.</summary>
 internal static unsafe partial class Crv
 {
-    public const double Zero = 2.3283064365386963e-10;
+    public const double Zero = VG.ZeroTol;
     public static ONClass C(string n) => ONClass.Get(n);
 
     // ---- NURBS curve storage: +36 knot buffer, +48 CV buffer (handles)
