@@ -11,7 +11,7 @@ namespace OpenNURBS.Tests
         static void Near(double x, double y, double z, IOn3dPoint p) { Near(x, p.x); Near(y, p.y); Near(z, p.z); }
 
         [Fact]
-        public void Job1_PointsVectorsAndIntervals()
+        public void PointsVectorsAndIntervals()
         {
             var p = new On3dPoint(1, 2, 2);
             Near(3, p.DistanceTo(new On3dPoint(0, 0, 0)));
@@ -35,7 +35,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job1_DegenerateVectorsAndIntervals()
+        public void DegenerateVectorsAndIntervals()
         {
             var z = new On3dVector(0, 0, 0);
             Assert.False(z.Unitize());
@@ -52,7 +52,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job2_Transforms()
+        public void Transforms()
         {
             var r = new OnXform();
             r.Rotation(Math.PI / 2, new On3dVector(0, 0, 1), new On3dPoint(1, 0, 0));
@@ -92,7 +92,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job2_SingularTransformDoesNotInvert()
+        public void SingularTransformDoesNotInvert()
         {
             var x = new OnXform();
             x.PlanarProjection(new OnPlane());
@@ -102,7 +102,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job3_PlanesAndConics()
+        public void PlanesAndConics()
         {
             var plane = new OnPlane(new On3dPoint(0, 0, 1), new On3dPoint(1, 0, 1), new On3dPoint(0, 1, 1));
             Assert.True(plane.IsValid());
@@ -129,7 +129,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job3_CollinearPointsMakeNoCircleOrPlane()
+        public void CollinearPointsMakeNoCircleOrPlane()
         {
             var c = new OnCircle();
             Assert.False(c.Create(new On3dPoint(0, 0, 0), new On3dPoint(1, 0, 0), new On3dPoint(2, 0, 0)));
@@ -174,7 +174,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job4_SolidsAndBoxes()
+        public void SolidsAndBoxes()
         {
             var s = new OnSphere(new On3dPoint(1, 1, 1), 2);
             Near(1, 1, 3, s.NorthPole());
@@ -239,7 +239,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job4_RevolutionFormsAndBreps()
+        public void RevolutionFormsAndBreps()
         {
             var rev = new OnSphere(new On3dPoint(0, 0, 0), 2).RevSurfaceForm();
             Near(0, 0, 2, rev.PointAt(0, Math.PI / 2));
@@ -259,7 +259,7 @@ namespace OpenNURBS.Tests
         }
 
         [Fact]
-        public void Job5_Matrices()
+        public void Matrices()
         {
             var m = new OnMatrix(2, 2);
             m.SetDiagonal(2);
