@@ -5,24 +5,16 @@ using System.IO;
 /// <summary>ON_CheckSum (48 bytes): +0 size, +8 time (time_t), +16 eight CRC-32s, one per eighth of the data.</summary>
 internal static unsafe class CheckSum
 {
-    static readonly uint[] table = new uint[256];
-
-    static CheckSum()
-    {
-        for (uint n = 0; n < 256; n++)
-        {
-            uint c = n;
-            for (int k = 0; k < 8; k++) c = (c & 1) != 0 ? 0xEDB88320 ^ (c >> 1) : c >> 1;
-            table[n] = c;
-        }
-    }
-
     /// <summary>ON_CRC32: continues current_remainder over the bytes.</summary>
     public static uint CRC32(uint crc, byte[] b, int start, int count)
     {
-        crc = ~crc;
-        for (int i = start; i < start + count; i++) crc = table[(crc ^ b[i]) & 0xFF] ^ (crc >> 8);
-        return ~crc;
+        if (start != 0 || count != b.Length)
+        {
+            var slice = new byte[count];
+            Array.Copy(b, start, slice, 0, count);
+            b = slice;
+        }
+        return Rhino.RhinoMath.CRC32(crc, b);
     }
 
     public static void* Init(void* p) { Zero(p); return p; }
