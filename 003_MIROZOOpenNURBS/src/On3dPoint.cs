@@ -430,7 +430,7 @@ namespace MIROZO.OpenNURBS {
 		public unsafe double Fuzz() {
 			 double returnValue__;
 			// 1e-12 is the default tolerance passed when none is given.
-			returnValue__ = Module1.ON_3dPoint_Fuzz(constPointer, 1e-12);
+			returnValue__ = Module1.ON_3dPoint_Fuzz(constPointer, OnUtil.On_ZERO_TOLERANCE);
 			return returnValue__;
 		}
 

@@ -527,7 +527,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
       int ret = 0;
       // Default tolerance is one degree in radians (pi / 180 = 0.0174533).
-      ret = OpenNurbsPINVOKE.ON_3dVector_IsParallelTo(m_cptr, ptr_other, 0.017453292519943295);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsParallelTo(m_cptr, ptr_other, OnUtil.On_DEFAULT_ANGLE_TOLERANCE);
       return ret;
     }
     public unsafe int IsParallelTo(IOn3dVector other, double angle_tolerance)
@@ -541,7 +541,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_3dVector* ptr_other = ((On3dVector)other).m_cptr;
       bool ret = false;
-      ret = OpenNurbsPINVOKE.ON_3dVector_IsPerpendicularTo(m_cptr, ptr_other, 0.017453292519943295);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsPerpendicularTo(m_cptr, ptr_other, OnUtil.On_DEFAULT_ANGLE_TOLERANCE);
       return ret;
     }
     public unsafe bool IsPerpendicularTo(IOn3dVector other, double angle_tolerance)
@@ -555,7 +555,7 @@ namespace MIROZO.OpenNURBS
     {
       double ret = 0.0F;
       // Default tolerance is 1e-12.
-      ret = OpenNurbsPINVOKE.ON_3dVector_Fuzz(m_cptr, 1e-12);
+      ret = OpenNurbsPINVOKE.ON_3dVector_Fuzz(m_cptr, OnUtil.On_ZERO_TOLERANCE);
       return ret;
     }
     public unsafe double Fuzz(double tolerance)
@@ -598,7 +598,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool IsTiny()
     {
       bool ret = false;
-      ret = OpenNurbsPINVOKE.ON_3dVector_IsTiny(m_cptr, 1e-12);
+      ret = OpenNurbsPINVOKE.ON_3dVector_IsTiny(m_cptr, OnUtil.On_ZERO_TOLERANCE);
       return ret;
     }
     public unsafe bool IsTiny(double tiny_tol)

@@ -646,7 +646,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe double Fuzz()
     {
-      return Module1.ON_3fPoint_Fuzz(this.constPointer, 1E-12);
+      return Module1.ON_3fPoint_Fuzz(this.constPointer, OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe double Fuzz(double arg1)

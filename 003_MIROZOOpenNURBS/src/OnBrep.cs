@@ -458,7 +458,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool IsDuplicate(IOnBrep other)
     {
       ON_Brep* cptr = ((OnBrep)(object)other).constNativePtr;
-      return Module1.ON_Brep_IsDuplicate(this.constNativePtr, cptr, 1E-12);
+      return Module1.ON_Brep_IsDuplicate(this.constNativePtr, cptr, OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe bool IsDuplicate(IOnBrep other, double tolerance)
@@ -717,7 +717,7 @@ namespace MIROZO.OpenNURBS
       }
       // The default kink tolerance is one degree in radians, and the brep is compacted afterwards
       // if needed.
-      return Module1.ON_Brep_SplitKinkyFaces(ptr, 0.017453292519943295, true);
+      return Module1.ON_Brep_SplitKinkyFaces(ptr, OnUtil.On_DEFAULT_ANGLE_TOLERANCE, true);
     }
 
     public unsafe bool SplitKinkyFaces(double kink_tol_radians)
@@ -876,7 +876,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* cptr = ((On3dPoint)(object)vertex_point).constPointer;
       // This large negative constant is passed in place of a tolerance when the caller gives none.
       // It is the same value the NewEdge overloads use.
-      return new OnBrepVertex(Module1.ON_Brep_NewVertex(ptr, *cptr, -1.23432101234321E+308), false, this);
+      return new OnBrepVertex(Module1.ON_Brep_NewVertex(ptr, *cptr, OnUtil.On_UNSET_VALUE), false, this);
     }
 
     public unsafe OnBrepVertex NewVertex(IOn3dPoint vertex_point, double vertex_tolerance)
@@ -913,7 +913,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* ptr2 = start_vertex.m_ptr;
       ON_BrepVertex* ptr3 = end_vertex.m_ptr;
-      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, -1, (ON_Interval *)0, -1.23432101234321E+308), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, -1, (ON_Interval *)0, OnUtil.On_UNSET_VALUE), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge(ref OnBrepVertex start_vertex, ref OnBrepVertex end_vertex, int index)
@@ -925,7 +925,7 @@ namespace MIROZO.OpenNURBS
       }
       ON_BrepVertex* ptr2 = start_vertex.m_ptr;
       ON_BrepVertex* ptr3 = end_vertex.m_ptr;
-      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, index, (ON_Interval *)0, -1.23432101234321E+308), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, index, (ON_Interval *)0, OnUtil.On_UNSET_VALUE), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge(ref OnBrepVertex start_vertex, ref OnBrepVertex end_vertex, int index, IOnInterval sub_domain)
@@ -943,7 +943,7 @@ namespace MIROZO.OpenNURBS
       {
         ptr4 = onInterval.m_cptr;
       }
-      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, index, ptr4, -1.23432101234321E+308), false, this);
+      return new OnBrepEdge(Module1.ON_Brep_NewEdge(ptr, ptr2, ptr3, index, ptr4, OnUtil.On_UNSET_VALUE), false, this);
     }
 
     public unsafe OnBrepEdge NewEdge(ref OnBrepVertex start_vertex, ref OnBrepVertex end_vertex, int index, IOnInterval sub_domain, double edge_tolerance)
@@ -2004,7 +2004,7 @@ namespace MIROZO.OpenNURBS
       }
       // Returns null when the two edges cannot be combined. The default angle tolerance is one
       // degree in radians.
-      ON_BrepEdge* ptr2 = Module1.ON_Brep_CombineContiguousEdges(ptr, edge_index0, edge_index1, 0.017453292519943295);
+      ON_BrepEdge* ptr2 = Module1.ON_Brep_CombineContiguousEdges(ptr, edge_index0, edge_index1, OnUtil.On_DEFAULT_ANGLE_TOLERANCE);
       if (!(IntPtr.Zero != (IntPtr)ptr2))
       {
         return null;

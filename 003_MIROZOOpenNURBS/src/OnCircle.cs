@@ -456,7 +456,7 @@ namespace MIROZO.OpenNURBS {
 			bool tmpThis2;
 			// Uses a fixed tolerance of 1E-12; the overload below takes the tolerance from the
 			// caller.
-			tmpThis2 = Module1.ON_Circle_IsInPlane(tmpThis, tmpArg1, 1E-12);
+			tmpThis2 = Module1.ON_Circle_IsInPlane(tmpThis, tmpArg1, OnUtil.On_ZERO_TOLERANCE);
 			return tmpThis2;
 		}
 		[return: MarshalAs(UnmanagedType.U1)]

@@ -264,7 +264,7 @@ public unsafe bool IsDuplicate (IOnNurbsCurve other, [MarshalAs(UnmanagedType.U1
 {
   ON_NurbsCurve* ptr0 = ((OnNurbsCurve)other).m_cptr;
   // The overload without a tolerance compares with 1E-12.
-  return Module1.ON_NurbsCurve_IsDuplicate(this.m_cptr, ptr0, bIgnoreParameterization, 1E-12);
+  return Module1.ON_NurbsCurve_IsDuplicate(this.m_cptr, ptr0, bIgnoreParameterization, OnUtil.On_ZERO_TOLERANCE);
 }
 [return: MarshalAs(UnmanagedType.U1)]
 public unsafe bool IsDuplicate (IOnNurbsCurve other, [MarshalAs(UnmanagedType.U1)] bool bIgnoreParameterization, double tolerance)

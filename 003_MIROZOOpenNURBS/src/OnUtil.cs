@@ -1103,7 +1103,7 @@ namespace MIROZO.OpenNURBS
       // The defaults passed here are 1e-12 for point, first and second derivative tolerance,
       // 0.9998476951563913 for the cosine of the allowed tangent angle, and On_SQRT_EPSILON for
       // curvature; the cosine value matches cos of one degree.
-      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, 1E-12, 1E-12, 1E-12, 0.9998476951563913, 1.490116119385E-08);
+      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, On_ZERO_TOLERANCE, On_ZERO_TOLERANCE, On_ZERO_TOLERANCE, 0.9998476951563913, On_SQRT_EPSILON);
     }
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
@@ -1116,7 +1116,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* cptr5 = ((On3dVector)D1b).m_cptr;
       ON_3dVector* cptr6 = ((On3dVector)D2b).m_cptr;
       // Only the point tolerance is replaced; the other defaults match the shortest overload.
-      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, 1E-12, 1E-12, 0.9998476951563913, 1.490116119385E-08);
+      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, On_ZERO_TOLERANCE, On_ZERO_TOLERANCE, 0.9998476951563913, On_SQRT_EPSILON);
     }
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
@@ -1129,7 +1129,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* cptr5 = ((On3dVector)D1b).m_cptr;
       ON_3dVector* cptr6 = ((On3dVector)D2b).m_cptr;
       // Point and first-derivative tolerances come from the caller; the rest keep the defaults.
-      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, d1_tolerance, 1E-12, 0.9998476951563913, 1.490116119385E-08);
+      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, d1_tolerance, On_ZERO_TOLERANCE, 0.9998476951563913, On_SQRT_EPSILON);
     }
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
@@ -1142,7 +1142,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* cptr5 = ((On3dVector)D1b).m_cptr;
       ON_3dVector* cptr6 = ((On3dVector)D2b).m_cptr;
       // The angle cosine and curvature tolerance keep their defaults.
-      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, d1_tolerance, d2_tolerance, 0.9998476951563913, 1.490116119385E-08);
+      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, d1_tolerance, d2_tolerance, 0.9998476951563913, On_SQRT_EPSILON);
     }
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
@@ -1156,7 +1156,7 @@ namespace MIROZO.OpenNURBS
       ON_3dVector* cptr6 = ((On3dVector)D2b).m_cptr;
       // A cosine closer to 1 means a smaller allowed angle, so raising this value makes the check
       // stricter.
-      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, d1_tolerance, d2_tolerance, cos_angle_tolerance, 1.490116119385E-08);
+      return 1 == Module1.ON_IsContinuous((ON.continuity)c, *cptr, *cptr2, *cptr3, *cptr4, *cptr5, *cptr6, point_tolerance, d1_tolerance, d2_tolerance, cos_angle_tolerance, On_SQRT_EPSILON);
     }
 
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]
