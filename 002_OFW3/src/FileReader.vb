@@ -151,8 +151,9 @@ Module FileReader
         NodeNumber1 = 0
 
 
-        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim lecteur As New BinaryReader(fichier, System.Text.Encoding.ASCII)
+        Try
 
         Dim Fst As New System.IO.FileInfo(path)
         Dim FileName As String = Fst.Name
@@ -211,9 +212,10 @@ Module FileReader
                     Dim SousChuck As Short = lecteur.ReadInt16
 
                     ChunkLength = lecteur.ReadInt32
-                    ' A length of 2^31 or more reads as negative. Using 6 makes longueurDuBlock 0
-                    ' for a material or object chunk, so the scan moves on by one byte.
-                    If ChunkLength < 0 Then ChunkLength = 6
+                    ' A length of 2^31 or more reads as negative, and one under 6 is shorter than
+                    ' its header. Using 6 makes longueurDuBlock 0 for a material or object chunk,
+                    ' so the scan moves on past the header.
+                    If ChunkLength < 6 Then ChunkLength = 6
 
                     ' This is the start of the chunk header: the position after the 2-byte ID and
                     ' the 4-byte length, minus 6.
@@ -221,6 +223,8 @@ Module FileReader
                     blockMesh = False
 
                     Select Case SousChuck
+                        Case EDIT3DS
+                            ChunkLength = 6
                         Case EDIT_MATERIAL
                             longueurDuBlock = ChunkLength - 6
                             blockMesh = True
@@ -244,14 +248,13 @@ Module FileReader
                             choixObjets(path, ChunkLoc, NodeNumber)
                     End Select
 
-                    ' Outside material and object chunks the scan moves one byte at a time, so
-                    ' those two IDs are matched wherever their bytes appear, not only at chunk
-                    ' boundaries. For a handled chunk at byte 100 with length 50, longueurDuBlock
-                    ' is 44 and the scan resumes at byte 145.
+                    ' EDIT3DS is entered and every other chunk is stepped over whole, so headers are
+                    ' read only at chunk boundaries. For a handled chunk at byte 100 with length 50,
+                    ' longueurDuBlock is 44 and the scan resumes at byte 150.
                     If blockMesh = False Then
-                        FilePos = ChunkLoc + 1
+                        FilePos = ChunkLoc + ChunkLength
                     Else
-                        FilePos = ChunkLoc + longueurDuBlock + 1
+                        FilePos = ChunkLoc + longueurDuBlock + 6
                     End If
                     Form1.TS_Bar1.Value = ChunkLoc
                 Loop
@@ -272,6 +275,10 @@ Module FileReader
             fichier.Close()
             Exit Sub
         End If
+        Finally
+            lecteur.Close()
+            fichier.Close()
+        End Try
 
         Form1.TS_Bar1.Value = 0
         ' This line is reached only on the success path; the early exits only set the status text.
@@ -287,10 +294,10 @@ Module FileReader
     Private Sub choixObjets(ByVal path As String, ByVal loctet As Integer, ByVal Nnb As Integer)
 
         ' Each helper opens its own stream on the path while the caller's stream is still open.
-        ' Both opens share ReadWrite, which is what lets this second open with ReadWrite access
-        ' succeed.
-        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        ' Both opens share ReadWrite, which is what lets this second open succeed.
+        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim lecteur As New BinaryReader(fichier, System.Text.Encoding.ASCII)
+        Try
         fichier.Seek(loctet, SeekOrigin.Begin)
 
         Dim oneByte As Byte
@@ -347,8 +354,10 @@ Module FileReader
             End While
         End If
 
+        Finally
         lecteur.Close()
         fichier.Close()
+        End Try
 
 
     End Sub
@@ -365,8 +374,9 @@ Module FileReader
         Dim NodeNB2 As Integer = 0
         Dim NodeNB3 As Integer = 0
         Dim md As Integer = 0
-        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim lecteur As New BinaryReader(fichier, System.Text.Encoding.ASCII)
+        Try
         fichier.Seek(loctet, SeekOrigin.Begin)
 
         Dim blloc As Integer
@@ -387,8 +397,8 @@ Module FileReader
         Dim MapNode As Integer
         Dim MapTilNamNode As Integer
         Dim La_Pos As Integer
-        Dim RGB_R, RGB_G As Integer
-        Dim RGB_B As Integer
+        Dim RGB_R, RGB_G As Single
+        Dim RGB_B As Single
         Dim INT_PERCENTAGE As Integer
         Dim FLOAT_PERCENTAGE As Single
         Dim Maptilnamval As Integer
@@ -451,14 +461,14 @@ Module FileReader
                                 RGB_B = lecteur.ReadByte
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("LIN_COLOR_24: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                             Case COL_RGB
-                                RGB_R = lecteur.ReadInt16
-                                RGB_G = lecteur.ReadInt16
-                                RGB_B = lecteur.ReadInt16
+                                RGB_R = lecteur.ReadSingle
+                                RGB_G = lecteur.ReadSingle
+                                RGB_B = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("COLOR_F: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                             Case COL_UNK
-                                RGB_R = lecteur.ReadInt16
-                                RGB_G = lecteur.ReadInt16
-                                RGB_B = lecteur.ReadInt16
+                                RGB_R = lecteur.ReadSingle
+                                RGB_G = lecteur.ReadSingle
+                                RGB_B = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("LIN_COLOR_F: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                         End Select
 
@@ -483,14 +493,14 @@ Module FileReader
                                 RGB_B = lecteur.ReadByte
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("LIN_COLOR_24: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                             Case COL_RGB
-                                RGB_R = lecteur.ReadInt16
-                                RGB_G = lecteur.ReadInt16
-                                RGB_B = lecteur.ReadInt16
+                                RGB_R = lecteur.ReadSingle
+                                RGB_G = lecteur.ReadSingle
+                                RGB_B = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("COLOR_F: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                             Case COL_UNK
-                                RGB_R = lecteur.ReadInt16
-                                RGB_G = lecteur.ReadInt16
-                                RGB_B = lecteur.ReadInt16
+                                RGB_R = lecteur.ReadSingle
+                                RGB_G = lecteur.ReadSingle
+                                RGB_B = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("LIN_COLOR_F: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                         End Select
 
@@ -515,14 +525,14 @@ Module FileReader
                                 RGB_B = lecteur.ReadByte
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("LIN_COLOR_24: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                             Case COL_RGB
-                                RGB_R = lecteur.ReadInt16
-                                RGB_G = lecteur.ReadInt16
-                                RGB_B = lecteur.ReadInt16
+                                RGB_R = lecteur.ReadSingle
+                                RGB_G = lecteur.ReadSingle
+                                RGB_B = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("COLOR_F: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                             Case COL_UNK
-                                RGB_R = lecteur.ReadInt16
-                                RGB_G = lecteur.ReadInt16
-                                RGB_B = lecteur.ReadInt16
+                                RGB_R = lecteur.ReadSingle
+                                RGB_G = lecteur.ReadSingle
+                                RGB_B = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("LIN_COLOR_F: (" & LoopCounter.ToString & ") " & RGB_R & " ; " & RGB_G & " ; " & RGB_B)
                         End Select
                     Loop
@@ -535,11 +545,11 @@ Module FileReader
                         Color = lecteur.ReadInt16
                         LoopCounter = lecteur.ReadInt32
                         Select Case Color
-                            ' &H30 holds an Int16 percentage and &H2F a Single fraction.
+                            ' &H30 holds an Int16 percentage and &H2F or &H31 a Single fraction.
                             Case &H30
                                 INT_PERCENTAGE = lecteur.ReadInt16
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("INT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & INT_PERCENTAGE.ToString & " %")
-                            Case &H2F
+                            Case &H2F, &H31
                                 FLOAT_PERCENTAGE = lecteur.ReadSingle
                                 ' The P format multiplies by 100, so 0.75 shows as 75.00 %, with
                                 ' culture-dependent separators.
@@ -558,7 +568,7 @@ Module FileReader
                             Case &H30
                                 INT_PERCENTAGE = lecteur.ReadInt16
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("INT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & INT_PERCENTAGE.ToString & " %")
-                            Case &H2F
+                            Case &H2F, &H31
                                 FLOAT_PERCENTAGE = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("FLOAT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & String.Format("{0:P}", FLOAT_PERCENTAGE))
                         End Select
@@ -575,7 +585,7 @@ Module FileReader
                             Case &H30
                                 INT_PERCENTAGE = lecteur.ReadInt16
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("INT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & INT_PERCENTAGE.ToString & " %")
-                            Case &H2F
+                            Case &H2F, &H31
                                 FLOAT_PERCENTAGE = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("FLOAT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & String.Format("{0:P}", FLOAT_PERCENTAGE))
                         End Select
@@ -592,7 +602,7 @@ Module FileReader
                             Case &H30
                                 INT_PERCENTAGE = lecteur.ReadInt16
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("INT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & INT_PERCENTAGE.ToString & " %")
-                            Case &H2F
+                            Case &H2F, &H31
                                 FLOAT_PERCENTAGE = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("FLOAT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & String.Format("{0:P}", FLOAT_PERCENTAGE))
                         End Select
@@ -609,7 +619,7 @@ Module FileReader
                             Case &H30
                                 INT_PERCENTAGE = lecteur.ReadInt16
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("INT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & INT_PERCENTAGE.ToString & " %")
-                            Case &H2F
+                            Case &H2F, &H31
                                 FLOAT_PERCENTAGE = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("FLOAT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & String.Format("{0:P}", FLOAT_PERCENTAGE))
                         End Select
@@ -638,7 +648,7 @@ Module FileReader
                             Case &H30
                                 INT_PERCENTAGE = lecteur.ReadInt16
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("INT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & INT_PERCENTAGE.ToString & " %")
-                            Case &H2F
+                            Case &H2F, &H31
                                 FLOAT_PERCENTAGE = lecteur.ReadSingle
                                 Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Add("FLOAT_PERCENTAGE: (" & LoopCounter.ToString & ") = " & String.Format("{0:P}", FLOAT_PERCENTAGE))
                         End Select
@@ -685,7 +695,7 @@ Module FileReader
                         INT_PERCENTAGE = lecteur.ReadInt16
                         Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Insert(md, "INT_PERCENTAGE: (" & MapTilNamNode.ToString & ") = " & INT_PERCENTAGE.ToString & " %")
                         md = md + 1
-                    ElseIf MapNode = &H2F Then
+                    ElseIf MapNode = &H2F OrElse MapNode = &H31 Then
                         FLOAT_PERCENTAGE = lecteur.ReadSingle
                         Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes.Insert(md, "FLOAT_PERCENTAGE: (" & MapTilNamNode.ToString & ") = " & String.Format("{0:P}", FLOAT_PERCENTAGE))
                         md = md + 1
@@ -785,17 +795,23 @@ Module FileReader
                                         Form1.TVw.Nodes(0).Nodes(0).Nodes(Nnb - 1).Nodes(MatNB).Nodes(md).Nodes.Add(Bumpmap.ToString)
                                 End Select
                                 md = md + 1
+                            Case Else
+                                fichier.Seek(MapTilNamNode - 6, SeekOrigin.Current)
                         End Select
                     Loop
                     MatNB = MatNB + 1
 
+                Case Else
+                    fichier.Seek(longbl - 6, SeekOrigin.Current)
             End Select
 
 
         Loop
 
+        Finally
         lecteur.Close()
         fichier.Close()
+        End Try
 
 
     End Sub
@@ -806,8 +822,9 @@ Module FileReader
     ''' data, ed3 its ID, and chucklg its full length including the 6-byte header.
     ''' </summary>
     Private Sub cObjets(ByVal path As String, ByVal loctet As Integer, ByVal ed3 As Integer, ByVal chucklg As Integer, ByVal NdNb As Integer)
-        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fichier As New FileStream(path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim lecteur As New BinaryReader(fichier, System.Text.Encoding.ASCII)
+        Try
         fichier.Seek(loctet, SeekOrigin.Begin)
 
         Dim x, i As Integer
@@ -933,6 +950,9 @@ Module FileReader
                             Form1.TVw.Nodes(0).Nodes(1).Nodes(NdNb - 1).Nodes(Node3).Nodes(numb2).Nodes.Add(MtName.ToString)
                             numb2 = numb2 + 1
                             sb = Nothing
+                            ' The face count and the Int16 face indexes after the name are not
+                            ' listed, only stepped over, so the next header is read after them.
+                            fichier.Seek(lecteur.ReadUInt16 * 2, SeekOrigin.Current)
 
                         Case TRI_SMOOTH
                             Form1.TVw.Nodes(0).Nodes(1).Nodes(NdNb - 1).Nodes(Node3).Nodes.Insert(numb2, "Face Smoothing Group:")
@@ -948,6 +968,8 @@ Module FileReader
 
                             numb2 = numb2 + 1
 
+                        Case Else
+                            fichier.Seek(DatalgBloc - 6, SeekOrigin.Current)
                     End Select
                 End While
 
@@ -955,8 +977,10 @@ Module FileReader
 
         End Select
 
+        Finally
         lecteur.Close()
         fichier.Close()
+        End Try
 
     End Sub
 
