@@ -369,7 +369,7 @@ Public Class OAccess
             fs.Seek((depData + 64), SeekOrigin.Begin)
             ' Ints are only paired after a -1: a lone -1 also consumes the next int, and the scan
             ' ends at the first -1,-1 pair met this way.
-            Do While fs.Position < finPart
+            Do While fs.Position < finPart + 64
                 Try
                     valeur = br.ReadInt32()
                     If valeur = -1 Then
@@ -443,6 +443,8 @@ Public Class OAccess
             Catch ex As Exception
                 MsgBox("Data system error,incompatible file*** ...")
                 MsgBox(ex.ToString)
+                br.Close()
+                fs.Close()
                 Return
             End Try
             fs.Seek(memoire3, SeekOrigin.Begin)
@@ -572,14 +574,14 @@ ByVal dep As Integer) As Integer
         Dim decalage As Integer = 0
         ' Walks the part's ints in pairs and looks only at the second of each pair; values up to
         ' &H102 are passed over.
-        For compteur = 0 To CInt(Me.o_RdParts(ind).Length / 2) - 1
+        For compteur = 0 To (Me.o_RdParts(ind).Length \ 2) - 1
             valeur = Me.o_RdParts(ind)(decalage + 1)
 
             If valeur > &H102 Then
                 Dim indice As Integer
                 Dim pointeurFsh As Integer
                 Dim adresseNom As Integer
-                For indice = 0 To CInt(o_RelDataFSHArray.Length / 2) - 1
+                For indice = 0 To CInt(o_RelDataFSHArray.Length / 2) - 2
                     If valeur = Me.o_RelDataFSHArray(indice, 1) Then
                         ' The matching row only locates the entry; the texture pointer is taken
                         ' from the row after it.
@@ -651,6 +653,8 @@ ByVal departFSH As Integer) As Integer
         Loop
 
         '--------------------------------------------------
+        br.Close()
+        fs.Close()
         CalculPfsh = compteur
     End Function
 
@@ -699,6 +703,8 @@ ByVal departFSH As Integer) As Integer
         Loop
 
         '--------------------------------------------------
+        br.Close()
+        fs.Close()
         Calculfsh = lastlenght
     End Function
 
