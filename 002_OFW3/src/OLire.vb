@@ -197,6 +197,7 @@ Public Class OLire
         ' moved.
         Dim myFileStream As New FileStream(Adresse, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
+        Try
         Dim n As Integer
         Dim leng As Integer
         Dim posi As Integer
@@ -416,8 +417,10 @@ Public Class OLire
             Next at
             zx = zx + 1
         Next xx
+        Finally
         myBinaryReader.Close()
         myFileStream.Close()
+        End Try
     End Sub
     Public Sub AfterSelected(ByVal Adresse As String, ByVal gp As Integer, ByVal gpp As Integer)
         Dim pointeurRender, finRender As Integer
@@ -515,16 +518,16 @@ Public Class OLire
         ' with column 1 of the FSH table, and the name pointer comes from column 0 of the row
         ' after the match. Returns the first 4 characters, or "????" when no pair yields a pointer
         ' above 64.
-        For gg As Integer = 0 To CInt(g_RdParts(ind).Length / 2) - 1
+        For gg As Integer = 0 To g_RdParts(ind).Length \ 2 - 1
             Dim valeur As Integer = g_RdParts(ind)(val + 1)
             If valeur > 258 Then
-                For x As Integer = 0 To CInt(Me.g_RelDataFSHArray.Length / 2) - 1
+                For x As Integer = 0 To CInt(Me.g_RelDataFSHArray.Length / 2) - 2
                     If valeur = g_RelDataFSHArray(x, 1) Then
                         y = g_RelDataFSHArray(x + 1, 0)
                         Dim adresseNom As Integer = Pointe(Adresse, y)
                         If adresseNom > 64 Then
                             t = LireCharsGroup(Adresse, adresseNom + 64)
-                            t = t.Substring(0, 4)
+                            t = t.Substring(0, Math.Min(4, t.Length))
                             Return t
                         End If
                     End If
