@@ -55,7 +55,7 @@ Module writeOto3dm
         my_Ntabz.Clear()
         my_tu.Clear()
         my_tv.Clear()
-        Dim fsL As New FileStream(Adres, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fsL As New FileStream(Adres, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim breader As New BinaryReader(fsL)
         fsL.Seek(VOf, SeekOrigin.Begin)
 
@@ -308,9 +308,9 @@ Module writeOto3dm
         trico = 0
         For faccount = 0 To my_ind01.Count - 1
 
-            cpt1 = my_ind01.Item(faccount)
-            cpt2 = my_ind02.Item(faccount)
-            cpt3 = my_ind03.Item(faccount)
+            cpt1 = my_ind01.Item(faccount) And &HFFFF
+            cpt2 = my_ind02.Item(faccount) And &HFFFF
+            cpt3 = my_ind03.Item(faccount) And &HFFFF
 
 
             mymesh.SetTriangle(trico, cpt1, cpt2, cpt3)
