@@ -98,6 +98,17 @@ Public Class JobTests
         Assert.Equal({300.0F, 20.0F, -3.0F}, {Tbds_x(0), Tbds_y(0), Tbds_z(0)})
     End Sub
 
+    'another reader holds the file open for reading only, as a read-only file allows only reading
+    <Fact>
+    Public Sub Open3dsReadsFileOpenForReadingElsewhere()
+        Dim p As String = Export3ds(0)
+        Using New FileStream(p, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Dismissing(Sub() LireFichier(p))
+        End Using
+        Dim faces As TreeNode = F.TVw.Nodes(0).Nodes(1).Nodes(0).LastNode
+        Assert.Equal({"Face:", "Face Smoothing Group:"}, {faces.Text, faces.LastNode.Text})
+    End Sub
+
     <Fact>
     Public Sub Write3dsVerticesIntoPart()
         Dim p As String = Export3ds(0)

@@ -44,6 +44,16 @@ Public Class RuleTests
         Assert.Equal({"box", "Vertex: X,Y,Z: 3"}, {F.TVw.Nodes(0).Nodes(1).Nodes(0).Text, F.TVw.Nodes(0).Nodes(1).Nodes(0).Nodes(0).Text})
     End Sub
 
+    'the keyframer's pivot 2, 3, 0 holds the bytes 00 40, the object chunk's ID, inside its data
+    <Fact>
+    Public Sub Open3dsFindsObjectsOnlyAtChunkStarts()
+        Dim pivot As Byte() = New Single() {2, 3, 0}.SelectMany(Function(x) BitConverter.GetBytes(x)).ToArray()
+        Dim p As String = Path.Combine(Dir, "kf.3ds")
+        File.WriteAllBytes(p, Chunk(&H4D4D, Chunk(2, BitConverter.GetBytes(3)), Chunk(EDIT3DS, Chunk(EDIT_OBJECT, Text.Encoding.ASCII.GetBytes("box" & Chr(0)))), Chunk(KEYF3DS, Chunk(&HB002S, Chunk(&HB013S, pivot)))))
+        Dismissing(Sub() LireFichier(p))
+        Assert.Equal({"box"}, F.TVw.Nodes(0).Nodes(1).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+    End Sub
+
     'a 3DS chunk: ID, length with its 6-byte header, data
     Private Function Chunk(ByVal id As Integer, ByVal ParamArray data()() As Byte) As Byte()
         Dim body As Byte() = data.SelectMany(Function(b) b).ToArray()
