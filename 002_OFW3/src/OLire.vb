@@ -342,8 +342,8 @@ Public Class OLire
             Dim depData As Integer = myBinaryReader.ReadInt32
             myFileStream.Seek(depData + 64, SeekOrigin.Begin)
             ' The scan stops just after two consecutive -1 values or when the position reaches
-            ' finPart; a failed read past the end of the file is caught.
-            While myFileStream.Position < finPart
+            ' finPart + 64; a failed read past the end of the file is caught.
+            While myFileStream.Position < finPart + 64
                 Try
                     valeur = myBinaryReader.ReadInt32
                     If valeur = -1 Then

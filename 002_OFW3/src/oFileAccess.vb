@@ -189,7 +189,7 @@ Module oFileAccess
             fs.Seek(finPart + &H40, SeekOrigin.Begin)
             Dim depData As Integer = ff.ReadInt32
             fs.Seek(depData + &H40, SeekOrigin.Begin)
-            While fs.Position < finPart
+            While fs.Position < finPart + &H40
                 Try
                     Dim t1 As Integer = ff.ReadInt32
                     If t1 = -1 Then
