@@ -563,6 +563,8 @@ Public Class OLire
                 Dim fr1 As Integer = myBinaryReader.ReadInt32
             End If
         End While
+        myBinaryReader.Close()
+        myFileStream.Close()
         Return ucount
     End Function
     ''' <summary>
@@ -590,6 +592,8 @@ Public Class OLire
                 Dim fr1 As Integer = myBinaryReader.ReadInt32
             End If
         End While
+        myBinaryReader.Close()
+        myFileStream.Close()
         Return nsum
     End Function
     ''' <summary>

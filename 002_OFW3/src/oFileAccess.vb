@@ -908,6 +908,8 @@ Module oFileAccess
                 Dim s2 As Integer = ff.ReadInt32
             End If
         Loop
+        ff.Close()
+        fs.Close()
         Return CompteurP
 
     End Function
@@ -942,6 +944,8 @@ Module oFileAccess
 
             End If
         Loop
+        ff.Close()
+        fs.Close()
         Return Compteur
 
     End Function
