@@ -855,11 +855,11 @@ Module oFileAccess
         Dim oOffset As Integer = 0
         Dim i, x, vals As Integer
 
-        For i = 0 To CInt(o_RdParts(ind).Length / 2) - 1
+        For i = 0 To o_RdParts(ind).Length \ 2 - 1
             x = o_RdParts(ind)(oOffset + 1)
             If x > &H102 Then
 
-                For vals = 0 To CInt(o_RelDataFSHArray.Length / 2) - 1
+                For vals = 0 To CInt(o_RelDataFSHArray.Length / 2) - 2
 
                     If x = o_RelDataFSHArray(vals, 1) Then
 
@@ -867,8 +867,8 @@ Module oFileAccess
                         Dim adresseNom As Integer = Pointe(Adresse, pointeurFsh)
                         If adresseNom > &H40 Then
 
-                            Dim fshstr As String = LireCharsGroup(Adresse, adresseNom + &H40).Substring(0, 4)
-                            Return fshstr
+                            Dim fshstr As String = LireCharsGroup(Adresse, adresseNom + &H40)
+                            Return fshstr.Substring(0, Math.Min(4, fshstr.Length))
 
                         End If
                     End If
