@@ -588,10 +588,8 @@ ByVal dep As Integer) As Integer
                         pointeurFsh = Me.o_RelDataFSHArray(indice + 1, 0)
                         adresseNom = Me.Pointe(Adresse, pointeurFsh)
                         If adresseNom > 64 Then
-                            ' The result of LireCharsGroup ends with its zero byte, so any name of
-                            ' 3 or more characters has the 4 characters Substring needs.
-                            Dim nom As String = LireCharsGroup(Adresse, adresseNom + 64).Substring(0, 4)
-                            Return nom
+                            Dim nom As String = LireCharsGroup(Adresse, adresseNom + 64)
+                            Return nom.Substring(0, Math.Min(4, nom.Length))
                         End If
                     End If
                 Next indice
