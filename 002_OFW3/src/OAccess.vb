@@ -217,6 +217,7 @@ Public Class OAccess
         Dim br As BinaryReader
         fs = New FileStream(Adresse, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
         br = New BinaryReader(fs)
+        Try
 
 
         ' The int at byte 32, plus 40, gives the start of a table of 5 rows of 10 ints.
@@ -455,8 +456,10 @@ Public Class OAccess
             memoire2 = memoire2 + 1
         Next indice
 
+        Finally
         br.Close()
         fs.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' gp is a group index and gpp a part index inside it. The flat index adds the part counts of

@@ -50,6 +50,7 @@ Module oFileAccess
     Public Sub o_Oreader(ByVal Adresse As String) ' ouverture fichier avec contrôle de la structure, lecture offsets et quantitées de données PARTIES***
         Dim fs As New FileStream(Adresse, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
+        Try
         fs.Seek(&H20, SeekOrigin.Begin)
         Dim Offset As Integer = ff.ReadInt32 'offset data
         fs.Seek(Offset + &H28, SeekOrigin.Begin)
@@ -258,8 +259,10 @@ Module oFileAccess
             l += 1
         Next
 
+        Finally
         ff.Close()
         fs.Close()
+        End Try
 
 
     End Sub
