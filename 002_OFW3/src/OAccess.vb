@@ -215,7 +215,7 @@ Public Class OAccess
     Sub o_Oreader(ByVal Adresse As String)
         Dim fs As FileStream
         Dim br As BinaryReader
-        fs = New FileStream(Adresse, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        fs = New FileStream(Adresse, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         br = New BinaryReader(fs)
         Try
 
@@ -559,7 +559,7 @@ ByVal dep As Integer) As Integer
         Dim fs As FileStream
 
 
-        fs = New FileStream(o_path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        fs = New FileStream(o_path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         br = New BinaryReader(fs)
 
         fs.Seek((dep + 64), SeekOrigin.Begin)
@@ -625,7 +625,7 @@ ByVal departFSH As Integer) As Integer
         Dim donnee1 As Integer
         Dim donnee2 As Integer
 
-        fs = New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        fs = New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         br = New BinaryReader(fs)
         fs.Seek(departFSH + 64, SeekOrigin.Begin)
         '------definition lastlenght---------
@@ -675,7 +675,7 @@ ByVal departFSH As Integer) As Integer
         Dim donnee1 As Integer
         Dim donnee2 As Integer
 
-        fs = New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        fs = New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         br = New BinaryReader(fs)
         fs.Seek(departFSH + 64, SeekOrigin.Begin)
         '------definition lastlenght---------
@@ -720,7 +720,7 @@ ByVal departFSH As Integer) As Integer
         Dim caractere As Char
         Dim texte As New StringBuilder
 
-        fs = New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        fs = New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         br = New BinaryReader(fs)
 
         ' Ofst is already absolute; the name pointer sits 12 bytes before it and is relative to
@@ -754,7 +754,7 @@ ByVal Ost As Integer) As String
         Dim caractere As Char
         Dim texte As New StringBuilder
 
-        fs = New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        fs = New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         br = New BinaryReader(fs)
 
         ' Ost is an absolute offset; callers add 64 themselves when they pass a stored pointer.
@@ -779,7 +779,7 @@ ByVal Ost As Integer) As String
 
         Dim br As BinaryReader
         Dim fs As FileStream
-        fs = New FileStream(o_path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        fs = New FileStream(o_path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         br = New BinaryReader(fs)
 
         fs.Seek((debut), SeekOrigin.Begin)

@@ -195,7 +195,7 @@ Public Class OLire
         ' FileShare.ReadWrite here and in every helper lets the helpers open the file again while
         ' this stream is open. Because they use their own streams, this reader's position is not
         ' moved.
-        Dim myFileStream As New FileStream(Adresse, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim myFileStream As New FileStream(Adresse, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         Try
         Dim n As Integer
@@ -493,7 +493,7 @@ Public Class OLire
     ''' Offsets stored in the file count from byte 64, so the Int32 is read at dep + 64.
     ''' </summary>
     Private Function Pointe(ByVal o_path As String, ByVal dep As Integer) As Integer
-        Dim myFileStream As New FileStream(o_path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim myFileStream As New FileStream(o_path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         myFileStream.Seek(dep + 64, SeekOrigin.Begin)
         Dim valeurPointee As Integer = myBinaryReader.ReadInt32 'offset dépuis fsh
@@ -543,7 +543,7 @@ Public Class OLire
     ''' Returns the number of records.
     ''' </summary>
     Private Function CalculPfsh(ByVal ad As String, ByVal departFSH As Integer) As Integer
-        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         Dim b As Integer
         myFileStream.Seek(departFSH + 64, SeekOrigin.Begin)
@@ -572,7 +572,7 @@ Public Class OLire
     ''' stay identical, since extraFsh is their difference.
     ''' </summary>
     Private Function Calculfsh(ByVal ad As String, ByVal departFSH As Integer) As Integer
-        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         Dim b As Integer
         myFileStream.Seek(departFSH + 64, SeekOrigin.Begin)
@@ -602,7 +602,7 @@ Public Class OLire
     ''' </summary>
     Private Function LireCharsTextures(ByVal ad As String, ByVal Ofst As Integer) As String
         Dim cc As Byte
-        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         Dim imn As System.Text.StringBuilder = New System.Text.StringBuilder
         myFileStream.Seek(Ofst - 12, SeekOrigin.Begin)
@@ -623,7 +623,7 @@ Public Class OLire
     ''' </summary>
     Private Function LireCharsGroup(ByVal ad As String, ByVal Ost As Integer) As String
         Dim cc As Byte
-        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         Dim imn As System.Text.StringBuilder = New System.Text.StringBuilder
         myFileStream.Seek(Ost, SeekOrigin.Begin)
@@ -645,7 +645,7 @@ Public Class OLire
     ''' </summary>
     Private Function formatNb(ByVal o_path As String, ByVal debut As Integer) As Integer
         Dim value As Integer
-        Dim myFileStream As New FileStream(o_path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim myFileStream As New FileStream(o_path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         myFileStream.Seek(debut, SeekOrigin.Begin)
         While True

@@ -48,7 +48,7 @@ Module oFileAccess
 
     '***Lecture des informations de base****
     Public Sub o_Oreader(ByVal Adresse As String) ' ouverture fichier avec contrôle de la structure, lecture offsets et quantitées de données PARTIES***
-        Dim fs As New FileStream(Adresse, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(Adresse, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
         Try
         fs.Seek(&H20, SeekOrigin.Begin)
@@ -328,7 +328,7 @@ Module oFileAccess
 
     Public Sub ExportOText(ByVal Ad As String)
         '**
-        Dim fs As New FileStream(Ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(Ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
 
         ' Création d'un fichier dans le dossier de l'application
@@ -843,7 +843,7 @@ Module oFileAccess
     End Sub
 
     Public Function Pointe(ByVal o_path As String, ByVal dep As Integer) As Integer 'lecture du pointé d'une adresse.
-        Dim fs As New FileStream(o_path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(o_path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
 
         fs.Seek(dep + &H40, SeekOrigin.Begin)
@@ -884,7 +884,7 @@ Module oFileAccess
     End Function
 
     Private Function CalculPfsh(ByVal ad As String, ByVal departFSH As Integer) As Integer
-        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
         fs.Seek(departFSH + &H40, SeekOrigin.Begin)
         Dim Compteur As Integer = 0
@@ -918,7 +918,7 @@ Module oFileAccess
     End Function
 
     Private Function Calculfsh(ByVal ad As String, ByVal departFSH As Integer) As Integer
-        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
         fs.Seek(departFSH + &H40, SeekOrigin.Begin)
         Dim Compteur As Integer = 0
@@ -956,7 +956,7 @@ Module oFileAccess
     Private Function LireCharsTextures(ByVal ad As String, ByVal Ofst As Integer) As String
         ''**** TEXTURE NAME ****
         '**
-        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
         Dim Str As String
         Dim CurrentString As StringBuilder = New StringBuilder
@@ -979,7 +979,7 @@ Module oFileAccess
 
     Private Function LireCharsGroup(ByVal ad As String, ByVal Ost As Integer) As String
 
-        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
         Dim Str As String
         Dim CurrentString As StringBuilder = New StringBuilder
@@ -999,7 +999,7 @@ Module oFileAccess
 
 
     Private Function formatNb(ByVal o_path As String, ByVal debut As Integer) As Integer
-        Dim fs As New FileStream(o_path, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fs As New FileStream(o_path, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
         Dim Val As Integer
         fs.Seek(debut, SeekOrigin.Begin)
