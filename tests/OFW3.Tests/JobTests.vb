@@ -68,6 +68,16 @@ Public Class JobTests
                      {F.TextBox19.Text, F.TextBox22.Text, F.TextBox23.Text, F.TextBox24.Text, F.TextBox26.Text, F.TextBox27.Text, F.TextBox16.Text})
     End Sub
 
+    'the file can't be opened for writing: another reader shares it for reading only
+    <Fact>
+    Public Sub OpenAndSelectReadAFileSharedForReadingOnly()
+        Using h As New FileStream(OPath, FileMode.Open, FileAccess.Read, FileShare.Read)
+            F.OpenO(OPath)
+            Pick(1)
+        End Using
+        Assert.Equal({"2", "tx01", "7"}, {F.TextBox3.Text, F.TextBox19.Text, F.TextBox22.Text})
+    End Sub
+
     <Fact>
     Public Sub ExportRawCopiesThePartBlock()
         Pick(1)
