@@ -149,7 +149,7 @@ Module PartOfile
 
         Dim tv1, tv2, tv3, tnx, tny, tnz, tu1, tu2 As Single
         'Ouverture du flux
-        Dim FLVERT As New FileStream(Adres, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim FLVERT As New FileStream(Adres, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim BRVERT As New BinaryReader(FLVERT)
 
         my_fmt = Fmt

@@ -76,7 +76,7 @@ Public Class TableauxO
         Dim readoffset As Integer
         Dim cofset As Integer
         'Ouverture du flux
-        Dim FLIND As New FileStream(Adres, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim FLIND As New FileStream(Adres, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
 
         Dim BRIND As New BinaryReader(FLIND)
 

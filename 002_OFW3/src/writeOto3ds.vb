@@ -396,7 +396,7 @@ Module writeOto3ds
         my_tabz.Clear()
         my_tu.Clear()
         my_tv.Clear()
-        Dim myData001 As New FileStream(Adres, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite)        ' Open the file stream for file.
+        Dim myData001 As New FileStream(Adres, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)        ' Open the file stream for file.
         Dim dataFFAF As New BinaryReader(myData001)                              ' Create a BinaryReader based on FileStream.
         myData001.Seek(VOf, SeekOrigin.Begin)
         ' verify format vertices
