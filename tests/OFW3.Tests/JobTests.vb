@@ -194,4 +194,16 @@ Public Class JobTests
         Assert.Equal({"2 ; 1 ; 0", "1 ; 2 ; 3", "6 ; 5 ; 4"}, F.Lsb_3dmind.Items.Cast(Of String)())
     End Sub
 
+    <Fact>
+    Public Sub Export3dmKeepsIndicesAbove32767()
+        OFile.Build(OPath, New Short() {0, 1, -32768}, New Short() {0, 1, 2})
+        F.OpenO(OPath)
+        Export3dm(0)
+        'Mono lays the list box out again after each of the 32769 vertex lines
+        F.Lsb_3dm.BeginUpdate()
+        F.Lsb_3dmlayer.SelectedIndex = 0
+        F.Lsb_3dm.EndUpdate()
+        Assert.Equal({"32769", "1", "32768 ; 1 ; 0"}, {F.TextBox43.Text, F.TextBox44.Text, F.Lsb_3dmind.Items(0)})
+    End Sub
+
 End Class
