@@ -13,9 +13,9 @@ Module writeOto3ds
     Const MAIN3DS As UShort = &H4D4D
 
     Dim my_lenght As UInteger = UInteger.MaxValue
-    Dim my_ind01 As New List(Of Int16)() 'indices points
-    Dim my_ind02 As New List(Of Int16)()
-    Dim my_ind03 As New List(Of Int16)()
+    Dim my_ind01 As New List(Of Integer)() 'indices points
+    Dim my_ind02 As New List(Of Integer)()
+    Dim my_ind03 As New List(Of Integer)()
     Dim my_tabx As New List(Of Single)()
     Dim my_taby As New List(Of Single)()
     Dim my_tabz As New List(Of Single)()
@@ -381,7 +381,7 @@ Module writeOto3ds
                               ByVal VOf As Integer, ByVal Vnb As Integer, _
                               ByVal IOf As Integer, ByVal Inb As Integer, _
                               ByVal Fmt As Integer, ByVal RealInd As Integer)
-        Dim tabFace1, tabFace2, tabFace3, tabFace4 As Int16
+        Dim tabFace1, tabFace2, tabFace3, tabFace4 As Integer
         Dim i As Integer
         Dim position1, position2, position3, position4 As Integer
         Dim num1, num2 As Integer
@@ -467,14 +467,14 @@ Module writeOto3ds
             ' CInt throws OverflowException for positions beyond Integer.MaxValue.
             position1 = CInt(myData001.Position)
             If num1 = position1 Then Exit Do
-            tabFace1 = dataFFAF.ReadInt16()
+            tabFace1 = dataFFAF.ReadUInt16()
             position2 = CInt(myData001.Position)
             If num1 = position2 Then Exit Do
-            tabFace2 = dataFFAF.ReadInt16()
+            tabFace2 = dataFFAF.ReadUInt16()
             position3 = CInt(myData001.Position)
             If num1 = position3 Then Exit Do
-            tabFace3 = dataFFAF.ReadInt16()
-            ' ReadInt16 turns an 0xFFFF entry into -1. Negative entries, entries above Inb and
+            tabFace3 = dataFFAF.ReadUInt16()
+            ' ReadUInt16 reads an 0xFFFF entry as 65535. Entries above Inb and
             ' triangles with a repeated index (the joins between strips) are dropped. The second
             ' triangle can still be kept when the first is dropped.
             If tabFace1 > -1 And tabFace2 > -1 And tabFace3 > -1 Then
@@ -491,7 +491,7 @@ Module writeOto3ds
             ' pour l'instant on décide arbitrairement of faire un mesh unique
             position4 = CInt(myData001.Position)
             If num1 = position4 Then Exit Do
-            tabFace4 = dataFFAF.ReadInt16()
+            tabFace4 = dataFFAF.ReadUInt16()
             If tabFace4 > -1 Then
                 If tabFace4 <= Inb Then
                     If tabFace4 <> tabFace2 AndAlso tabFace2 <> tabFace3 AndAlso tabFace3 <> tabFace4 Then
@@ -552,33 +552,33 @@ Module writeOto3ds
             ' c, d that write3ds0040 uses for its four vertices. The first face is always 0, 1, 2.
             ' Example: a second triangle (b, c, d) gives 1, 2, 3.
             Select Case my_ind01(i + 1)
-                Case Is = CShort(a)
+                Case Is = a
                     s1 = 0
-                Case Is = CShort(b)
+                Case Is = b
                     s1 = 1
-                Case Is = CShort(c)
+                Case Is = c
                     s1 = 2
-                Case Is = CShort(d)
+                Case Is = d
                     s1 = 3
             End Select
             Select Case my_ind02(i + 1)
-                Case Is = CShort(a)
+                Case Is = a
                     s2 = 0
-                Case Is = CShort(b)
+                Case Is = b
                     s2 = 1
-                Case Is = CShort(c)
+                Case Is = c
                     s2 = 2
-                Case Is = CShort(d)
+                Case Is = d
                     s2 = 3
             End Select
             Select Case my_ind03(i + 1)
-                Case Is = CShort(a)
+                Case Is = a
                     s3 = 0
-                Case Is = CShort(b)
+                Case Is = b
                     s3 = 1
-                Case Is = CShort(c)
+                Case Is = c
                     s3 = 2
-                Case Is = CShort(d)
+                Case Is = d
                     s3 = 3
             End Select
             'lettrage automatique
