@@ -10,9 +10,9 @@ Module PartOfile
     Private my_Tb_x As New List(Of Single)
     Private my_Tb_y As New List(Of Single)
     Private my_Tb_z As New List(Of Single)
-    Private my_Ind01 As New List(Of Short)
-    Private my_Ind02 As New List(Of Short)
-    Private my_Ind03 As New List(Of Short)
+    Private my_Ind01 As New List(Of Integer)
+    Private my_Ind02 As New List(Of Integer)
+    Private my_Ind03 As New List(Of Integer)
     Private my_Tb_tu As New List(Of Single)
     Private my_Tb_tv As New List(Of Single)
 
@@ -67,29 +67,29 @@ Module PartOfile
         End Set
     End Property
 
-    Public Property Ind01() As List(Of Short)
+    Public Property Ind01() As List(Of Integer)
         Get
             Return my_Ind01
         End Get
-        Set(ByVal value As List(Of Short))
+        Set(ByVal value As List(Of Integer))
             my_Ind01 = value
         End Set
     End Property
 
-    Public Property Ind02() As List(Of Short)
+    Public Property Ind02() As List(Of Integer)
         Get
             Return my_Ind02
         End Get
-        Set(ByVal value As List(Of Short))
+        Set(ByVal value As List(Of Integer))
             my_Ind02 = value
         End Set
     End Property
 
-    Public Property Ind03() As List(Of Short)
+    Public Property Ind03() As List(Of Integer)
         Get
             Return my_Ind03
         End Get
-        Set(ByVal value As List(Of Short))
+        Set(ByVal value As List(Of Integer))
             my_Ind03 = value
         End Set
     End Property
@@ -128,11 +128,11 @@ Module PartOfile
 
         Dim Po2 As Integer
 
-        Dim ch1 As Short
-        Dim ch2 As Short
-        Dim ch3 As Short
+        Dim ch1 As Integer
+        Dim ch2 As Integer
+        Dim ch3 As Integer
         Dim dummy As Integer
-        Dim ch4 As Short
+        Dim ch4 As Integer
 
         my_Tb_x.Clear()
         my_Tb_y.Clear()
@@ -230,17 +230,17 @@ Module PartOfile
         While True
             Po1 = CType(FLVERT.Position, Integer)
             If Po1 = readoffset Then Exit While
-            ch1 = BRVERT.ReadInt16
+            ch1 = BRVERT.ReadUInt16
             cofset = CType(FLVERT.Position, Integer)
             If cofset = readoffset Then Exit While
-            ch2 = BRVERT.ReadInt16
+            ch2 = BRVERT.ReadUInt16
 
             Po2 = CType(FLVERT.Position, Integer)
             If Po2 = readoffset Then Exit While
-            ch3 = BRVERT.ReadInt16
+            ch3 = BRVERT.ReadUInt16
 
-            ' Negative values (0xFFFF reads as -1), values above Inb and triangles with a repeated
-            ' index are dropped, so strip restarts and degenerate joins produce no face.
+            ' Values above Inb (0xFFFF reads as 65535) and triangles with a repeated index are
+            ' dropped, so strip restarts and degenerate joins produce no face.
             If ch1 > -1 And ch2 > -1 And ch3 > -1 Then
                 If (ch1 <= Inb) And (ch2 <= Inb) And (ch3 <= Inb) Then
                     If (ch1 <> ch2) Then
@@ -257,7 +257,7 @@ Module PartOfile
 
             Po1 = CType(FLVERT.Position, Integer)
             If Po1 = readoffset Then Exit While
-            ch4 = BRVERT.ReadInt16
+            ch4 = BRVERT.ReadUInt16
             If (ch4 > -1) Then
                 If ch4 <= Inb Then
 

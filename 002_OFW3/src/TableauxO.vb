@@ -5,9 +5,9 @@ Imports System.IO
 ''' properties return the live lists, so a caller that changes them changes this object's data.
 ''' </summary>
 Public Class TableauxO
-    Private my_ind01 As New List(Of Short)
-    Private my_ind02 As New List(Of Short)
-    Private my_ind03 As New List(Of Short)
+    Private my_ind01 As New List(Of Integer)
+    Private my_ind02 As New List(Of Integer)
+    Private my_ind03 As New List(Of Integer)
 
 
     Private my_tabx As New List(Of Single)
@@ -32,17 +32,17 @@ Public Class TableauxO
             Return my_tabz
         End Get
     End Property
-    Public ReadOnly Property ind01() As List(Of Short)
+    Public ReadOnly Property ind01() As List(Of Integer)
         Get
             Return my_ind01
         End Get
     End Property
-    Public ReadOnly Property ind02() As List(Of Short)
+    Public ReadOnly Property ind02() As List(Of Integer)
         Get
             Return my_ind02
         End Get
     End Property
-    Public ReadOnly Property ind03() As List(Of Short)
+    Public ReadOnly Property ind03() As List(Of Integer)
         Get
             Return my_ind03
         End Get
@@ -65,14 +65,14 @@ Public Class TableauxO
     Public Sub InitTab(ByVal Adres As String, ByVal VOf As Integer, ByVal Vnb As Integer, ByVal IOf As Integer, ByVal Inb As Integer, ByVal Fmt As Integer, ByVal RealInd As Integer)
 
         Dim dummy As Integer
-        Dim Ch04 As Short
+        Dim Ch04 As Integer
 
         Dim tvy1, tvy2, tvy3, tny1, tny2, tny3, tu1, tu2 As Single
 
 
-        Dim Ch01 As Short
-        Dim Ch02 As Short
-        Dim Ch03 As Short
+        Dim Ch01 As Integer
+        Dim Ch02 As Integer
+        Dim Ch03 As Integer
         Dim readoffset As Integer
         Dim cofset As Integer
         'Ouverture du flux
@@ -148,16 +148,16 @@ Public Class TableauxO
 
             Pos01 = CType(FLIND.Position, Integer)
             If (readoffset = Pos01) Then Exit Do
-            Ch01 = BRIND.ReadInt16
+            Ch01 = BRIND.ReadUInt16
             Pos02 = CType(FLIND.Position, Integer)
             If (readoffset = Pos02) Then Exit Do
-            Ch02 = BRIND.ReadInt16
+            Ch02 = BRIND.ReadUInt16
 
             cofset = CType(FLIND.Position, Integer)
             If (readoffset = cofset) Then Exit Do
-            Ch03 = BRIND.ReadInt16
+            Ch03 = BRIND.ReadUInt16
 
-            ' Negative values, values above Inb and triangles with a repeated index are dropped.
+            ' Values above Inb (0xFFFF reads as 65535) and triangles with a repeated index are dropped.
             If Ch01 > -1 And Ch02 > -1 And Ch03 > -1 Then
                 If (Ch01 <= Inb) And (Ch02 <= Inb) And (Ch03 <= Inb) Then
                     If (Ch01 <> Ch02) Then
@@ -174,7 +174,7 @@ Public Class TableauxO
             Dim Pos03 As Integer
             Pos03 = CType(FLIND.Position, Integer)
             If (readoffset = Pos03) Then Exit Do
-            Ch04 = BRIND.ReadInt16
+            Ch04 = BRIND.ReadUInt16
             If (Ch04 > -1) Then
                 If Ch04 <= Inb Then
 

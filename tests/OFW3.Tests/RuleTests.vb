@@ -10,7 +10,7 @@ Public Class RuleTests
         t.InitTab(OPath, V(1), 7, V(1) + 284, 6, OFile.Fmt, 9)
         Dim bound As New TableauxO
         bound.InitTab(OPath, V(1), 7, V(1) + 284, 5, OFile.Fmt, 9)
-        For Each tri In {New List(Of Short)() {Ind01, Ind02, Ind03}, New List(Of Short)() {t.ind01, t.ind02, t.ind03}}
+        For Each tri In {New List(Of Integer)() {Ind01, Ind02, Ind03}, New List(Of Integer)() {t.ind01, t.ind02, t.ind03}}
             Assert.Equal({"2,1,6", "1,2,5", "0,3,4"}, tri.Select(Function(l) String.Join(",", l)))
         Next
         Assert.Equal(2, bound.ind01.Count)
