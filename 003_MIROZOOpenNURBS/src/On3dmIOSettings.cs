@@ -31,19 +31,19 @@ namespace MIROZO.OpenNURBS
       m_bDoDelete = true;
       // Allocates the native block first so it can be freed if the native constructor throws; the
       // size must match the native struct.
-      ON_3dmIOSettings* tempFIXCS0136_3 = (ON_3dmIOSettings*)Module1.@new(8U);
+      ON_3dmIOSettings* mem = (ON_3dmIOSettings*)Module1.@new(8U);
 
      try {
         
         // A null allocation leaves both pointers null, which makes the wrapper behave as read-only
         // and empty.
-        m_ptr = tempFIXCS0136_3 == null ? null : Module1.NonVirt_ON_3dmIOSettings_Constructor(tempFIXCS0136_3);
+        m_ptr = mem == null ? null : Module1.NonVirt_ON_3dmIOSettings_Constructor(mem);
     
       }catch {
         // Frees the raw block only on failure, then rethrows so the caller never sees a half-built
         // wrapper.
-        if( null != tempFIXCS0136_3 ) 
-          Module1.delete(tempFIXCS0136_3);
+        if( null != mem ) 
+          Module1.delete(mem);
         throw ;
       }
       ConstPointer = m_ptr;

@@ -27,15 +27,15 @@ namespace MIROZO.OpenNURBS
       m_bDoDelete = true;
       // 136 bytes must match the native struct; the field offsets below run up to 132 plus a
       // 4-byte string handle.
-      ON_EarthAnchorPoint* tempFIXCS0136_3 = (ON_EarthAnchorPoint*)Module1.@new(136U);
+      ON_EarthAnchorPoint* mem = (ON_EarthAnchorPoint*)Module1.@new(136U);
 
      try {
         
-        m_ptr = tempFIXCS0136_3 == null ? null : Module1.NonVirt_ON_EarthAnchorPoint_Constructor(tempFIXCS0136_3);
+        m_ptr = mem == null ? null : Module1.NonVirt_ON_EarthAnchorPoint_Constructor(mem);
     
       }catch {
-        if( null != tempFIXCS0136_3 ) 
-          Module1.delete(tempFIXCS0136_3);
+        if( null != mem ) 
+          Module1.delete(mem);
         throw ;
       }
       ConstPointer = m_ptr;
@@ -48,18 +48,18 @@ namespace MIROZO.OpenNURBS
       // OnEarthAnchorPoint.
       OnEarthAnchorPoint otherConvert = (OnEarthAnchorPoint)other;
       m_bDoDelete = true;
-      ON_EarthAnchorPoint* tempFIXCS0136_3 = otherConvert.ConstPointer;
-      ON_EarthAnchorPoint* tempFIXCS0136_4 = (ON_EarthAnchorPoint*)Module1.@new(136U);
+      ON_EarthAnchorPoint* otherPtr = otherConvert.ConstPointer;
+      ON_EarthAnchorPoint* mem = (ON_EarthAnchorPoint*)Module1.@new(136U);
 
      try {
         
         // Copy-constructs a fresh native object from other's readable pointer, so this wrapper
         // owns an independent copy and frees it on dispose.
-        m_ptr = tempFIXCS0136_4 == null ? null : Module1.NonVirt_ON_EarthAnchorPoint_Constructor(tempFIXCS0136_4, tempFIXCS0136_3);
+        m_ptr = mem == null ? null : Module1.NonVirt_ON_EarthAnchorPoint_Constructor(mem, otherPtr);
     
       }catch {
-        if( null != tempFIXCS0136_4 ) 
-          Module1.delete(tempFIXCS0136_4);
+        if( null != mem ) 
+          Module1.delete(mem);
         throw ;
       }
       ConstPointer = m_ptr;
