@@ -113,7 +113,7 @@ namespace MIROZO.OpenNURBS
     /// nint not a Byte*.
     /// </summary>
     public unsafe IntPtr InternalPointer{
-      get  { IntPtr tempFIXCS0136_0 = new IntPtr(ConstPointer); return tempFIXCS0136_0; }
+      get  { return new IntPtr(ConstPointer); }
     }
     private unsafe void DestroyInstance()
     {
