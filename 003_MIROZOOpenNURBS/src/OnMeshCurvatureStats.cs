@@ -42,21 +42,21 @@ namespace MIROZO.OpenNURBS
       m_bDoDelete = true;
       // A 64-byte block, matching the last field used: the interval at offset 48 spans two doubles
       // and ends at 64.
-      ON_MeshCurvatureStats* newptr_5 = (ON_MeshCurvatureStats*)Module1.@new(64U);
-      bool success_9 = false;
+      ON_MeshCurvatureStats* mem = (ON_MeshCurvatureStats*)Module1.@new(64U);
+      bool success = false;
       try
       {
         // A null allocation leaves m_ptr null, so the instance is read-only and setters throw
         // ConstException.
-        if(newptr_5 != null)
-          m_ptr = Module1.ON_MeshCurvatureStats_New(newptr_5);
-        success_9 = true;
+        if(mem != null)
+          m_ptr = Module1.ON_MeshCurvatureStats_New(mem);
+        success = true;
       }
       finally
       {
         // Frees the raw block if the native constructor throws, because m_ptr was never assigned.
-        if(!success_9)
-          Module1.delete(newptr_5);
+        if(!success)
+          Module1.delete(mem);
       }
       m_cptr = m_ptr;
     }
@@ -74,19 +74,19 @@ namespace MIROZO.OpenNURBS
       OnMeshCurvatureStats other_ = (OnMeshCurvatureStats)other;
       m_bDoDelete = true;
       // The source is read through its const pointer, so a read-only wrapper can still be copied.
-      ON_MeshCurvatureStats* newptr_6 = other_.m_cptr;
-      ON_MeshCurvatureStats* newptr_7 = (ON_MeshCurvatureStats*)Module1.@new(64U);
-      bool success_11 = false;
+      ON_MeshCurvatureStats* otherPtr = other_.m_cptr;
+      ON_MeshCurvatureStats* mem = (ON_MeshCurvatureStats*)Module1.@new(64U);
+      bool success = false;
       try
       {
-        if(newptr_7 != null)
-          m_ptr = Module1.ON_MeshCurvatureStats_New(newptr_7, newptr_6);
-        success_11 = true;
+        if(mem != null)
+          m_ptr = Module1.ON_MeshCurvatureStats_New(mem, otherPtr);
+        success = true;
       }
       finally
       {
-        if(!success_11)
-          Module1.delete(newptr_7);
+        if(!success)
+          Module1.delete(mem);
       }
       m_cptr = m_ptr;
     }

@@ -41,22 +41,22 @@ namespace MIROZO.OpenNURBS
       m_bDoDelete = true;
       // The block is 104 bytes. The last field read below is the int at offset 96, so the block
       // must stay at least 100 bytes.
-      ON_MeshParameters* newptr_0 = (ON_MeshParameters*)Module1.@new(104U);
-      bool success_4 = false;
+      ON_MeshParameters* mem = (ON_MeshParameters*)Module1.@new(104U);
+      bool success = false;
       try
       {
         // A null from allocation leaves m_ptr null. The instance then behaves as read-only and
         // every setter throws ConstException.
-        if(newptr_0 != null)
-          m_ptr = Module1.ON_MeshParameters_New(newptr_0);
-        success_4 = true;
+        if(mem != null)
+          m_ptr = Module1.ON_MeshParameters_New(mem);
+        success = true;
       }
       finally
       {
         // If the native constructor throws, the raw block is freed here, because m_ptr was never
         // assigned and Dispose could not reach it.
-        if(!success_4)
-          Module1.delete(newptr_0);
+        if(!success)
+          Module1.delete(mem);
       }
       // An owned instance reads through the same pointer it writes through.
       m_cptr = m_ptr;
