@@ -385,10 +385,10 @@ namespace MIROZO.OpenNURBS
                 // two height values stored at byte offsets 136 and 144.
                 if ((uint)index1 <= 1u)
                 {
-                    int expr_0C = index1 * 8;
+                    int offset = index1 * 8;
                     // For example, index 1 reads the double at 136 + 1*8 = 144 bytes into the
                     // native object.
-                    double result = *(double*)((byte*)this.m_cptr + expr_0C + 136);
+                    double result = *(double*)((byte*)this.m_cptr + offset + 136);
                     return result;
                 }
                 throw new IndexOutOfRangeException();
@@ -404,8 +404,8 @@ namespace MIROZO.OpenNURBS
                 }
                 if ((uint)index1 <= 1u)
                 {
-                    int expr_2E = index1 * 8;
-                    *(double*)((byte*)ptr + expr_2E + 136) = value;
+                    int offset = index1 * 8;
+                    *(double*)((byte*)ptr + offset + 136) = value;
                     return;
                 }
                 throw new IndexOutOfRangeException();
