@@ -272,14 +272,14 @@ namespace MIROZO.OpenNURBS
 
         public static OnColor FromColor(System.Drawing.Color c)
         {
-            OnColor refOClr1 = new OnColor(ref c);
-            return refOClr1;
+            OnColor color = new OnColor(ref c);
+            return color;
         }
 
         public static unsafe implicit operator uint (OnColor arg)
         {
-            ON_Color* refOC1 = arg.m_cptr;
-            uint num = Module1.ON_Color_op_unsigned(refOC1);
+            ON_Color* ptr = arg.m_cptr;
+            uint num = Module1.ON_Color_op_unsigned(ptr);
             return num;
         }
         
@@ -290,12 +290,12 @@ namespace MIROZO.OpenNURBS
         public static unsafe implicit operator System.Drawing.Color (OnColor arg)
         {
             ON_Color* pThis = arg.m_cptr;
-            int num6 = Module1.ON_Color_Alpha(pThis);
-            int num5 = Module1.ON_Color_op_implicit(pThis);
-            int num4 = Module1.ON_Color_Green(pThis);
-            int num3 = Module1.ON_Color_Blue(pThis);
-            System.Drawing.Color eT2 = System.Drawing.Color.FromArgb(255 - num6, num5, num4, num3);
-            return eT2;
+            int alpha = Module1.ON_Color_Alpha(pThis);
+            int red = Module1.ON_Color_op_implicit(pThis);
+            int green = Module1.ON_Color_Green(pThis);
+            int blue = Module1.ON_Color_Blue(pThis);
+            System.Drawing.Color color = System.Drawing.Color.FromArgb(255 - alpha, red, green, blue);
+            return color;
         }
 
         /// <summary>
@@ -304,9 +304,9 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public unsafe int Compare(IOnColor arg1)
         {
-            OnColor refET4 = (OnColor) arg1;
-            ON_Color* refOC1 = refET4.m_cptr;
-            return Module1.ON_Color_Compare(this.m_cptr, refOC1);
+            OnColor other = (OnColor) arg1;
+            ON_Color* ptr = other.m_cptr;
+            return Module1.ON_Color_Compare(this.m_cptr, ptr);
         }
 
         public unsafe int Red()
@@ -470,9 +470,9 @@ namespace MIROZO.OpenNURBS
             {
                 return false;
             }
-            OnColor refOClr2 = (OnColor) other;
+            OnColor otherColor = (OnColor) other;
             uint num = Module1.ON_Color_op_unsigned(this.m_cptr);
-            return num == Module1.ON_Color_op_unsigned(refOClr2.m_cptr);
+            return num == Module1.ON_Color_op_unsigned(otherColor.m_cptr);
         }
 
         public override unsafe string ToString()
@@ -495,8 +495,8 @@ namespace MIROZO.OpenNURBS
             {
                 return 1;
             }
-            OnColor refOClr2 = (OnColor) other;
-            return Module1.ON_Color_Compare(this.m_cptr, refOClr2.m_cptr);
+            OnColor otherColor = (OnColor) other;
+            return Module1.ON_Color_Compare(this.m_cptr, otherColor.m_cptr);
         }
 
         protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
