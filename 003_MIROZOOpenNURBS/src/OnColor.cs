@@ -272,15 +272,12 @@ namespace MIROZO.OpenNURBS
 
         public static OnColor FromColor(System.Drawing.Color c)
         {
-            OnColor color = new OnColor(ref c);
-            return color;
+            return new OnColor(ref c);
         }
 
         public static unsafe implicit operator uint (OnColor arg)
         {
-            ON_Color* ptr = arg.m_cptr;
-            uint num = Module1.ON_Color_op_unsigned(ptr);
-            return num;
+            return Module1.ON_Color_op_unsigned(arg.m_cptr);
         }
         
         /// <summary>
@@ -294,8 +291,7 @@ namespace MIROZO.OpenNURBS
             int red = Module1.ON_Color_op_implicit(pThis);
             int green = Module1.ON_Color_Green(pThis);
             int blue = Module1.ON_Color_Blue(pThis);
-            System.Drawing.Color color = System.Drawing.Color.FromArgb(255 - alpha, red, green, blue);
-            return color;
+            return System.Drawing.Color.FromArgb(255 - alpha, red, green, blue);
         }
 
         /// <summary>
@@ -305,8 +301,7 @@ namespace MIROZO.OpenNURBS
         public unsafe int Compare(IOnColor arg1)
         {
             OnColor other = (OnColor) arg1;
-            ON_Color* ptr = other.m_cptr;
-            return Module1.ON_Color_Compare(this.m_cptr, ptr);
+            return Module1.ON_Color_Compare(this.m_cptr, other.m_cptr);
         }
 
         public unsafe int Red()
