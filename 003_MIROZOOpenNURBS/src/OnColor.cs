@@ -38,7 +38,7 @@ namespace MIROZO.OpenNURBS
                     Module1.delete((void*)mem);
                 }
             }
-            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+            this.m_ptr = this.m_cptr = PTR;
         }
         
         /// <summary>
@@ -66,7 +66,7 @@ namespace MIROZO.OpenNURBS
                     Module1.delete((void*)mem);
                 }
             }
-            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+            this.m_ptr = this.m_cptr = PTR;
         }
 
         public unsafe OnColor(int red, int green, int blue, int alpha)
@@ -90,7 +90,7 @@ namespace MIROZO.OpenNURBS
                     Module1.delete((void*)mem);
                 }
             }
-            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+            this.m_ptr = this.m_cptr = PTR;
         }
 
         public unsafe OnColor(int red, int green, int blue)
@@ -114,7 +114,7 @@ namespace MIROZO.OpenNURBS
                     Module1.delete((void*)mem);
                 }
             }
-            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+            this.m_ptr = this.m_cptr = PTR;
         }
         
         public unsafe OnColor()
@@ -138,7 +138,7 @@ namespace MIROZO.OpenNURBS
                     Module1.delete((void*)mem);
                 }
             }
-            this.m_ptr = this.m_cptr = ((ON_Color*)PTR);
+            this.m_ptr = this.m_cptr = PTR;
         }
 
         protected unsafe OnColor(ValueType s)
@@ -447,7 +447,7 @@ namespace MIROZO.OpenNURBS
         public virtual unsafe bool Equals(uint value)
         {
             uint num = Module1.ON_Color_op_unsigned(this.m_cptr);
-            return num == ((uint) value);
+            return num == value;
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
