@@ -77,13 +77,13 @@ namespace MIROZO.OpenNURBS
         /// </summary>
         public unsafe OnUnitSystem(IOnUnitSystem other)
         {
-            OnUnitSystem refET1 = (OnUnitSystem) other;
+            OnUnitSystem source = (OnUnitSystem) other;
             this.m_bDoDelete = true;
             // The copy is read through the other wrapper's const pointer, so a read-only source
             // can still be copied.
-            ON_UnitSystem* That = refET1.m_cptr;
-            void* VOIDPTR = Module1.@new(0x18);
-            ON_UnitSystem* cptr = (ON_UnitSystem*)VOIDPTR;
+            ON_UnitSystem* That = source.m_cptr;
+            void* mem = Module1.@new(0x18);
+            ON_UnitSystem* cptr = (ON_UnitSystem*)mem;
             bool copied = false;
             try
             {
@@ -101,7 +101,7 @@ namespace MIROZO.OpenNURBS
             {
                 if (!copied)
                 {
-                    Module1.delete(VOIDPTR);
+                    Module1.delete(mem);
                 }
             }
             this.m_ptr = this.m_cptr = cptr;
@@ -290,12 +290,12 @@ namespace MIROZO.OpenNURBS
             }
             set
             {
-                ON_UnitSystem* refETg1 = this.m_ptr;
-                if (null == refETg1)
+                ON_UnitSystem* ptr = this.m_ptr;
+                if (null == ptr)
                 {
                     throw new ConstException("OnUnitSystem", "property_m_custom_unit_scale");
                 }
-                *(((double*) ((byte*)refETg1 + 8))) = value;
+                *(((double*) ((byte*)ptr + 8))) = value;
             }
         }
 
@@ -337,15 +337,15 @@ namespace MIROZO.OpenNURBS
             }
             // The archive's writable pointer is passed in, because reading from an archive changes
             // its state.
-            ON_BinaryArchive* refOBA1 = arg1.m_ptr;
-            return Module1.ON_UnitSystem_Read(cptr, refOBA1);
+            ON_BinaryArchive* archive = arg1.m_ptr;
+            return Module1.ON_UnitSystem_Read(cptr, archive);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
         public unsafe bool Write(ref OnBinaryArchive arg1)
         {
-            ON_BinaryArchive* refOBA1 = arg1.m_ptr;
-            return Module1.ON_UnitSystem_Write(this.m_cptr, refOBA1);
+            ON_BinaryArchive* archive = arg1.m_ptr;
+            return Module1.ON_UnitSystem_Write(this.m_cptr, archive);
         }
 
         public unsafe void Dump(ref OnTextLog arg1)
