@@ -188,9 +188,9 @@ namespace MIROZO.OpenNURBS
 
         public unsafe int Compare(IOnDisplayMaterialRef other)
         {
-            OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) other;
-            ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ON_DisplayMaterialRef_Compare(this.m_cptr, refODMRef2);
+            OnDisplayMaterialRef otherRef = (OnDisplayMaterialRef) other;
+            ON_DisplayMaterialRef* otherPtr = otherRef.m_cptr;
+            return Module1.ON_DisplayMaterialRef_Compare(this.m_cptr, otherPtr);
         }
 
         /// <summary>
@@ -208,11 +208,11 @@ namespace MIROZO.OpenNURBS
             {
                 return false;
             }
-            OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
-            ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
+            OnDisplayMaterialRef otherRef = (OnDisplayMaterialRef) arg2;
+            ON_DisplayMaterialRef* otherPtr = otherRef.m_cptr;
             // The left side is read through m_cptr, so a const wrapper on the left is compared
             // correctly by the native call.
-            return Module1.ON_DisplayMaterialRef_op_Eq(arg1.m_cptr, refODMRef2);
+            return Module1.ON_DisplayMaterialRef_op_Eq(arg1.m_cptr, otherPtr);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
@@ -228,33 +228,33 @@ namespace MIROZO.OpenNURBS
         [return: MarshalAs(UnmanagedType.U1)]
         public static unsafe bool operator <(OnDisplayMaterialRef arg1, IOnDisplayMaterialRef arg2)
         {
-            OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
-            ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ON_DisplayMaterialRef_op_Lt(arg1.m_cptr, refODMRef2);
+            OnDisplayMaterialRef otherRef = (OnDisplayMaterialRef) arg2;
+            ON_DisplayMaterialRef* otherPtr = otherRef.m_cptr;
+            return Module1.ON_DisplayMaterialRef_op_Lt(arg1.m_cptr, otherPtr);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
         public static unsafe bool operator <=(OnDisplayMaterialRef arg1, IOnDisplayMaterialRef arg2)
         {
-            OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
-            ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ON_DisplayMaterialRef_op_Le(arg1.m_cptr, refODMRef2);
+            OnDisplayMaterialRef otherRef = (OnDisplayMaterialRef) arg2;
+            ON_DisplayMaterialRef* otherPtr = otherRef.m_cptr;
+            return Module1.ON_DisplayMaterialRef_op_Le(arg1.m_cptr, otherPtr);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
         public static unsafe bool operator >(OnDisplayMaterialRef arg1, IOnDisplayMaterialRef arg2)
         {
-            OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
-            ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ON_DisplayMaterialRef_op_Gt(arg1.m_cptr, refODMRef2);
+            OnDisplayMaterialRef otherRef = (OnDisplayMaterialRef) arg2;
+            ON_DisplayMaterialRef* otherPtr = otherRef.m_cptr;
+            return Module1.ON_DisplayMaterialRef_op_Gt(arg1.m_cptr, otherPtr);
         }
 
         [return: MarshalAs(UnmanagedType.U1)]
         public static unsafe bool operator >=(OnDisplayMaterialRef arg1, IOnDisplayMaterialRef arg2)
         {
-            OnDisplayMaterialRef refODMRef1 = (OnDisplayMaterialRef) arg2;
-            ON_DisplayMaterialRef* refODMRef2 = refODMRef1.m_cptr;
-            return Module1.ON_DisplayMaterialRef_op_Ge(arg1.m_cptr, refODMRef2);
+            OnDisplayMaterialRef otherRef = (OnDisplayMaterialRef) arg2;
+            ON_DisplayMaterialRef* otherPtr = otherRef.m_cptr;
+            return Module1.ON_DisplayMaterialRef_op_Ge(arg1.m_cptr, otherPtr);
         }
 
         protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)
