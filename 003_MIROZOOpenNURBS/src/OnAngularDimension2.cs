@@ -153,23 +153,23 @@ ON_3dPoint* pt_apex=  ((On3dPoint)apex).constPointer;
 ON_3dPoint* pt_p0=  ((On3dPoint)p0).constPointer;
 ON_3dPoint* pt_p1=  ((On3dPoint)p1).constPointer;
 ON_3dPoint * pointer_arcpt=  arcpt.m_ptr;
-ON_3dVector * rector_Normal=  Normal.m_ptr;
-return  ON_AngularDimension2_CreateFromPoints(m, pt_apex, pt_p0, pt_p1, pointer_arcpt, rector_Normal);
+ON_3dVector * vector_Normal=  Normal.m_ptr;
+return  ON_AngularDimension2_CreateFromPoints(m, pt_apex, pt_p0, pt_p1, pointer_arcpt, vector_Normal);
 }
 public unsafe bool CreateFromArc(IOnArc arc)
 {
 ON_AngularDimension2 * m = m_ptr;
 if (null== m)throw new ConstException("OnAngularDimension2", "CreateFromArc");
-ON_Arc* ption_arc=  ((OnArc)arc).m_cptr;
-return  ON_AngularDimension2_CreateFromArc(m, ption_arc);
+ON_Arc* pointer_arc=  ((OnArc)arc).m_cptr;
+return  ON_AngularDimension2_CreateFromArc(m, pointer_arc);
 }
 public unsafe bool CreateFromV2(IOnAnnotation v2_ann, IOn3dmAnnotationSettings settings, int dimstyle_index)
 {
 ON_AngularDimension2 * m = m_ptr;
 if (null== m)throw new ConstException("OnAngularDimension2", "CreateFromV2");
-ON_Annotation* ption_v2 =  ((OnAnnotation)v2_ann).m_cptr;
-ON_3dmAnnotationSettings * ptings=  ((On3dmAnnotationSettings)settings).m_cptr;
-return  ON_AngularDimension2_CreateFromV2(m, ption_v2, ptings, dimstyle_index);
+ON_Annotation* pointer_v2_ann =  ((OnAnnotation)v2_ann).m_cptr;
+ON_3dmAnnotationSettings * pointer_settings=  ((On3dmAnnotationSettings)settings).m_cptr;
+return  ON_AngularDimension2_CreateFromV2(m, pointer_v2_ann, pointer_settings, dimstyle_index);
 }
 /// <summary>
 /// The arc is written into the caller's wrapper. The return value reports whether it could be

@@ -147,9 +147,9 @@ public unsafe bool CreateFromV2(IOnAnnotation v2_ann, IOn3dmAnnotationSettings s
 {
 ON_LinearDimension2 * m = m_ptr;
 if (null== m)throw new ConstException("OnLinearDimension2", "CreateFromV2");
-ON_Annotation* ption_v2 =  ((OnAnnotation)v2_ann).m_cptr;
-ON_3dmAnnotationSettings * ptings=  ((On3dmAnnotationSettings)settings).m_cptr;
-return  ON_LinearDimension2_CreateFromV2(m, ption_v2, ptings, dimstyle_index);
+ON_Annotation* pointer_v2_ann =  ((OnAnnotation)v2_ann).m_cptr;
+ON_3dmAnnotationSettings * pointer_settings=  ((On3dmAnnotationSettings)settings).m_cptr;
+return  ON_LinearDimension2_CreateFromV2(m, pointer_v2_ann, pointer_settings, dimstyle_index);
 }
 public unsafe OnLinearDimension2 Duplicate()
 {

@@ -210,11 +210,11 @@ ON_OrdinateDimension2_SetKinkOffset(m, index, offset);
 public unsafe void CalcKinkPoints(IOn2dPoint p0, IOn2dPoint p1, int direction, double default_offset, ref On2dPoint k0, ref On2dPoint k1)
 {
 ON_OrdinateDimension2 * me = ConstPointer;
-On2dPoint umpointer_p0=  (On2dPoint)p0;
-On2dPoint umpointer_p1=  (On2dPoint)p1;
+On2dPoint point_p0=  (On2dPoint)p0;
+On2dPoint point_p1=  (On2dPoint)p1;
 ON_2dPoint * pointer_k0=  k0.m_ptr;
 ON_2dPoint * pointer_k1=  k1.m_ptr;
- ON_OrdinateDimension2_CalcKinkPoints(me, *umpointer_p0.m_cptr, *umpointer_p1.m_cptr, direction, default_offset, pointer_k0, pointer_k1);
+ ON_OrdinateDimension2_CalcKinkPoints(me, *point_p0.m_cptr, *point_p1.m_cptr, direction, default_offset, pointer_k0, pointer_k1);
 }
 public unsafe OnOrdinateDimension2 Duplicate()
 {

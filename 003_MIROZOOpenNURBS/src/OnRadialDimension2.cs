@@ -115,9 +115,9 @@ if (null== m)throw new ConstException("OnRadialDimension2", "CreateFromPoints");
 // different concrete type fails at the cast.
 ON_3dPoint* pt_center=  ((On3dPoint)center).constPointer;
 ON_3dPoint* pt_arrowtip=  ((On3dPoint)arrowtip).constPointer;
-ON_3dVector* rector_xaxis=  ((On3dVector)xaxis).m_cptr;
-ON_3dVector* rector_normal=  ((On3dVector)normal).m_cptr;
-return  ON_RadialDimension2_CreateFromPoints(m, *pt_center, *pt_arrowtip, *rector_xaxis, *rector_normal, offset_distance);
+ON_3dVector* vector_xaxis=  ((On3dVector)xaxis).m_cptr;
+ON_3dVector* vector_normal=  ((On3dVector)normal).m_cptr;
+return  ON_RadialDimension2_CreateFromPoints(m, *pt_center, *pt_arrowtip, *vector_xaxis, *vector_normal, offset_distance);
 }
 public unsafe int StyleIndex()
 {
@@ -148,9 +148,9 @@ public unsafe bool CreateFromV2(IOnAnnotation v2_ann, IOn3dmAnnotationSettings s
 {
 ON_RadialDimension2 * m = m_ptr;
 if (null== m)throw new ConstException("OnRadialDimension2", "CreateFromV2");
-ON_Annotation* ption_v2 =  ((OnAnnotation)v2_ann).m_cptr;
-ON_3dmAnnotationSettings * ptings=  ((On3dmAnnotationSettings)settings).m_cptr;
-return  ON_RadialDimension2_CreateFromV2(m, ption_v2, ptings, dimstyle_index);
+ON_Annotation* pointer_v2_ann =  ((OnAnnotation)v2_ann).m_cptr;
+ON_3dmAnnotationSettings * pointer_settings=  ((On3dmAnnotationSettings)settings).m_cptr;
+return  ON_RadialDimension2_CreateFromV2(m, pointer_v2_ann, pointer_settings, dimstyle_index);
 }
 /// <summary>
 /// The result is written into the caller's vector through its writable pointer. The bool return
