@@ -146,20 +146,20 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetFontIndex");
 }
- Module1.ON_Font_SetFontIndex(ptr , (int)arg1 );
+ Module1.ON_Font_SetFontIndex(ptr , arg1 );
 }
 #endregion
 #region FontIndex
 public unsafe  Int32  FontIndex() {
 ON_Font* ptr = m_cptr;{
 int rc = Module1.ON_Font_FontIndex(ptr );
-return (Int32)rc;
+return rc;
 }}
 #endregion
 #region LinefeedRatio
 public unsafe  double LinefeedRatio() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Font_LinefeedRatio(ptr));}}
+{return Module1.ON_Font_LinefeedRatio(ptr);}}
 #endregion
 #region SetLinefeedRatio
 public unsafe  void SetLinefeedRatio (double linefeed_ratio) {
@@ -167,7 +167,7 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetLinefeedRatio");
 }
- Module1.ON_Font_SetLinefeedRatio(ptr , System.Convert.ToDouble(linefeed_ratio) );
+ Module1.ON_Font_SetLinefeedRatio(ptr , linefeed_ratio );
 }
 #endregion
 #region FontFaceName
@@ -179,7 +179,7 @@ ON_Font* ptr = m_cptr;
 public unsafe  Int32  FontWeight() {
 ON_Font* ptr = m_cptr;{
 int rc = Module1.ON_Font_FontWeight(ptr );
-return (Int32)rc;
+return rc;
 }}
 #endregion
 #region SetFontWeight
@@ -188,13 +188,13 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetFontWeight");
 }
- Module1.ON_Font_SetFontWeight(ptr , (int)arg1 );
+ Module1.ON_Font_SetFontWeight(ptr , arg1 );
 }
 #endregion
 #region IsItalic
 public unsafe  bool IsItalic() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToBoolean(Module1.ON_Font_IsItalic(ptr));}}
+{return Module1.ON_Font_IsItalic(ptr);}}
 #endregion
 #region SetIsItalic
 public unsafe  void SetIsItalic ([MarshalAs(UnmanagedType.U1)] bool arg1) {
@@ -202,13 +202,13 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetIsItalic");
 }
- Module1.ON_Font_SetIsItalic(ptr , System.Convert.ToBoolean(arg1) );
+ Module1.ON_Font_SetIsItalic(ptr , arg1 );
 }
 #endregion
 #region IsBold
 public unsafe  bool IsBold() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToBoolean(Module1.ON_Font_IsBold(ptr));}}
+{return Module1.ON_Font_IsBold(ptr);}}
 #endregion
 #region SetBold
 public unsafe  void SetBold ([MarshalAs(UnmanagedType.U1)] bool arg1) {
@@ -216,7 +216,7 @@ ON_Font* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnFont", "SetBold");
 }
- Module1.ON_Font_SetBold(ptr , System.Convert.ToBoolean(arg1) );
+ Module1.ON_Font_SetBold(ptr , arg1 );
 }
 #endregion
 #region Defaults
@@ -232,20 +232,20 @@ throw new ConstException("OnFont", "Defaults");
 public unsafe  Int32  HeightOfI() {
 ON_Font* ptr = m_cptr;{
 int rc = Module1.ON_Font_HeightOfI(ptr );
-return (Int32)rc;
+return rc;
 }}
 #endregion
 #region HeightOfLinefeed
 public unsafe  Int32  HeightOfLinefeed() {
 ON_Font* ptr = m_cptr;{
 int rc = Module1.ON_Font_HeightOfLinefeed(ptr );
-return (Int32)rc;
+return rc;
 }}
 #endregion
 #region AscentRatio
 public unsafe  double AscentRatio() {
 ON_Font* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Font_AscentRatio(ptr));}}
+{return Module1.ON_Font_AscentRatio(ptr);}}
 #endregion
 #region Duplicate
 /// <summary>

@@ -317,7 +317,7 @@ if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
 bool rc = (1 == Module1.ON_Light_Enable( ptr , ( true ) ? 1:0 ))? true: false;
-return (Boolean)rc;
+return rc;
 }
 public unsafe  bool Enable ([MarshalAs(UnmanagedType.U1)] bool arg1) {
 ON_Light* ptr = m_ptr;
@@ -325,14 +325,14 @@ if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
 bool rc = (1 == Module1.ON_Light_Enable( ptr , ( arg1 ) ? 1:0 ))? true: false;
-return (Boolean)rc;
+return rc;
 }
 #endregion
 #region IsEnabled
 public unsafe  bool IsEnabled() {
 ON_Light* ptr = m_cptr;{
 bool rc = (1 == Module1.ON_Light_IsEnabled(ptr ))? true: false;
-return (Boolean)rc;
+return rc;
 }}
 #endregion
 #region SetStyle
@@ -353,35 +353,35 @@ ON_Light* ptr = m_cptr;
 public unsafe  bool IsPointLight() {
 ON_Light* ptr = m_cptr;{
 bool rc = (1 == Module1.ON_Light_IsPointLight(ptr ))? true: false;
-return (Boolean)rc;
+return rc;
 }}
 #endregion
 #region IsDirectionalLight
 public unsafe  bool IsDirectionalLight() {
 ON_Light* ptr = m_cptr;{
 bool rc = (1 == Module1.ON_Light_IsDirectionalLight(ptr ))? true: false;
-return (Boolean)rc;
+return rc;
 }}
 #endregion
 #region IsSpotLight
 public unsafe  bool IsSpotLight() {
 ON_Light* ptr = m_cptr;{
 bool rc = (1 == Module1.ON_Light_IsSpotLight(ptr ))? true: false;
-return (Boolean)rc;
+return rc;
 }}
 #endregion
 #region IsLinearLight
 public unsafe  bool IsLinearLight() {
 ON_Light* ptr = m_cptr;{
 bool rc = (1 == Module1.ON_Light_IsLinearLight(ptr ))? true: false;
-return (Boolean)rc;
+return rc;
 }}
 #endregion
 #region IsRectangularLight
 public unsafe  bool IsRectangularLight() {
 ON_Light* ptr = m_cptr;{
 bool rc = (1 == Module1.ON_Light_IsRectangularLight(ptr ))? true: false;
-return (Boolean)rc;
+return rc;
 }}
 #endregion
 #region CoordinateSystem
@@ -400,7 +400,7 @@ ON_Viewport* ptr0 = ((OnViewport)vp).m_cptr;
 ON_Xform* ptr1 = 
 ((OnXform)xform).m_ptr;
 bool rc = (1 == Module1.ON_Light_GetLightXform(ptr , ptr0, (ON.coordinate_system)dest_cs, ptr1 ))? true: false;
-return (Boolean)rc;
+return rc;
 }}
 #endregion
 #region SetLocation
@@ -431,7 +431,7 @@ Module1.ON_Light_SetDirection( ptr, a1.m_cptr );
 #region Intensity
 public unsafe  double Intensity() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_Intensity(ptr));}}
+{return Module1.ON_Light_Intensity(ptr);}}
 #endregion
 #region SetIntensity
 public unsafe  void SetIntensity (double arg1) {
@@ -439,23 +439,23 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetIntensity");
 }
-Module1.ON_Light_SetIntensity( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetIntensity( ptr, arg1 );
 }
 #endregion
 #region PowerWatts
 public unsafe  double PowerWatts() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_PowerWatts(ptr));}}
+{return Module1.ON_Light_PowerWatts(ptr);}}
 #endregion
 #region PowerLumens
 public unsafe  double PowerLumens() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_PowerLumens(ptr));}}
+{return Module1.ON_Light_PowerLumens(ptr);}}
 #endregion
 #region PowerCandela
 public unsafe  double PowerCandela() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_PowerCandela(ptr));}}
+{return Module1.ON_Light_PowerCandela(ptr);}}
 #endregion
 #region SetPowerWatts
 public unsafe  void SetPowerWatts (double arg1) {
@@ -463,7 +463,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetPowerWatts");
 }
-Module1.ON_Light_SetPowerWatts( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetPowerWatts( ptr, arg1 );
 }
 #endregion
 #region SetPowerLumens
@@ -472,7 +472,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetPowerLumens");
 }
-Module1.ON_Light_SetPowerLumens( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetPowerLumens( ptr, arg1 );
 }
 #endregion
 #region SetPowerCandela
@@ -481,7 +481,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetPowerCandela");
 }
-Module1.ON_Light_SetPowerCandela( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetPowerCandela( ptr, arg1 );
 }
 #endregion
 #region SetAmbient
@@ -541,7 +541,7 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetAttenuation");
 }
-Module1.ON_Light_SetAttenuation( ptr, System.Convert.ToDouble(arg1) , System.Convert.ToDouble(arg2) , System.Convert.ToDouble(arg3) );
+Module1.ON_Light_SetAttenuation( ptr, arg1 , arg2 , arg3 );
 }
 #endregion
 #region Attenuation
@@ -550,7 +550,7 @@ Module1.ON_Light_SetAttenuation( ptr, System.Convert.ToDouble(arg1) , System.Con
 /// </summary>
 public unsafe  double Attenuation (double arg1) {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_Attenuation(ptr, System.Convert.ToDouble(arg1)));}}
+{return Module1.ON_Light_Attenuation(ptr, arg1);}}
 #endregion
 #region SetSpotAngleDegrees
 /// <summary>
@@ -561,13 +561,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetSpotAngleDegrees");
 }
-Module1.ON_Light_SetSpotAngleDegrees( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetSpotAngleDegrees( ptr, arg1 );
 }
 #endregion
 #region SpotAngleDegrees
 public unsafe  double SpotAngleDegrees() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_SpotAngleDegrees(ptr));}}
+{return Module1.ON_Light_SpotAngleDegrees(ptr);}}
 #endregion
 #region SetSpotAngleRadians
 public unsafe  void SetSpotAngleRadians (double arg1) {
@@ -575,13 +575,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetSpotAngleRadians");
 }
-Module1.ON_Light_SetSpotAngleRadians( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetSpotAngleRadians( ptr, arg1 );
 }
 #endregion
 #region SpotAngleRadians
 public unsafe  double SpotAngleRadians() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_SpotAngleRadians(ptr));}}
+{return Module1.ON_Light_SpotAngleRadians(ptr);}}
 #endregion
 #region SetSpotExponent
 public unsafe  void SetSpotExponent (double arg1) {
@@ -589,13 +589,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetSpotExponent");
 }
-Module1.ON_Light_SetSpotExponent( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetSpotExponent( ptr, arg1 );
 }
 #endregion
 #region SpotExponent
 public unsafe  double SpotExponent() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_SpotExponent(ptr));}}
+{return Module1.ON_Light_SpotExponent(ptr);}}
 #endregion
 #region SetHotSpot
 public unsafe  void SetHotSpot (double arg1) {
@@ -603,13 +603,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetHotSpot");
 }
-Module1.ON_Light_SetHotSpot( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetHotSpot( ptr, arg1 );
 }
 #endregion
 #region HotSpot
 public unsafe  double HotSpot() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_HotSpot(ptr));}}
+{return Module1.ON_Light_HotSpot(ptr);}}
 #endregion
 #region SetLength
 public unsafe  void SetLength (IOn3dVector arg1) {
@@ -639,13 +639,13 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetShadowIntensity");
 }
-Module1.ON_Light_SetShadowIntensity( ptr, System.Convert.ToDouble(arg1) );
+Module1.ON_Light_SetShadowIntensity( ptr, arg1 );
 }
 #endregion
 #region ShadowIntensity
 public unsafe  double ShadowIntensity() {
 ON_Light* ptr = m_cptr;
-{return System.Convert.ToDouble(Module1.ON_Light_ShadowIntensity(ptr));}}
+{return Module1.ON_Light_ShadowIntensity(ptr);}}
 #endregion
 #region SetLightIndex
 public unsafe  void SetLightIndex (Int32  arg1) {
@@ -653,14 +653,14 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "SetLightIndex");
 }
- Module1.ON_Light_SetLightIndex( ptr, (int)arg1 );
+ Module1.ON_Light_SetLightIndex( ptr, arg1 );
 }
 #endregion
 #region LightIndex
 public unsafe  Int32  LightIndex() {
 ON_Light* ptr = m_cptr;{
 int rc = Module1.ON_Light_LightIndex(ptr );
-return (Int32)rc;
+return rc;
 }}
 #endregion
 #region LightName
