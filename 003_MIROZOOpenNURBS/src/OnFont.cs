@@ -152,8 +152,7 @@ throw new ConstException("OnFont", "SetFontIndex");
 #region FontIndex
 public unsafe  Int32  FontIndex() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.ON_Font_FontIndex(ptr );
-return rc;
+return Module1.ON_Font_FontIndex(ptr );
 }}
 #endregion
 #region LinefeedRatio
@@ -178,8 +177,7 @@ ON_Font* ptr = m_cptr;
 #region FontWeight
 public unsafe  Int32  FontWeight() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.ON_Font_FontWeight(ptr );
-return rc;
+return Module1.ON_Font_FontWeight(ptr );
 }}
 #endregion
 #region SetFontWeight
@@ -231,15 +229,13 @@ throw new ConstException("OnFont", "Defaults");
 #region HeightOfI
 public unsafe  Int32  HeightOfI() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.ON_Font_HeightOfI(ptr );
-return rc;
+return Module1.ON_Font_HeightOfI(ptr );
 }}
 #endregion
 #region HeightOfLinefeed
 public unsafe  Int32  HeightOfLinefeed() {
 ON_Font* ptr = m_cptr;{
-int rc = Module1.ON_Font_HeightOfLinefeed(ptr );
-return rc;
+return Module1.ON_Font_HeightOfLinefeed(ptr );
 }}
 #endregion
 #region AscentRatio

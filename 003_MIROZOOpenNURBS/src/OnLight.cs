@@ -316,23 +316,20 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
-bool rc = (1 == Module1.ON_Light_Enable( ptr , ( true ) ? 1:0 ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_Enable( ptr , ( true ) ? 1:0 ))? true: false;
 }
 public unsafe  bool Enable ([MarshalAs(UnmanagedType.U1)] bool arg1) {
 ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
-bool rc = (1 == Module1.ON_Light_Enable( ptr , ( arg1 ) ? 1:0 ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_Enable( ptr , ( arg1 ) ? 1:0 ))? true: false;
 }
 #endregion
 #region IsEnabled
 public unsafe  bool IsEnabled() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ON_Light_IsEnabled(ptr ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_IsEnabled(ptr ))? true: false;
 }}
 #endregion
 #region SetStyle
@@ -352,36 +349,31 @@ ON_Light* ptr = m_cptr;
 #region IsPointLight
 public unsafe  bool IsPointLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ON_Light_IsPointLight(ptr ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_IsPointLight(ptr ))? true: false;
 }}
 #endregion
 #region IsDirectionalLight
 public unsafe  bool IsDirectionalLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ON_Light_IsDirectionalLight(ptr ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_IsDirectionalLight(ptr ))? true: false;
 }}
 #endregion
 #region IsSpotLight
 public unsafe  bool IsSpotLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ON_Light_IsSpotLight(ptr ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_IsSpotLight(ptr ))? true: false;
 }}
 #endregion
 #region IsLinearLight
 public unsafe  bool IsLinearLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ON_Light_IsLinearLight(ptr ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_IsLinearLight(ptr ))? true: false;
 }}
 #endregion
 #region IsRectangularLight
 public unsafe  bool IsRectangularLight() {
 ON_Light* ptr = m_cptr;{
-bool rc = (1 == Module1.ON_Light_IsRectangularLight(ptr ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_IsRectangularLight(ptr ))? true: false;
 }}
 #endregion
 #region CoordinateSystem
@@ -399,8 +391,7 @@ ON_Light* ptr = m_cptr;{
 ON_Viewport* ptr0 = ((OnViewport)vp).m_cptr;
 ON_Xform* ptr1 = 
 ((OnXform)xform).m_ptr;
-bool rc = (1 == Module1.ON_Light_GetLightXform(ptr , ptr0, (ON.coordinate_system)dest_cs, ptr1 ))? true: false;
-return rc;
+return (1 == Module1.ON_Light_GetLightXform(ptr , ptr0, (ON.coordinate_system)dest_cs, ptr1 ))? true: false;
 }}
 #endregion
 #region SetLocation
@@ -659,8 +650,7 @@ throw new ConstException("OnLight", "SetLightIndex");
 #region LightIndex
 public unsafe  Int32  LightIndex() {
 ON_Light* ptr = m_cptr;{
-int rc = Module1.ON_Light_LightIndex(ptr );
-return rc;
+return Module1.ON_Light_LightIndex(ptr );
 }}
 #endregion
 #region LightName
