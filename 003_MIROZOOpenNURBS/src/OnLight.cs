@@ -316,20 +316,20 @@ ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
-return (1 == Module1.ON_Light_Enable( ptr , ( true ) ? 1:0 ))? true: false;
+return 1 == Module1.ON_Light_Enable( ptr , 1 );
 }
 public unsafe  bool Enable ([MarshalAs(UnmanagedType.U1)] bool arg1) {
 ON_Light* ptr = m_ptr;
 if (ptr == null) {
 throw new ConstException("OnLight", "Enable");
 }
-return (1 == Module1.ON_Light_Enable( ptr , ( arg1 ) ? 1:0 ))? true: false;
+return 1 == Module1.ON_Light_Enable( ptr , ( arg1 ) ? 1:0 );
 }
 #endregion
 #region IsEnabled
 public unsafe  bool IsEnabled() {
 ON_Light* ptr = m_cptr;{
-return (1 == Module1.ON_Light_IsEnabled(ptr ))? true: false;
+return 1 == Module1.ON_Light_IsEnabled(ptr );
 }}
 #endregion
 #region SetStyle
@@ -349,31 +349,31 @@ ON_Light* ptr = m_cptr;
 #region IsPointLight
 public unsafe  bool IsPointLight() {
 ON_Light* ptr = m_cptr;{
-return (1 == Module1.ON_Light_IsPointLight(ptr ))? true: false;
+return 1 == Module1.ON_Light_IsPointLight(ptr );
 }}
 #endregion
 #region IsDirectionalLight
 public unsafe  bool IsDirectionalLight() {
 ON_Light* ptr = m_cptr;{
-return (1 == Module1.ON_Light_IsDirectionalLight(ptr ))? true: false;
+return 1 == Module1.ON_Light_IsDirectionalLight(ptr );
 }}
 #endregion
 #region IsSpotLight
 public unsafe  bool IsSpotLight() {
 ON_Light* ptr = m_cptr;{
-return (1 == Module1.ON_Light_IsSpotLight(ptr ))? true: false;
+return 1 == Module1.ON_Light_IsSpotLight(ptr );
 }}
 #endregion
 #region IsLinearLight
 public unsafe  bool IsLinearLight() {
 ON_Light* ptr = m_cptr;{
-return (1 == Module1.ON_Light_IsLinearLight(ptr ))? true: false;
+return 1 == Module1.ON_Light_IsLinearLight(ptr );
 }}
 #endregion
 #region IsRectangularLight
 public unsafe  bool IsRectangularLight() {
 ON_Light* ptr = m_cptr;{
-return (1 == Module1.ON_Light_IsRectangularLight(ptr ))? true: false;
+return 1 == Module1.ON_Light_IsRectangularLight(ptr );
 }}
 #endregion
 #region CoordinateSystem
@@ -391,7 +391,7 @@ ON_Light* ptr = m_cptr;{
 ON_Viewport* ptr0 = ((OnViewport)vp).m_cptr;
 ON_Xform* ptr1 = 
 ((OnXform)xform).m_ptr;
-return (1 == Module1.ON_Light_GetLightXform(ptr , ptr0, (ON.coordinate_system)dest_cs, ptr1 ))? true: false;
+return 1 == Module1.ON_Light_GetLightXform(ptr , ptr0, (ON.coordinate_system)dest_cs, ptr1 );
 }}
 #endregion
 #region SetLocation
