@@ -69,7 +69,7 @@ namespace MIROZO.OpenNURBS
     protected unsafe new bool SetNativePointers(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool bConstOnly)
       {
         // Adopts ptr once, only when both pointers are null and ptr is non-zero.
-        if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
+        if( System.IntPtr.Zero == (System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
           m_cptr = (ON_Annotation2*)ptr.ToPointer();
           if(!bConstOnly)
             m_ptr = (ON_Annotation2*)ptr.ToPointer();

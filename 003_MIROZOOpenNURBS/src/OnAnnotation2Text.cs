@@ -83,7 +83,7 @@ namespace MIROZO.OpenNURBS
     protected unsafe bool SetNativePointers(System.IntPtr ptr,[System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.U1)]bool bConstOnly)
       {
         // Adopts ptr only if neither pointer is set and ptr is non-zero.
-        if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
+        if( System.IntPtr.Zero == (System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
           m_cptr = (ON_Annotation2Text*)ptr.ToPointer();
           if(!bConstOnly)
             m_ptr = (ON_Annotation2Text*)ptr.ToPointer();

@@ -64,7 +64,7 @@ namespace MIROZO.OpenNURBS
       {
         // Adopts ptr only when both pointers are unset and ptr is non-zero. A second call returns
         // false.
-        if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
+        if( System.IntPtr.Zero == (System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
           m_cptr = (ON_Leader*)ptr.ToPointer();
           if(!bConstOnly)
             m_ptr = (ON_Leader*)ptr.ToPointer();

@@ -69,7 +69,7 @@ namespace MIROZO.OpenNURBS
       {
         // A pointer is adopted only when this wrapper has none yet and ptr is non-zero. Otherwise
         // it returns false and leaves the existing pointers untouched.
-        if( System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)(System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
+        if( System.IntPtr.Zero == (System.IntPtr)m_cptr && System.IntPtr.Zero == (System.IntPtr)m_ptr && ptr != System.IntPtr.Zero ) {
           m_cptr = (ON_TextEntity*)ptr.ToPointer();
           // When bConstOnly is true, m_ptr stays null and the wrapper is read-only.
           if(!bConstOnly)
