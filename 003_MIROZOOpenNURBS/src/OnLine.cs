@@ -234,7 +234,7 @@ namespace MIROZO.OpenNURBS {
 	    }
 	}
 	public unsafe bool IsValid () {
-	    bool rc = (bool) Module1.ON_Line_IsValid(m_cptr);
+	    bool rc = Module1.ON_Line_IsValid(m_cptr);
 	    return rc;
 	}
 	/// <summary>
@@ -248,7 +248,7 @@ namespace MIROZO.OpenNURBS {
 	    }
 	    ON_3dPoint * startPtr = ((On3dPoint)start).constPointer;
 	    ON_3dPoint * endPtr = ((On3dPoint)end).constPointer;
-	    bool rc = (bool) Module1.ON_Line_Create(ptr, startPtr, endPtr);
+	    bool rc = Module1.ON_Line_Create(ptr, startPtr, endPtr);
 	    return rc;
 	}
 	/// <summary>
@@ -257,22 +257,22 @@ namespace MIROZO.OpenNURBS {
 	/// </summary>
 	public unsafe bool GetBoundingBox (ref OnBoundingBox bbox) {
 	    ON_BoundingBox * bboxPtr = bbox.m_ptr;
-	    bool rc = (bool) Module1.ON_Line_GetBoundingBox(m_cptr, bboxPtr, 0);
+	    bool rc = Module1.ON_Line_GetBoundingBox(m_cptr, bboxPtr, 0);
 	    return rc;
 	}
 	public unsafe bool GetBoundingBox (ref OnBoundingBox bbox, int bGrowBox) {
 	    ON_BoundingBox * bboxPtr = bbox.m_ptr;
-	    bool rc = (bool) Module1.ON_Line_GetBoundingBox(m_cptr, bboxPtr, bGrowBox);
+	    bool rc = Module1.ON_Line_GetBoundingBox(m_cptr, bboxPtr, bGrowBox);
 	    return rc;
 	}
 	public unsafe bool GetTightBoundingBox (ref OnBoundingBox tight_bbox) {
 	    ON_BoundingBox * tight_bboxPtr = tight_bbox.m_ptr;
-	    bool rc = (bool) Module1.ON_Line_GetTightBoundingBox(m_cptr, tight_bboxPtr, 0, (ON_Xform *) 0);
+	    bool rc = Module1.ON_Line_GetTightBoundingBox(m_cptr, tight_bboxPtr, 0, (ON_Xform *) 0);
 	    return rc;
 	}
 	public unsafe bool GetTightBoundingBox (ref OnBoundingBox tight_bbox, int bGrowBox) {
 	    ON_BoundingBox * tight_bboxPtr = tight_bbox.m_ptr;
-	    bool rc = (bool) Module1.ON_Line_GetTightBoundingBox(m_cptr, tight_bboxPtr, bGrowBox, (ON_Xform *) 0);
+	    bool rc = Module1.ON_Line_GetTightBoundingBox(m_cptr, tight_bboxPtr, bGrowBox, (ON_Xform *) 0);
 	    return rc;
 	}
 	/// <summary>
@@ -286,18 +286,18 @@ namespace MIROZO.OpenNURBS {
 	    if(x != null) {
 		xformPtr = x.m_cptr;
 	    }
-	    bool rc = (bool) Module1.ON_Line_GetTightBoundingBox(m_cptr, tight_bboxPtr, bGrowBox, xformPtr);
+	    bool rc = Module1.ON_Line_GetTightBoundingBox(m_cptr, tight_bboxPtr, bGrowBox, xformPtr);
 	    return rc;
 	}
 	public unsafe bool InPlane (ref OnPlane plane) {
 	    ON_Plane * planePtr = plane.m_ptr;
 	    // A tolerance of 0.0 is passed when the caller gives none.
-	    bool rc = (bool) Module1.ON_Line_InPlane(m_cptr, planePtr, 0.0);
+	    bool rc = Module1.ON_Line_InPlane(m_cptr, planePtr, 0.0);
 	    return rc;
 	}
 	public unsafe bool InPlane (ref OnPlane plane, double tolerance) {
 	    ON_Plane * planePtr = plane.m_ptr;
-	    bool rc = (bool) Module1.ON_Line_InPlane(m_cptr, planePtr, tolerance);
+	    bool rc = Module1.ON_Line_InPlane(m_cptr, planePtr, tolerance);
 	    return rc;
 	}
 	public unsafe double Length () {
@@ -338,12 +338,12 @@ namespace MIROZO.OpenNURBS {
 	/// </summary>
 	public unsafe bool IsFartherThan (double d, IOnLine L) {
 	    ON_Line * LPtr = ((OnLine)L).m_cptr;
-	    bool rc = (bool) Module1.ON_Line_IsFartherThan(m_cptr, d, LPtr);
+	    bool rc = Module1.ON_Line_IsFartherThan(m_cptr, d, LPtr);
 	    return rc;
 	}
 	public unsafe bool IsFartherThan (double d, IOn3dPoint P) {
 	    ON_3dPoint * PPtr = ((On3dPoint)P).constPointer;
-	    bool rc = (bool) Module1.ON_Line_IsFartherThan(m_cptr, d, PPtr);
+	    bool rc = Module1.ON_Line_IsFartherThan(m_cptr, d, PPtr);
 	    return rc;
 	}
 	public unsafe void Reverse () {
@@ -359,7 +359,7 @@ namespace MIROZO.OpenNURBS {
 		throw new ConstException("OnLine", "Transform");
 	    }
 	    ON_Xform * xformPtr = ((OnXform)xform).m_cptr;
-	    bool rc = (bool) Module1.ON_Line_Transform(ptr, xformPtr);
+	    bool rc = Module1.ON_Line_Transform(ptr, xformPtr);
 	    return rc;
 	}
 	public unsafe bool Rotate (double angle_in_radians, IOn3dVector axis_of_rotation, IOn3dPoint center_of_rotation) {
@@ -369,7 +369,7 @@ namespace MIROZO.OpenNURBS {
 	    }
 	    ON_3dVector * axis_of_rotationPtr = ((On3dVector)axis_of_rotation).m_cptr;
 	    ON_3dPoint * center_of_rotationPtr = ((On3dPoint)center_of_rotation).constPointer;
-	    bool rc = (bool) Module1.ON_Line_Rotate(ptr, angle_in_radians, axis_of_rotationPtr, center_of_rotationPtr);
+	    bool rc = Module1.ON_Line_Rotate(ptr, angle_in_radians, axis_of_rotationPtr, center_of_rotationPtr);
 	    return rc;
 	}
 	public unsafe bool Rotate (double sin_angle, double cos_angle, IOn3dVector axis_of_rotation, IOn3dPoint center_of_rotation) {
@@ -379,7 +379,7 @@ namespace MIROZO.OpenNURBS {
 	    }
 	    ON_3dVector * axis_of_rotationPtr = ((On3dVector)axis_of_rotation).m_cptr;
 	    ON_3dPoint * center_of_rotationPtr = ((On3dPoint)center_of_rotation).constPointer;
-	    bool rc = (bool) Module1.ON_Line_Rotate(ptr, sin_angle, cos_angle, axis_of_rotationPtr, center_of_rotationPtr);
+	    bool rc = Module1.ON_Line_Rotate(ptr, sin_angle, cos_angle, axis_of_rotationPtr, center_of_rotationPtr);
 	    return rc;
 	}
 	public unsafe bool Translate (IOn3dVector delta) {
@@ -388,7 +388,7 @@ namespace MIROZO.OpenNURBS {
 		throw new ConstException("OnLine", "Translate");
 	    }
 	    ON_3dVector * deltaPtr = ((On3dVector)delta).m_cptr;
-	    bool rc = (bool) Module1.ON_Line_Translate(ptr, deltaPtr);
+	    bool rc = Module1.ON_Line_Translate(ptr, deltaPtr);
 	    return rc;
 	}
 	/// <summary>
@@ -403,7 +403,7 @@ namespace MIROZO.OpenNURBS {
 		surfaceBPtr = tempsurfaceB.m_cptr;
 	    }
 	    NativeIntersectionEvent * xPtr = x.m_ptr;
-	    int rc = (int) Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, 0.0, 0.0, (ON_Interval *) 0, (ON_Interval *) 0, (ON_Interval *) 0);
+	    int rc = Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, 0.0, 0.0, (ON_Interval *) 0, (ON_Interval *) 0, (ON_Interval *) 0);
 	    return rc;
 	}
 	public unsafe int IntersectSurface (IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance) {
@@ -413,7 +413,7 @@ namespace MIROZO.OpenNURBS {
 		surfaceBPtr = tempsurfaceB.m_cptr;
 	    }
 	    NativeIntersectionEvent * xPtr = x.m_ptr;
-	    int rc = (int) Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, 0.0, (ON_Interval *) 0, (ON_Interval *) 0, (ON_Interval *) 0);
+	    int rc = Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, 0.0, (ON_Interval *) 0, (ON_Interval *) 0, (ON_Interval *) 0);
 	    return rc;
 	}
 	public unsafe int IntersectSurface (IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance) {
@@ -423,7 +423,7 @@ namespace MIROZO.OpenNURBS {
 		surfaceBPtr = tempsurfaceB.m_cptr;
 	    }
 	    NativeIntersectionEvent * xPtr = x.m_ptr;
-	    int rc = (int) Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, (ON_Interval *) 0, (ON_Interval *) 0, (ON_Interval *) 0);
+	    int rc = Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, (ON_Interval *) 0, (ON_Interval *) 0, (ON_Interval *) 0);
 	    return rc;
 	}
 	public unsafe int IntersectSurface (IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval line_domain) {
@@ -438,7 +438,7 @@ namespace MIROZO.OpenNURBS {
 	    if(templine_domain != null) {
 		line_domainPtr = templine_domain.m_cptr;
 	    }
-	    int rc = (int) Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, line_domainPtr, (ON_Interval *) 0, (ON_Interval *) 0);
+	    int rc = Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, line_domainPtr, (ON_Interval *) 0, (ON_Interval *) 0);
 	    return rc;
 	}
 	public unsafe int IntersectSurface (IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval line_domain, IOnInterval surfaceB_udomain) {
@@ -458,7 +458,7 @@ namespace MIROZO.OpenNURBS {
 	    if(tempsurfaceB_udomain != null) {
 		surfaceB_udomainPtr = tempsurfaceB_udomain.m_cptr;
 	    }
-	    int rc = (int) Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, line_domainPtr, surfaceB_udomainPtr, (ON_Interval *) 0);
+	    int rc = Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, line_domainPtr, surfaceB_udomainPtr, (ON_Interval *) 0);
 	    return rc;
 	}
 	public unsafe int IntersectSurface (IOnSurface surfaceB, ref ArrayOnX_EVENT x, double intersection_tolerance, double overlap_tolerance, IOnInterval line_domain, IOnInterval surfaceB_udomain, IOnInterval surfaceB_vdomain) {
@@ -483,7 +483,7 @@ namespace MIROZO.OpenNURBS {
 	    if(tempsurfaceB_vdomain != null) {
 		surfaceB_vdomainPtr = tempsurfaceB_vdomain.m_cptr;
 	    }
-	    int rc = (int) Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, line_domainPtr, surfaceB_udomainPtr, surfaceB_vdomainPtr);
+	    int rc = Module1.ON_Line_IntersectSurface(m_cptr, surfaceBPtr, xPtr, intersection_tolerance, overlap_tolerance, line_domainPtr, surfaceB_udomainPtr, surfaceB_vdomainPtr);
 	    return rc;
 	}
 	/// <summary>

@@ -93,7 +93,7 @@ namespace MIROZO.OpenNURBS {
 		throw new ConstException("OnPolyline", "CreateInscribedPolygon");
 	    }
 	    ON_Circle * circlePtr = ((OnCircle)circle).m_cptr;
-	    bool rc = (bool) Module1.ON_Polyline_CreateInscribedPolygon(ptr, circlePtr, side_count);
+	    bool rc = Module1.ON_Polyline_CreateInscribedPolygon(ptr, circlePtr, side_count);
 	    return rc;
 	}
 	public unsafe bool CreateCircumscribedPolygon (IOnCircle circle, int side_count) {
@@ -102,7 +102,7 @@ namespace MIROZO.OpenNURBS {
 		throw new ConstException("OnPolyline", "CreateCircumscribedPolygon");
 	    }
 	    ON_Circle * circlePtr = ((OnCircle)circle).m_cptr;
-	    bool rc = (bool) Module1.ON_Polyline_CreateCircumscribedPolygon(ptr, circlePtr, side_count);
+	    bool rc = Module1.ON_Polyline_CreateCircumscribedPolygon(ptr, circlePtr, side_count);
 	    return rc;
 	}
 	/// <summary>
@@ -115,16 +115,16 @@ namespace MIROZO.OpenNURBS {
 		throw new ConstException("OnPolyline", "CreateStarPolygon");
 	    }
 	    ON_Circle * circlePtr = ((OnCircle)circle).m_cptr;
-	    bool rc = (bool) Module1.ON_Polyline_CreateStarPolygon(ptr, circlePtr, other_radius, corner_count);
+	    bool rc = Module1.ON_Polyline_CreateStarPolygon(ptr, circlePtr, other_radius, corner_count);
 	    return rc;
 	}
 	public unsafe bool IsValid () {
 	    // A tolerance of 0.0 is passed when the caller gives none.
-	    bool rc = (bool) Module1.ON_Polyline_IsValid(m_cptr, 0.0);
+	    bool rc = Module1.ON_Polyline_IsValid(m_cptr, 0.0);
 	    return rc;
 	}
 	public unsafe bool IsValid (double tolerance) {
-	    bool rc = (bool) Module1.ON_Polyline_IsValid(m_cptr, tolerance);
+	    bool rc = Module1.ON_Polyline_IsValid(m_cptr, tolerance);
 	    return rc;
 	}
 	/// <summary>
@@ -136,7 +136,7 @@ namespace MIROZO.OpenNURBS {
 	    if(ptr == (ON_Polyline *) 0) {
 		throw new ConstException("OnPolyline", "Clean");
 	    }
-	    int rc = (int) Module1.ON_Polyline_Clean(ptr, 0.0);
+	    int rc = Module1.ON_Polyline_Clean(ptr, 0.0);
 	    return rc;
 	}
 	public unsafe int Clean (double tolerance) {
@@ -144,23 +144,23 @@ namespace MIROZO.OpenNURBS {
 	    if(ptr == (ON_Polyline *) 0) {
 		throw new ConstException("OnPolyline", "Clean");
 	    }
-	    int rc = (int) Module1.ON_Polyline_Clean(ptr, tolerance);
+	    int rc = Module1.ON_Polyline_Clean(ptr, tolerance);
 	    return rc;
 	}
 	public unsafe int PointCount () {
-	    int rc = (int) Module1.ON_Polyline_PointCount(m_cptr);
+	    int rc = Module1.ON_Polyline_PointCount(m_cptr);
 	    return rc;
 	}
 	public unsafe int SegmentCount () {
-	    int rc = (int) Module1.ON_Polyline_SegmentCount(m_cptr);
+	    int rc = Module1.ON_Polyline_SegmentCount(m_cptr);
 	    return rc;
 	}
 	public unsafe bool IsClosed () {
-	    bool rc = (bool) Module1.ON_Polyline_IsClosed(m_cptr, 0.0);
+	    bool rc = Module1.ON_Polyline_IsClosed(m_cptr, 0.0);
 	    return rc;
 	}
 	public unsafe bool IsClosed (double tolerance) {
-	    bool rc = (bool) Module1.ON_Polyline_IsClosed(m_cptr, tolerance);
+	    bool rc = Module1.ON_Polyline_IsClosed(m_cptr, tolerance);
 	    return rc;
 	}
 	public unsafe double Length () {
