@@ -194,7 +194,7 @@ namespace MIROZO.OpenNURBS
         unsafe
         {
           ON_Sphere* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && (bool) this.m_bDoDelete && !shouldShutDown)
+          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
             ON_Sphere* pThis = mthis;
             Module.ON_Sphere_Dispose(pThis);
@@ -212,7 +212,7 @@ namespace MIROZO.OpenNURBS
         unsafe
         {
           ON_Sphere* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && (bool) this.m_bDoDelete && !shouldShutDown)
+          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
             ON_Sphere* pThis = mthis;
             Module.ON_Sphere_Dispose(pThis);
@@ -311,7 +311,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnSphere", "Create");
       ON_3dPoint* m_cptr = ((On3dPoint) center).constPointer;
-      return (bool) Module.ON_Sphere_Create(m_ptr, m_cptr, radius);
+      return Module.ON_Sphere_Create(m_ptr, m_cptr, radius);
     }
     public unsafe double Diameter()
     {
@@ -324,7 +324,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnSphere", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
       ON_3dPoint* pCenter = ((On3dPoint) center_of_rotation).constPointer;
-      return (bool) Module.ON_Sphere_Rotate(m_ptr, angle_radians, m_cptr, pCenter);
+      return Module.ON_Sphere_Rotate(m_ptr, angle_radians, m_cptr, pCenter);
     }
 
     public unsafe bool Rotate(double sin_angle, double cos_angle, IOn3dVector axis_of_rotation, IOn3dPoint center_of_rotation)
@@ -334,7 +334,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnSphere", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
       ON_3dPoint* pCenter = ((On3dPoint) center_of_rotation).constPointer;
-      return (bool) Module.ON_Sphere_Rotate(m_ptr, sin_angle, cos_angle, m_cptr, pCenter);
+      return Module.ON_Sphere_Rotate(m_ptr, sin_angle, cos_angle, m_cptr, pCenter);
     }
 
     public unsafe bool Rotate(double angle_radians, IOn3dVector axis_of_rotation)
@@ -343,7 +343,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnSphere", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
-      return (bool) Module.ON_Sphere_Rotate(m_ptr, angle_radians, m_cptr);
+      return Module.ON_Sphere_Rotate(m_ptr, angle_radians, m_cptr);
     }
 
     public unsafe bool Rotate(double sin_angle, double cos_angle, IOn3dVector axis_of_rotation)
@@ -352,7 +352,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnSphere", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
-      return (bool) Module.ON_Sphere_Rotate(m_ptr, sin_angle, cos_angle, m_cptr);
+      return Module.ON_Sphere_Rotate(m_ptr, sin_angle, cos_angle, m_cptr);
     }
     public unsafe bool Translate(IOn3dVector arg1)
     {
@@ -360,7 +360,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnSphere", "Translate");
       ON_3dVector* m_cptr = ((On3dVector) arg1).m_cptr;
-      return (bool) Module.ON_Sphere_Translate(m_ptr, m_cptr);
+      return Module.ON_Sphere_Translate(m_ptr, m_cptr);
     }
     public unsafe bool Transform(IOnXform arg1)
     {
@@ -368,7 +368,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnSphere", "Transform");
       ON_Xform* m_cptr = ((OnXform) arg1).m_cptr;
-      return (bool) Module.ON_Sphere_Transform(m_ptr, m_cptr);
+      return Module.ON_Sphere_Transform(m_ptr, m_cptr);
     }
     /// <summary>
     /// Writes into the native surface of arg1; the ref is not reassigned here.

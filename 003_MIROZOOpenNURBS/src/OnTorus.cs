@@ -205,7 +205,7 @@ namespace MIROZO.OpenNURBS
         unsafe
         {
           ON_Torus* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && (bool) this.m_bDoDelete && !shouldShutDown)
+          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
             ON_Torus* pThis = mthis;
             Module.ON_Torus_Dispose(pThis);
@@ -223,7 +223,7 @@ namespace MIROZO.OpenNURBS
         unsafe
         {
           ON_Torus* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && (bool) this.m_bDoDelete && !shouldShutDown)
+          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
             ON_Torus* pThis = mthis;
             Module.ON_Torus_Dispose(pThis);
@@ -329,7 +329,7 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     public unsafe bool IsValid()
     {
-      return 1 == (int)Module.ON_Torus_IsValid_s_1(this.m_cptr, (ON_TextLog*) null);
+      return 1 == Module.ON_Torus_IsValid_s_1(this.m_cptr, (ON_TextLog*) null);
     }
     /// <summary>
     /// A null text_log is passed as a null pointer, so validation runs silently.
@@ -339,7 +339,7 @@ namespace MIROZO.OpenNURBS
       ON_TextLog* pTextLog = (ON_TextLog*) null;
       if (text_log != null)
         pTextLog = text_log.m_ptr;
-      return 1 == (int)Module.ON_Torus_IsValid_s_1(this.m_cptr, pTextLog);
+      return 1 == Module.ON_Torus_IsValid_s_1(this.m_cptr, pTextLog);
     }
     /// <summary>
     /// Mutators compare the native result with 1, so any other value reads as failure.
@@ -350,7 +350,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnTorus", "Create");
       ON_Circle* m_cptr = ((OnCircle) major__circle).m_cptr;
-      return 1 == (int)Module.ON_Torus_Create_s_1(m_ptr, m_cptr, minor__radius);
+      return 1 == Module.ON_Torus_Create_s_1(m_ptr, m_cptr, minor__radius);
     }
     public unsafe bool Create(IOnPlane major__plane, double major__radius, double minor__radius)
     {
@@ -358,7 +358,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnTorus", "Create");
       ON_Plane* m_cptr = ((OnPlane) major__plane).m_cptr;
-      return 1 == (int)Module.ON_Torus_Create_s_2(m_ptr, m_cptr, major__radius, minor__radius);
+      return 1 == Module.ON_Torus_Create_s_2(m_ptr, m_cptr, major__radius, minor__radius);
     }
     /// <summary>
     /// Asks the native object, unlike the major_radius property, which reads the field directly.
@@ -378,7 +378,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnTorus", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
       ON_3dPoint* pCenter = ((On3dPoint) center_of_rotation).constPointer;
-      return 1 == (int)Module.ON_Torus_Rotate(m_ptr, angle_radians, m_cptr, pCenter);
+      return 1 == Module.ON_Torus_Rotate(m_ptr, angle_radians, m_cptr, pCenter);
     }
 
     public unsafe bool Rotate(double sin_angle, double cos_angle, IOn3dVector axis_of_rotation, IOn3dPoint center_of_rotation)
@@ -388,7 +388,7 @@ namespace MIROZO.OpenNURBS
         throw new ConstException("OnTorus", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
       ON_3dPoint* pCenter = ((On3dPoint) center_of_rotation).constPointer;
-      return 1 == (int)Module.ON_Torus_Rotate(m_ptr, sin_angle, cos_angle, m_cptr, pCenter);
+      return 1 == Module.ON_Torus_Rotate(m_ptr, sin_angle, cos_angle, m_cptr, pCenter);
     }
 
     public unsafe bool Rotate(double angle_radians, IOn3dVector axis_of_rotation)
@@ -397,7 +397,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnTorus", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
-      return 1 == (int)Module.ON_Torus_Rotate(m_ptr, angle_radians, m_cptr);
+      return 1 == Module.ON_Torus_Rotate(m_ptr, angle_radians, m_cptr);
     }
 
     public unsafe bool Rotate(double sin_angle, double cos_angle, IOn3dVector axis_of_rotation)
@@ -406,7 +406,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnTorus", "Rotate");
       ON_3dVector* m_cptr = ((On3dVector) axis_of_rotation).m_cptr;
-      return 1 == (int)Module.ON_Torus_Rotate(m_ptr, sin_angle, cos_angle, m_cptr);
+      return 1 == Module.ON_Torus_Rotate(m_ptr, sin_angle, cos_angle, m_cptr);
     }
     public unsafe bool Translate(IOn3dVector arg1)
     {
@@ -414,7 +414,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnTorus", "Translate");
       ON_3dVector* m_cptr = ((On3dVector) arg1).m_cptr;
-      return 1 == (int)Module.ON_Torus_Translate(m_ptr, m_cptr);
+      return 1 == Module.ON_Torus_Translate(m_ptr, m_cptr);
     }
     public unsafe bool Transform(IOnXform arg1)
     {
@@ -422,7 +422,7 @@ namespace MIROZO.OpenNURBS
       if (m_ptr == null)
         throw new ConstException("OnTorus", "Transform");
       ON_Xform* m_cptr = ((OnXform) arg1).m_cptr;
-      return 1 == (int)Module.ON_Torus_Transform(m_ptr, m_cptr);
+      return 1 == Module.ON_Torus_Transform(m_ptr, m_cptr);
     }
     public unsafe int GetNurbForm(ref OnNurbsSurface arg1)
     {
