@@ -152,7 +152,7 @@ namespace MIROZO.OpenNURBS
       // The interface argument is cast to OnInterval, so any other IOnInterval implementation
       // throws InvalidCastException here; a null domain fails on the dereference below.
       ON_Interval* pDomain = ((OnInterval)domain).m_cptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_SetDomain(lhs, dir, *pDomain);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_SetDomain(lhs, dir, *pDomain);
     }
 
     #region delegated method OnSurface.IsSphere;
@@ -218,13 +218,13 @@ namespace MIROZO.OpenNURBS
     public unsafe bool IsAtSingularity(double s, double t)
     {
       // This overload always passes true for bExact.
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_IsAtSingularity(this.m_cptr, s, t, true);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_IsAtSingularity(this.m_cptr, s, t, true);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool IsAtSingularity(double s, double t, [MarshalAs(UnmanagedType.U1)] bool bExact)
     {
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_IsAtSingularity(this.m_cptr, s, t, bExact);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_IsAtSingularity(this.m_cptr, s, t, bExact);
     }
 
     public unsafe int IsAtSeam(double s, double t)
@@ -676,7 +676,7 @@ namespace MIROZO.OpenNURBS
       ON_MassProperties* pMP = mp.m_ptr;
       // Defaults for the shorter overloads: every moment kind is computed and both tolerances are
       // 1E-06.
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, true, true, true, true, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, true, true, true, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -686,7 +686,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, true, true, true, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, true, true, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -696,7 +696,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, true, true, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, true, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -706,7 +706,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, true, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, true, 1E-06, 1E-06);
     }
 
     #endregion
@@ -716,7 +716,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, 1E-06, 1E-06);
     }
 
     #endregion
@@ -725,7 +725,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments, double rel_tol)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, 1E-06);
     }
 
     #region delegated method OnSurface.AreaMassProperties;
@@ -733,7 +733,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool AreaMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bArea, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments, double rel_tol, double abs_tol)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_AreaMassProperties(this.m_cptr, pMP, bArea, bFirstMoments, bSecondMoments, bProductMoments, rel_tol, abs_tol);
     }
 
     #endregion
@@ -744,7 +744,7 @@ namespace MIROZO.OpenNURBS
     {
       ON_MassProperties* pMP = mp.m_ptr;
       // ON_UNSET_POINT is passed as the base point when the caller gives none.
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, true, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, true, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     #endregion
@@ -754,7 +754,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, true, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     #endregion
@@ -764,7 +764,7 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, true, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     #endregion
@@ -773,14 +773,14 @@ namespace MIROZO.OpenNURBS
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, true, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
     public unsafe bool VolumeMassProperties(ref OnMassProperties mp, [MarshalAs(UnmanagedType.U1)] bool bVolume, [MarshalAs(UnmanagedType.U1)] bool bFirstMoments, [MarshalAs(UnmanagedType.U1)] bool bSecondMoments, [MarshalAs(UnmanagedType.U1)] bool bProductMoments)
     {
       ON_MassProperties* pMP = mp.m_ptr;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, MIROZO.OpenNURBS.Module1.ON_UNSET_POINT, 1E-06, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -791,7 +791,7 @@ namespace MIROZO.OpenNURBS
       // The base point is dereferenced and copied to the native call; a null or non-On3dPoint
       // argument throws before the call.
       pbase_point = ((On3dPoint)base_point).constPointer;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, 1E-06, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, 1E-06, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -800,7 +800,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* pbase_point;
       ON_MassProperties* pMP = mp.m_ptr;
       pbase_point = ((On3dPoint)base_point).constPointer;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, 1E-06);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, 1E-06);
     }
 
     [return: MarshalAs(UnmanagedType.U1)]
@@ -809,7 +809,7 @@ namespace MIROZO.OpenNURBS
       ON_3dPoint* pbase_point;
       ON_MassProperties* pMP = mp.m_ptr;
       pbase_point = ((On3dPoint)base_point).constPointer;
-      return (bool)MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, abs_tol);
+      return MIROZO.OpenNURBS.Module1.ON_Surface_VolumeMassProperties(this.m_cptr, pMP, bVolume, bFirstMoments, bSecondMoments, bProductMoments, *pbase_point, rel_tol, abs_tol);
     }
 
     #endregion
