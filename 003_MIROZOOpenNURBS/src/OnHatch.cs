@@ -198,7 +198,7 @@ namespace MIROZO.OpenNURBS
 			// so the caller still frees a loop that was not taken.
 			released = loop.m_bDoDelete;
 			loop.m_bDoDelete = false;
-			rc = (bool)(Module1.ON_Hatch_InsertLoop(m_ptr, index, quick));
+			rc = Module1.ON_Hatch_InsertLoop(m_ptr, index, quick);
 			if (!rc){
 				loop.m_bDoDelete = released;
 			}
@@ -209,7 +209,7 @@ namespace MIROZO.OpenNURBS
 			bool rc;
 			ON_Hatch* tmp25 = m_ptr;
 			if (tmp25==null) throw new ConstException("OnHatch", "RemoveLoop");
-			rc = (bool)(Module1.ON_Hatch_RemoveLoop(tmp25, index));
+			rc = Module1.ON_Hatch_RemoveLoop(tmp25, index);
 			return rc;
 		}
 		unsafe public MIROZO.OpenNURBS.IOnHatchLoop Loop(int index) 

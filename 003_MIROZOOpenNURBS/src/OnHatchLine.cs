@@ -332,7 +332,7 @@ namespace MIROZO.OpenNURBS
 			}
 			if (arg2!=null){
 				ON_HatchLine* test = ((OnHatchLine)arg2).m_cptr;
-				return (bool)(Module1.ON_HatchLine_op_Eq(arg1.m_cptr, test));
+				return Module1.ON_HatchLine_op_Eq(arg1.m_cptr, test);
 			}
 			else{
 				return false;
@@ -340,13 +340,13 @@ namespace MIROZO.OpenNURBS
 		}
 		static public bool operator !=(OnHatchLine arg1, IOnHatchLine arg2) 
 		{
-			return !(bool)(arg1 == arg2);
+			return !(arg1 == arg2);
 		}
 		unsafe public bool IsValid() 
 		{
 			bool rc;
 			// The native call's result counts as valid only when it is exactly 1.
-			rc = (bool)(1 == Module1.ON_HatchLine_IsValid(m_cptr, null));
+			rc = (1 == Module1.ON_HatchLine_IsValid(m_cptr, null));
 			return rc;
 		}
 		unsafe public bool IsValid(OnTextLog text_log) 
@@ -357,7 +357,7 @@ namespace MIROZO.OpenNURBS
 			if (text_log!=null){
 				tmp10 = text_log.m_ptr;
 			}
-			rc = (bool)(1 == Module1.ON_HatchLine_IsValid(m_cptr, tmp10));
+			rc = (1 == Module1.ON_HatchLine_IsValid(m_cptr, tmp10));
 			return rc;
 		}
 		unsafe public void Dump(ref OnTextLog arg1) 
@@ -369,7 +369,7 @@ namespace MIROZO.OpenNURBS
 		{
 			bool rc;
 			ON_BinaryArchive* argcast = arg1.m_ptr;
-			rc = (bool)(1 == Module1.ON_HatchLine_Write(m_cptr, argcast));
+			rc = (1 == Module1.ON_HatchLine_Write(m_cptr, argcast));
 			return rc;
 		}
 		unsafe public bool Read(ref OnBinaryArchive arg1) 
@@ -378,7 +378,7 @@ namespace MIROZO.OpenNURBS
 			ON_HatchLine* tmp11 = m_ptr;
 			if (tmp11==null) throw new ConstException("OnHatchLine", "Read");
 			ON_BinaryArchive* argcast = arg1.m_ptr;
-			rc = (bool)(1 == Module1.ON_HatchLine_Read(tmp11, argcast));
+			rc = (1 == Module1.ON_HatchLine_Read(tmp11, argcast));
 			return rc;
 		}
 		unsafe public double Angle() 

@@ -259,7 +259,7 @@ namespace MIROZO.OpenNURBS
 			bool rc;
 			ON_HatchPattern* tmp15 = m_ptr;
 			if (tmp15==null) throw new ConstException("OnHatchPattern", "RemoveHatchLine");
-			rc = (bool)(Module1.ON_HatchPattern_RemoveHatchLine(tmp15, index));
+			rc = Module1.ON_HatchPattern_RemoveHatchLine(tmp15, index);
 			return rc;
 		}
 		unsafe public void RemoveAllHatchLines() 

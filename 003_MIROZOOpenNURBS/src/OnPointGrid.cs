@@ -168,7 +168,7 @@ namespace MIROZO.OpenNURBS
             ON_PointGrid* a0 = m_ptr;
             if (null == a0) throw new ConstException("OnPointGrid", "Create");
             // Maps the native result to a bool: true only when the native call returns exactly 1.
-            return (bool)(1 == a0->Create(point_count0, point_count1));
+            return (1 == a0->Create(point_count0, point_count1));
         }
 
         // non const members
@@ -214,7 +214,7 @@ namespace MIROZO.OpenNURBS
         public unsafe bool IsClosed(int dir)
         {
             // dir 0 tests M and 1 tests N. True only when the native result is 1.
-            return (bool)(1 == NativeMethods.ON_PointGrid_IsClosed(ConstNativePointer, dir));
+            return (1 == NativeMethods.ON_PointGrid_IsClosed(ConstNativePointer, dir));
         }
 
         /// <summary>
@@ -250,7 +250,7 @@ namespace MIROZO.OpenNURBS
             ON_PointGrid* a0 = m_ptr;
             if (null == a0) throw new ConstException("OnPointGrid", "SetPoint");
             ON_3dPoint* a2 = ((On3dPoint)arg3).constPointer;
-            return (bool)(1 == NativeMethods.ON_PointGrid_SetPoint(a0, i, j, a2));
+            return (1 == NativeMethods.ON_PointGrid_SetPoint(a0, i, j, a2));
         }
 
         /// <summary>
@@ -261,7 +261,7 @@ namespace MIROZO.OpenNURBS
             // The point is written into the native object of arg3, so arg3 must wrap a writable
             // point.
             ON_3dPoint* a2 = arg3.m_ptr;
-            return (bool)(1 == NativeMethods.ON_PointGrid_GetPoint(ConstNativePointer, i, j, a2));
+            return (1 == NativeMethods.ON_PointGrid_GetPoint(ConstNativePointer, i, j, a2));
         }
 
         /// <summary>
@@ -275,7 +275,7 @@ namespace MIROZO.OpenNURBS
         {
             ON_PointGrid* a0 = m_ptr;
             if (null == a0) throw new ConstException("OnPointGrid", "Reverse");
-            return (bool)(1 == a0->Reverse(dir));
+            return (1 == a0->Reverse(dir));
         }
 
         // non const members
@@ -286,7 +286,7 @@ namespace MIROZO.OpenNURBS
         {
             ON_PointGrid* a0 = m_ptr;
             if (null == a0) throw new ConstException("OnPointGrid", "Transpose");
-            return (bool)(1 == a0->Transpose());
+            return (1 == a0->Transpose());
         }
         /// <summary>
         /// The "Cast" function should be called as:
