@@ -260,7 +260,7 @@ namespace MIROZO.OpenNURBS
 				ON_MorphControl* p = m_ptr;
 				if( null==p )
 					throw new ConstException("OnMorphControl","property_m_varient");
-				*(int*)((byte*)p+12) = (int)value;
+				*(int*)((byte*)p+12) = value;
 			}
 		}
 		unsafe IOnNurbsCurve IOnMorphControl.m_nurbs_curve0
@@ -444,7 +444,7 @@ namespace MIROZO.OpenNURBS
 				ON_MorphControl* p = m_ptr;
 				if( null==p )
 					throw new ConstException("OnMorphControl","property_m_sporh_bQuickPreview");
-				*(bool*)((byte*)p+576) = (bool)value;
+				*(bool*)((byte*)p+576) = value;
 			}
 		}
 		/// <summary>
@@ -465,7 +465,7 @@ namespace MIROZO.OpenNURBS
 				ON_MorphControl* p = m_ptr;
 				if( null==p )
 					throw new ConstException("OnMorphControl","property_m_sporh_bPreserveStructure");
-				*(bool*)((byte*)p+577) = (bool)value;
+				*(bool*)((byte*)p+577) = value;
 			}
 		}
 
