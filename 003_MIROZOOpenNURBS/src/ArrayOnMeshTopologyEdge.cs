@@ -160,7 +160,7 @@ public partial class ArrayOnMeshTopologyEdge: IArrayOnMeshTopologyEdge, IDisposa
   {
     // Bytes in the allocated buffer, at 16 per edge. For example, capacity 10 gives 160. Unused
     // capacity is included.
-    return (uint)(((uint)m_cptr->m_capacity)*(uint)(16));
+    return ((uint)m_cptr->m_capacity)*16;
   }
 
 

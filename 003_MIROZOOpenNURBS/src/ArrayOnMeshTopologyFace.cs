@@ -144,7 +144,7 @@ public partial class ArrayOnMeshTopologyFace: IArrayOnMeshTopologyFace, IDisposa
   {
     // Bytes in the allocated buffer, at 20 per face. For example, capacity 10 gives 200. Unused
     // capacity is included.
-    return (uint)(((uint)m_cptr->m_capacity)*(uint)(20));
+    return ((uint)m_cptr->m_capacity)*20;
   }
 
 

@@ -320,7 +320,7 @@ namespace MIROZO.OpenNURBS
 			if ((uint)index1 <= 1u)
 			{
 				// The offset is 8 + 4 * index, so index 1 reads the int at byte 12.
-				return *(int*)((byte*)m_cptr + (ulong)(uint)index1 * (ulong)4uL + 8);
+				return *(int*)((byte*)m_cptr + (ulong)(uint)index1 * 4uL + 8);
 			}
 			throw new IndexOutOfRangeException();
 		}
@@ -333,7 +333,7 @@ namespace MIROZO.OpenNURBS
 			{
 				if ((uint)index1 <= 1u)
 				{
-					*(int*)((byte*)ptr + (ulong)(uint)index1 * (ulong)4uL + 8) = arg;
+					*(int*)((byte*)ptr + (ulong)(uint)index1 * 4uL + 8) = arg;
 					return;
 				}
 				throw new IndexOutOfRangeException();
@@ -349,7 +349,7 @@ namespace MIROZO.OpenNURBS
 				if ((uint)index1 <= 1u)
 				{
 					// The offset is 16 + 4 * index, so index 1 reads the int at byte 20.
-					return *(int*)((byte*)m_cptr + (ulong)(uint)index1 * (ulong)4uL + 16);
+					return *(int*)((byte*)m_cptr + (ulong)(uint)index1 * 4uL + 16);
 				}
 				throw new IndexOutOfRangeException();
 			}
@@ -360,7 +360,7 @@ namespace MIROZO.OpenNURBS
 				{
 					if ((uint)index1 <= 1u)
 					{
-						*(int*)((byte*)ptr + (ulong)(uint)index1 * (ulong)4uL + 16) = value;
+						*(int*)((byte*)ptr + (ulong)(uint)index1 * 4uL + 16) = value;
 						return;
 					}
 					throw new IndexOutOfRangeException();

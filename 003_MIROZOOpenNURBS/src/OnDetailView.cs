@@ -128,7 +128,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				return *(double*)((long)this.m_cptr + (long)16);
+				return *(double*)((long)this.m_cptr + 16);
 			}
 			set
 			{
@@ -137,7 +137,7 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnDetailView", "property_m_page_per_model_ratio");
 				}
-				*(double*)((long)ptr + (long)16) = value;
+				*(double*)((long)ptr + 16) = value;
 			}
 		}
 		/// <summary>
@@ -147,7 +147,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				return new On3dmView((ON_3dmView*)((long)this.m_cptr + (long)24), this);
+				return new On3dmView((ON_3dmView*)((long)this.m_cptr + 24), this);
 			}
 		}
 		/// <summary>
@@ -162,11 +162,11 @@ namespace MIROZO.OpenNURBS
 				On3dmView result;
 				if (ptr == null)
 				{
-					result = new On3dmView((ON_3dmView*)((long)this.m_cptr + (long)24), this);
+					result = new On3dmView((ON_3dmView*)((long)this.m_cptr + 24), this);
 				}
 				else
 				{
-					result = new On3dmView((ON_3dmView*)((long)ptr + (long)24), false, this);
+					result = new On3dmView((ON_3dmView*)((long)ptr + 24), false, this);
 				}
 				return result;
 			}
@@ -177,14 +177,14 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnDetailView", "property_m_view");
 				}
-				Module1.ON_3dmView_set_m_view((ON_3dmView*)((long)ptr + (long)24), value.m_cptr);
+				Module1.ON_3dmView_set_m_view((ON_3dmView*)((long)ptr + 24), value.m_cptr);
 			}
 		}
 		unsafe IOnNurbsCurve IOnDetailView.m_boundary
 		{
 			get
 			{
-				return new OnNurbsCurve((ON_NurbsCurve*)((long)this.m_cptr + (long)1088), this);
+				return new OnNurbsCurve((ON_NurbsCurve*)((long)this.m_cptr + 1088), this);
 			}
 		}
 		/// <summary>
@@ -199,11 +199,11 @@ namespace MIROZO.OpenNURBS
 				OnNurbsCurve result;
 				if (ptr == null)
 				{
-					result = new OnNurbsCurve((ON_NurbsCurve*)((long)this.m_cptr + (long)1088), this);
+					result = new OnNurbsCurve((ON_NurbsCurve*)((long)this.m_cptr + 1088), this);
 				}
 				else
 				{
-					result = new OnNurbsCurve((ON_NurbsCurve*)((long)ptr + (long)1088), false, this);
+					result = new OnNurbsCurve((ON_NurbsCurve*)((long)ptr + 1088), false, this);
 				}
 				return result;
 			}
@@ -214,7 +214,7 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnDetailView", "property_m_boundary");
 				}
-				Module1.ON_NurbsCurve_set_m_boundary((ON_NurbsCurve*)((long)ptr + (long)1088), value.m_cptr);
+				Module1.ON_NurbsCurve_set_m_boundary((ON_NurbsCurve*)((long)ptr + 1088), value.m_cptr);
 			}
 		}
 		/// <summary>

@@ -147,7 +147,7 @@ namespace MIROZO.OpenNURBS
         {
           // The uint cast also rejects negative indexes, so only 0..3 pass. For example, index 2
           // reads the int at byte offset 8.
-          if ((uint)index1 <=(uint)3)
+          if ((uint)index1 <= 3)
           {
             return *(int*)( index1*4 + (byte*)m_cptr );
             
@@ -163,7 +163,7 @@ namespace MIROZO.OpenNURBS
           if (p == (ON_MeshFace*) 0 ) throw new ConstException("OnMeshFace", "property_vi");
           int i = value;
         {
-          if ((uint)index1 <=(uint)3)
+          if ((uint)index1 <= 3)
           {
             
              *(int*)( index1*4 + (byte*)p ) = i;

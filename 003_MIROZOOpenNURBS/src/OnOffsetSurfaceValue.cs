@@ -195,7 +195,7 @@ namespace MIROZO.OpenNURBS
 		{
 			get
 			{
-				return *(double*)((long)this.m_cptr + (long)8);
+				return *(double*)((long)this.m_cptr + 8);
 			}
 			set
 			{
@@ -204,14 +204,14 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnOffsetSurfaceValue", "property_m_t");
 				}
-				*(double*)((long)ptr + (long)8) = value;
+				*(double*)((long)ptr + 8) = value;
 			}
 		}
 		public unsafe double m_distance
 		{
 			get
 			{
-				return *(double*)((long)this.m_cptr + (long)16);
+				return *(double*)((long)this.m_cptr + 16);
 			}
 			set
 			{
@@ -220,14 +220,14 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnOffsetSurfaceValue", "property_m_distance");
 				}
-				*(double*)((long)ptr + (long)16) = value;
+				*(double*)((long)ptr + 16) = value;
 			}
 		}
 		public unsafe double m_radius
 		{
 			get
 			{
-				return *(double*)((long)this.m_cptr + (long)24);
+				return *(double*)((long)this.m_cptr + 24);
 			}
 			set
 			{
@@ -236,14 +236,14 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnOffsetSurfaceValue", "property_m_radius");
 				}
-				*(double*)((long)ptr + (long)24) = value;
+				*(double*)((long)ptr + 24) = value;
 			}
 		}
 		public unsafe int m_index
 		{
 			get
 			{
-				return *(int*)((long)this.m_cptr + (long)32);
+				return *(int*)((long)this.m_cptr + 32);
 			}
 			set
 			{
@@ -252,7 +252,7 @@ namespace MIROZO.OpenNURBS
 				{
 					throw new ConstException("OnOffsetSurfaceValue", "property_m_index");
 				}
-				*(int*)((long)ptr + (long)32) = value;
+				*(int*)((long)ptr + 32) = value;
 			}
 		}
 		protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool disposing)

@@ -312,7 +312,7 @@ namespace MIROZO.OpenNURBS
       unsafe
       {
         // Bytes reserved, at 4 bytes per slot: a capacity of 16 gives 64. Count is not used.
-        return (uint)(((int)4) * (int)(m_cptr->m_capacity));
+        return (uint)(4 * m_cptr->m_capacity);
       }
     }
 
