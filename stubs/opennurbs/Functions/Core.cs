@@ -110,9 +110,9 @@ static unsafe partial class OnNative
     public static void ON_TextLog_op_LeftShift(ON_TextLog* a, ON_4dPoint* b) => TextLog.PrintPoint(a, (double*)b, 4);
     public static void ON_TextLog_op_LeftShift(ON_TextLog* a, ON_3dPoint* b) => TextLog.PrintPoint(a, (double*)b, 3);
     public static void ON_TextLog_op_LeftShift(ON_TextLog* a, ON_2dPoint* b) => TextLog.PrintPoint(a, (double*)b, 2);
-    public static void ON_TextLog_op_LeftShift(ON_TextLog* a, double b) => TextLog.Print(a, (double)b);
+    public static void ON_TextLog_op_LeftShift(ON_TextLog* a, double b) => TextLog.Print(a, b);
     public static void ON_TextLog_op_LeftShift(ON_TextLog* a, float b) => TextLog.Print(a, (double)b);
-    public static void ON_TextLog_op_LeftShift(ON_TextLog* a, int b) => TextLog.Print(a, (int)b);
+    public static void ON_TextLog_op_LeftShift(ON_TextLog* a, int b) => TextLog.Print(a, b);
     public static void ON_TextLog_op_LeftShift(ON_TextLog* a, short b) => TextLog.Print(a, (int)b);
     public static void ON_TextLog_op_LeftShift(ON_TextLog* a, sbyte b) => TextLog.Print(a, (int)b);
     public static void ON_TextLog_Delete(ON_TextLog* a) => TextLog.Delete(a);

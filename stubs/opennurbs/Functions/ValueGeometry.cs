@@ -711,7 +711,7 @@ static unsafe partial class OnNative
     public static bool ON_2dPoint_op_Gt(ON_2dPoint* a, ON_2dPoint* b) => VG.Cmp((double*)a, (double*)b, 2) > 0;
     public static bool ON_2dPoint_IsValid(ON_2dPoint* a) => VG.Ok(a->x) && VG.Ok(a->y);
     public static void ON_2dPoint_Set_x_y(ON_2dPoint* a, double b, double c) { a->x = b; a->y = c; }
-    public static double ON_2dPoint_DistanceTo(ON_2dPoint* a, ON_2dPoint* b) => Math.Sqrt(((double)a->x - b->x) * ((double)a->x - b->x) + ((double)a->y - b->y) * ((double)a->y - b->y));
+    public static double ON_2dPoint_DistanceTo(ON_2dPoint* a, ON_2dPoint* b) => Math.Sqrt((a->x - b->x) * (a->x - b->x) + (a->y - b->y) * (a->y - b->y));
     public static int ON_2dPoint_MaximumCoordinateIndex(ON_2dPoint* a) => VG.MaxI((double*)a, 2, true);
     public static double ON_2dPoint_MaximumCoordinate(ON_2dPoint* a) => Math.Abs(((double*)a)[VG.MaxI((double*)a, 2, true)]);
     public static int ON_2dPoint_MinimumCoordinateIndex(ON_2dPoint* a) => VG.MaxI((double*)a, 2, false);
@@ -740,7 +740,7 @@ static unsafe partial class OnNative
     public static bool ON_3dPoint_op_Gt(ON_3dPoint* a, ON_3dPoint* b) => VG.Cmp((double*)a, (double*)b, 3) > 0;
     public static bool ON_3dPoint_IsValid(ON_3dPoint* a) => VG.Ok(a->x) && VG.Ok(a->y) && VG.Ok(a->z);
     public static void ON_3dPoint_Set(ON_3dPoint* a, double b, double c, double d) { a->x = b; a->y = c; a->z = d; }
-    public static double ON_3dPoint_DistanceTo(ON_3dPoint* a, ON_3dPoint* b) => Math.Sqrt(((double)a->x - b->x) * ((double)a->x - b->x) + ((double)a->y - b->y) * ((double)a->y - b->y) + ((double)a->z - b->z) * ((double)a->z - b->z));
+    public static double ON_3dPoint_DistanceTo(ON_3dPoint* a, ON_3dPoint* b) => Math.Sqrt((a->x - b->x) * (a->x - b->x) + (a->y - b->y) * (a->y - b->y) + (a->z - b->z) * (a->z - b->z));
     public static int ON_3dPoint_MaximumCoordinateIndex(ON_3dPoint* a) => VG.MaxI((double*)a, 3, true);
     public static double ON_3dPoint_MaximumCoordinate(ON_3dPoint* a) => Math.Abs(((double*)a)[VG.MaxI((double*)a, 3, true)]);
     public static int ON_3dPoint_MinimumCoordinateIndex(ON_3dPoint* a) => VG.MaxI((double*)a, 3, false);
