@@ -285,9 +285,9 @@ internal static unsafe class Components
     {
         ONClass.Init(t, "ON_Texture");
         *(byte*)&t->m_bOn = 1;
-        *(int*)&t->m_type = 1; // bitmap_texture
-        *(int*)&t->m_mode = 1; // modulate_texture
-        *(int*)&t->m_minfilter = *(int*)&t->m_magfilter = 1; // linear_filter
+        t->m_type = 1; // bitmap_texture
+        t->m_mode = 1; // modulate_texture
+        t->m_minfilter = t->m_magfilter = 1; // linear_filter
         double* x = (double*)&t->m_uvw;
         x[0] = x[5] = x[10] = x[15] = 1;
         t->m_blend_constant_A = 1;
@@ -314,7 +314,7 @@ internal static unsafe class Components
         for (; i < n; i++)
         {
             var e = (ON_Texture*)NativeArray.At(a, es, i);
-            if (*(int*)&e->m_type == *(int*)&tx->m_type && string.Equals(WString.Get(&e->m_filename), WString.Get(&tx->m_filename), StringComparison.OrdinalIgnoreCase))
+            if (e->m_type == tx->m_type && string.Equals(WString.Get(&e->m_filename), WString.Get(&tx->m_filename), StringComparison.OrdinalIgnoreCase))
                 break;
         }
         if (i == n) NativeArray.AppendNew(a, es); else ONClass.Destroy(NativeArray.At(a, es, i));

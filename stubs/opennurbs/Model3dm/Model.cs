@@ -392,7 +392,7 @@ internal static unsafe class Model3dm
         {
             var t = (ON_Texture*)NativeArray.At(&m->m_textures, sizeof(ON_Texture), k);
             var rt = new R.Texture { FileName = WString.Get(&t->m_filename), Enabled = *(byte*)&t->m_bOn != 0 };
-            r.SetTexture(rt, (R.TextureType)(*(int*)&t->m_type));
+            r.SetTexture(rt, (R.TextureType)t->m_type);
         }
         return r;
     }
@@ -603,7 +603,7 @@ internal static unsafe class Model3dm
             {
                 ON_Texture* t = Components.NewTexture((ON_Texture*)NativeHeap.New(sizeof(ON_Texture)));
                 WString.Set(&t->m_filename, rt.FileName);
-                *(int*)&t->m_type = (int)rt.TextureType;
+                t->m_type = (int)rt.TextureType;
                 *(byte*)&t->m_bOn = (byte)(rt.Enabled ? 1 : 0);
                 *(Guid*)&t->m_texture_id = rt.Id;
                 Components.AddTexture(m, t);
