@@ -285,9 +285,9 @@ internal static unsafe class Components
     {
         ONClass.Init(t, "ON_Texture");
         *(byte*)&t->m_bOn = 1;
-        t->m_type = 1; // bitmap_texture
-        t->m_mode = 1; // modulate_texture
-        t->m_minfilter = t->m_magfilter = 1; // linear_filter
+        t->m_type = (int)MIROZO.OpenNURBS.IOnTexture.TYPE.bitmap_texture;
+        t->m_mode = (int)MIROZO.OpenNURBS.IOnTexture.MODE.modulate_texture;
+        t->m_minfilter = t->m_magfilter = (int)MIROZO.OpenNURBS.IOnTexture.FILTER.linear_filter;
         double* x = (double*)&t->m_uvw;
         x[0] = x[5] = x[10] = x[15] = 1;
         t->m_blend_constant_A = 1;
