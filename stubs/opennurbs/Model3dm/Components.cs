@@ -356,7 +356,7 @@ internal static unsafe class Components
         ONClass.Init(a, "ON_3dmObjectAttributes");
         *Int(a, 40) = *Int(a, 44) = -1;
         *Int(a, 108) = 1;
-        *Int(a, 128) = 1; // model_space
+        *Int(a, 128) = (int)MIROZO.OpenNURBS.OnEnumerations.active_space.model_space;
         *((byte*)a + 132) = 1;
         return a;
     }

@@ -15,7 +15,7 @@ internal static unsafe class Settings3dm
     public static ON_3dmUnitsAndTolerances* Default(ON_3dmUnitsAndTolerances* u)
     {
         Default<ON_3dmUnitsAndTolerances>(u);
-        u->m_unit_system.m_unit_system = 2; // millimeters
+        u->m_unit_system.m_unit_system = (int)MIROZO.OpenNURBS.OnEnumerations.unit_system.millimeters;
         u->m_unit_system.m_custom_unit_scale = 1;
         u->m_absolute_tolerance = 0.001; u->m_angle_tolerance = Math.PI / 180; u->m_relative_tolerance = 0.01;
         u->m_distance_display_mode = 0; u->m_distance_display_precision = 3;
@@ -34,7 +34,7 @@ internal static unsafe class Settings3dm
         WString.Destroy(&r->m_background_bitmap_filename);
         byte* p = (byte*)r;
         for (int k = 4; k < sizeof(ON_3dmRenderSettings); k++) p[k] = 0;
-        r->m_image_width = 800; r->m_image_height = 600; r->m_image_dpi = 72; r->m_image_us = 8; // inches
+        r->m_image_width = 800; r->m_image_height = 600; r->m_image_dpi = 72; r->m_image_us = (int)MIROZO.OpenNURBS.OnEnumerations.unit_system.inches;
         *(uint*)&r->m_background_color = *(uint*)&r->m_background_bottom_color = 0xA0A0A0;
         r->m_bRenderBackfaces = 1; r->m_antialias_style = r->m_shadowmap_style = 1;
         r->m_shadowmap_width = r->m_shadowmap_height = 1000; r->m_shadowmap_offset = 0.75;
