@@ -39,7 +39,7 @@ namespace OpenNURBS.Tests
             Assert.Equal(2, d.GetDimensionLineSegments(new Rectangle(0, 0, 256, 256), 256, null, new OnDimStyle(), 1, null, a, ref inside));
             Assert.True(inside);
             Assert.True(a[1] < 0.5 && a[2] > 0.5 && a[3] == 1);
-            Near(3, ((OnLinearDimension2)d.Duplicate()).NumericValue());
+            Near(3, d.Duplicate().NumericValue());
         }
 
         [Fact]

@@ -12,7 +12,7 @@ namespace OpenNURBS.Tests
             var layer = new OnLayer();
             layer.SetLayerName("first");
             layer.SetLayerName("second one");
-            var copy = (OnLayer)layer.Duplicate();
+            var copy = layer.Duplicate();
             copy.SetLayerName("copy");
             Assert.Equal("second one", layer.LayerName());
             Assert.Equal("copy", copy.LayerName());
