@@ -165,9 +165,8 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
 	    if( !Module1.g_InShutDown )
 	    {
 
-	      ON_PlugInRef* _ths2 = _ths;
-		Module1.ON_PlugInRef_ReallyDestroyInstance(_ths2);
-	      Module1.delete(_ths2);
+		Module1.ON_PlugInRef_ReallyDestroyInstance(_ths);
+	      Module1.delete(_ths);
 	    }
 	}
       m_bDoDelete = false;
@@ -186,9 +185,8 @@ public unsafe class OnPlugInRef: IOnPlugInRef, IDisposable
 	    if( !Module1.g_InShutDown )
 	    {
 
-	      ON_PlugInRef* _ths2 = _ths;
-		Module1.ON_PlugInRef_ReallyDestroyInstance(_ths2);
-	      Module1.delete(_ths2);
+		Module1.ON_PlugInRef_ReallyDestroyInstance(_ths);
+	      Module1.delete(_ths);
 	    }
 	}
       m_bDoDelete = false;

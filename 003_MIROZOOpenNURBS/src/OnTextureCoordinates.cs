@@ -98,8 +98,7 @@ public class OnTextureCoordinates: IOnTextureCoordinates, IDisposable
             // Runs the native destructor before freeing the memory, so the point array's storage
             // is released too.
             if(Module1.g_InShutDown == false) {
-                ON_TextureCoordinates* _vdtor_param0 = ptr;
-                Module1.ON_TextureCoordinates_OnCleanUp(_vdtor_param0);
+                Module1.ON_TextureCoordinates_OnCleanUp(ptr);
                 Module1.delete(ptr);
             }
         }
@@ -114,8 +113,7 @@ public class OnTextureCoordinates: IOnTextureCoordinates, IDisposable
         ON_TextureCoordinates* ptr = m_ptr;
         if(ptr != null && m_bDoDelete) {
             if(Module1.g_InShutDown == false) {
-                ON_TextureCoordinates* _vdtor_param0 = ptr;
-                Module1.ON_TextureCoordinates_OnCleanUp(_vdtor_param0);
+                Module1.ON_TextureCoordinates_OnCleanUp(ptr);
                 Module1.delete(ptr);
             }
         }
