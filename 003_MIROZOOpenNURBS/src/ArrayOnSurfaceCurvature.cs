@@ -298,14 +298,13 @@ namespace MIROZO.OpenNURBS
 			{
 				NativeSurfaceCurvatureArray* cptr = m_cptr;
 				
-				ON_SurfaceCurvature* __tempReturnValue;
+				ON_SurfaceCurvature* result;
 				
 				if (index < 0 || index >= *((int*) (((System.Byte*) cptr) + 8)))
-				    __tempReturnValue = (ON_SurfaceCurvature*) 0;
+				    result = (ON_SurfaceCurvature*) 0;
 				else
-				    __tempReturnValue = (ON_SurfaceCurvature*) ((index * 16) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)));
+				    result = (ON_SurfaceCurvature*) ((index * 16) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)));
 				
-				ON_SurfaceCurvature* result = __tempReturnValue;
 				if( result == null )
 					return null;
 				// The wrapper points into the array's memory, so it becomes stale if the array
@@ -318,14 +317,13 @@ namespace MIROZO.OpenNURBS
 		{
 			NativeSurfaceCurvatureArray* cptr = m_cptr;
 			
-			ON_SurfaceCurvature* __tempReturnValue;
+			ON_SurfaceCurvature* result;
 			// An empty array yields null instead of reading the element pointer.
 			if (*((int*) (((System.Byte*) cptr) + 8)) <= 0)
-			    __tempReturnValue = (ON_SurfaceCurvature*) 0;
+			    result = (ON_SurfaceCurvature*) 0;
 			else
-			    __tempReturnValue = Handles.Ptr<ON_SurfaceCurvature>(*(int*)(((System.Byte*) cptr) + 4));
+			    result = Handles.Ptr<ON_SurfaceCurvature>(*(int*)(((System.Byte*) cptr) + 4));
 			
-			ON_SurfaceCurvature* result = __tempReturnValue;
 			if( result == null )
 				return null;
 			return new OnSurfaceCurvature(result, this);
@@ -340,13 +338,12 @@ namespace MIROZO.OpenNURBS
 			NativeSurfaceCurvatureArray* cptr = m_cptr;
 			int count = *((int*) (((System.Byte*) cptr) + 8));
 			
-			ON_SurfaceCurvature* __tempReturnValue;
+			ON_SurfaceCurvature* result;
 			if (count <= 0)
-			    __tempReturnValue = (ON_SurfaceCurvature*) 0;
+			    result = (ON_SurfaceCurvature*) 0;
 			else
-			    __tempReturnValue = (ON_SurfaceCurvature*) (Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)) + (count * 16 - 16));
+			    result = (ON_SurfaceCurvature*) (Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)) + (count * 16 - 16));
 			
-			ON_SurfaceCurvature* result = __tempReturnValue;
 			if( result == null )
 				return null;
 			return new OnSurfaceCurvature(result, this);
@@ -369,14 +366,13 @@ namespace MIROZO.OpenNURBS
 					throw new ConstException("ArrayOnSurfaceCurvature", "property_get");
 				NativeSurfaceCurvatureArray* pThis = ptr;
 				
-				ON_SurfaceCurvature* __tempReturnValue;
+				ON_SurfaceCurvature* result;
 				
 				if (index < 0 || index >= *((int*) (((System.Byte*) pThis) + 8)))
-				    __tempReturnValue = (ON_SurfaceCurvature*) 0;
+				    result = (ON_SurfaceCurvature*) 0;
 				else
-				    __tempReturnValue = (ON_SurfaceCurvature*) ((index * 16) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) pThis) + 4)));
+				    result = (ON_SurfaceCurvature*) ((index * 16) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) pThis) + 4)));
 				
-				ON_SurfaceCurvature* result = __tempReturnValue;
 				if( result == null )
 					return null;
 				return new OnSurfaceCurvature(result, false, this);

@@ -329,14 +329,13 @@ namespace MIROZO.OpenNURBS
 			{
 				NativeTextureCoordinatesArray* cptr = m_cptr;
 				
-				ON_TextureCoordinates* __tempReturnValue;
+				ON_TextureCoordinates* result;
 				
 				if (index < 0 || index >= *((int*) (((System.Byte*) cptr) + 8)))
-				    __tempReturnValue = (ON_TextureCoordinates*) 0;
+				    result = (ON_TextureCoordinates*) 0;
 				else
-				    __tempReturnValue = (ON_TextureCoordinates*) ((index * 176) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)));
+				    result = (ON_TextureCoordinates*) ((index * 176) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)));
 				
-				ON_TextureCoordinates* result = __tempReturnValue;
 				if( result == null )
 					return null;
 				// The returned object points into array memory and is invalidated by any
@@ -349,13 +348,12 @@ namespace MIROZO.OpenNURBS
 		{
 			NativeTextureCoordinatesArray* cptr = m_cptr;
 			
-			ON_TextureCoordinates* __tempReturnValue;
+			ON_TextureCoordinates* result;
 			if (*((int*) (((System.Byte*) cptr) + 8)) <= 0)
-			    __tempReturnValue = (ON_TextureCoordinates*) 0;
+			    result = (ON_TextureCoordinates*) 0;
 			else
-			    __tempReturnValue = Handles.Ptr<ON_TextureCoordinates>(*(int*)(((System.Byte*) cptr) + 4));
+			    result = Handles.Ptr<ON_TextureCoordinates>(*(int*)(((System.Byte*) cptr) + 4));
 			
-			ON_TextureCoordinates* result = __tempReturnValue;
 			if( result == null )
 				return null;
 			return new OnTextureCoordinates(result, this);
@@ -370,13 +368,12 @@ namespace MIROZO.OpenNURBS
 			NativeTextureCoordinatesArray* cptr = m_cptr;
 			int count = *((int*) (((System.Byte*) cptr) + 8));
 			
-			ON_TextureCoordinates* __tempReturnValue;
+			ON_TextureCoordinates* result;
 			if (count <= 0)
-			    __tempReturnValue = (ON_TextureCoordinates*) 0;
+			    result = (ON_TextureCoordinates*) 0;
 			else
-			    __tempReturnValue = (ON_TextureCoordinates*) (Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)) + (count * 176 - 176));
+			    result = (ON_TextureCoordinates*) (Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) cptr) + 4)) + (count * 176 - 176));
 			
-			ON_TextureCoordinates* result = __tempReturnValue;
 			if( result == null )
 				return null;
 			return new OnTextureCoordinates(result, this);
@@ -398,14 +395,13 @@ namespace MIROZO.OpenNURBS
 					throw new ConstException("ArrayOnTextureCoordinates", "property_get");
 				NativeTextureCoordinatesArray* pThis = ptr;
 				
-				ON_TextureCoordinates* __tempReturnValue;
+				ON_TextureCoordinates* result;
 				
 				if (index < 0 || index >= *((int*) (((System.Byte*) pThis) + 8)))
-				    __tempReturnValue = (ON_TextureCoordinates*) 0;
+				    result = (ON_TextureCoordinates*) 0;
 				else
-				    __tempReturnValue = (ON_TextureCoordinates*) ((index * 176) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) pThis) + 4)));
+				    result = (ON_TextureCoordinates*) ((index * 176) + Handles.Ptr<System.Byte>(*(int*)(((System.Byte*) pThis) + 4)));
 				
-				ON_TextureCoordinates* result = __tempReturnValue;
 				if( result == null )
 					return null;
 				return new OnTextureCoordinates(result, false, this);
