@@ -154,12 +154,11 @@ namespace MIROZO.OpenNURBS
 		}
 		private unsafe void Dispose_OnMainThread()
 		{
-			ON_3dmAnnotationSettings* tmp0 = this.m_ptr;
+			ON_3dmAnnotationSettings* ptr = this.m_ptr;
 			// Skips the native destructor and free during shutdown, or when this wrapper does not
 			// own the object.
-			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
+			if ((ptr) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
-				ON_3dmAnnotationSettings* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmAnnotationSettings_Delete(ptr);
 				UnsafeNativeMethods.Onx_delete(ptr);
 			}
@@ -170,10 +169,9 @@ namespace MIROZO.OpenNURBS
 		}
 		private unsafe void Dispose_OnFinalizerThread()
 		{
-			ON_3dmAnnotationSettings* tmp0 = this.m_ptr;
-			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
+			ON_3dmAnnotationSettings* ptr = this.m_ptr;
+			if ((ptr) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
-				ON_3dmAnnotationSettings* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmAnnotationSettings_Delete(ptr);
 				UnsafeNativeMethods.Onx_delete(ptr);
 			}

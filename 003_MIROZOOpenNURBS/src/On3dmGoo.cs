@@ -169,9 +169,8 @@ namespace MIROZO.OpenNURBS
       // and the memory is left to the process exit.
       if( null!=pThis && m_bDoDelete && !UnsafeNativeMethods.g_InShutDown )
       {
-        ON_3dmGoo* pointer = pThis;
-        UnsafeNativeMethods.ON_3dmGoo_Destruct(pointer);
-        UnsafeNativeMethods.operator_delete(pointer);
+        UnsafeNativeMethods.ON_3dmGoo_Destruct(pThis);
+        UnsafeNativeMethods.operator_delete(pThis);
       }
       // Clearing the flag and pointers makes a second Dispose a no-op instead of a double delete.
       m_bDoDelete = false;
@@ -187,9 +186,8 @@ namespace MIROZO.OpenNURBS
       ON_3dmGoo* pThis = m_ptr;
       if( null!=pThis && m_bDoDelete && !UnsafeNativeMethods.g_InShutDown )
       {
-        ON_3dmGoo* pointer = pThis;
-        UnsafeNativeMethods.ON_3dmGoo_Destruct(pointer);
-        UnsafeNativeMethods.operator_delete(pointer);
+        UnsafeNativeMethods.ON_3dmGoo_Destruct(pThis);
+        UnsafeNativeMethods.operator_delete(pThis);
       }
       m_bDoDelete = false;
       m_ptr = null;

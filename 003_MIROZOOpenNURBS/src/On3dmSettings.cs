@@ -180,11 +180,10 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     ON_3dmSettings* p = m_ptr;
     if (null != p && m_bDoDelete && !Module1.g_InShutDown)
     {
-      ON_3dmSettings* t = p;
       // The native object is finalized in place before its memory is returned, matching the
       // placement construction in the constructors.
-      Module1.ON_3dmSettings_Dtor(t);
-      Module1.delete (t);
+      Module1.ON_3dmSettings_Dtor(p);
+      Module1.delete (p);
     }
     m_bDoDelete = false;
     m_ptr = null;
@@ -201,9 +200,8 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
     ON_3dmSettings* p = m_ptr;
     if (null != p && m_bDoDelete && !Module1.g_InShutDown)
     {
-      ON_3dmSettings* t = p;
-      Module1.ON_3dmSettings_Dtor(t);
-      Module1.delete (t);
+      Module1.ON_3dmSettings_Dtor(p);
+      Module1.delete (p);
     }
     m_bDoDelete = false;
     m_ptr = null;

@@ -169,10 +169,9 @@ namespace MIROZO.OpenNURBS
 		/// </summary>
 		private unsafe void Dispose_OnMainThread()
 		{
-			ON_3dmUnitsAndTolerances* tmp0 = this.m_ptr;
-			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
+			ON_3dmUnitsAndTolerances* ptr = this.m_ptr;
+			if ((ptr) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
-				ON_3dmUnitsAndTolerances* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmUnitsAndTolerances_Delete(ptr);
 				UnsafeNativeMethods.Onx_delete(ptr);
 			}
@@ -185,10 +184,9 @@ namespace MIROZO.OpenNURBS
 		}
 		private unsafe void Dispose_OnFinalizerThread()
 		{
-			ON_3dmUnitsAndTolerances* tmp0 = this.m_ptr;
-			if ((tmp0) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
+			ON_3dmUnitsAndTolerances* ptr = this.m_ptr;
+			if ((ptr) != null && this.m_bDoDelete && !UnsafeNativeMethods.g_InShutDown)
 			{
-				ON_3dmUnitsAndTolerances* ptr = tmp0;
 				UnsafeNativeMethods.Ond_3dmUnitsAndTolerances_Delete(ptr);
 				UnsafeNativeMethods.Onx_delete(ptr);
 			}

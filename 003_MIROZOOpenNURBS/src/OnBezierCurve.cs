@@ -265,12 +265,11 @@ namespace MIROZO.OpenNURBS
         // pointer, and the process is not shutting down. A const view (m_ptr null) or a borrowed
         // pointer is never freed here.
         if( null != m && m_bDoDelete && !PInvoke.g_InShutDown ) {
-          ON_BezierCurve *d = m;
           // The destructor call and the raw delete must stay in this order, because the destructor
           // must run before the storage goes. Dropping either step leaks or corrupts native
           // memory.
-          PInvoke._ON_BezierCurve_DELETE(d);
-          PInvoke.delete(d);
+          PInvoke._ON_BezierCurve_DELETE(m);
+          PInvoke.delete(m);
         }
         // Clearing the flag and both pointers makes a second Dispose or finalize a no-op, so the
         // native object is never deleted twice.
@@ -1322,9 +1321,8 @@ namespace MIROZO.OpenNURBS
           // Same ownership rule as RealFinalize: a const view, a borrowed pointer or a shutdown in
           // progress skips the delete, but the pointers are still cleared below.
           if( null != m && m_bDoDelete && !PInvoke.g_InShutDown ) {
-            ON_BezierCurve *d = m;
-            PInvoke._ON_BezierCurve_DELETE(d);
-            PInvoke.delete(d);
+            PInvoke._ON_BezierCurve_DELETE(m);
+            PInvoke.delete(m);
           }
           m_bDoDelete = false;
           m_ptr = null;

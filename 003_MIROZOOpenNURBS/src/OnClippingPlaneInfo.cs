@@ -130,8 +130,7 @@ namespace MIROZO.OpenNURBS
       ON_ClippingPlaneInfo* ptrToDelete = this.m_ptr;
       if(ptrToDelete != (ON_ClippingPlaneInfo*)0 && this.m_bDoDelete == true) {
         if(!Native.g_InShutDown) {
-          ON_ClippingPlaneInfo* tmp_ptr = ptrToDelete;
-          Native.delete(tmp_ptr);
+          Native.delete(ptrToDelete);
         }
       }
       this.m_bDoDelete = false;
@@ -144,8 +143,7 @@ namespace MIROZO.OpenNURBS
       ON_ClippingPlaneInfo* ptrToDelete = this.m_ptr;
       if(ptrToDelete != (ON_ClippingPlaneInfo*)0 && this.m_bDoDelete == true) {
         if(!Native.g_InShutDown) {
-          ON_ClippingPlaneInfo* tmp_ptr = ptrToDelete;
-          Native.delete(tmp_ptr);
+          Native.delete(ptrToDelete);
         }
       }
       this.m_bDoDelete = false;

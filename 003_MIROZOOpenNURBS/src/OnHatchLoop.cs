@@ -252,9 +252,8 @@ namespace MIROZO.OpenNURBS
     ON_HatchLoop* this_ptr = m_ptr;
     if( null != this_ptr && m_bDoDelete && !Module1.g_InShutDown )
     {
-      ON_HatchLoop* ptr = this_ptr;
-      Module1.ON_HatchLoop_Dtor(ptr);
-      Module1.delete(ptr);
+      Module1.ON_HatchLoop_Dtor(this_ptr);
+      Module1.delete(this_ptr);
     }
     m_bDoDelete = false;
     m_ptr = null;
@@ -269,9 +268,8 @@ namespace MIROZO.OpenNURBS
     ON_HatchLoop* this_ptr = m_ptr;
     if( null != this_ptr && m_bDoDelete && !Module1.g_InShutDown )
     {
-      ON_HatchLoop* ptr = this_ptr;
-      Module1.ON_HatchLoop_Dtor(ptr);
-      Module1.delete(ptr);
+      Module1.ON_HatchLoop_Dtor(this_ptr);
+      Module1.delete(this_ptr);
     }
     m_bDoDelete = false;
     m_ptr = null;

@@ -296,9 +296,8 @@ namespace MIROZO.OpenNURBS
       ON_Plane* ptrToDelete = this.m_ptr;
       if(ptrToDelete != (ON_Plane*)0 && this.m_bDoDelete == true) {
         if(!Native.g_InShutDown) {
-          ON_Plane* tmp_ptr = ptrToDelete;
-          Native.ON_Plane_destructor(tmp_ptr);
-          Native.delete(tmp_ptr);
+          Native.ON_Plane_destructor(ptrToDelete);
+          Native.delete(ptrToDelete);
         }
       }
       this.m_bDoDelete = false;
@@ -314,9 +313,8 @@ namespace MIROZO.OpenNURBS
       ON_Plane* ptrToDelete = this.m_ptr;
       if(ptrToDelete != (ON_Plane*)0 && this.m_bDoDelete == true) {
         if(!Native.g_InShutDown) {
-          ON_Plane* tmp_ptr = ptrToDelete;
-          Native.ON_Plane_destructor(tmp_ptr);
-          Native.delete(tmp_ptr);
+          Native.ON_Plane_destructor(ptrToDelete);
+          Native.delete(ptrToDelete);
         }
       }
       this.m_bDoDelete = false;

@@ -290,12 +290,11 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     private unsafe void InternalDispose()
     {
-      ON_PolynomialCurve* oNPolynomialCurvePointer;
-      if ((oNPolynomialCurvePointer = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
+      ON_PolynomialCurve* ptr;
+      if ((ptr = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
       {
-        ON_PolynomialCurve* onPolynomialCurvePointer = oNPolynomialCurvePointer;
-        Native_MIROZO.ObjNS_PolynomialCurve_Destructor(onPolynomialCurvePointer);
-        BytePtrHC.Delete(onPolynomialCurvePointer);
+        Native_MIROZO.ObjNS_PolynomialCurve_Destructor(ptr);
+        BytePtrHC.Delete(ptr);
       }
       this.m_bDoDelete = false;
       this.m_ptr = (ON_PolynomialCurve*)0;
@@ -308,12 +307,11 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     private unsafe void InternalDisposeFinalize()
     {
-      ON_PolynomialCurve* oNPolynomialCurvePointer;
-      if ((oNPolynomialCurvePointer = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
+      ON_PolynomialCurve* ptr;
+      if ((ptr = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
       {
-        ON_PolynomialCurve* onPolynomialCurvePointer = oNPolynomialCurvePointer;
-        Native_MIROZO.ObjNS_PolynomialCurve_Destructor(onPolynomialCurvePointer);
-        BytePtrHC.Delete(onPolynomialCurvePointer);
+        Native_MIROZO.ObjNS_PolynomialCurve_Destructor(ptr);
+        BytePtrHC.Delete(ptr);
       }
       this.m_bDoDelete = false;
       this.m_ptr = (ON_PolynomialCurve*)0;

@@ -247,12 +247,11 @@ namespace MIROZO.OpenNURBS
     /// </summary>
     private unsafe void InternalDispose()
     {
-      ON_PolynomialSurface* oNPolynomialSurfacePointer;
-      if ((oNPolynomialSurfacePointer = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
+      ON_PolynomialSurface* ptr;
+      if ((ptr = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
       {
-        ON_PolynomialSurface* onPolynomialSurfacePointer = oNPolynomialSurfacePointer;
-        Native_MIROZO.ObjNS_PolynomialSurface_Destructor(onPolynomialSurfacePointer);
-        BytePtrHC.Delete((void*)onPolynomialSurfacePointer);
+        Native_MIROZO.ObjNS_PolynomialSurface_Destructor(ptr);
+        BytePtrHC.Delete((void*)ptr);
       }
       this.m_bDoDelete = false;
       this.m_ptr = (ON_PolynomialSurface*)0;
@@ -262,12 +261,11 @@ namespace MIROZO.OpenNURBS
 
     private unsafe void InternalDisposeFinalize()
     {
-      ON_PolynomialSurface* oNPolynomialSurfacePointer;
-      if ((oNPolynomialSurfacePointer = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
+      ON_PolynomialSurface* ptr;
+      if ((ptr = this.m_ptr) != null && this.m_bDoDelete && !MIROZO_OpenNURBS.g_InShutDown)
       {
-        ON_PolynomialSurface* onPolynomialSurfacePointer = oNPolynomialSurfacePointer;
-        Native_MIROZO.ObjNS_PolynomialSurface_Destructor(onPolynomialSurfacePointer);
-        BytePtrHC.Delete((void*)onPolynomialSurfacePointer);
+        Native_MIROZO.ObjNS_PolynomialSurface_Destructor(ptr);
+        BytePtrHC.Delete((void*)ptr);
       }
       this.m_bDoDelete = false;
       this.m_ptr = (ON_PolynomialSurface*)0;

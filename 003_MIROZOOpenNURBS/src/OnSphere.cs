@@ -193,10 +193,9 @@ namespace MIROZO.OpenNURBS
         bool shouldShutDown = Module.g_InShutDown;
         unsafe
         {
-          ON_Sphere* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
+          ON_Sphere* pThis = this.m_ptr;
+          if ((IntPtr) pThis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
-            ON_Sphere* pThis = mthis;
             Module.ON_Sphere_Dispose(pThis);
             Module.delete((void*) pThis);
           }
@@ -211,10 +210,9 @@ namespace MIROZO.OpenNURBS
         bool shouldShutDown = Module.g_InShutDown;
         unsafe
         {
-          ON_Sphere* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
+          ON_Sphere* pThis = this.m_ptr;
+          if ((IntPtr) pThis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
-            ON_Sphere* pThis = mthis;
             Module.ON_Sphere_Dispose(pThis);
             Module.delete((void*) pThis);
           }

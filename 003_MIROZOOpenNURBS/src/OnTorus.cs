@@ -204,10 +204,9 @@ namespace MIROZO.OpenNURBS
         bool shouldShutDown = Module.g_InShutDown;
         unsafe
         {
-          ON_Torus* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
+          ON_Torus* pThis = this.m_ptr;
+          if ((IntPtr) pThis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
-            ON_Torus* pThis = mthis;
             Module.ON_Torus_Dispose(pThis);
             Module.delete((void*) pThis);
           }
@@ -222,10 +221,9 @@ namespace MIROZO.OpenNURBS
         bool shouldShutDown = Module.g_InShutDown;
         unsafe
         {
-          ON_Torus* mthis = this.m_ptr;
-          if ((IntPtr) mthis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
+          ON_Torus* pThis = this.m_ptr;
+          if ((IntPtr) pThis != IntPtr.Zero && this.m_bDoDelete && !shouldShutDown)
           {
-            ON_Torus* pThis = mthis;
             Module.ON_Torus_Dispose(pThis);
             Module.delete((void*) pThis);
           }
