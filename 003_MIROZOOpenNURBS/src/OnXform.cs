@@ -1282,13 +1282,13 @@ namespace MIROZO.OpenNURBS
 		/// Bottom side of the frustum</param>
 		//	<param name="top">
 		/// Top side of the frustum</param>
-		//	<param name="__unnamed005">
+		//	<param name="near_z">
 		/// Near clipping distance</param>
-		//	<param name="__unnamed006">
+		//	<param name="far_z">
 		/// Far clipping distance</param>
 		//
 		[return: MarshalAs(UnmanagedType.U1)]
-		public unsafe bool CameraToClip([MarshalAs(UnmanagedType.U1)] bool perspective, double left, double right, double bottom, double top, double __unnamed005, double __unnamed006)
+		public unsafe bool CameraToClip([MarshalAs(UnmanagedType.U1)] bool perspective, double left, double right, double bottom, double top, double near_z, double far_z)
 		{
 			ON_Xform* ptr = m_ptr;
 			if (!(0 != (nint)ptr))
@@ -1305,9 +1305,9 @@ namespace MIROZO.OpenNURBS
 			{
 				temp_perspective = 1;
 			}
-			// __unnamed005 and __unnamed006 are the near and far clipping distances, passed in
+			// near_z and far_z are the near and far clipping distances, passed in
 			// that order.
-			bool ret = Module1.ON_Xform_CameraToClip(ptr, temp_perspective, left, right, bottom, top, __unnamed005, __unnamed006);
+			bool ret = Module1.ON_Xform_CameraToClip(ptr, temp_perspective, left, right, bottom, top, near_z, far_z);
 			return ret;
 		}	//	CameraToClip(perspective,left,right,bottom,top,near_z,far_z)
 
@@ -1328,12 +1328,12 @@ namespace MIROZO.OpenNURBS
 		/// Bottom side of the frustum</param>
 		//	<param name="top">
 		/// Top side of the frustum</param>
-		//	<param name="__unnamed005">
+		//	<param name="near_z">
 		/// Near clipping distance</param>
-		//	<param name="__unnamed006">
+		//	<param name="far_z">
 		/// Far clipping distance</param>
 		[return: MarshalAs(UnmanagedType.U1)]
-		public unsafe bool ClipToCamera([MarshalAs(UnmanagedType.U1)] bool perspective, double left, double right, double bottom, double top, double __unnamed005, double __unnamed006)
+		public unsafe bool ClipToCamera([MarshalAs(UnmanagedType.U1)] bool perspective, double left, double right, double bottom, double top, double near_z, double far_z)
 		{
 			ON_Xform* ptr = m_ptr;
 			if (!(0 != (nint)ptr))
@@ -1350,9 +1350,9 @@ namespace MIROZO.OpenNURBS
 			{
 				temp_perspective = 1;
 			}
-			// __unnamed005 and __unnamed006 are the near and far clipping distances, passed in
+			// near_z and far_z are the near and far clipping distances, passed in
 			// that order.
-			bool ret = Module1.ON_Xform_ClipToCamera(ptr, temp_perspective, left, right, bottom, top, __unnamed005, __unnamed006);
+			bool ret = Module1.ON_Xform_ClipToCamera(ptr, temp_perspective, left, right, bottom, top, near_z, far_z);
 			return ret;
 		}	//	ClipToCamera(perspective,left,right,bottom,top,near_z,far_z)
 
