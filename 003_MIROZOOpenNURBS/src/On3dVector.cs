@@ -681,9 +681,9 @@ namespace MIROZO.OpenNURBS
     {
       if (null==obj)
         return false;
-      IOn3dVector otmp2 = obj as IOn3dVector;
-      if( null!=otmp2 )
-        return Equals(otmp2);
+      IOn3dVector vector = obj as IOn3dVector;
+      if( null!=vector )
+        return Equals(vector);
       return false;
     }
     public override unsafe System.String ToString()

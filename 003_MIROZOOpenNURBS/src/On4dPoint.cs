@@ -420,22 +420,22 @@ namespace MIROZO.OpenNURBS {
   [System.Runtime.CompilerServices.SpecialName]
   public static unsafe MIROZO.OpenNURBS.On4dPoint op_AdditionAssignment (MIROZO.OpenNURBS.On4dPoint arg1, MIROZO.OpenNURBS.IOn4dPoint arg2) {
    // The right operand must be an On4dPoint; it is read only, through its const pointer.
-   MIROZO.OpenNURBS.On4dPoint v0_1 = (MIROZO.OpenNURBS.On4dPoint) (arg2);
+   MIROZO.OpenNURBS.On4dPoint right = (MIROZO.OpenNURBS.On4dPoint) (arg2);
    if (arg1.m_ptr == null)
    {
     throw new ConstException("On4dPoint", "op_AdditionAssignment");
    }
-   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_AddAssign(arg1.m_ptr, v0_1.m_cptr);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_AddAssign(arg1.m_ptr, right.m_cptr);
    return arg1;
   }
   [System.Runtime.CompilerServices.SpecialName]
   public static unsafe MIROZO.OpenNURBS.On4dPoint op_SubtractionAssignment (MIROZO.OpenNURBS.On4dPoint arg1, MIROZO.OpenNURBS.IOn4dPoint arg2) {
-   MIROZO.OpenNURBS.On4dPoint v0_1 = (MIROZO.OpenNURBS.On4dPoint) (arg2);
+   MIROZO.OpenNURBS.On4dPoint right = (MIROZO.OpenNURBS.On4dPoint) (arg2);
    if (arg1.m_ptr == null)
    {
     throw new ConstException("On4dPoint", "op_SubtractionAssignment");
    }
-   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_SubAssign(arg1.m_ptr, v0_1.m_cptr);
+   MIROZO.OpenNURBS.Module1.ON_4dPoint_op_SubAssign(arg1.m_ptr, right.m_cptr);
    return arg1;
   }
   /// <summary>
