@@ -167,12 +167,12 @@ namespace MIROZO.OpenNURBS {
     #region Explicit Constructors & Destructors
     public static unsafe OnNurbsSurface New( Int32 dimension, bool bIsRational, Int32 order0, Int32 order1, Int32 cv_count0, Int32 cv_count1 ) {
       // The native call takes an int flag in place of bool: 1 for rational, 0 otherwise.
-      Int32 rhc_1; // int bool out value
+      Int32 isRational; // int bool out value
       if( bIsRational )
-        rhc_1 = 1;
+        isRational = 1;
       else
-        rhc_1 = 0;
-      ON_NurbsSurface* rv = ON_NurbsSurface_New(dimension, rhc_1, order0, order1, cv_count0, cv_count1);
+        isRational = 0;
+      ON_NurbsSurface* rv = ON_NurbsSurface_New(dimension, isRational, order0, order1, cv_count0, cv_count1);
       // The new native object is wrapped with true in the slot WrapNativePointer uses for
       // doDelete, and with no owner.
       return new OnNurbsSurface(rv, true, null);
@@ -181,9 +181,9 @@ namespace MIROZO.OpenNURBS {
     public static unsafe OnNurbsSurface New( IOnBezierSurface bezier_surface ) {
       // The interface is cast to the concrete class. Another implementation throws
       // InvalidCastException, and a null argument throws NullReferenceException on m_cptr.
-      OnBezierSurface rhc_1 = (OnBezierSurface)bezier_surface;
-      ON_BezierSurface* rhc_2 = rhc_1.m_cptr;
-      ON_NurbsSurface* rv = ON_NurbsSurface_New(rhc_2);
+      OnBezierSurface bezier = (OnBezierSurface)bezier_surface;
+      ON_BezierSurface* bezierPtr = bezier.m_cptr;
+      ON_NurbsSurface* rv = ON_NurbsSurface_New(bezierPtr);
       return new OnNurbsSurface(rv, true, null);
     }
 
@@ -191,9 +191,9 @@ namespace MIROZO.OpenNURBS {
     /// The source is read through m_cptr, so a read-only source can be copied.
     /// </summary>
     public static unsafe OnNurbsSurface New( IOnNurbsSurface nurbs_surface ) {
-      OnNurbsSurface rhc_1 = (OnNurbsSurface)nurbs_surface;
-      ON_NurbsSurface* rhc_2 = rhc_1.m_cptr;
-      ON_NurbsSurface* rv = ON_NurbsSurface_New(rhc_2);
+      OnNurbsSurface nurbs = (OnNurbsSurface)nurbs_surface;
+      ON_NurbsSurface* nurbsPtr = nurbs.m_cptr;
+      ON_NurbsSurface* rv = ON_NurbsSurface_New(nurbsPtr);
       return new OnNurbsSurface(rv, true, null);
     }
 
@@ -208,15 +208,15 @@ namespace MIROZO.OpenNURBS {
     /// This overload passes a fixed tolerance of 1e-12.
     /// </summary>
     public unsafe bool IsDuplicate( IOnNurbsSurface other, bool bIgnoreParameterization ) { // default tolerance
-      OnNurbsSurface rhc_1 = (OnNurbsSurface)other;
-      ON_NurbsSurface* rhc_2 = rhc_1.m_cptr;
-      return ON_NurbsSurface_IsDuplicate(m_cptr, rhc_2, bIgnoreParameterization, OnUtil.On_ZERO_TOLERANCE);
+      OnNurbsSurface otherSurface = (OnNurbsSurface)other;
+      ON_NurbsSurface* otherPtr = otherSurface.m_cptr;
+      return ON_NurbsSurface_IsDuplicate(m_cptr, otherPtr, bIgnoreParameterization, OnUtil.On_ZERO_TOLERANCE);
     }
 
     public unsafe bool IsDuplicate( IOnNurbsSurface other, bool bIgnoreParameterization, double tolerance ) {
-      OnNurbsSurface rhc_1 = (OnNurbsSurface)other;
-      ON_NurbsSurface* rhc_2 = rhc_1.m_cptr;
-      return ON_NurbsSurface_IsDuplicate(m_cptr, rhc_2, bIgnoreParameterization, tolerance);
+      OnNurbsSurface otherSurface = (OnNurbsSurface)other;
+      ON_NurbsSurface* otherPtr = otherSurface.m_cptr;
+      return ON_NurbsSurface_IsDuplicate(m_cptr, otherPtr, bIgnoreParameterization, tolerance);
     }
 
     public unsafe void Initialize() {  
@@ -228,40 +228,40 @@ namespace MIROZO.OpenNURBS {
     public unsafe bool Create( Int32 dim, bool is_rat, Int32 order0, Int32 order1, Int32 cv_count0, Int32 cv_count1 ) {  
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "Create" );
-      Int32 rhc_1; // int bool out value
+      Int32 isRational; // int bool out value
       if( is_rat )
-        rhc_1 = 1;
+        isRational = 1;
       else
-        rhc_1 = 0;
-      Int32 rhc_2 = ON_NurbsSurface_Create(m, dim, rhc_1, order0, order1, cv_count0, cv_count1);
+        isRational = 0;
+      Int32 rc = ON_NurbsSurface_Create(m, dim, isRational, order0, order1, cv_count0, cv_count1);
       // Only a native result of exactly 1 counts as success. Every other value gives false.
-      return rhc_2 == 1;
+      return rc == 1;
     }
 
     public unsafe Int32 CreateConeSurface( IOn3dPoint apex_point, IOnCurve curve ) { // default curve_domain
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "CreateConeSurface" );
-      On3dPoint rhc_1 = (On3dPoint)apex_point;
-      ON_3dPoint* rhc_2 = rhc_1.constPointer;
-      OnCurve rhc_3 = (OnCurve)curve;
-      ON_Curve* rhc_4 = rhc_3.m_cptr;
+      On3dPoint apex = (On3dPoint)apex_point;
+      ON_3dPoint* apexPtr = apex.constPointer;
+      OnCurve onCurve = (OnCurve)curve;
+      ON_Curve* curvePtr = onCurve.m_cptr;
       // A null interval is passed when no curve domain is given.
-      return ON_NurbsSurface_CreateConeSurface(m, *rhc_2, rhc_4, null);
+      return ON_NurbsSurface_CreateConeSurface(m, *apexPtr, curvePtr, null);
     }
 
     public unsafe Int32 CreateConeSurface( IOn3dPoint apex_point, IOnCurve curve, IOnInterval curve_domain ) {  
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "CreateConeSurface" );
-      On3dPoint rhc_1 = (On3dPoint)apex_point;
-      ON_3dPoint* rhc_2 = rhc_1.constPointer;
-      OnCurve rhc_3 = (OnCurve)curve;
-      ON_Curve* rhc_4 = rhc_3.m_cptr;
-      OnInterval rhc_5 = (OnInterval)curve_domain;
+      On3dPoint apex = (On3dPoint)apex_point;
+      ON_3dPoint* apexPtr = apex.constPointer;
+      OnCurve onCurve = (OnCurve)curve;
+      ON_Curve* curvePtr = onCurve.m_cptr;
+      OnInterval domain = (OnInterval)curve_domain;
       // A null curve_domain is allowed and reaches the native call as a null pointer.
-      ON_Interval* rhc_6 = null;
-      if( rhc_5 != null)
-        rhc_6 = rhc_5.m_cptr;
-      return ON_NurbsSurface_CreateConeSurface(m, *rhc_2, rhc_4, rhc_6);
+      ON_Interval* domainPtr = null;
+      if( domain != null)
+        domainPtr = domain.m_cptr;
+      return ON_NurbsSurface_CreateConeSurface(m, *apexPtr, curvePtr, domainPtr);
     }
 
     public unsafe bool CollapseSide( Int32 side ) {
@@ -298,9 +298,9 @@ namespace MIROZO.OpenNURBS {
     /// </summary>
     public static unsafe OnNurbsSurface op_Implicit(IOnBezierSurface arg1){
       if( arg1==null ) return null;
-      OnBezierSurface rhc_1 = (OnBezierSurface)arg1;
-      ON_BezierSurface* rhc_2 = rhc_1.m_cptr;
-      ON_NurbsSurface* rv = ON_NurbsSurface_New(rhc_2);
+      OnBezierSurface bezier = (OnBezierSurface)arg1;
+      ON_BezierSurface* bezierPtr = bezier.m_cptr;
+      ON_NurbsSurface* rv = ON_NurbsSurface_New(bezierPtr);
       return new OnNurbsSurface(rv, true, null);
     }
     
@@ -310,9 +310,9 @@ namespace MIROZO.OpenNURBS {
     /// </summary>
     public static unsafe OnNurbsSurface op_Implicit(IOnNurbsSurface arg1){
       if( arg1==null ) return null;
-      OnNurbsSurface rhc_1 = (OnNurbsSurface)arg1;
-      ON_NurbsSurface* rhc_2 = rhc_1.m_cptr;
-      ON_NurbsSurface* rv = ON_NurbsSurface_New(rhc_2);
+      OnNurbsSurface nurbs = (OnNurbsSurface)arg1;
+      ON_NurbsSurface* nurbsPtr = nurbs.m_cptr;
+      ON_NurbsSurface* rv = ON_NurbsSurface_New(nurbsPtr);
       return new OnNurbsSurface(rv, true, null);
     }
 
@@ -375,20 +375,20 @@ namespace MIROZO.OpenNURBS {
     public unsafe bool SetCV( Int32 i, Int32 j, IOn4dPoint cv ) {
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "SetCV" );
-      On4dPoint rv4 = (On4dPoint)cv;
-      ON_4dPoint* rv4_ptr = rv4.m_cptr;
+      On4dPoint point = (On4dPoint)cv;
+      ON_4dPoint* pointPtr = point.m_cptr;
       // The 4d overload passes homogeneous coordinates, and the 3d overload below passes a plain
       // point to the same native entry.
-      Int32 rv = ON_NurbsSurface_SetCV(m, i, j, rv4_ptr);
+      Int32 rv = ON_NurbsSurface_SetCV(m, i, j, pointPtr);
       return rv == 1;
     }
 
     public unsafe bool SetCV( Int32 i, Int32 j, IOn3dPoint cv ) {
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "SetCV" );
-      On3dPoint rv4 = (On3dPoint)cv;
-      ON_3dPoint* rv4_ptr = rv4.constPointer;
-      Int32 rv = ON_NurbsSurface_SetCV(m, i, j, rv4_ptr);
+      On3dPoint point = (On3dPoint)cv;
+      ON_3dPoint* pointPtr = point.constPointer;
+      Int32 rv = ON_NurbsSurface_SetCV(m, i, j, pointPtr);
       return rv == 1;
     }
 #endregion
@@ -396,18 +396,18 @@ namespace MIROZO.OpenNURBS {
     public unsafe bool SetCVRow( Int32 row_index, IOn3dPoint cv ) {
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "SetCVRow" );
-      On3dPoint rv4 = (On3dPoint)cv;
-      ON_3dPoint* rv4_ptr = rv4.constPointer;
-      Int32 rv = ON_NurbsSurface_SetCVRow(m, row_index, rv4_ptr);
+      On3dPoint point = (On3dPoint)cv;
+      ON_3dPoint* pointPtr = point.constPointer;
+      Int32 rv = ON_NurbsSurface_SetCVRow(m, row_index, pointPtr);
       return rv == 1;
     }
     
     public unsafe bool SetCVColumn( Int32 col_index, IOn3dPoint cv ) {
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "SetCVColumn" );
-      On3dPoint rv4 = (On3dPoint)cv;
-      ON_3dPoint* rv4_ptr = rv4.constPointer;
-      Int32 rv = ON_NurbsSurface_SetCVColumn(m, col_index, rv4_ptr);
+      On3dPoint point = (On3dPoint)cv;
+      ON_3dPoint* pointPtr = point.constPointer;
+      Int32 rv = ON_NurbsSurface_SetCVColumn(m, col_index, pointPtr);
       return rv == 1;
     }
 
@@ -567,13 +567,13 @@ namespace MIROZO.OpenNURBS {
     public unsafe bool TensorProduct( IOnNurbsCurve A, IOnNurbsCurve B, ref OnTensorProduct T ) {
       ON_NurbsSurface* m = m_ptr;
       if( m==null ) throw new ConstException("OnNurbsSurface", "TensorProduct" );
-      OnNurbsCurve rhc_1 = (OnNurbsCurve)A;
-      ON_NurbsCurve* rhc_2 = rhc_1.m_cptr;
-      OnNurbsCurve rhc_3 = (OnNurbsCurve)B;
-      ON_NurbsCurve* rhc_4 = rhc_3.m_cptr;
+      OnNurbsCurve curveA = (OnNurbsCurve)A;
+      ON_NurbsCurve* curveAPtr = curveA.m_cptr;
+      OnNurbsCurve curveB = (OnNurbsCurve)B;
+      ON_NurbsCurve* curveBPtr = curveB.m_cptr;
       // T receives output through its writable pointer, so it must be a writable wrapper.
       ON_TensorProduct* t = T.m_ptr;
-      Int32 rv = ON_NurbsSurface_TensorProduct(m, rhc_2, rhc_4, t);
+      Int32 rv = ON_NurbsSurface_TensorProduct(m, curveAPtr, curveBPtr, t);
       return rv == 1;
     }
 
