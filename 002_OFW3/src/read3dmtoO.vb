@@ -185,8 +185,6 @@ Module read3dmtoO
                     Next
 
                     For m = 0 To VetexCounter - 1
-                        tx = New On2fPoint
-                        vt = New On3fPoint
                         vt = mesh_3dm.m_V.Get(m)
                         x = vt.x
                         y = vt.y
