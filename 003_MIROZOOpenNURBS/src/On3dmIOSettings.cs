@@ -120,7 +120,7 @@ namespace MIROZO.OpenNURBS
       ON_3dmIOSettings* ptr = m_ptr;
       // Nothing is freed during shutdown, for borrowed pointers, or for read-only views, since
       // m_ptr is null there.
-      if (((ON_3dmIOSettings*)( ptr)) != null && m_bDoDelete && !Module1.g_InShutDown) {
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown) {
         Module1.delete(ptr);
         }
       // Clears the flag and both pointers so a second dispose frees nothing twice.
@@ -134,7 +134,7 @@ namespace MIROZO.OpenNURBS
     private unsafe void C_Delete()
     {
       ON_3dmIOSettings* ptr = m_ptr;
-      if (((ON_3dmIOSettings*)( ptr)) != null && m_bDoDelete && !Module1.g_InShutDown) {
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown) {
         Module1.delete(ptr);
         }
       m_bDoDelete = false;

@@ -163,7 +163,7 @@ public class On3dmSettings : IOn3dmSettings, System.IDisposable
   public unsafe System.IntPtr InternalPointer
   {
     get {
-      System.IntPtr rc = new System.IntPtr((ON_3dmSettings *)constPtr);
+      System.IntPtr rc = new System.IntPtr(constPtr);
       return rc;
     }
   }

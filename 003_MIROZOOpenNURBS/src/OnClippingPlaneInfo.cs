@@ -30,7 +30,7 @@ namespace MIROZO.OpenNURBS
       {
             // The ctor result is not used as the pointer here; the allocation itself becomes the
             // object.
-            if((ON_ClippingPlaneInfo*)tempm_ptr != (ON_ClippingPlaneInfo*)0) {
+            if(tempm_ptr != (ON_ClippingPlaneInfo*)0) {
               Native.ON_ClippingPlaneInfo_ctor(tempm_ptr);
               tempm_cptr = tempm_ptr;
             } else {

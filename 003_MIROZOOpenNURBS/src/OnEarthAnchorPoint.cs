@@ -126,8 +126,8 @@ namespace MIROZO.OpenNURBS
       ON_EarthAnchorPoint* ptr = m_ptr;
       // Unlike the settings wrapper, the native destructor runs before the memory is freed, so the
       // strings the struct holds are released too.
-      if (((ON_EarthAnchorPoint*)( ptr)) != null && m_bDoDelete && !Module1.g_InShutDown) {
-        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor((ON_EarthAnchorPoint*)(ptr));
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown) {
+        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor(ptr);
         Module1.delete(ptr);
         }
       m_bDoDelete = false;
@@ -140,8 +140,8 @@ namespace MIROZO.OpenNURBS
     private unsafe void C_Delete()
     {
       ON_EarthAnchorPoint* ptr = m_ptr;
-      if (((ON_EarthAnchorPoint*)( ptr)) != null && m_bDoDelete && !Module1.g_InShutDown) {
-        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor((ON_EarthAnchorPoint*)(ptr));
+      if (ptr != null && m_bDoDelete && !Module1.g_InShutDown) {
+        Module1.NonVirt_ON_EarthAnchorPoint_m_ptr_SHIM_ON_EarthAnchorPoint_Dtor(ptr);
         Module1.delete(ptr);
         }
       m_bDoDelete = false;
