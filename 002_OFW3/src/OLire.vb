@@ -222,7 +222,7 @@ Public Class OLire
             g_DataTab(i, 9) = myBinaryReader.ReadInt32 'toujours 0
         Next i
         ' go sur MDL SORTEDLIST
-        If Not VerifierZone(myFileStream, g_DataTab(3, 4), CLng(CInt(g_DataTab(3, 5) / 16)), 16) Then
+        If Not VerifierZone(myFileStream, g_DataTab(3, 4), CInt(g_DataTab(3, 5) / 16), 16) Then
             MsgBox("Data system error,incompatible file ...")
             myBinaryReader.Close()
             myFileStream.Close()
