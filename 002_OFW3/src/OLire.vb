@@ -276,10 +276,10 @@ Public Class OLire
             Exit Sub
         End If
         myFileStream.Seek(depart2 + 64, SeekOrigin.Begin)
-        Dim piStr4 As Integer
+        Dim pointeurGroupe As Integer
         For d As Integer = 0 To g_NombreDeGroup - 1
-            piStr4 = myBinaryReader.ReadInt32
-            g_GroupStringList.Add(LireCharsGroup(Adresse, piStr4 + 64))
+            pointeurGroupe = myBinaryReader.ReadInt32
+            g_GroupStringList.Add(LireCharsGroup(Adresse, pointeurGroupe + 64))
         Next
         ''''' tous les parts dans l'ordre !!!!11,Offsetdt,bcoup,parts
         myFileStream.Seek(g_RelDataHeader(0, 1) + 68, SeekOrigin.Begin) '7412a6-4
