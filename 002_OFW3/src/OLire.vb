@@ -385,7 +385,7 @@ Public Class OLire
         ' The table start closes the last part's span in the final pass.
         g_EachPartDepArray.Add(depTableau)
         ' passage final
-        Dim zx As Integer = 0
+        Dim memoire2 As Integer = 0
         ' With no parts this makes an empty array, and the final loop does not run.
         ReDim g_RdParts(g_PartList.Count - 1)
         For xx As Integer = 0 To g_PartList.Count - 1
@@ -393,29 +393,29 @@ Public Class OLire
             ' its own start, so the starts must fall as xx rises, and the appended depTableau closes
             ' the last part. Example: starts 1200 and 1160, then depTableau 1100, give 10 and 15
             ' ints.
-            Dim l As Integer = g_EachPartDepArray(zx)
-            Dim l1 As Integer = g_EachPartDepArray(zx + 1)
-            Dim l2 As Integer = (l - l1) / 4 ' nb de data
+            Dim memoire1 As Integer = g_EachPartDepArray(memoire2)
+            Dim memoire3 As Integer = g_EachPartDepArray(memoire2 + 1)
+            Dim nombreval As Integer = (memoire1 - memoire3) / 4 ' nb de data
             ' A start lower than the next one gives a negative count, which VerifierZone rejects.
-            If Not VerifierZone(myFileStream, l1, l2, 4) Then
+            If Not VerifierZone(myFileStream, memoire3, nombreval, 4) Then
                 MsgBox(" Data system error,incompatible file*** ...")
                 myBinaryReader.Close()
                 myFileStream.Close()
                 Exit Sub
             End If
             Try
-                ReDim g_RdParts(xx)(l2 - 1)
+                ReDim g_RdParts(xx)(nombreval - 1)
             Catch e As Exception
                 MsgBox(" Data system error,incompatible file*** ...")
                 MsgBox(e.ToString)
                 Exit Sub
             End Try
-            myFileStream.Seek(l1, SeekOrigin.Begin)
-            For at As Integer = 0 To l2 - 1
-                Dim valu As Integer = myBinaryReader.ReadInt32
-                g_RdParts(xx)(at) = valu
+            myFileStream.Seek(memoire3, SeekOrigin.Begin)
+            For at As Integer = 0 To nombreval - 1
+                Dim valeurLue As Integer = myBinaryReader.ReadInt32
+                g_RdParts(xx)(at) = valeurLue
             Next at
-            zx = zx + 1
+            memoire2 = memoire2 + 1
         Next xx
         Finally
         myBinaryReader.Close()
