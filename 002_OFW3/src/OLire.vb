@@ -556,11 +556,11 @@ Public Class OLire
             nsum = nsum + b
             If b > 1 Then ' skip >1 DATA
                 myFileStream.Seek((b * 4) - 4, SeekOrigin.Current)
-                Dim fr As Integer = myBinaryReader.ReadInt32
-                Dim fr1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee2 As Integer = myBinaryReader.ReadInt32
             Else
-                Dim fr As Integer = myBinaryReader.ReadInt32
-                Dim fr1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee2 As Integer = myBinaryReader.ReadInt32
             End If
         End While
         myBinaryReader.Close()
@@ -585,11 +585,11 @@ Public Class OLire
             nsum = nsum + b
             If b > 1 Then ' skip >1 DATA
                 myFileStream.Seek((b * 4) - 4, SeekOrigin.Current)
-                Dim fr As Integer = myBinaryReader.ReadInt32
-                Dim fr1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee2 As Integer = myBinaryReader.ReadInt32
             Else
-                Dim fr As Integer = myBinaryReader.ReadInt32
-                Dim fr1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee1 As Integer = myBinaryReader.ReadInt32
+                Dim donnee2 As Integer = myBinaryReader.ReadInt32
             End If
         End While
         myBinaryReader.Close()
