@@ -601,43 +601,41 @@ Public Class OLire
     ''' and the name at that pointer plus 64.
     ''' </summary>
     Private Function LireCharsTextures(ByVal ad As String, ByVal Ofst As Integer) As String
-        Dim cc As Byte
+        Dim octet As Byte
         Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
-        Dim imn As System.Text.StringBuilder = New System.Text.StringBuilder
+        Dim texte As System.Text.StringBuilder = New System.Text.StringBuilder
         myFileStream.Seek(Ofst - 12, SeekOrigin.Begin)
         Dim ddpt As Integer = myBinaryReader.ReadInt32
         myFileStream.Seek(ddpt + 64, SeekOrigin.Begin)
         Do
-            cc = myBinaryReader.ReadByte
-            Dim kc As Char = Convert.ToChar(cc)
-            imn.Append(kc)
-        Loop Until cc = 0
+            octet = myBinaryReader.ReadByte
+            Dim caractere As Char = Convert.ToChar(octet)
+            texte.Append(caractere)
+        Loop Until octet = 0
         myBinaryReader.Close()
         myFileStream.Close()
-        Dim ff As String = imn.ToString
-        Return ff
+        Return texte.ToString
     End Function
     ''' <summary>
     ''' Ost is an absolute position; callers add the 64-byte base themselves.
     ''' </summary>
     Private Function LireCharsGroup(ByVal ad As String, ByVal Ost As Integer) As String
-        Dim cc As Byte
+        Dim octet As Byte
         Dim myFileStream As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
-        Dim imn As System.Text.StringBuilder = New System.Text.StringBuilder
+        Dim texte As System.Text.StringBuilder = New System.Text.StringBuilder
         myFileStream.Seek(Ost, SeekOrigin.Begin)
         ' The zero byte is appended before the test, so every returned string ends with Chr(0).
         ' Each byte becomes the Char with the same code.
         Do
-            cc = myBinaryReader.ReadByte
-            Dim kc As Char = Convert.ToChar(cc)
-            imn.Append(kc)
-        Loop Until cc = 0
+            octet = myBinaryReader.ReadByte
+            Dim caractere As Char = Convert.ToChar(octet)
+            texte.Append(caractere)
+        Loop Until octet = 0
         myBinaryReader.Close()
         myFileStream.Close()
-        Dim ff As String = imn.ToString
-        Return ff
+        Return texte.ToString
     End Function
     ''' <summary>
     ''' Scans from debut to two consecutive -1 values and returns the Int32 two places before the
