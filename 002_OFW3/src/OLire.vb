@@ -648,10 +648,10 @@ Public Class OLire
         myFileStream.Seek(debut, SeekOrigin.Begin)
         While True
             Try
-                Dim ff As Integer = myBinaryReader.ReadInt32
-                If ff = -1 Then
-                    Dim ff1 As Integer = myBinaryReader.ReadInt32
-                    If ff1 = -1 Then
+                Dim marqueur1 As Integer = myBinaryReader.ReadInt32
+                If marqueur1 = -1 Then
+                    Dim marqueur2 As Integer = myBinaryReader.ReadInt32
+                    If marqueur2 = -1 Then
                         Exit While
                     End If
                 End If
