@@ -606,8 +606,8 @@ Public Class OLire
         Dim myBinaryReader As New System.IO.BinaryReader(myFileStream)
         Dim texte As System.Text.StringBuilder = New System.Text.StringBuilder
         myFileStream.Seek(Ofst - 12, SeekOrigin.Begin)
-        Dim ddpt As Integer = myBinaryReader.ReadInt32
-        myFileStream.Seek(ddpt + 64, SeekOrigin.Begin)
+        Dim pointeur As Integer = myBinaryReader.ReadInt32
+        myFileStream.Seek(pointeur + 64, SeekOrigin.Begin)
         Do
             octet = myBinaryReader.ReadByte
             Dim caractere As Char = Convert.ToChar(octet)

@@ -961,10 +961,10 @@ Module oFileAccess
         Dim Str As String
         Dim CurrentString As StringBuilder = New StringBuilder
         Dim newChar As Byte
-        Dim [Of] As Integer
+        Dim pointeur As Integer
         fs.Seek(Ofst - &HC, SeekOrigin.Begin)
-        [Of] = ff.ReadInt32
-        fs.Seek([Of] + &H40, SeekOrigin.Begin)
+        pointeur = ff.ReadInt32
+        fs.Seek(pointeur + &H40, SeekOrigin.Begin)
         Do
             newChar = ff.ReadByte
             Dim convChar As Char = Convert.ToChar(newChar)
