@@ -958,7 +958,6 @@ Module oFileAccess
         '**
         Dim fs As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
-        Dim Str As String
         Dim CurrentString As StringBuilder = New StringBuilder
         Dim newChar As Byte
         Dim pointeur As Integer
@@ -973,15 +972,13 @@ Module oFileAccess
         Loop
         ff.Close()
         fs.Close()
-        Str = CurrentString.ToString
-        Return Str
+        Return CurrentString.ToString
     End Function
 
     Private Function LireCharsGroup(ByVal ad As String, ByVal Ost As Integer) As String
 
         Dim fs As New FileStream(ad, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
         Dim ff As New BinaryReader(fs)
-        Dim Str As String
         Dim CurrentString As StringBuilder = New StringBuilder
         Dim newChar As Byte
         fs.Seek(Ost, SeekOrigin.Begin)
@@ -993,8 +990,7 @@ Module oFileAccess
         Loop
         ff.Close()
         fs.Close()
-        Str = CurrentString.ToString
-        Return Str
+        Return CurrentString.ToString
     End Function
 
 
