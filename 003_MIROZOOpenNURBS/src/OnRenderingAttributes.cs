@@ -137,8 +137,7 @@ namespace MIROZO.OpenNURBS
         {
             get
             { 
-                IntPtr rc = new IntPtr(m_cptr);
-                return rc;
+                return new IntPtr(m_cptr);
             }
         }
 
