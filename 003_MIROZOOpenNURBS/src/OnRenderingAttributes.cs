@@ -26,25 +26,25 @@ namespace MIROZO.OpenNURBS
             ON_RenderingAttributes *pMem = (ON_RenderingAttributes*)UnsafeNativeMethods.operator_new(16u);
             // Set only once the native constructor call has returned. If that call throws, the
             // finally block frees the raw storage so it does not leak.
-            bool flag = false;
+            bool constructed = false;
             try
             {
               if (pMem != null)
               {
                 pNewPtr = UnsafeNativeMethods.MIROZO_OpenNURBS_ON_RenderingAttributes_New(pMem);
-                flag = true;
+                constructed = true;
               }
               else
               {
                 // An allocation failure leaves both pointers null, which gives a wrapper that
                 // cannot be read from or written to.
                 pNewPtr = null;
-                flag = true;
+                constructed = true;
               }
             }
             finally
             {
-              if (!flag)
+              if (!constructed)
                 UnsafeNativeMethods.operator_delete((void*) pMem);
             }
 
