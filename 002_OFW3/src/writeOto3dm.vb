@@ -491,10 +491,8 @@ Module writeOto3dm
         Return Math.Acos(a)
     End Function
     Function ISPAIR(ByVal Nb As Integer) As Boolean
-        Dim result As Boolean
         ' Zero counts as even, so the first strip triangle takes the reversed order.
-        result = ((Nb Mod 2) = 0)
-        Return result
+        Return (Nb Mod 2) = 0
     End Function
 
 End Module
