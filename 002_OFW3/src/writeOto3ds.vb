@@ -636,13 +636,11 @@ Module writeOto3ds
     ''' </summary>
     Private Function saveName(ByVal n As String) As Byte()
         Dim theASC As New System.Text.ASCIIEncoding
-        Dim buff As Byte() = theASC.GetBytes(n)
-        Return buff
+        Return theASC.GetBytes(n)
     End Function
     Private Function norml(ByVal num As Integer) As Single
-        Dim result As Single = my_tabx(num) + _
+        Return my_tabx(num) + _
                         my_taby(num) + _
                         my_tabz(num)
-        Return result
     End Function
 End Module
