@@ -259,7 +259,7 @@ Module PartOfile
             If Po1 = readoffset Then Exit While
             ch4 = BRVERT.ReadUInt16
             If (ch4 > -1) Then
-                If ch4 <= Inb Then
+                If (ch2 <= Inb) And (ch3 <= Inb) And (ch4 <= Inb) Then
 
                     If (ch4 <> ch2) Then
                         If (ch2 <> ch3) Then

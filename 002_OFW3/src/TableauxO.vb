@@ -176,7 +176,7 @@ Public Class TableauxO
             If (readoffset = Pos03) Then Exit Do
             Ch04 = BRIND.ReadUInt16
             If (Ch04 > -1) Then
-                If Ch04 <= Inb Then
+                If (Ch02 <= Inb) And (Ch03 <= Inb) And (Ch04 <= Inb) Then
 
                     If (Ch04 <> Ch02) Then
                         If (Ch02 <> Ch03) Then

@@ -493,7 +493,7 @@ Module writeOto3ds
             If num1 = position4 Then Exit Do
             tabFace4 = dataFFAF.ReadUInt16()
             If tabFace4 > -1 Then
-                If tabFace4 <= Inb Then
+                If tabFace2 <= Inb And tabFace3 <= Inb And tabFace4 <= Inb Then
                     If tabFace4 <> tabFace2 AndAlso tabFace2 <> tabFace3 AndAlso tabFace3 <> tabFace4 Then
                         my_ind01.Add(tabFace2)
                         my_ind02.Add(tabFace3)

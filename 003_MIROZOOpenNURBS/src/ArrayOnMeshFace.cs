@@ -536,7 +536,7 @@ unsafe public void Append(MeshFace face)
 
   protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool dummy)
   {
-   // True runs the managed cleanup, false the unmanaged one; the two paths are exclusive.
+   // True runs the managed cleanup, which also runs the unmanaged one; false runs the unmanaged one alone.
    if( dummy )
     DisposeManagedResources();
    else

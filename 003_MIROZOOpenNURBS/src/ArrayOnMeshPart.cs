@@ -440,7 +440,7 @@ namespace MIROZO.OpenNURBS
 
   protected virtual void Dispose([MarshalAs(UnmanagedType.U1)] bool dummy)
   {
-   // True runs the managed cleanup, false the unmanaged one; the two paths are exclusive.
+   // True runs the managed cleanup, which also runs the unmanaged one; false runs the unmanaged one alone.
    if( dummy )
     DisposeManagedResources();
    else

@@ -1950,8 +1950,8 @@ namespace MIROZO.OpenNURBS
     }
 
     /// <summary>
-    /// A true argument releases managed resources only, and a false argument releases unmanaged
-    /// resources only. The two branches never run in the same call.
+    /// A true argument releases managed resources, which also releases the unmanaged ones; a false
+    /// argument releases unmanaged resources only.
     /// </summary>
     protected virtual void Dispose([MarshalAs(UnmanagedType.U1)]bool disposing)
     {

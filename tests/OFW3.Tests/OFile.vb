@@ -4,7 +4,7 @@ Imports System.Text
 'string table, symbol table, relocations (offset, type), section table. Part k sits alone in group
 '"grpk", is named "prtk", has FSH name "tx0k", format 40 and the given strip; its vertex i is
 '(100 * (i + 1) + 1000 * k, 10 * i, i + 1) with uv (i Mod 2, (i \ 2) Mod 2). Needs two parts or more.
-'Strip entries are unsigned: -32768S names vertex 32768.
+'Strip entries are unsigned: -32768S names vertex 32768, and -1S is a restart marker, no vertex.
 Module OFile
     Public Const Fmt As Integer = 40
 
@@ -33,7 +33,7 @@ Module OFile
         Dim B(n - 1), Rec(n - 1), Vtx(n - 1), nv(n - 1) As Integer
         For k = 0 To n - 1
             B(k) = pos()
-            nv(k) = strips(k).Max(Function(s) s And &HFFFF) + 1
+            nv(k) = strips(k).Where(Function(s) s <> -1S).Max(Function(s) s And &HFFFF) + 1
             For Each x In {Fmt, 0, -1, -1, 0, nv(k), 0, strips(k).Length, 0}
                 w.Write(x)
             Next

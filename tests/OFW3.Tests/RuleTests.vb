@@ -14,6 +14,17 @@ Public Class RuleTests
             Assert.Equal({"2,1,6", "1,2,5", "0,3,4"}, tri.Select(Function(l) String.Join(",", l)))
         Next
         Assert.Equal(2, bound.ind01.Count)
+        'a restart marker in the middle of a pass drops both of its triangles, in the part listing and the 3DS export
+        Dim rPath As String = Path.Combine(Dir, "r.o")
+        Dim rV As Integer() = OFile.Build(rPath, New Short() {0, 1, 2, 3}, New Short() {0, 1, 2, -1S, 3, 4, 5, 6})
+        ReadPartOfile(rPath, rV(1), 7, rV(1) + 284, 8, OFile.Fmt)
+        Dim tr As New TableauxO
+        tr.InitTab(rPath, rV(1), 7, rV(1) + 284, 6, OFile.Fmt, 8)
+        For Each tri In {New List(Of Integer)() {Ind01, Ind02, Ind03}, New List(Of Integer)() {tr.ind01, tr.ind02, tr.ind03}}
+            Assert.Equal({"2,5,4", "1,4,5", "0,3,6"}, tri.Select(Function(l) String.Join(",", l)))
+        Next
+        F.OpenO(rPath)
+        Assert.Equal(1089, New FileInfo(Export3ds(1)).Length)
     End Sub
 
     <Fact>
